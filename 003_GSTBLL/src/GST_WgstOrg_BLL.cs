@@ -1,0 +1,224 @@
+using System;
+using GSTEntity;
+using BrasatiaException;
+using GSTDALC;
+using System.Windows.Forms;
+using System.Data;
+using Services;
+namespace GSTBLL
+{
+    /// <summary>
+    /// Organization list, organization insert, and database backup and restore; organization calls
+    /// use a fixed database name instead of ClientDBName.
+    /// </summary>
+    public class GST_WgstOrg_BLL : bll_UtilFunction
+    {
+        BrasatiaException.BrasatiaException webex;
+        System.Windows.Forms.DialogResult Response;        
+        public GST_WgstOrg_BLL()
+        {
+            
+        }
+
+        public DataSet selectWgstOrg(out BrasatiaException.BrasatiaException webexception)
+        {
+            DataSet ds = Marker231.huf();
+            webexception = ExceptionFactory.dyp();
+            // webexception is passed to Holder369 before the loop; its effect is not visible here.
+            Holder369.jne(webexception);
+            do
+            {
+                try
+                {
+                    bool db = DatabaseSelector.gwh(remoteClient, "BrasatiaREconsilation_UP");
+                    ds = SingletonHolder363.kuk(remoteClient, ref webexception);
+                    ConnectionCloser.gmx(remoteClient);
+                    break;
+                }
+                catch (System.Net.Sockets.SocketException ex)
+                {
+                    Response = RetryPromptService.eid(this);
+                    if (Response == DialogResult.Cancel)
+                    {
+                        Response = System.Windows.Forms.DialogResult.Abort;
+                    }
+                    else
+                    {
+                        NetworkErrorHandler.edj(this);
+                    }
+                    continue;
+                }
+                catch (Exception ex)
+                {
+                    // Instead of a dialog, the error is folded into webexception via Marker101, so
+                    // callers must inspect it.
+                    global::BrasatiaException.BrasatiaException ex1 = webexception;
+                    Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+                }
+            } while (Response == System.Windows.Forms.DialogResult.Retry);
+            return ds;
+        }
+        /// <summary>
+        /// Single attempt with no loop: a socket error prompts the user but the insert is not
+        /// retried, and 0 is returned.
+        /// </summary>
+        public int GST_GST_WgstOrgInsert(string orgname, ref BrasatiaException.BrasatiaException webexception)
+        {
+            int ds = 0;
+            webexception = ExceptionFactory.dyp();
+            try
+            {
+                bool db = DatabaseSelector.gwh(remoteClient, "BrasatiaREconsilation_UP");
+                ds = SingletonHolder087.jze(remoteClient,orgname, ref webexception);
+                ConnectionCloser.gmx(remoteClient);
+                
+            }
+            catch (System.Net.Sockets.SocketException ex)
+            {
+                Response = RetryPromptService.eid(this);
+                if (Response == DialogResult.Cancel)
+                {
+                    Response = System.Windows.Forms.DialogResult.Abort;
+                }
+                else
+                {
+                    NetworkErrorHandler.edj(this);
+                }
+                
+            }
+            catch (Exception ex)
+            {
+                global::BrasatiaException.BrasatiaException ex1 = webexception;
+                Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+            } 
+            return ds;
+        }
+
+        /// <summary>
+        /// Reads the name without selecting a database first; any non-socket error is swallowed and
+        /// an empty string is returned.
+        /// </summary>
+        public string GetConfigDBName()
+        {
+            string Name = string.Empty;
+            try
+            {
+                Name = DatabaseNameProvider.fnf(remoteClient);
+                ConnectionCloser.gmx(remoteClient);                
+            }
+            catch (System.Net.Sockets.SocketException ex)
+            {
+                Response = RetryPromptService.eid(this);
+                if (Response == DialogResult.Cancel)
+                {
+                    Response = System.Windows.Forms.DialogResult.Abort;
+                }
+                else
+                {
+                    NetworkErrorHandler.edj(this);
+                }
+            }
+            catch (Exception ex)
+            {
+            }
+            return Name;
+        }
+        /// <summary>
+        /// Backs up the ClientDBName database to filename; failures are reported only through
+        /// webexception or the socket prompt.
+        /// </summary>
+        public void GST_GST_Wgst_Backup(string filename,ref BrasatiaException.BrasatiaException webexception)
+        {
+            webexception = ExceptionFactory.dyp();
+            try
+            {
+                bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                SingletonHolder243.kle(remoteClient, filename, ref webexception);
+                ConnectionCloser.gmx(remoteClient);
+                
+            }
+            catch (System.Net.Sockets.SocketException ex)
+            {
+                Response = RetryPromptService.eid(this);
+                if (Response == DialogResult.Cancel)
+                {
+                    Response = System.Windows.Forms.DialogResult.Abort;
+                }
+                else
+                {
+                    NetworkErrorHandler.edj(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                global::BrasatiaException.BrasatiaException ex1 = webexception;
+                Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+            } 
+        }
+        /// <summary>
+        /// Also selects ClientDBName first, though the database to back up is passed separately as
+        /// dbname.
+        /// </summary>
+        public void GST_GST_Wgst_Backupnew(string filename, string dbname, ref BrasatiaException.BrasatiaException webexception)
+        {
+            webexception = ExceptionFactory.dyp();
+            try
+            {
+                bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                SingletonHolder399.kxe(remoteClient, filename, dbname, ref webexception);
+                ConnectionCloser.gmx(remoteClient);
+
+            }
+            catch (System.Net.Sockets.SocketException ex)
+            {
+                Response = RetryPromptService.eid(this);
+                if (Response == DialogResult.Cancel)
+                {
+                    Response = System.Windows.Forms.DialogResult.Abort;
+                }
+                else
+                {
+                    NetworkErrorHandler.edj(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                global::BrasatiaException.BrasatiaException ex1 = webexception;
+                Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+            }
+        }
+
+        /// <summary>
+        /// Restores backupfile into NewdbName while connected to ClientDBName; no retry on network
+        /// failure.
+        /// </summary>
+        public void GST_GST_Wgst_Restore(string NewdbName,string backupfile,  ref BrasatiaException.BrasatiaException webexception)
+        {
+            webexception = ExceptionFactory.dyp();
+            try
+            {
+                bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                SingletonHolder1192.ljf(remoteClient, NewdbName, backupfile, ref webexception);
+                ConnectionCloser.gmx(remoteClient);
+                
+            }
+            catch (System.Net.Sockets.SocketException ex)
+            {
+                Response = RetryPromptService.eid(this);
+                if (Response == DialogResult.Cancel)
+                {
+                    Response = System.Windows.Forms.DialogResult.Abort;
+                }
+                else
+                {
+                    NetworkErrorHandler.edj(this);
+                }
+            }
+            catch (Exception ex)
+            {
+                global::BrasatiaException.BrasatiaException ex1 = webexception;
+                Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+            } 
+        }
+    }
+}

@@ -1,0 +1,62 @@
+using System;
+using GSTEntity;
+using BrasatiaException;
+using GSTDALC;
+using System.Windows.Forms;
+using System.Data;
+using Services;
+namespace GSTBLL
+{
+    /// <summary>
+    /// Reads imported accounting master data for one assessee and premise.
+    /// </summary>
+    public class ImportTallyData_BLL : bll_UtilFunction
+    {
+        BrasatiaException.BrasatiaException webex;
+        System.Windows.Forms.DialogResult Response;       
+        public ImportTallyData_BLL()
+        {
+          
+        }
+
+        /// <summary>
+        /// Ids arrive as double and are passed unchanged; on failure the Marker231 dataset is
+        /// returned and errors are shown, not rethrown.
+        /// </summary>
+        public DataSet GetMasterData(double Assesseeid,double PremiseId, ref BrasatiaException.BrasatiaException webexception)
+        {
+            DataSet ds = Marker231.huf();
+            webexception = ExceptionFactory.dyp();
+            do
+            {
+                try
+                {
+                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    ds = SingletonHolder120.kbs(remoteClient, Assesseeid,PremiseId,ref webexception);
+                    ConnectionCloser.gmx(remoteClient);
+                    break;
+                }
+                catch (System.Net.Sockets.SocketException ex)
+                {
+                    Response = RetryPromptService.eid(this);
+                    if (Response == DialogResult.Cancel)
+                    {
+                        Response = System.Windows.Forms.DialogResult.Abort;
+                    }
+                    else
+                    {
+                        NetworkErrorHandler.edj(this);
+                    }
+                    continue;
+                }
+                catch (Exception ex)
+                {
+                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaGST");
+                }
+            } while (Response == System.Windows.Forms.DialogResult.Retry);
+            return ds;
+
+        }
+        
+    }
+}

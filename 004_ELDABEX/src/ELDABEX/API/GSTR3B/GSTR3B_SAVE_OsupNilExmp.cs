@@ -1,0 +1,16 @@
+using System;
+
+namespace ELDABEX.API.GSTR3B 
+{
+    /// <summary>
+    /// Save-side twin of the read row; holds a taxable value only.
+    /// </summary>
+    [Serializable]
+    public class GSTR3B_SAVE_OsupNilExmp
+    {
+        public GSTR3B_SAVE_OsupNilExmp()
+        {
+        }
+        public double txval { get; set; }
+    }
+}

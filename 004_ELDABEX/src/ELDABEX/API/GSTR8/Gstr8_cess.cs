@@ -1,0 +1,98 @@
+namespace ELDABEX.API.GSTR8
+{
+    /// <summary>
+    /// Cess amounts due, by component; every component is a whole-number int, although the
+    /// entry-level cess amounts are doubles.
+    /// </summary>
+    public class GSTR8_Cess
+    {
+
+        private int othField;
+
+        private int intrField;
+
+        private int txField;
+
+        private int feeField;
+
+        /// <summary>
+        /// Total is not computed from the components, so setting one of them leaves Total
+        /// unchanged.
+        /// </summary>
+        private int totField;
+
+        private int penField;
+
+        public int Other
+        {
+            get
+            {
+                return this.othField;
+            }
+            set
+            {
+                this.othField = value;
+            }
+        }
+
+        public int Interest
+        {
+            get
+            {
+                return this.intrField;
+            }
+            set
+            {
+                this.intrField = value;
+            }
+        }
+
+        public int Tax
+        {
+            get
+            {
+                return this.txField;
+            }
+            set
+            {
+                this.txField = value;
+            }
+        }
+
+        public int Fee
+        {
+            get
+            {
+                return this.feeField;
+            }
+            set
+            {
+                this.feeField = value;
+            }
+        }
+
+        public int Total
+        {
+            get
+            {
+                return this.totField;
+            }
+            set
+            {
+                this.totField = value;
+            }
+        }
+
+        public int Penalty
+        {
+            get
+            {
+                return this.penField;
+            }
+            set
+            {
+                this.penField = value;
+            }
+        }
+    }
+}

@@ -1,0 +1,54 @@
+using System;
+using JsonFormatterPlus;
+
+namespace ELDABEX.API.GSTR9
+{
+    /// <summary>
+    /// A summary row whose every amount is emitted as a JSON string, unlike the numeric tax-head
+    /// classes in Tables 15 and 16.
+    /// </summary>
+    public class GSTR9_RECORDS_B2c
+    {
+        double _txval;
+        double _iamt;
+        double _camt;
+        double _samt;
+        double _csamt;
+        public GSTR9_RECORDS_B2c() { 
+
+        }
+   /// <summary>
+   /// Keep TypeJSON String on all five fields so the row serializes with one consistent type.
+   /// </summary>
+   [FormatMe(TypeJSON = JsonFormatterPlus.JsonFormatType.Data.String, label="Taxable Value", maxlength = "15", isdecimal = true)]
+        public double txval
+        {
+            get { return _txval; }
+            set { _txval = value; }
+        }
+       [FormatMe(TypeJSON = JsonFormatterPlus.JsonFormatType.Data.String, label="Integrated Tax", maxlength = "15", isdecimal = true)]
+        public double iamt
+        {
+            get { return _iamt; }
+            set { _iamt = value; }
+        }
+      [FormatMe(TypeJSON = JsonFormatterPlus.JsonFormatType.Data.String, label="Central Tax", maxlength = "15", isdecimal = true)]
+        public double camt
+        {
+            get { return _camt; }
+            set { _camt = value; }
+        }
+       [FormatMe(TypeJSON = JsonFormatterPlus.JsonFormatType.Data.String, label="State/UT Tax", maxlength = "15", isdecimal = true)]
+        public double samt
+        {
+            get { return _samt; }
+            set { _samt = value; }
+        }
+        [FormatMe(TypeJSON = JsonFormatterPlus.JsonFormatType.Data.String, label="Cess", maxlength = "15", isdecimal = true)]
+        public double csamt
+        {
+            get { return _csamt; }
+            set { _csamt = value; }
+        }
+    }
+}

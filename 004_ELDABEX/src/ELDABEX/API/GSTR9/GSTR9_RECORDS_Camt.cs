@@ -1,0 +1,59 @@
+namespace ELDABEX.API.GSTR9
+{
+    /// <summary>
+    /// Central-tax row. It has no state-tax credit field, so this row holds credit only from
+    /// integrated and central tax. All amounts default to 0.0.
+    /// </summary>
+    public class GSTR9_RECORDS_Camt
+    {
+        private double _txpyble = 0.0;
+        private double _txpaidCash = 0.0;
+        private double _taxPaidItcIamt = 0.0;
+        private double _taxPaidItcCamt = 0.0;
+
+        public double txpyble
+        {
+            get
+            {
+                return _txpyble;
+            }
+            set
+            {
+                _txpyble = value;
+            }
+        }
+        public double txpaid_cash
+        {
+            get
+            {
+                return _txpaidCash;
+            }
+            set
+            {
+                _txpaidCash = value;
+            }
+        }
+        public double tax_paid_itc_iamt
+        {
+            get
+            {
+                return _taxPaidItcIamt;
+            }
+            set
+            {
+                _taxPaidItcIamt = value;
+            }
+        }
+        public double tax_paid_itc_camt
+        {
+            get
+            {
+                return _taxPaidItcCamt;
+            }
+            set
+            {
+                _taxPaidItcCamt = value;
+            }
+        }
+    }
+}

@@ -1,0 +1,35 @@
+namespace ELDABEX.API.GSTR9
+{
+    /// <summary>
+    /// Row with only payable and cash-paid amounts. It is serialized under the key "other" by
+    /// Table9; both amounts default to 0.0.
+    /// </summary>
+    public class GSTR9_RECORDS_Other3
+    {
+        private double _txpyble = 0.0;
+        private double _txpaidCash = 0.0;
+
+        public double txpyble
+        {
+            get
+            {
+                return _txpyble;
+            }
+            set
+            {
+                _txpyble = value;
+            }
+        }
+        public double txpaid_cash
+        {
+            get
+            {
+                return _txpaidCash;
+            }
+            set
+            {
+                _txpaidCash = value;
+            }
+        }
+    }
+}

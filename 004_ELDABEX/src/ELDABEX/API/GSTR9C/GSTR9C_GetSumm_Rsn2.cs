@@ -1,0 +1,41 @@
+namespace ELDABEX.API.GSTR9C
+{
+    /// <summary>
+    /// Second reason type, identical in shape to the first, used by table 8.
+    /// </summary>
+    public class GSTR9C_GetSumm_Rsn2
+    {
+        //"rsn": [ { "number": 14173318750199, "desc": "Expenses added in Audited Profit& Loss A/C but not eligible for ITC" }, { "number": 17171513610194, "desc": "Expenses added in Audited Profit& Loss A/C but not eligible for ITC" } ]
+
+        private string _number;
+        private string _desc;
+
+        public GSTR9C_GetSumm_Rsn2()
+        {
+        }
+
+        public string number
+        {
+            get
+            {
+                return this._number;
+            }
+            set
+            {
+                this._number = value;
+            }
+        }
+
+        public string desc
+        {
+            get
+            {
+                return this._desc;
+            }
+            set
+            {
+                this._desc = value;
+            }
+        }
+    }
+}

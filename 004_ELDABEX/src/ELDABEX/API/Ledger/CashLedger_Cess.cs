@@ -1,0 +1,118 @@
+namespace ELDABEX.API.Ledger
+{
+    /// <summary>
+    /// Cess Chalan Ammount Detail Header Class
+    /// </summary>
+    public class CashLedger_Cess
+    {
+        /// <summary>
+        /// Amounts default to 0 and accept any double without checks.
+        /// </summary>
+        private double a_tx;
+        private double a_intr;
+        private double a_pen;
+        private double a_fee;
+        private double a_oth;
+        /// <summary>
+        /// Total is stored as set, not computed, so it may not equal the sum of the other amounts.
+        /// </summary>
+        private double a_tot;
+        /// <summary>
+        /// Class construsctor
+        /// </summary>
+        public CashLedger_Cess()
+        {
+        }
+            /// <summary>
+            /// Tax Aaribule
+            /// </summary>
+            public double Tax
+        {
+
+            // Plain pass-through accessors with no validation or rounding.
+            get
+            {
+                return a_tx;
+            }
+            set
+            {
+                a_tx = value;
+            }
+        }
+
+        /// <summary>
+        /// Interest Aaribule
+        /// </summary>
+        public double Interest
+        {
+
+            get
+            {
+                return a_intr;
+            }
+            set
+            {
+                a_intr = value;
+            }
+        }
+        /// <summary>
+        /// Penalty Aaribule
+        /// </summary>
+        public double Penalty
+        {
+            get
+            {
+                return a_pen;
+            }
+            set
+            {
+                a_pen = value;
+            }
+        }
+        /// <summary>
+        /// Fee Aaribule
+        /// </summary>
+        public double Fee
+        {
+
+            get
+            {
+                return a_fee;
+            }
+            set
+            {
+                a_fee = value;
+            }
+        }
+        /// <summary>
+        /// Other Aaribule
+        /// </summary>
+        public double Other
+        {
+
+            get
+            {
+                return a_oth;
+            }
+            set
+            {
+                a_oth = value;
+            }
+        }
+        /// <summary>
+        /// Total Aaribule
+        /// </summary>
+        public double Total
+        {
+
+            get
+            {
+                return a_tot;
+            }
+            set
+            {
+                a_tot = value;
+            }
+        }
+    }
+}

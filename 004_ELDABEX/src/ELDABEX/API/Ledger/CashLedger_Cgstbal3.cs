@@ -1,0 +1,119 @@
+namespace ELDABEX.API.Ledger
+{
+    /// <summary>
+    /// cgstbal3 Class
+    /// </summary>
+    public class CashLedger_Cgstbal3
+    {
+        /// <summary>
+        /// Separate from CashLedger_Cgst despite the identical fields; an instance of one cannot be
+        /// assigned where the other is expected.
+        /// </summary>
+        private double a_tx;
+        private double a_intr;
+        private double a_pen;
+        private double a_fee;
+        private double a_oth;
+        /// <summary>
+        /// Total is independent of the five component amounts.
+        /// </summary>
+        private double a_tot;
+        /// <summary>
+        /// Class construsctor
+        /// </summary>
+        public CashLedger_Cgstbal3()
+        {
+        }
+        /// <summary>
+        /// Tax Aaribule
+        /// </summary>
+        public double Tax
+        {
+
+            // Pass-through accessors; no validation, default 0.
+            get
+            {
+                return a_tx;
+            }
+            set
+            {
+                a_tx = value;
+            }
+        }
+
+        /// <summary>
+        /// Interest Aaribule
+        /// </summary>
+        public double Interest
+        {
+
+            get
+            {
+                return a_intr;
+            }
+            set
+            {
+                a_intr = value;
+            }
+        }
+        /// <summary>
+        /// Penalty Aaribule
+        /// </summary>
+        public double Penalty
+        {
+            get
+            {
+                return a_pen;
+            }
+            set
+            {
+                a_pen = value;
+            }
+        }
+        /// <summary>
+        /// Fee Aaribule
+        /// </summary>
+        public double Fee
+        {
+
+            get
+            {
+                return a_fee;
+            }
+            set
+            {
+                a_fee = value;
+            }
+        }
+        /// <summary>
+        /// Other Aaribule
+        /// </summary>
+        public double Other
+        {
+
+            get
+            {
+                return a_oth;
+            }
+            set
+            {
+                a_oth = value;
+            }
+        }
+        /// <summary>
+        /// Total Aaribule
+        /// </summary>
+        public double Total
+        {
+
+            get
+            {
+                return a_tot;
+            }
+            set
+            {
+                a_tot = value;
+            }
+        }
+    }
+}

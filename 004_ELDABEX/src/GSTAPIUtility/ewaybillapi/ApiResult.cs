@@ -1,0 +1,19 @@
+namespace GSTAPIUtility.ewaybillapi
+{
+  public class ApiResult<T>
+  {
+    public int HttpStatusCode { get; set; }
+
+    public T Data { get; set; }
+
+    public string Message { get; set; }
+
+    public string Status { get; set; }
+
+    public string errorCodes { get; set; }
+
+    public string errorDesc { get; set; }
+
+    public string ReqHeader { get; set; }
+  }
+}

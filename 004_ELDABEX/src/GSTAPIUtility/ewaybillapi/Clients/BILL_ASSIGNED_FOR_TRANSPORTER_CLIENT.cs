@@ -1,0 +1,138 @@
+using GSTAPIUtility.ewaybillapi.Model;
+using Newtonsoft.Json;
+using System;
+using System.Collections.Generic;
+using System.Linq;
+
+namespace GSTAPIUtility.ewaybillapi.Clients
+{
+    /// <summary>
+    /// Wraps the GetBills endpoint, which returns the bills assigned to the transporter. Each call
+    /// returns an ApiResult and does not throw; failures show up as StatusCode "0" with the
+    /// exception text in ErrorCode.
+    /// </summary>
+    public class BILL_ASSIGNED_FOR_TRANSPORTER_CLIENT : EwayClient
+    {
+        private AuthClient client;
+        string _gstin = "";
+
+        public BILL_ASSIGNED_FOR_TRANSPORTER_CLIENT(AuthClient client, string _gstin) : base(client, "ewaySrvcApi/ewayapi/GetBills", _gstin)
+        {
+            this._gstin = _gstin;
+            this.client = client;
+        }
+        public ApiResult<EWAY_GetBillsForTransporterCollection> GetBillsForTransporter(string Gen_date, string TxnID)
+        {
+
+            Dictionary<string, string> dict = new Dictionary<string, string>();
+            dict.Add("gen_date", Gen_date);
+
+            // The query string is built but never passed to Get, so Gen_date only reaches the
+            // request if the base class adds it some other way.
+            string queryString = this.GetQueryString(dict);
+            ApiResult<EWAY_GetBillsForTransporterCollection> apiresult = new ApiResult<EWAY_GetBillsForTransporterCollection>();
+            EWAY_GetBillsForTransporterCollection responseData = new EWAY_GetBillsForTransporterCollection();
+            ApiResult<ResponseDataInfo> dataGet = new ApiResult<ResponseDataInfo>();
+            try
+            {
+                // Get can return null. The log step is skipped in that case, but the next line
+                // then throws and the catch block records the failure.
+                dataGet = Get<ResponseDataInfo>(TxnID);
+                if (dataGet != null)
+                {
+                    apiresult.AddLog("" + CommonHelper.SerializeToJsonAPI(dataGet));
+                }
+                if (dataGet.ResponseData.StatusCd == "1")
+                {
+                    apiresult.StatusCode = "1";
+                    // This response has two layers. Rek is first decrypted with the session key to
+                    // get a per-response key, and only that key decrypts Data. Using Sek directly
+                    // on Data would not give readable JSON.
+                    byte[] input_array = Gstin.GSPLogin_Cryptography.DecryptBySymmetricKey(dataGet.ResponseData.Rek, this.client.Sek);
+                    string json = Gstin.GSPLogin_Cryptography.doDecryptForSek(dataGet.ResponseData.Data, input_array);
+
+                    responseData = JsonConvert.DeserializeObject<EWAY_GetBillsForTransporterCollection>(json);
+                    responseData.ResponseJson = json;
+                    responseData.Status = "1";
+                }
+                else if (dataGet.ResponseData.Data_Json != null)
+                {
+                    apiresult.StatusCode = "0";
+                    string json = CommonHelper.Base64Decode(dataGet.ResponseData.Data_Json);
+
+                    responseData = JsonConvert.DeserializeObject<EWAY_GetBillsForTransporterCollection>(json);
+                    responseData.Status = "0";
+                    responseData.ResponseJson = json;
+                    string[] str;
+                    // Error messages come in two shapes: "code+text,code+text" with no colon, or
+                    // "prefix:code+text,...". Each entry splits into a 4-character code and the
+                    // rest as its text, so "1234Bad date" becomes key "1234", value "Bad date".
+                    if (!responseData.Message.Contains(":"))
+                    {
+                        if (responseData.Message.Contains(","))
+                        {
+                            string[] strerr = responseData.Message.Split(',');
+                            foreach (string error in strerr)
+                            {
+                                // This skips blank or one-character pieces. A piece of 2 or 3
+                                // characters still reaches Substring(0, 4) and throws. A code that
+                                // appears twice also throws, because errors is keyed by code.
+                                if (error.Trim().Length > 1)
+                                {
+                                    responseData.errors.Add(error.Substring(0, 4), new string[] { error.Substring(4) });
+                                }
+                            }
+
+                        }
+                        else
+                        {
+                            responseData.errors.Add(responseData.Message.Substring(0, 4), new string[] { responseData.Message.Substring(4) });
+                        }
+                    }
+                    else
+                    {
+
+                        str = responseData.Message.Split(':');
+                        if (str.Length > 0)
+                        {
+                            // Only the part between the first and second colon is parsed for error
+                            // entries.
+                            str = str[1].Split(',');
+
+                            foreach (string error in str)
+                            {
+                                if (error.Trim().Length > 1)
+                                {
+                                    responseData.errors.Add(error.Substring(0, 4), new string[] { error.Substring(4) });
+                                }
+
+                            }
+                        }
+                    }
+                }
+                else
+                {
+                    apiresult.StatusCode = "0";
+                    responseData.Status = "0";
+                    apiresult.ErrorCode = "ERROR_Exception";
+                    responseData.ResponseJson = "ERROR_Exception";
+                }
+
+
+            }
+            catch (Exception ex)
+            {
+                apiresult.StatusCode = "0";
+                apiresult.ErrorCode = ex.ToString();
+                apiresult.ErrorDesc = "";
+                if (dataGet != null)
+                {
+                    apiresult.AddLog("" + CommonHelper.SerializeToJsonAPI(dataGet));
+                }
+            }
+            apiresult.ResponseData = responseData;
+            return apiresult;
+        }
+
+    }
+}

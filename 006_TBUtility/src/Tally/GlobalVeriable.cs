@@ -1,0 +1,7 @@
+namespace TBUtility.Tally
+{
+    public static class GlobalVeriable
+    {
+        public static string ApplicationName = "";
+    }
+}

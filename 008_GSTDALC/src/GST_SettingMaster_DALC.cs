@@ -1,0 +1,220 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using BrasatiaException;
+using GSTEntity;
+using GSTUtility;
+
+namespace GSTDALC
+{
+    public class GST_SettingMaster_DALC : BaseDALC
+    {
+        /// <summary>
+        /// The SQL_VALUE_PARAM Object
+        /// </summary>
+        private Dictionary<string, string> SQL_VALUE_PARAM;
+
+
+        public GST_SettingMaster_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass) { }
+
+        #region GetData
+
+        public DataSet GetDataGST_SettingMasterList(long pmb_AssessId, long pmb_PremiseId, ref BrasatiaException webexception)
+        {
+            DataSet getdata_Set = di.ReturnDataset();
+            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+
+            try
+            {
+                string sqlcond = String_Vals[276];
+                if (pmb_AssessId > 0)
+                {
+                    sqlcond = sqlcond + String.Format(String_Vals[734], pmb_AssessId);
+                }
+                if (pmb_PremiseId > 0)
+                {
+                    sqlcond = sqlcond + String.Format(String_Vals[300], pmb_PremiseId);
+                }
+                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[326], sqlcond);
+                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[567], String_Vals[568]);
+
+                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                if (s.StrLen(x.CheckString(BrasatiaError.WebMessage)) == 0)
+                {
+                    _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
+                }
+
+            }
+            catch (Exception ex1)
+            {
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE + String_Vals[30]);
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE, ex1);
+
+            }
+            return getdata_Set;
+
+        }
+
+
+
+        public DataSet GetDataGST_GetPurchseActionStatus(long pmb_AssessId, long pmb_PremiseId, int RetPrd, int IsForm2A2B, 
+            ref BrasatiaException webexception)
+        {
+            DataSet getdata_Set = di.ReturnDataset();
+            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+
+            try
+            {
+                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4038], String.Format(String_Vals[1551], pmb_AssessId, pmb_PremiseId, IsForm2A2B, RetPrd));
+
+                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4039], String.Format(String_Vals[1552], pmb_AssessId, pmb_PremiseId, IsForm2A2B, RetPrd));
+
+                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+
+                if (s.StrLen(x.CheckString(BrasatiaError.WebMessage)) == 0)
+                {
+                    _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
+                }
+
+            }
+            catch (Exception ex1)
+            {
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE + String_Vals[30]);
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE, ex1);
+
+            }
+            return getdata_Set;
+        }
+
+
+
+        public DataSet GetDataGST_GetPurchseActionType(long pmb_AssessId, long pmb_PremiseId, int RetPrd, ref BrasatiaException webexception)
+        {
+            DataSet getdata_Set = di.ReturnDataset();
+            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+
+            try
+            {
+                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4038], String.Format(String_Vals[1553], pmb_AssessId, pmb_PremiseId, RetPrd));
+
+                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4039], String.Format(String_Vals[1554], pmb_AssessId, pmb_PremiseId, RetPrd));
+
+
+
+                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+
+                if (s.StrLen(x.CheckString(BrasatiaError.WebMessage)) == 0)
+                {
+                    _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
+                }
+
+            }
+            catch (Exception ex1)
+            {
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE + String_Vals[30]);
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE, ex1);
+
+            }
+            return getdata_Set;
+        }
+        public Boolean ExecuteQuery(ArrayList AL, ref BrasatiaException webexception)
+        {
+            bool retvalue = false;
+            try
+            {
+                retvalue = df.ExecuteQuery(this, AL, ref webexception);
+                _GSTApplicatationClass.GSTLOGGER.LogDebug(webexception.WebMessage);
+            }
+            catch (Exception ex1)
+            {
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE + String_Vals[30]);
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE, ex1);
+
+            }
+            return retvalue;
+        }
+        /// <summary>
+        /// Executes the queries in the list
+        /// </summary>
+        /// <param name="AL">The ArrayList</param>
+        /// <param name="webexception">The Refrence Of Exception</param>
+        /// <returns>Returns true / False based on whether the queries were executed</returns>
+        public Boolean ExecuteDuplicateQuery(ArrayList AL, ref BrasatiaException webexception)
+        {
+            bool retvalue = false;
+            try
+            {
+                retvalue = df.ExecuteDuplicateQuery(this, AL, ref webexception);
+                _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
+            }
+            catch (Exception ex1)
+            {
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE + String_Vals[30]);
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE, ex1);
+
+            }
+            return retvalue;
+        }
+
+        public DataSet GetDataSet(ArrayList QueryList, ref BrasatiaException webexception)
+        {
+            DataSet getdata_Set = di.ReturnDataset();
+            Dictionary<string, string> SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+
+            int i = 0;
+            while (i < rt.GetCount_ARRAYLIST(QueryList))
+            {
+                df.AddValueQuery(SQL_VALUE_PARAM, SS.ConstructArg(ref i), Convert.ToString(QueryList[i]));
+                i = i + 1;
+            }
+
+            try
+            {
+                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                if (webexception.WebMessage != String_Vals[30])
+                {
+                    _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
+                }
+            }
+            catch (Exception ex1)
+            {
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE + String_Vals[30]);
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE, ex1);
+            }
+            return getdata_Set;
+        }
+
+        public DataSet LoadSettingsLogData(long FromDate, long ToDate, int Fyear, int MonthId, long AssesseeId, long PremiseId,
+            ref BrasatiaException webexception)
+        {
+            DataSet getdata_Set = di.ReturnDataset();
+            Dictionary<string, string> SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+
+            try
+            {
+                if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)NAV_ENUMS.DATABASE_TYPE.DB_NPGSQL)
+                {
+                    df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4105], String.Format(String_Vals[4120], AssesseeId, PremiseId, FromDate, ToDate));
+                }
+                else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)NAV_ENUMS.DATABASE_TYPE.DB_ORACLE)
+                {
+                    df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4105], String.Format(String_Vals[4120], AssesseeId, PremiseId, FromDate, ToDate));
+                }
+
+                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+
+                _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
+            }
+            catch (Exception ex1)
+            {
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE + String_Vals[30]);
+                _GSTApplicatationClass.GSTLOGGER.LogError(REFERENCE, ex1);
+
+            }
+            return getdata_Set;
+        }
+        #endregion
+
+    }
+}

@@ -1,0 +1,17 @@
+using GSTDALC;
+using System.Collections.Generic;
+
+namespace Support
+{
+    internal sealed class LookupDataAccess : BaseDALC
+    {
+        private Dictionary<string, string> crd;
+
+        /// <summary>
+        /// All setup is left to the base class, built from the context.
+        /// </summary>
+        public LookupDataAccess(GSTApplicatationClass s) : base(s)
+        {
+        }
+    }
+}

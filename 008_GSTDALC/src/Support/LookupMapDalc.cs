@@ -1,0 +1,21 @@
+using System;
+using System.Collections.Generic;
+using WebtelException;
+using GSTDALC;
+
+namespace Support
+{
+    /// <summary>
+    /// Only forwards the application object to BaseDALC; the location dictionary is never assigned.
+    /// </summary>
+    internal sealed class LookupMapDalc : BaseDALC
+    {
+        Dictionary<String, String> LcLocationMaster;
+
+        public LookupMapDalc(GSTApplicatationClass GSTAppObj)
+            : base(GSTAppObj)
+        {
+        }
+
+    }
+}

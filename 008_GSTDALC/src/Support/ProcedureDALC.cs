@@ -1,0 +1,15 @@
+using GSTDALC;
+
+namespace Support
+{
+    /// <summary>
+    /// Bare data-access object that only carries the application context into BaseDALC.
+    /// </summary>
+    internal sealed class ProcedureDALC : BaseDALC
+    {
+        public ProcedureDALC(GSTApplicatationClass obj_GSTApplicatationClass)
+            : base(obj_GSTApplicatationClass)
+        {
+        }
+    }
+}
