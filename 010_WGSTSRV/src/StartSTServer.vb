@@ -9,5 +9,6 @@ Module StartSTServer
             WriteErrorLog("SetShortDateFormat " & ex.Message.ToString)
         End Try
         CheckApplicationType()
+        Application.Run(New frm_Splash)
     End Sub
 End Module
