@@ -12,7 +12,7 @@ Public Module UtiFunction
         Dim stroutputDecrypt As String
 
         Try
-            Dim DES As New Security.Cryptography.DESCryptoServiceProvider()
+            Dim DES As New System.Security.Cryptography.DESCryptoServiceProvider()
             'Set the secret key for the DES algorithm
             DES.Key = ASCIIEncoding.ASCII.GetBytes(sKey)
             'Set the initialization vector for the DES algorithm

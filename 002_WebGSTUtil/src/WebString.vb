@@ -5,6 +5,7 @@ Public Class WebString
         Normal = 0
         ProperCase = 1
         UpperCase = 2
+        Upper = UpperCase
         LowerCase = 3
         Numeric = 5
     End Enum

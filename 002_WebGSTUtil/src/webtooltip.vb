@@ -514,6 +514,7 @@ Public Class WebBaloonTTip
         ''' </summary>
         tooltipStndrd
         tooltipbaloon
+        BalloonTooltip = tooltipbaloon
     End Enum
 
     ''' <summary>
@@ -528,6 +529,7 @@ Public Class WebBaloonTTip
         IconInfo_TT
         Warning_TT
         Error_TT
+        Not_specified = Icon_No
     End Enum
 
 End Class

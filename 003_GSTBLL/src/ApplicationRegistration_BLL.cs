@@ -25,8 +25,8 @@ namespace GSTBLL
 		{
 		}
 		/// <summary>
-		/// Registers the client channel for .NET Remoting. The presence of tcp.txt in the start-up
-		/// folder picks TCP over HTTP. ActivateServer checks the same file, so the channel and the
+		/// Registers the client channel for .NET Remoting. The presence of tcpchannel.dll in the
+		/// start-up folder picks TCP over HTTP, as it does for the server. ActivateServer checks the same file, so the channel and the
 		/// URL scheme always match. Any exception is logged through pgm_throw and the method
 		/// returns false; a channel that is already registered makes RegisterChannel throw.
 		/// </summary>
@@ -36,7 +36,7 @@ namespace GSTBLL
 			webex =new WebtelException.WebtelException();
 			try
 			{
-				if(File.Exists(Application.StartupPath+"\\tcp.txt"))
+				if(File.Exists(Application.StartupPath+"\\tcpchannel.dll"))
 				{
 					ChannelServices.RegisterChannel(new TcpChannel(),false);
 				}
@@ -55,17 +55,18 @@ namespace GSTBLL
 		}
 
 		/// <summary>
-		/// Points the remoting proxy type GetRemotClassObject at the server. The port defaults to
-		/// 8001 and is replaced by the first "Result" element of ServerPort.xml when that file
-		/// exists. A missing element or a non-numeric value shows an error box and keeps 8001. The
+		/// Points the remoting proxy type GetRemotClassObject at the server's "WGSTServer". The port
+		/// defaults to 8078 and is replaced by the first "serverport" element of Config\portset.xml
+		/// (the server's own port file) when that file exists. A missing element or a non-numeric
+		/// value shows an error box and keeps 8078. The
 		/// user id and password parameters are not read here.
 		/// </summary>
 		public bool ActivateServer(string serverName, string _userId="", string _Password="")
 		{
 			bool val=false;
 			ServerName=serverName;
-			ServerPort=	8001;
-			string url = Application.StartupPath+"\\ServerPort.xml";
+			ServerPort=	8078;
+			string url = Application.StartupPath+"\\Config\\portset.xml";
 
 			XmlDocument xmlResultDoc;
 			XmlNodeList xmlResultList;
@@ -84,7 +85,7 @@ namespace GSTBLL
 						try
 						{
 							xmlResultDoc.Load(url);
-							xmlResultList=xmlResultDoc.GetElementsByTagName("Result");
+							xmlResultList=xmlResultDoc.GetElementsByTagName("serverport");
 							ServerPort=int.Parse(xmlResultList[0].InnerText);
 						}
 						catch(System.Exception ex)
@@ -93,13 +94,13 @@ namespace GSTBLL
 						}
 					}
 					Strurl=null;
-					if(File.Exists(Application.StartupPath+"\\tcp.txt"))
+					if(File.Exists(Application.StartupPath+"\\tcpchannel.dll"))
 					{
-						Strurl="tcp://"+ServerName+":" + ServerPort + "/smp_remoting";
+						Strurl="tcp://"+ServerName+":" + ServerPort + "/WGSTServer";
 					}
 					else
 					{
-						Strurl="http://"+ServerName+":" + ServerPort + "/smp_remoting";
+						Strurl="http://"+ServerName+":" + ServerPort + "/WGSTServer";
 					}
 
 					// A well-known client type can be registered only once per AppDomain, and a
@@ -155,7 +156,7 @@ namespace GSTBLL
 				{
 					webex=new WebtelException.WebtelException();
 					bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
-					val = remoteClient.AppRegis_IsConnected();
+					val = remoteClient.ApplicationRegistration_DALC_IsConnectedToServer();
 					remoteClient.Close();
 					break;
 				}
@@ -244,7 +245,7 @@ namespace GSTBLL
 					webex=(new WebtelException.WebtelException()); 
 					bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
 					
-					val=remoteClient.AppRegis_ServerPath();
+					val=remoteClient.ApplicationRegistration_DALC_GetServerPath();
 					remoteClient.Close();
 					break;
 				}
@@ -279,7 +280,7 @@ namespace GSTBLL
 					bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
 					// webex is passed by ref so the server side can report its error details into
 					// it.
-					val=remoteClient.IsValidClientServerTableRecord(Clintname,ref webex);
+					val=remoteClient.ApplicationRegistration_DALC_CheckValidClient(Clintname,ref webex);
 					remoteClient.Close();
 					break;
 				}
@@ -313,7 +314,7 @@ namespace GSTBLL
 				{
 					webex=(new WebtelException.WebtelException()); 
 					bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
-					val=remoteClient.AppRegis_AddClient(Clintname,ref webex);
+					val=remoteClient.ApplicationRegistration_DALC_AddClient(Clintname,ref webex);
 					remoteClient.Close();
 					break;
 				}
@@ -346,7 +347,7 @@ namespace GSTBLL
 				{
 					webex=(new WebtelException.WebtelException()); 
 					bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
-					val=remoteClient.AppRegis_RemoveClient(Clintname,ref webex);
+					val=remoteClient.ApplicationRegistration_DALC_RemoveClient(Clintname,ref webex);
 					remoteClient.Close();
 					break;
 				}
@@ -379,7 +380,7 @@ namespace GSTBLL
 					try
 					{
 						bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
-						val=remoteClient.AppRegis_GetClientList();
+						val=remoteClient.ApplicationRegistration_DALC_GetClientName();
 						remoteClient.Close();
 						break;
 					}
@@ -415,7 +416,7 @@ namespace GSTBLL
 				try
 				{
 					webex=(new WebtelException.WebtelException()); 
-					bll_UtilFunction.ClientDBName =remoteClient.AppRegis_GetDbname(); 
+					bll_UtilFunction.ClientDBName =remoteClient.GSTApplicatationClass_Getdbname(); 
 					remoteClient.Close();
 					break;
 				}
@@ -447,7 +448,7 @@ namespace GSTBLL
 			{
 				try
 				{
-					remoteClient.AppRegis_SetDbType(Dbtype);
+					remoteClient.ApplicationRegistration_DALC_SetDBType(Dbtype);
 					remoteClient.Close();
 					break;
 				}
@@ -490,7 +491,7 @@ namespace GSTBLL
 			{
 				try
 				{
-					remoteClient.AppRegis_SetMasterandPartylevel(MasterType,PartyLevel);
+					remoteClient.ApplicationRegistration_DALC_SetMasterAndLavel(MasterType,PartyLevel);
 					remoteClient.Close();
 					break;
 				}
@@ -521,7 +522,7 @@ namespace GSTBLL
 				try
 				{
 					bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
-					val =remoteClient.AppRegis_GetCDKey();
+					val =remoteClient.ApplicationRegistration_DALC_GetCDKey();
 					remoteClient.Close();
 					break;
 				}
@@ -554,7 +555,7 @@ namespace GSTBLL
 				try
 				{
 					bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
-					val =remoteClient.AppRegis_GetRegID();
+					val =remoteClient.ApplicationRegistration_DALC_GetRegID();
 					remoteClient.Close();
 					break;
 				}
@@ -587,7 +588,7 @@ namespace GSTBLL
 				try
 				{
 					bool bval=remoteClient.ConfigureDatabase(bll_UtilFunction.ClientDBName); 
-					val =remoteClient.appRegis_GetNoofUser();
+					val =remoteClient.ApplicationRegistration_DALC_GetNoofUser();
 					remoteClient.Close();
 					break;
 				}
@@ -620,7 +621,7 @@ namespace GSTBLL
 				try
 				{
 					
-					val =remoteClient.AppRegis_GetCustomerID();
+					val =remoteClient.ApplicationRegistration_DALC_GetCustomerID();
 					remoteClient.Close();
 					break;
 				}
@@ -652,7 +653,7 @@ namespace GSTBLL
 				try
 				{
 					
-					val = remoteClient.appRegis_GetRegYear(); 
+					val = remoteClient.ApplicationRegistration_DALC_GetRegYear(); 
 					break;
 				}
 				catch(System.Net.Sockets.SocketException)
@@ -687,7 +688,7 @@ namespace GSTBLL
 			{
 				try
 				{
-					remoteClient.appRegis_SaveRegistrationInfo(ref ActivedYear,ref NoOfUser,RegistrtionID,BackupPath);
+					remoteClient.SaveRegistrationInfo(ref ActivedYear,ref NoOfUser,RegistrtionID,BackupPath);
 					remoteClient.Close();
 					break;
 				}
@@ -723,7 +724,7 @@ namespace GSTBLL
 				
 				try
 				{
-					val=remoteClient.appRegis_IsExitApplication(ClientName,IsInternetAvailable,ref RemainingHours,RegistrtionID); 
+					val=remoteClient.IsExitApplication(ClientName,IsInternetAvailable,ref RemainingHours,RegistrtionID); 
 					remoteClient.Close();
 					break;
 				}
@@ -754,7 +755,7 @@ namespace GSTBLL
 			{
 				try
 				{
-					remoteClient.appRegis_SaveActKeyCommon(CDKey,NoOfUser,RegistrationID); 
+					remoteClient.SaveActKeyCommon(CDKey,NoOfUser,RegistrationID); 
 					remoteClient.Close();
 					break;
 				}
@@ -789,7 +790,7 @@ namespace GSTBLL
 				
 				try
 				{
-					remoteClient.appRegis_ReadRegistrationInfo(ref SavedFyear,ref SavedNoOfUser,RegistrtionID,BackupPath); 
+					remoteClient.ReadRegistrationInfo(ref SavedFyear,ref SavedNoOfUser,RegistrtionID,BackupPath); 
 					remoteClient.Close();
 					break;
 				}

@@ -12,7 +12,7 @@ namespace GSTBLL
     /// Wraps each database check, create, repair and upgrade step in the same retry loop, and
     /// reports connection and other errors to the user through the dialogs of bll_UtilFunction.
     /// </summary>
-    public class GSTApplicatationClass : bll_UtilFunction
+    public partial class GSTApplicatationClass : bll_UtilFunction
     {
         #region Variable
 

@@ -16,7 +16,7 @@ namespace GSTBLL
    /// Collects debit and credit notes as parent/child entities in a list, then sends the whole list
    /// to the data layer in one serialized call.
    /// </summary>
-   public  class GSTR1A_DebitCreditNoteRegister_BLL : bll_UtilFunction
+   public  partial class GSTR1A_DebitCreditNoteRegister_BLL : bll_UtilFunction
     {
        
        #region "DebitCreditNoteRegister Master"

@@ -16,7 +16,7 @@ namespace GSTBLL
    /// Collects sale invoices as a master with item-wise children and sends them serialized for
    /// insert, update or delete.
    /// </summary>
-   public class GSTR1A_SaleRegisterMaster_BLL : bll_UtilFunction
+   public partial class GSTR1A_SaleRegisterMaster_BLL : bll_UtilFunction
     {
        
         #region "SaleRegister Master"

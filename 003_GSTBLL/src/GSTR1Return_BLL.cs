@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business object that reads monthly GSTR 1 return data through the same prompt-and-retry
     /// loop.
     /// </summary>
-    public class GSTR1Return_BLL:bll_UtilFunction
+    public partial class GSTR1Return_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException webexception;
         private DialogResult result;

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects TDS credit rows as parent-only entities and sends them serialized; these rows have
     /// no child binding step.
     /// </summary>
-    public class GSTR2A_TDSCredit_BLL : bll_UtilFunction
+    public partial class GSTR2A_TDSCredit_BLL : bll_UtilFunction
     {
         #region  "TDS Credit"
 

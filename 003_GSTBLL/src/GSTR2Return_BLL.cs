@@ -15,7 +15,7 @@ namespace GSTBLL
     /// <summary>
     /// Read-only access to return data; there is no list or entity building in this class.
     /// </summary>
-    public class GSTR2Return_BLL : bll_UtilFunction
+    public partial class GSTR2Return_BLL : bll_UtilFunction
     {
         #region GSTR2A_RETURN
 

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business object that reads GSTR 4 return data and its JSON data set through the
     /// prompt-and-retry loop.
     /// </summary>
-    public class GSTR4Return_BLL:bll_UtilFunction
+    public partial class GSTR4Return_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException webexception;
         private DialogResult result;

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Business layer for received distributed-credit entries: builds a list of entity rows, then
     /// sends it as one XML buffer to the remote data layer for insert or update.
     /// </summary>
-    public class GST_2ISDCreditReceived_BLL : bll_UtilFunction
+    public partial class GST_2ISDCreditReceived_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException brasatiaException;
         DialogResult ErrorMessageResult;

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Business layer for received input-credit entries; it keeps the same add-then-send pattern as
     /// the distributed-credit layer.
     /// </summary>
-    public class GST_2ITCReceived_BLL : bll_UtilFunction
+    public partial class GST_2ITCReceived_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException brasatiaException;
         DialogResult ErrorMessageResult;

@@ -12,7 +12,7 @@ namespace GSTBLL
     /// Builds batches of TCS credit entries, one credit record as the parent of each entry, and
     /// sends them compressed.
     /// </summary>
-    public class GST_2TCSCreditReceived_BLL : bll_UtilFunction
+    public partial class GST_2TCSCreditReceived_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException webexception;
         private DialogResult TryAgain;

@@ -12,7 +12,7 @@ namespace GSTBLL
    /// Builds batches of liability-offset entries. Each entry carries one GST_3BOffsetLiablity
    /// parent and no children.
    /// </summary>
-   public class GST_3BOffsetLiablity_BLL : bll_UtilFunction
+   public partial class GST_3BOffsetLiablity_BLL : bll_UtilFunction
     {
         #region--------------------Locals................--------------------
 

@@ -17,7 +17,7 @@ namespace GSTBLL
     /// one section through gst_3b_DALC on the inherited remoteClient. Errors go back to the caller
     /// through the webexception argument instead of being thrown.
     /// </summary>
-    public class GST_3b_BLL : bll_UtilFunction
+    public partial class GST_3b_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException objGstException;
         /// <summary>

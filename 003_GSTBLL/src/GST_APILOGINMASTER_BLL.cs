@@ -13,7 +13,7 @@ namespace GSTBLL
 	/// Holds portal login accounts and runs the lookups and single-field updates for them, always
 	/// against the client database.
 	/// </summary>
-	public class GST_APILOGINMASTER_BLL : bll_UtilFunction
+	public partial class GST_APILOGINMASTER_BLL : bll_UtilFunction
 	{
 		private BrasatiaException.BrasatiaException ObjMe;
 

@@ -12,7 +12,7 @@ namespace GSTBLL
 	/// <summary>
 	/// Collects API session records and saves or reads them through the client database.
 	/// </summary>
-	public class GST_API_Authentication_BLL : bll_UtilFunction
+	public partial class GST_API_Authentication_BLL : bll_UtilFunction
 	{
 		private BrasatiaException.BrasatiaException ObjMe;
 

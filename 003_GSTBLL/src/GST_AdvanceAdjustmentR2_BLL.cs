@@ -14,7 +14,7 @@ namespace GSTBLL
     /// into a list and sends them to the data layer. Connection failures are handled through a
     /// user-driven retry loop.
     /// </summary>
-    public class GST_AdvanceAdjustmentR2_BLL : bll_UtilFunction
+    public partial class GST_AdvanceAdjustmentR2_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webexception;
         /// <summary>

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business object for advance adjustments. It mirrors the R2 class but takes FormType on its
     /// queries and adds delete, register update and an adjusted-document check.
     /// </summary>
-    public class GST_AdvanceAdjustment_BLL : bll_UtilFunction
+    public partial class GST_AdvanceAdjustment_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webexception;
         /// <summary>

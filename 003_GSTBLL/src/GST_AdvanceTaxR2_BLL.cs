@@ -15,7 +15,7 @@ namespace GSTBLL
     /// GST_AdvanceTaxImp_BLL: records are staged into objChildList and sent in one serialised call,
     /// and other methods call the data layer directly.
     /// </summary>
-    public class GST_AdvanceTaxR2_BLL : bll_UtilFunction
+    public partial class GST_AdvanceTaxR2_BLL : bll_UtilFunction
     {
         private WebtelException.WebtelException ex;
         DialogResult intRetVal;

@@ -12,7 +12,7 @@ namespace GSTBLL
 	/// <summary>
 	/// Collects taxpayer login records, saves them in one batch, and reads the full list back.
 	/// </summary>
-	public class GST_AssesseeLoginData_BLL : bll_UtilFunction
+	public partial class GST_AssesseeLoginData_BLL : bll_UtilFunction
 	{
 		private BrasatiaException.BrasatiaException ObjMe;
 

@@ -12,7 +12,7 @@ namespace GSTBLL
 	/// <summary>
 	/// Collects e-way bill unit assignments for users and reads the assigned units back.
 	/// </summary>
-	public class GST_AssignEwaybillUnit_BLL : bll_UtilFunction
+	public partial class GST_AssignEwaybillUnit_BLL : bll_UtilFunction
 	{
 		private DialogResult result;
 

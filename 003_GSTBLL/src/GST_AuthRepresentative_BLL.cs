@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Collects representative records into a batch and inserts them in one call; also reads and
     /// deletes them by assessee and premise.
     /// </summary>
-    public class GST_AuthRepresentative_BLL : bll_UtilFunction
+    public partial class GST_AuthRepresentative_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException _exception;
         System.Windows.Forms.DialogResult Result;

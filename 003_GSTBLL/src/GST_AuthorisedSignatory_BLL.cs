@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Collects signatory records into a batch on the client and sends them to the server in one
     /// insert; also deletes and reads them by assessee and premise.
     /// </summary>
-    public class GST_AuthorisedSignatory_BLL : bll_UtilFunction
+    public partial class GST_AuthorisedSignatory_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException _exception;
         System.Windows.Forms.DialogResult Result;

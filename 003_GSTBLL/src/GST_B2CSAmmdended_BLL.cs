@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Batches amended small consumer sales records for a single insert and reads a month's data
     /// back.
     /// </summary>
-    public class GST_B2CSAmmdended_BLL : bll_UtilFunction
+    public partial class GST_B2CSAmmdended_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException _exception;
         System.Windows.Forms.DialogResult Result;

@@ -10,7 +10,7 @@ namespace GSTBLL
     /// <summary>
     /// Batches small consumer sales records for a single insert and reads a month's data back.
     /// </summary>
-    public class GST_B2CS_BLL : bll_UtilFunction
+    public partial class GST_B2CS_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException _exception;
         System.Windows.Forms.DialogResult Result;

@@ -12,7 +12,7 @@ namespace GSTBLL
     /// Wraps server calls for backing up and restoring premise data. Each call connects, runs one
     /// operation and disconnects, and asks the user to retry or quit if the server is unreachable.
     /// </summary>
-    public class GST_BackupRestoreBLL : bll_UtilFunction
+    public partial class GST_BackupRestoreBLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Exwebtel;
         System.Windows.Forms.DialogResult Result;

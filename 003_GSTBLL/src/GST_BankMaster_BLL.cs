@@ -10,7 +10,7 @@ namespace GSTBLL
     /// Batches bank account records for a single insert, reads them by premise, and marks a record
     /// with a deletion flag.
     /// </summary>
-    public class GST_BankMaster_BLL : bll_UtilFunction
+    public partial class GST_BankMaster_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException _exception;
         System.Windows.Forms.DialogResult Result;

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects business places, each a parent entity with nature and additional-map children, and
     /// sends the whole batch to the data layer in one insert.
     /// </summary>
-    public class GST_BusinessPlace_BLL : bll_UtilFunction
+    public partial class GST_BusinessPlace_BLL : bll_UtilFunction
     {
         /// <summary>
         /// Every holder starts non-null, so the Add methods can run in any order without a null

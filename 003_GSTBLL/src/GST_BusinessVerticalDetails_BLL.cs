@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects business vertical detail records, which have no child entities, and inserts them as
     /// one serialized batch.
     /// </summary>
-    public class GST_BusinessVerticalDetails_BLL : bll_UtilFunction
+    public partial class GST_BusinessVerticalDetails_BLL : bll_UtilFunction
     {
         public GST_BusinessVerticalDetails_BLL() {
             this.lstEPC = new List<EntityPChild>();

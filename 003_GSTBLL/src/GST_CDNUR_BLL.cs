@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Credit and debit notes for unregistered parties, queued as flat entities and inserted in one
     /// batch.
     /// </summary>
-    public class GST_CDNUR_BLL : bll_UtilFunction
+    public partial class GST_CDNUR_BLL : bll_UtilFunction
     {
         public GST_CDNUR_BLL() {
             this.lstEPC = new List<EntityPChild>();

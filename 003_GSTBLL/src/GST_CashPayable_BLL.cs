@@ -13,7 +13,7 @@ namespace GSTBLL
     /// <summary>
     /// Cash payable rows are flat. AddData fills and queues an entity in one step.
     /// </summary>
-    public class GST_CashPayable_BLL : bll_UtilFunction
+    public partial class GST_CashPayable_BLL : bll_UtilFunction
     {
         public GST_CashPayable_BLL() {
             this.LstCashPayable = new List<EntityPChild>();

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Certificate B1 entries, each a master with detail children, are queued in one list and
     /// inserted as a single batch.
     /// </summary>
-    public class GST_CertificateB1_BLL : bll_UtilFunction
+    public partial class GST_CertificateB1_BLL : bll_UtilFunction
     {
         /// <summary>
         /// DataGST_Document is not set here and stays null until a caller assigns it.

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Certificate B2 entries, each a master with detail children, are queued and inserted as one
     /// batch, with the same ordering rules as B1.
     /// </summary>
-    public class GST_CertificateB2_BLL : bll_UtilFunction
+    public partial class GST_CertificateB2_BLL : bll_UtilFunction
     {
         /// <summary>
         /// DataGST_Document is not set here and stays null until a caller assigns it.

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Challan entries are queued as flat entities, then inserted, deleted or read through the data
     /// layer.
     /// </summary>
-    public class GST_ChallanDetails_BLL: bll_UtilFunction
+    public partial class GST_ChallanDetails_BLL: bll_UtilFunction
     {
         BrasatiaException exe;
         DialogResult dialog_result;

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business layer for challan tax paid records; entries are built one at a time into a
     /// parent-child list and sent to the data layer as a single serialized byte array.
     /// </summary>
-    public class GST_ChallanTaxPaid_BLL : bll_UtilFunction
+    public partial class GST_ChallanTaxPaid_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult dr;

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business layer for challans; a challan is the parent entity, challan details are its
     /// children, and the records are sent as one serialized list.
     /// </summary>
-    public class GST_Challan_BLL : bll_UtilFunction
+    public partial class GST_Challan_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult dr;

@@ -15,7 +15,7 @@ namespace GSTBLL
     /// with it's premises,nature of bussiness etc.
     /// Here the record is inserted in parent-child Process.
     /// </summary>
-    public class GST_CompanyList_BLL : bll_UtilFunction
+    public partial class GST_CompanyList_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult dr;

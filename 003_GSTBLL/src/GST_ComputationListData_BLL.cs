@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Business layer for computed tax figures; the records are sent as one serialized list and
     /// read back to fill the challan page.
     /// </summary>
-    public class GST_ComputationListData_BLL:bll_UtilFunction
+    public partial class GST_ComputationListData_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult dr;

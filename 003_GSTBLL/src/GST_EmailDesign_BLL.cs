@@ -95,7 +95,7 @@ namespace GSTBLL
                     dataByteArray = remoteClient.Get_EmailDoc_Byte(templateId, out webexception);
                     if (dataByteArray != null)
                     {
-                        resultSet = CompressionUtility.DecompressAndDecodeDataset(dataByteArray, out recordCount);
+                        resultSet = DataSetCodec.DecompressDataSet(dataByteArray, out recordCount);
 
                     }
                     remoteClient.Disconnect();

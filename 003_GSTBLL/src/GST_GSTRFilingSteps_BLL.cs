@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Business layer for return-filing progress. Every database call here goes through the
     /// inherited remoteClient and ClientDBName. A socket failure lets the user retry the same call.
     /// </summary>
-    public class GST_GSTRFilingSteps_BLL : bll_UtilFunction
+    public partial class GST_GSTRFilingSteps_BLL : bll_UtilFunction
     {
         /// <summary>
         /// This field is hidden by the parameter of the same name in each database method, so those

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business layer for commodity-code master rows and item-wise purchase rows. Both kinds share
     /// one lstEPC and are sent by InsertHSNITCMaster.
     /// </summary>
-    public class GST_HSNITCMaster_BLL : bll_UtilFunction
+    public partial class GST_HSNITCMaster_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException webexception;
         DialogResult dr;

@@ -10,7 +10,7 @@ namespace GSTBLL
     /// <summary>
     /// Business Logic Layer for ISD credit received
     /// </summary>
-    public class GST_ISDCredit_BLL : bll_UtilFunction
+    public partial class GST_ISDCredit_BLL : bll_UtilFunction
     {
         #region PrivateMemberAndInitializeInstances
 

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// <summary>
     /// Business Logic Layer for GST_ISD_ManualDistribution table
     /// </summary>
-    public class GST_ISDManualDistribution_BLL : bll_UtilFunction
+    public partial class GST_ISDManualDistribution_BLL : bll_UtilFunction
     {
         #region PrivateMembers and InitializeInstances
 

@@ -16,7 +16,7 @@ namespace GSTBLL
     /// Business layer for input-credit reversals. It follows the same staging steps as the other
     /// classes: copy the entity into the pending item, add it to the list, then Insert.
     /// </summary>
-    public class GST_ITC_ReversalR2_BLL : bll_UtilFunction
+    public partial class GST_ITC_ReversalR2_BLL : bll_UtilFunction
     {
         #region Fields (5) 
 

@@ -12,7 +12,7 @@ namespace GSTBLL
     /// <summary>
     /// Business layer for reading from an accounting package's database through the remote service.
     /// </summary>
-    public class GST_ImportFromAccPkg_BLL : bll_UtilFunction
+    public partial class GST_ImportFromAccPkg_BLL : bll_UtilFunction
     {
         /// <summary>
         /// Assigned to a new object at the start of each call. No method here passes it to the data

@@ -18,7 +18,7 @@ namespace GSTBLL
     /// Business layer for imported accounting data. Rows are staged in ImportFromTallyList and
     /// written in one batch.
     /// </summary>
-    public class GST_ImportFromTally_BLL : bll_UtilFunction
+    public partial class GST_ImportFromTally_BLL : bll_UtilFunction
     {
         #region Fields (5) 
 

@@ -17,7 +17,7 @@ namespace GSTBLL
     /// Business layer for issued invoices. Insert and UpdateInvoiceIssued both send the same staged
     /// list, so the rows to update are staged through the same Add methods.
     /// </summary>
-    public class GST_InvoicesIssued_BLL : bll_UtilFunction
+    public partial class GST_InvoicesIssued_BLL : bll_UtilFunction
     {
         #region Fields (5) 
 

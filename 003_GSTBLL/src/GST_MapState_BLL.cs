@@ -16,7 +16,7 @@ namespace GSTBLL
     /// Business-layer class for state mappings. Callers stage each row through Data_gst_MapState
     /// and Parent, queue it, then send the whole list in one Insert call.
     /// </summary>
-    public class GST_MapState_BLL : bll_UtilFunction
+    public partial class GST_MapState_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webtelexception = null;
 
@@ -77,7 +77,7 @@ namespace GSTBLL
 
                     bool blnConOpen = GetTransaction(remoteClient, bll_UtilFunction.ClientDBName);
 
-                    blnRetVal = GSTDALC.GST_MapState_DALC.Insert(remoteClient, CompValue, ref webexception);
+                    blnRetVal = GST_MapState_DALC.Insert(remoteClient, CompValue, ref webexception);
 
                     CommitTransaction(remoteClient);
 

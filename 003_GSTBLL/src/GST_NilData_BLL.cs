@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business-layer class for nil-rated supply rows. AddTolist stages and queues a row in one
     /// step, and Insert_NilData sends all queued rows together.
     /// </summary>
-    public class GST_NilData_BLL : bll_UtilFunction
+    public partial class GST_NilData_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webtelexception = null;
         /// <summary>

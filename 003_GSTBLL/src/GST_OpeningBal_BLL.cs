@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business-layer class for opening balances. The same queued list feeds both insert and
     /// update.
     /// </summary>
-    public class GST_OpeningBal_BLL : bll_UtilFunction
+    public partial class GST_OpeningBal_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webtelexception = null;
         DialogResult dialogResult;

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Business-layer class for partners. Staging and queuing are two separate calls, so a wrapper
     /// can be filled before it is queued.
     /// </summary>
-    public class GST_Partner_BLL : bll_UtilFunction
+    public partial class GST_Partner_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webtelexception = null;
         DialogResult dialogResult;

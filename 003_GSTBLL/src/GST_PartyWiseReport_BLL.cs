@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business-layer class for party-wise report rows. Rows are staged, queued, then inserted
     /// together.
     /// </summary>
-    public class GST_PartyWiseReport_BLL : bll_UtilFunction
+    public partial class GST_PartyWiseReport_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webtelexception = null;
         DialogResult dialogResult;

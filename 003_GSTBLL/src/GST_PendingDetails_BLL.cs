@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business-layer class for pending detail rows, with insert, a read by month, a delete by
     /// month and an existence check.
     /// </summary>
-    public class GST_PendingDetails_BLL : bll_UtilFunction
+    public partial class GST_PendingDetails_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webtelexception = null;
         DialogResult dialogResult;

@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business-layer class for pending master records. Each row is staged, queued and then
     /// inserted, and rows can be read by year or deleted by master id.
     /// </summary>
-    public class GST_PendingMaster_BLL : bll_UtilFunction
+    public partial class GST_PendingMaster_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException Webtelexception = null;
         DialogResult dialogResult;

@@ -18,7 +18,7 @@ namespace GSTBLL
 	/// any other exception shows an error message. The output parameter carries whatever error
 	/// object the data layer reports.
 	/// </summary>
-	public class GST_PremiseMaster_BLL : bll_UtilFunction
+	public partial class GST_PremiseMaster_BLL : bll_UtilFunction
 	{
 		/// <summary>
 		/// This field is never read by the methods below. Each of them declares its own out

@@ -9,7 +9,7 @@ using GSTUtility;
 
 namespace GSTBLL
 {
-    public class GST_R2R2A_Report_BLL : bll_UtilFunction
+    public partial class GST_R2R2A_Report_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException webexception;
 

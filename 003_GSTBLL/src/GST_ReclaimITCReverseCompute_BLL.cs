@@ -12,7 +12,7 @@ using GSTUtility;
 namespace GSTBLL
 {
 
-    public class GST_ReclaimITCReverseCompute_BLL : bll_UtilFunction
+    public partial class GST_ReclaimITCReverseCompute_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException webexception;
 

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects setting, setting-log and general-setting entities into one list of EntityPChild
     /// wrappers, then sends the whole list in a single insert.
     /// </summary>
-    public class GST_SettingMaster_BLL : bll_UtilFunction
+    public partial class GST_SettingMaster_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception = null;
         /// <summary>

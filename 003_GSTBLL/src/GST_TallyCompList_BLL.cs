@@ -18,7 +18,7 @@ namespace GSTBLL
     /// Business layer for the company list. Rows are staged in memory through the two Add methods,
     /// then sent to the data layer together in one call.
     /// </summary>
-    public class GST_TallyCompList_BLL : bll_UtilFunction
+    public partial class GST_TallyCompList_BLL : bll_UtilFunction
     {
         #region Fields (5) 
 

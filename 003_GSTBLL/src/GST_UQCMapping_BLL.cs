@@ -16,7 +16,7 @@ namespace GSTBLL
     /// Business layer for unit code mapping rows. They are batched in the same way as the other
     /// masters.
     /// </summary>
-    public class GST_UQCMapping_BLL : bll_UtilFunction
+    public partial class GST_UQCMapping_BLL : bll_UtilFunction
     {
         #region ErrorHandeling
 

@@ -16,7 +16,7 @@ namespace GSTBLL
     /// Business layer for uploaded documents. Lst is public, so callers can inspect or clear the
     /// queued metadata.
     /// </summary>
-    public class GST_UploadDocuments_BLL : bll_UtilFunction
+    public partial class GST_UploadDocuments_BLL : bll_UtilFunction
     {
         #region ErrorHandeling
 

@@ -16,7 +16,7 @@ namespace GSTBLL
     /// Business layer for user locks. Despite the class name, its writes and most of its reads go
     /// through SettingMaster_DAL.
     /// </summary>
-    public class GST_UserLockMaster_BLL : bll_UtilFunction
+    public partial class GST_UserLockMaster_BLL : bll_UtilFunction
     {   
         #region ErrorHandeling
 

@@ -15,7 +15,7 @@ namespace GSTBLL
     /// <summary>
     /// Business layer for user logins. AddUserLogin builds the list and Insert sends it.
     /// </summary>
-    public class GST_UserLogin_BLL : bll_UtilFunction
+    public partial class GST_UserLogin_BLL : bll_UtilFunction
     {
         #region ErrorHandeling
         BrasatiaException.BrasatiaException webexception;

@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business object that records advances. It uses the same parent/child list and socket retry
     /// pattern as the adjustment classes.
     /// </summary>
-    public class GST_advanceadment_BLL : bll_UtilFunction
+    public partial class GST_advanceadment_BLL : bll_UtilFunction
     {
         #region Variable Declratation
 

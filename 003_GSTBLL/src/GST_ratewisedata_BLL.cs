@@ -10,7 +10,7 @@ using GSTUtility;
 
 namespace GSTBLL
 {
-    public class GST_ratewisedata_BLL : bll_UtilFunction
+    public partial class GST_ratewisedata_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException webexception;
 

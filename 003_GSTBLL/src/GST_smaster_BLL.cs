@@ -13,7 +13,7 @@ namespace GSTBLL
     /// <summary>
     /// Stages GST_smaster records in wrappers and inserts the staged list in one batch.
     /// </summary>
-    public class GST_smaster_BLL : bll_UtilFunction
+    public partial class GST_smaster_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception = null;
         /// <summary>

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business layer for vehicle updates. It builds a list of update rows and sends it in one
     /// batch.
     /// </summary>
-    public class GST_updatevehicle_BLL : bll_UtilFunction
+    public partial class GST_updatevehicle_BLL : bll_UtilFunction
     {
         #region Error Handling
         BrasatiaException.BrasatiaException webexception;

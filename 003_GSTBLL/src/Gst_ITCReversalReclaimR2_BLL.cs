@@ -11,7 +11,7 @@ namespace GSTBLL
     /// <summary>
     /// Business Logic Layer for GST_ITC_ReverseReclaimR2 table
     /// </summary>
-    public class GST_ITCReversalReclaimR2_BLL : bll_UtilFunction
+    public partial class GST_ITCReversalReclaimR2_BLL : bll_UtilFunction
     {
         #region PrivateMembers and InitializeInstances
 

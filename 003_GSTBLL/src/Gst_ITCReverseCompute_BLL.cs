@@ -11,7 +11,7 @@ namespace GSTBLL
     /// <summary>
     /// Business Logic Layer for GST_ITCReverseCompute table
     /// </summary>
-    public class GST_ITCReverseCompute_BLL : bll_UtilFunction
+    public partial class GST_ITCReverseCompute_BLL : bll_UtilFunction
     {
         #region PrivateMembers and InitializeInstances
 

@@ -10,7 +10,7 @@ namespace GSTBLL
     /// <summary>
     /// Reads imported accounting master data for one assessee and premise.
     /// </summary>
-    public class ImportTallyData_BLL : bll_UtilFunction
+    public partial class ImportTallyData_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException webex;
         System.Windows.Forms.DialogResult Response;       

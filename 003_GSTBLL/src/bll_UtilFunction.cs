@@ -12,7 +12,7 @@ namespace GSTBLL
 	/// Base for the business classes. Each instance creates its own remote proxy and shares the
 	/// static client names.
 	/// </summary>
-	public class bll_UtilFunction:IDisposable
+	public partial class bll_UtilFunction:IDisposable
 	{
 		DialogResult _dlgResult1;
 		internal GetRemotClassObject remoteClient;

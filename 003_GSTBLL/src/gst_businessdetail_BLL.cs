@@ -10,7 +10,7 @@ namespace GSTBLL
     /// Batches business detail records for a single insert, reads them by premise, and deletes them
     /// by premise.
     /// </summary>
-    public class gst_businessdetail_BLL : bll_UtilFunction
+    public partial class gst_businessdetail_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException _exception;
         System.Windows.Forms.DialogResult Result;

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business object for TDS credit rows. It builds records with the same attach-then-replace
     /// pattern as the debit and credit note register.
     /// </summary>
-    public class gstr2_tdscredit_BLL : bll_UtilFunction
+    public partial class gstr2_tdscredit_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException webexception;
         private DialogResult result;

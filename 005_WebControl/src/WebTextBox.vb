@@ -39,6 +39,7 @@ Public Class WebTextBox
         LowerCase
         UpperCase
         TitleCase
+        TEXT_RESET = None
     End Enum
 
     ''' <summary>
@@ -62,6 +63,7 @@ Public Class WebTextBox
         GSTIN
         PINCode
         HSN
+        TYPES_ALPHA = Normal
     End Enum
 
     Public Enum PRECISION_SETTINGS

@@ -699,7 +699,7 @@ namespace TBUtility
         private void btnMapUnitToAcctPkg_Click(object sender, EventArgs e)
         {
             Frm_MapUnitToAccountPackage newFrm = new Frm_MapUnitToAccountPackage();
-            newFrm.LoadForm();
+            newFrm.SendOption();
             DialogResult result = newFrm.ShowDialog();
         }
 
@@ -741,7 +741,7 @@ namespace TBUtility
             Frm_MapQueryToAccountPackage newFrm = new Frm_MapQueryToAccountPackage();
             // The map-query screen receives the user and premise set in SetContext, so it shows
             // zeros if SetContext was not called first.
-            newFrm.Load_Form(UserId, PremiseId);
+            newFrm.SendOption(UserId, PremiseId);
             DialogResult result = newFrm.ShowDialog();
         }
     }

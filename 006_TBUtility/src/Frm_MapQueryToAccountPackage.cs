@@ -122,7 +122,7 @@ namespace TBUtility
             {
                 alQuery.Add("SELECT M.ID, M.ASSESSEE_NAME, A.ACCOUNTPACKAGE, M.MODE_ID FROM QUERY_ACCOUNTPACKAGE_MAP M INNER JOIN ACCOUNT_PACKAGE A ON A.ACCOUNTPACKAGEID = M.ACCOUNTPACKAGE_ID WHERE M.ACCOUNTPACKAGE_ID = " + accountPackageId);
                 mobjBLL = new GST_SettingMaster_BLL();
-                DSQuery = mobjBLL.FillDataSet(alQuery, ref webtelEx);
+                DSQuery = mobjBLL.GetDataSet(alQuery, out webtelEx);
                 mobjBLL = null;
 
                 if (webtelEx.strErrNo == WebConstants.ERR_0)
@@ -210,7 +210,7 @@ namespace TBUtility
                         assesseeId, premiseId, strAssesseeName, intCole, cintModeID, mappingId));
                 }
                 mobjBLL = new GST_SettingMaster_BLL();
-                mobjBLL.ExecuteQueries(alQuery, ref webtelEx);
+                mobjBLL.ExecuteQuery(alQuery, out webtelEx);
                 mobjBLL = null;
                 alQuery = null;
                 if (webtelEx.strErrNo == WebConstants.ERR_0)
@@ -409,7 +409,7 @@ namespace TBUtility
                 return;
             }
             mobjBLL = new GST_SettingMaster_BLL();
-            mobjBLL.ExecuteQueries(alUnMap, ref webtelEx);
+            mobjBLL.ExecuteQuery(alUnMap, out webtelEx);
             mobjBLL = null;
             alUnMap = null;
             if (webtelEx.strErrNo == WebConstants.ERR_0)

@@ -167,7 +167,7 @@ namespace TBUtility
 				databaseCombo.ItemData2.Remove("0");
 			}
 
-			ar = new Frm_LoginConfiguration().LoadConfigData(userId, premiseId);
+			ar = new Frm_LoginConfiguration().LoadData(userId, premiseId);
 			// Database rows are read from table 1, but only when the set has more than four tables
 			// and table 0 has at least two rows.
 			if (ar != null && ar.Tables.Count > 4 && ar.Tables[0].Rows.Count > 1)
@@ -358,7 +358,7 @@ namespace TBUtility
 			{
 				// Reloads after the login setup returns OK and replaces only the database entries,
 				// keeping the package block.
-				DataSet dataSet = frm_LoginConfiguration.LoadConfigData(userId, premiseId);
+				DataSet dataSet = frm_LoginConfiguration.LoadData(userId, premiseId);
 				if (dataSet != null)
 				{
 					if (dataSet.Tables.Count > 4)

@@ -13,6 +13,8 @@ namespace GSTFormResizer
         Theme2,
         Theme3,
         Theme4,
-        Theme5
+        Theme5,
+        Default,
+        Classic
     }
 }

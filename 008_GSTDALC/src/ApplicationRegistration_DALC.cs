@@ -13,7 +13,7 @@ namespace GSTDALC
 	/// Holds the registration, activation and network client information of the application.
 	/// </summary>
 	[Serializable]
-	public class ApplicationRegistration_DALC
+	public partial class ApplicationRegistration_DALC
 	{
 		#region Properties
 

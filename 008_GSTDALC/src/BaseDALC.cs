@@ -16,7 +16,7 @@ using Support;
 namespace GSTDALC
 {
     [Serializable]
-    public class BaseDALC : ICloneable, IEntityInserter
+    public partial class BaseDALC : ICloneable, IEntityInserter
     {
         #region Properties
 
@@ -117,7 +117,7 @@ namespace GSTDALC
                     GC.Collect();
                 }
             }
-            this.disposedValue = false;
+            this.disposedValue = true;
         }
 
         public void Dispose()

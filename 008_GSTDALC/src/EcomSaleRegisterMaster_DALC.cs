@@ -15,7 +15,7 @@ namespace GSTDALC
     /// <summary>
     /// Data access for e-commerce sale register data.
     /// </summary>
-    public class EcomSaleRegisterMaster_DALC : BaseDALC
+    public partial class EcomSaleRegisterMaster_DALC : BaseDALC
     {
         Dictionary<string, string> csnWhereConditionCol;
 

@@ -19,7 +19,7 @@ namespace GSTDALC
     /// caller. A fetch method then returns the DataSet it had (empty if Packet never ran), and a
     /// delete method returns false.
     /// </summary>
-    public class GST2PurchageRegisterMaster_DALC : BaseDALC
+    public partial class GST2PurchageRegisterMaster_DALC : BaseDALC
     {
         #region Class Properties
 
@@ -134,7 +134,7 @@ namespace GSTDALC
                 string strInvoiceNo = (InvoiceNo ?? "").Replace("'", "''");
                 /*In edit mode the invoice being edited is excluded by its id
                  */
-                if (ActionInvoiceVocher != ApplicationRegistration_DALC.Invoice_Voucher_Action_Save)//On Edit Mode
+                if (ActionInvoiceVocher != Invoice_Voucher_Action_Save)//On Edit Mode
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                     {
@@ -173,7 +173,7 @@ namespace GSTDALC
                         // assessee, premise and financial year counts as a duplicate only if its
                         // invoice date falls in InvYr. So the same number from another calendar
                         // year inside one financial year is allowed.
-                        if (ActionInvoiceVocher != ApplicationRegistration_DALC.Invoice_Voucher_Action_Delete)
+                        if (ActionInvoiceVocher != Invoice_Voucher_Action_Delete)
                         {
                             if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                             {

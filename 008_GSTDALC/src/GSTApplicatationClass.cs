@@ -54,12 +54,9 @@ namespace GSTDALC
                             System.Xml.XmlDocument xmldoc = new System.Xml.XmlDocument();
                             xmldoc.XmlResolver = null;
                             xmldoc.Load(dataconfigpath);
-                            // SelectSingleNode("configuration") without a leading slash matches
-                            // only the document element itself. The element names read below
-                            // ("DBOrganisation", "BLLdbname") are likewise tried only as the
-                            // document element, so a file whose root is "configuration" never
-                            // yields them.
-                            System.Xml.XmlNode xxmldoc = xmldoc.SelectSingleNode("configuration");
+                            // The settings are children of the root element: "configuration" holds
+                            // "mysql" or "mssql", and its siblings hold the values read below.
+                            System.Xml.XmlNode xxmldoc = xmldoc.DocumentElement.SelectSingleNode("configuration");
                             if (xxmldoc != null)
                             {
                                 // The text of the configuration node selects which set of elements
@@ -67,7 +64,7 @@ namespace GSTDALC
                                 // and whitespace count) leaves the result empty.
                                 if (xxmldoc.InnerText == "mssql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("DBOrganisation");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("DBOrganisation");
                                     if (xxmldoc != null)
                                     {
                                         _DBOrganisation = xxmldoc.InnerText;
@@ -75,7 +72,7 @@ namespace GSTDALC
                                 }
                                 else if (xxmldoc.InnerText == "mysql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("BLLdbname");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("BLLdbname");
                                     if (xxmldoc != null)
                                     {
                                         _DBOrganisation = xxmldoc.InnerText;
@@ -138,12 +135,12 @@ namespace GSTDALC
                             System.Xml.XmlDocument xmldoc = new System.Xml.XmlDocument();
                             xmldoc.XmlResolver = null;
                             xmldoc.Load(GSTApplicatationClass.dataconfigpath);
-                            System.Xml.XmlNode xxmldoc = xmldoc.SelectSingleNode("configuration");
+                            System.Xml.XmlNode xxmldoc = xmldoc.DocumentElement.SelectSingleNode("configuration");
                             if (xxmldoc != null)
                             {
                                 if (xxmldoc.InnerText == "mssql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("DataLocationMssql");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("DataLocationMssql");
                                     if (xxmldoc != null)
                                     {
                                         newconstr = xxmldoc.InnerText;
@@ -151,7 +148,7 @@ namespace GSTDALC
                                 }
                                 else if (xxmldoc.InnerText == "mysql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("mysqlservername");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("mysqlservername");
                                     if (xxmldoc != null)
                                     {
                                         newconstr = xxmldoc.InnerText;
@@ -202,12 +199,12 @@ namespace GSTDALC
                             System.Xml.XmlDocument xmldoc = new System.Xml.XmlDocument();
                             xmldoc.XmlResolver = null;
                             xmldoc.Load(GSTApplicatationClass.dataconfigpath);
-                            System.Xml.XmlNode xxmldoc = xmldoc.SelectSingleNode("configuration");
+                            System.Xml.XmlNode xxmldoc = xmldoc.DocumentElement.SelectSingleNode("configuration");
                             if (xxmldoc != null)
                             {
                                 if (xxmldoc.InnerText == "mssql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("DataMssqlport");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("DataMssqlport");
                                     if (xxmldoc != null)
                                     {
                                         newconstr = xxmldoc.InnerText;
@@ -215,7 +212,7 @@ namespace GSTDALC
                                 }
                                 else if (xxmldoc.InnerText == "mysql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("mysqlportname");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("mysqlportname");
                                     if (xxmldoc != null)
                                     {
                                         newconstr = xxmldoc.InnerText;
@@ -263,12 +260,12 @@ namespace GSTDALC
                             System.Xml.XmlDocument xmldoc = new System.Xml.XmlDocument();
                             xmldoc.XmlResolver = null;
                             xmldoc.Load(GSTApplicatationClass.dataconfigpath);
-                            System.Xml.XmlNode xxmldoc = xmldoc.SelectSingleNode("configuration");
+                            System.Xml.XmlNode xxmldoc = xmldoc.DocumentElement.SelectSingleNode("configuration");
                             if (xxmldoc != null)
                             {
                                 if (xxmldoc.InnerText == "mssql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("DataMssqluserid");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("DataMssqluserid");
                                     if (xxmldoc != null)
                                     {
                                         newconstr = xxmldoc.InnerText;
@@ -276,7 +273,7 @@ namespace GSTDALC
                                 }
                                 else if (xxmldoc.InnerText == "mysql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("mysqluserid");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("mysqluserid");
                                     if (xxmldoc != null)
                                     {
                                         newconstr = xxmldoc.InnerText;
@@ -330,12 +327,12 @@ namespace GSTDALC
                             System.Xml.XmlDocument xmldoc = new System.Xml.XmlDocument();
                             xmldoc.XmlResolver = null;
                             xmldoc.Load(GSTApplicatationClass.dataconfigpath);
-                            System.Xml.XmlNode xxmldoc = xmldoc.SelectSingleNode("configuration");
+                            System.Xml.XmlNode xxmldoc = xmldoc.DocumentElement.SelectSingleNode("configuration");
                             if (xxmldoc != null)
                             {
                                 if (xxmldoc.InnerText == "mssql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("DataMssqlpwd");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("DataMssqlpwd");
                                     if (xxmldoc != null)
                                     {
                                         newconstr = objpw.Decript(xxmldoc.InnerText);
@@ -343,7 +340,7 @@ namespace GSTDALC
                                 }
                                 else if (xxmldoc.InnerText == "mysql")
                                 {
-                                    xxmldoc = xmldoc.SelectSingleNode("mysqlpwd");
+                                    xxmldoc = xmldoc.DocumentElement.SelectSingleNode("mysqlpwd");
                                     if (xxmldoc != null)
                                     {
                                         newconstr = objpw.Decript(xxmldoc.InnerText);
@@ -377,9 +374,9 @@ namespace GSTDALC
         {
             bool chk = false;
 
-            // ApplicationDatatype 0 selects MySQL and 1 selects SQL Server. Any other value makes
+            // ApplicationDatatype MySql selects MySQL and 1 (MsSql) selects SQL Server. Any other value makes
             // every check below return false.
-            if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 0)
+            if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.MySql)
             {
                 if (CheckMySqlDatabase(DatabaseName))
                 {
@@ -429,7 +426,7 @@ namespace GSTDALC
         {
 
             bool chk = false;
-            if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 0)
+            if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.MySql)
             {
 
                 // The server-level database "d_efaultdb" must be reachable first, because the
@@ -495,7 +492,7 @@ namespace GSTDALC
         {
 
             bool chk = false;
-            if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 0)
+            if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.MySql)
             {
 
                 if (GSTApplicatationClass.CheckMySqlDatabase("d_efaultdb"))
@@ -598,7 +595,7 @@ namespace GSTDALC
         public bool CreateTable(string filename, string databasename)
         {
             bool chk = false;
-            if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 1)
+            if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.MsSql)
             {
                 
                 if (!(System.IO.File.Exists((GSTApplicatationClass.AppSetupPath
@@ -618,7 +615,7 @@ namespace GSTDALC
                                 // The generated TableCreate.sql holds XML, not plain SQL, so it is
                                 // parsed and split into nodes here.
                                 System.Xml.XmlNodeList xnode = xdoc.SelectNodes("document/node");
-                                clsMySQLDatabaseUtil objDatabase1 = new clsMySQLDatabaseUtil(databasename);
+                                clsDatabaseUtil objDatabase1 = new clsDatabaseUtil(databasename);
 
                                 if (objDatabase1.OpenConnection())
                                 {
@@ -636,10 +633,10 @@ namespace GSTDALC
                                         {
                                             try
                                             {
-                                                MySqlCommand cmdtables = new MySqlCommand();
+                                                System.Data.SqlClient.SqlCommand cmdtables = new System.Data.SqlClient.SqlCommand();
                                                 cmdtables.CommandText = strXML;
                                                 cmdtables.CommandType = System.Data.CommandType.Text;
-                                                int RowsAffected = objDatabase1.MySQLExecuteNonQuery(cmdtables);
+                                                int RowsAffected = objDatabase1.ExecuteNonQuery(cmdtables);
                                             }
                                             catch (Exception ex)
                                             {
@@ -662,7 +659,7 @@ namespace GSTDALC
                     }
                 }
             }
-            else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 0)
+            else if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.MySql)
             {
                 // In this branch the caller's filename is replaced, and the fixed MySQL source
                 // file is always used.
@@ -696,7 +693,7 @@ namespace GSTDALC
                                         xdoc.XmlResolver = null;
                                         xdoc.LoadXml(strXML);
                                         System.Xml.XmlNodeList xnode = xdoc.SelectNodes("document/node");
-                                        clsDatabaseUtil objDatabase = new clsDatabaseUtil(databasename);
+                                        clsMySQLDatabaseUtil objDatabase = new clsMySQLDatabaseUtil(databasename);
                                         if (objDatabase.OpenConnection())
                                         {
                                             chk = true;
@@ -707,10 +704,10 @@ namespace GSTDALC
                                                 {
                                                     try
                                                     {
-                                                        System.Data.SqlClient.SqlCommand cmdtables = new System.Data.SqlClient.SqlCommand();
+                                                        MySqlCommand cmdtables = new MySqlCommand();
                                                         cmdtables.CommandText = strXML;
                                                         cmdtables.CommandType = System.Data.CommandType.Text;
-                                                        int RowsAffected = objDatabase.ExecuteNonQuery(cmdtables);
+                                                        int RowsAffected = objDatabase.MySQLExecuteNonQuery(cmdtables);
                                                     }
                                                     catch (Exception ex)
                                                     {
@@ -790,7 +787,7 @@ namespace GSTDALC
             {
             }
 
-            if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 1)
+            if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.MsSql)
             {
                 if (System.IO.File.Exists((GSTApplicatationClass.AppSetupPath
                                 + ("\\" + filename))) == true)
@@ -809,7 +806,7 @@ namespace GSTDALC
                                 xdoc.XmlResolver = null;
                                 xdoc.LoadXml(strXML);
                                 xnode = xdoc.SelectNodes("document/node");
-                                clsMySQLDatabaseUtil objDatabase1 = new clsMySQLDatabaseUtil(databasename);
+                                clsDatabaseUtil objDatabase1 = new clsDatabaseUtil(databasename);
 
                                 if (objDatabase1.OpenConnection())
                                 {
@@ -842,10 +839,10 @@ namespace GSTDALC
                                                         {
                                                             try
                                                             {
-                                                                MySqlCommand cmdtables = new MySqlCommand();
+                                                                System.Data.SqlClient.SqlCommand cmdtables = new System.Data.SqlClient.SqlCommand();
                                                                 cmdtables.CommandText = strXML;
                                                                 cmdtables.CommandType = System.Data.CommandType.Text;
-                                                                int RowsAffected = objDatabase1.MySQLExecuteNonQuery(cmdtables);
+                                                                int RowsAffected = objDatabase1.ExecuteNonQuery(cmdtables);
                                                             }
                                                             catch (Exception ex)
                                                             {
@@ -859,10 +856,10 @@ namespace GSTDALC
                                             {
                                                 try
                                                 {
-                                                    MySqlCommand cmdtables = new MySqlCommand();
+                                                    System.Data.SqlClient.SqlCommand cmdtables = new System.Data.SqlClient.SqlCommand();
                                                     cmdtables.CommandText = strXML;
                                                     cmdtables.CommandType = System.Data.CommandType.Text;
-                                                    int RowsAffected = objDatabase1.MySQLExecuteNonQuery(cmdtables);
+                                                    int RowsAffected = objDatabase1.ExecuteNonQuery(cmdtables);
                                                 }
                                                 catch (Exception ex)
                                                 {
@@ -884,7 +881,7 @@ namespace GSTDALC
                     }
                 }
             }
-            else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 0)
+            else if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.MySql)
             {
                 // As in CreateTable, this branch always uses the fixed MySQL source file and runs
                 // every non-empty node, with no version filtering.
@@ -920,7 +917,7 @@ namespace GSTDALC
                                         xdoc.LoadXml(strXML);
                                         xnode = xdoc.SelectNodes("document/node");
 
-                                        clsDatabaseUtil objDatabase = new clsDatabaseUtil(databasename);
+                                        clsMySQLDatabaseUtil objDatabase = new clsMySQLDatabaseUtil(databasename);
 
                                         if (objDatabase.OpenConnection())
                                         {
@@ -932,10 +929,10 @@ namespace GSTDALC
                                                 {
                                                     try
                                                     {
-                                                        System.Data.SqlClient.SqlCommand cmdtables = new System.Data.SqlClient.SqlCommand();
+                                                        MySqlCommand cmdtables = new MySqlCommand();
                                                         cmdtables.CommandText = strXML;
                                                         cmdtables.CommandType = System.Data.CommandType.Text;
-                                                        int RowsAffected = objDatabase.ExecuteNonQuery(cmdtables);
+                                                        int RowsAffected = objDatabase.MySQLExecuteNonQuery(cmdtables);
                                                     }
                                                     catch (Exception ex)
                                                     {

@@ -25,7 +25,7 @@ namespace GSTDALC
     /// succeed for the database name before an instance can open.
     /// </summary>
     [Serializable]
-    public class clsMySQLDatabaseUtil
+    public partial class clsMySQLDatabaseUtil
     {
         MySqlConnection CurrentCon;
         MySqlTransaction TR;
@@ -262,10 +262,10 @@ namespace GSTDALC
 
         public static String GetMySqlConnectionString(String DatabaseName)
         {
-            // Server, user and password are read from the session on each call. The pool keeps 25
+            // Server, port, user and password are read from the session on each call. The pool keeps 25
             // to 5000 connections and recycles each after 300 seconds. Allow User Variables
             // appears twice with the same value.
-            return "server=" + (Webtel_Session.GetDatabaseServer()) + ";user id=" + (Webtel_Session.GetDatabaseUser()) + ";password=" + (Webtel_Session.GetDatabasePassword()) + ";database=" + DatabaseName + "; pooling=true; Allow User Variables=true; Min Pool Size=25; Max Pool Size=5000; Connection Lifetime=300; Connection Reset=true;Allow User Variables=true";
+            return "server=" + (Webtel_Session.GetDatabaseServer()) + ";port=" + (Webtel_Session.GetDatabasePort()) + ";user id=" + (Webtel_Session.GetDatabaseUser()) + ";password=" + (Webtel_Session.GetDatabasePassword()) + ";database=" + DatabaseName + "; pooling=true; Allow User Variables=true; Min Pool Size=25; Max Pool Size=5000; Connection Lifetime=300; Connection Reset=true;Allow User Variables=true";
 
         }
         #endregion

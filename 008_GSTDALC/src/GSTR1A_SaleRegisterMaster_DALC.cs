@@ -11,7 +11,7 @@ namespace GSTDALC
     /// Each query method fills the shared htDbVals field afresh, so one instance must not run two
     /// calls at once.
     /// </summary>
-    public class GSTR1A_SaleRegisterMaster_DALC : BaseDALC
+    public partial class GSTR1A_SaleRegisterMaster_DALC : BaseDALC
     {
         #region globalvariable
         Dictionary<string, string> htDbVals;

@@ -14,7 +14,7 @@ namespace GSTDALC
     /// Both dictionaries are instance fields and are replaced on each call, so a shared instance is
     /// not reentrant.
     /// </summary>
-    public class GSTR2A_TDSCredit_DALC : BaseDALC
+    public partial class GSTR2A_TDSCredit_DALC : BaseDALC
     {
         #region GlobalDeclaration
 

@@ -9,7 +9,7 @@ namespace GSTDALC
     /// <summary>
     /// Reads the business-to-consumer slab data for one month.
     /// </summary>
-    public class GST_1B2CSA_DALC : BaseDALC
+    public partial class GST_1B2CSA_DALC : BaseDALC
     {
         #region GlobalDeclaration
         Dictionary<string, string> htbdval;

@@ -11,7 +11,7 @@ namespace GSTDALC
     /// <summary>
     /// Reads and checks HSN summaries of outward supplies, monthly, quarterly and annual.
     /// </summary>
-    public class GST_1RHSNSummary_OutSup_DALC : BaseDALC
+    public partial class GST_1RHSNSummary_OutSup_DALC : BaseDALC
     {
         #region GlobalDeclaration
         Dictionary<string, string> htDbVals;

@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Fetches TCS credit rows for one taxpayer, premises, year and month; each call rebuilds the
     /// request dictionary, so instances hold no state between calls.
     /// </summary>
-    public class GST_2ATCSCreditReceived_DALC : BaseDALC
+    public partial class GST_2ATCSCreditReceived_DALC : BaseDALC
     {
         private Dictionary<string, string> dctparemeter;
 

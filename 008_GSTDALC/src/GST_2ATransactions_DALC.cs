@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Fetches supplier-reported purchase transactions, choosing the live or demo procedure from
     /// ApplicationDatatype.
     /// </summary>
-    public class GST_2ATransactions_DALC: BaseDALC 
+    public partial class GST_2ATransactions_DALC: BaseDALC 
     {
         private Dictionary<string , string>  dctparemeter;
 

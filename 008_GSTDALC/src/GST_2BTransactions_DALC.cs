@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Fetches GSTR-2B transactions, always including the month, with a demo procedure when
     /// ApplicationDatatype is 2.
     /// </summary>
-    public class GST_2BTransactions_DALC: BaseDALC 
+    public partial class GST_2BTransactions_DALC: BaseDALC 
     {
         private Dictionary<string , string>  dctparemeter;
 

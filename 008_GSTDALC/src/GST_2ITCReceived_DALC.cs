@@ -5,7 +5,7 @@ using BrasatiaException;
 
 namespace GSTDALC
 {
-    public class GST_2ITCReceived_DALC : BaseDALC
+    public partial class GST_2ITCReceived_DALC : BaseDALC
     {
         private Dictionary<string, string> dctparemeter;
 

@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Fetches intermediate GSTR-2B data for ITC received, for one year and month only, with no
     /// taxpayer or premises filter.
     /// </summary>
-    public class GST_2IntermediateData4ITCReceived_DALC : BaseDALC
+    public partial class GST_2IntermediateData4ITCReceived_DALC : BaseDALC
     {
         private Dictionary<string, string> dctparemeter;
 

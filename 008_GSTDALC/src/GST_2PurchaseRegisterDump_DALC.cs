@@ -17,7 +17,7 @@ namespace GSTDALC
     /// through the shared executor. Each public method rebuilds the whole set from the party type,
     /// party level and database type held in ApplicationRegistration_DALC.
     /// </summary>
-    public class GST_2PurchaseRegisterDump_DALC : BaseDALC
+    public partial class GST_2PurchaseRegisterDump_DALC : BaseDALC
     {
         //--Global Variables...
         private Dictionary<string, string> queryDictionary;//Key/Value pairs handed over for execution..
@@ -102,7 +102,7 @@ namespace GSTDALC
                             break;
                     }
                 }
-                else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterType.Tax_Professional) /*---------------------(Here Tax Professional)..*/
+                else if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.Tax_Professional) /*---------------------(Here Tax Professional)..*/
                 {
                     // If the database type is neither Oracle9i nor Mysql_Odbc, no case matches and
                     // no entry is added under the first key. Only the two queries added after this
@@ -139,7 +139,7 @@ namespace GSTDALC
                             break;
                     }
                 }
-                else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterType.Levy_Authority_Level1) /*---------------------(Here Levy Authority Level1)..*/
+                else if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.Levy_Authority_Level1) /*---------------------(Here Levy Authority Level1)..*/
                 {
                     // This branch runs when GlobalPartyLevel equals Levy_Authority_Level1. Its
                     // query appends AsseseeId at the end, but not Premiseid.
@@ -323,7 +323,7 @@ namespace GSTDALC
                             break;
                     }
                 }
-                else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterType.Tax_Professional) /*---------------------(Here Tax Professional)..*/
+                else if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.Tax_Professional) /*---------------------(Here Tax Professional)..*/
                 {
                     // An unmatched database type adds no first query. Only the two queries below
                     // then run.
@@ -358,7 +358,7 @@ namespace GSTDALC
                             break;
                     }
                 }
-                else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterType.Levy_Authority_Level1) /*---------------------(Here Levy Authority Level1)..*/
+                else if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.Levy_Authority_Level1) /*---------------------(Here Levy Authority Level1)..*/
                 {
                     // The Levy_Authority_Level1 branch appends only AsseseeId at the end.
                     switch (ApplicationRegistration_DALC.ApplicationDatatype)

@@ -16,7 +16,7 @@ namespace GSTDALC
     /// and as SqlParameter for type 4. The caller always supplies the procedure name, so this class
     /// never decides which procedure runs.
     /// </summary>
-    public  class GST_3B_DALC:BaseDALC
+    public  partial class GST_3B_DALC:BaseDALC
     {
         private System.Collections.Generic.Dictionary<string, string> displayTextLookup;
 

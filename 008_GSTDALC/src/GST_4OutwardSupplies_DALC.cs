@@ -8,7 +8,7 @@ namespace GSTDALC
     /// Reads outward supplies and their amendments for one taxpayer, premise, financial year and
     /// month. Failures are logged and an empty or partial DataSet is returned rather than thrown.
     /// </summary>
-    public class GST_4OutwardSupplies_DALC : BaseDALC
+    public partial class GST_4OutwardSupplies_DALC : BaseDALC
     {
         /// <summary>
         /// Rebuilt at the start of every call, so one instance must not run two queries at once.

@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Reads purchase-register invoices with their goods and services lines. Every method logs
     /// database errors and returns a default value (an empty DataSet or false) instead of throwing.
     /// </summary>
-    public class GST_4PurchaseRegisterMaster_DALC : BaseDALC
+    public partial class GST_4PurchaseRegisterMaster_DALC : BaseDALC
     {
         /// <summary>
         /// Shared field, replaced on each call; concurrent calls on one instance would overwrite
@@ -201,7 +201,7 @@ namespace GSTDALC
                 // TaxProfessional are checked only when the party master is not Temporary.
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == GSTUtility.PartyMasterType.Temporary)
                 {
-                    if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationRegistration_DALC.ApplicationType.Normal)
+                    if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.Normal)
                     {
 
                         if (status == 0)
@@ -213,7 +213,7 @@ namespace GSTDALC
                             SqlCol.Add(ConstantsFunctions.TBL, String.Format(ConstantsValues.V4003, ConstantsValues.V4005, AsseseeId, ConstantsValues.V3247, Premiseid, ConstantsValues.V3248, Fyear, ConstantsValues.V4004));
                         }
                     }
-                    else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationRegistration_DALC.ApplicationType.Composite)
+                    else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.Composite)
                     {
                         if (status == 0)
                         {
@@ -229,7 +229,7 @@ namespace GSTDALC
                         }
                     }
                 }
-                else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationRegistration_DALC.ApplicationType.Online)
+                else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.Online)
                 {
                     if (status == 0)
                     {
@@ -240,7 +240,7 @@ namespace GSTDALC
                         SqlCol.Add(ConstantsFunctions.TBL, String.Format(ConstantsValues.V4003, ConstantsValues.V3251, AsseseeId, ConstantsValues.V3247, Premiseid, ConstantsValues.V3248, Fyear, ConstantsValues.V4006));
                     }
                 }
-                else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationRegistration_DALC.ApplicationType.TaxProfessional)
+                else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.TaxProfessional)
                 {
                     if (status == 0)
                     {

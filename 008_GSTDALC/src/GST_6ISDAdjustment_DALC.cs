@@ -8,7 +8,7 @@ namespace GSTDALC
     /// Reads distributor adjustment data for one month. Errors are logged and an empty DataSet is
     /// returned.
     /// </summary>
-    public class GST_6ISDAdjustment_DALC : BaseDALC
+    public partial class GST_6ISDAdjustment_DALC : BaseDALC
     {
         Dictionary<string, string> SqlCol;
 

@@ -12,7 +12,7 @@ namespace GSTDALC
     /// Data access for distributor credit and document details of one return period, built on the
     /// procedure call and parameter handling of BaseDALC.
     /// </summary>
-    public class GST_6IsdDocDetails_DALC : BaseDALC
+    public partial class GST_6IsdDocDetails_DALC : BaseDALC
     {
         Dictionary<string, string> htParams;       
 

@@ -13,7 +13,7 @@ namespace GSTDALC
     /// Reads additional details and section data, and writes, reads and deletes return files on the
     /// local disk.
     /// </summary>
-    public class GST_9AddDetails_DALC : BaseDALC
+    public partial class GST_9AddDetails_DALC : BaseDALC
     {
         Dictionary<string, string> htParams;
 

@@ -11,7 +11,7 @@ namespace GSTDALC
     /// <summary>
     /// Reads the stored hash code for a return of one financial year.
     /// </summary>
-    public class GST_9CHash_DALC : BaseDALC
+    public partial class GST_9CHash_DALC : BaseDALC
     {
         Dictionary<string, string> htParams;       
 

@@ -6,7 +6,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class GST_API_Authentication_DALC : BaseDALC
+    public partial class GST_API_Authentication_DALC : BaseDALC
     {
         Dictionary<string, string> logTable;
 

@@ -11,7 +11,7 @@ namespace GSTDALC
     /// <summary>
     /// Reads addition and reduction figures for one month of a return.
     /// </summary>
-    public class GST_AddtionReduction_DALC : BaseDALC
+    public partial class GST_AddtionReduction_DALC : BaseDALC
     {
         Dictionary<string, string> htParams;       
 

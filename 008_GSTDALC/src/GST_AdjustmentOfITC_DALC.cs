@@ -10,7 +10,7 @@ namespace GSTDALC
     /// <summary>
     /// Reads credit adjustment data either for one month or for a list of quarter months.
     /// </summary>
-    public class GST_AdjustmentOfITC_DALC: BaseDALC
+    public partial class GST_AdjustmentOfITC_DALC: BaseDALC
     {
         Dictionary<string, string> htParams;
 

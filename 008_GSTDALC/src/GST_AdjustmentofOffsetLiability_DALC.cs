@@ -12,7 +12,7 @@ namespace GSTDALC
     /// Reads offset liability adjustments, either as a list for a period or as a single record by
     /// id.
     /// </summary>
-    public class GST_AdjustmentofOffsetLiability_DALC : BaseDALC
+    public partial class GST_AdjustmentofOffsetLiability_DALC : BaseDALC
     {
         Dictionary<string, string> htParams;
 

@@ -12,7 +12,7 @@ namespace GSTDALC
     /// This class handle all database operations/transactions with 
     /// database for advance adjustment
     /// </summary>
-    public class GST_AdvadjBulk_DALC : BaseDALC
+    public partial class GST_AdvadjBulk_DALC : BaseDALC
     {
         /// <summary>
         /// Represents the Hashtable to save database procedure parameters

@@ -13,7 +13,7 @@ using Oracle.ManagedDataAccess.Client;
 
 namespace GSTDALC
 {
-        public class GST_AdvanceAdjustmentR2_DALC : BaseDALC
+        public partial class GST_AdvanceAdjustmentR2_DALC : BaseDALC
         {
             public GST_AdvanceAdjustmentR2_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass)
             {

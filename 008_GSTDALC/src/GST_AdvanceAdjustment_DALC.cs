@@ -11,9 +11,9 @@ using MySql.Data.MySqlClient;
 
 namespace GSTDALC
 {
-    public class GST_AdvanceAdjustment_DALC : BaseDALC
+    public partial class GST_AdvanceAdjustment_DALC : BaseDALC
     {
-        public GST_AdvanceAdjustment_DALC(GST_EntityClass.GSTApplicatationClass obj_GSTApplicatationClass)
+        public GST_AdvanceAdjustment_DALC(GSTApplicatationClass obj_GSTApplicatationClass)
             : base(obj_GSTApplicatationClass)
         {
 
@@ -214,12 +214,12 @@ namespace GSTDALC
                                 _param = new Dictionary<string, string>();
                                 // The year rule is the same as in the M branch: for months 1 to 3,
                                 // Fyear 2017 becomes 2018.
-                                _param.Add(G.CommonConstants.Parameter, string.Join("&", "@AssesseeId=" + Assesseeid, "@PremiseId=" + PremiseId, "@SecondMonth=" + ((MonthId.ToInt32() < 4) ? Fyear + 1 : Fyear), "@SecondMonthNumber=" + MonthId, "@PartyId=" + PartyMasterId, "@FormType=" + FormType));
+                                _param.Add(G.CommonConstants.Parameter, string.Join("&", "@AssesseeId=" + Assesseeid, "@PremiseId=" + PremiseId, "@SecondMonth=" + ((Convert.ToInt32(MonthId) < 4) ? Fyear + 1 : Fyear), "@SecondMonthNumber=" + MonthId, "@PartyId=" + PartyMasterId, "@FormType=" + FormType));
                             }
                             else
                             {
                                 _param = new Dictionary<string, string>();
-                                _param.Add(G.CommonConstants.Parameter, string.Join("&", "@AssesseeId=" + Assesseeid, "@PremiseId=" + PremiseId, "@SecondMonth=" + ((MonthId.ToInt32() < 4) ? Fyear + 1 : Fyear), "@SecondMonthNumber=" + MonthId, "@PartyId=" + PartyMasterId, "@FormType=" + FormType));
+                                _param.Add(G.CommonConstants.Parameter, string.Join("&", "@AssesseeId=" + Assesseeid, "@PremiseId=" + PremiseId, "@SecondMonth=" + ((Convert.ToInt32(MonthId) < 4) ? Fyear + 1 : Fyear), "@SecondMonthNumber=" + MonthId, "@PartyId=" + PartyMasterId, "@FormType=" + FormType));
                             }
                         }
                     }
@@ -272,7 +272,7 @@ namespace GSTDALC
                         else if (AppDatabasetype == G.DatabaseType.O)
                         {
                             _param = new Dictionary<string, string>();
-                            _param.Add(G.CommonConstants.Parameter, string.Join("&", "@AssesseeId=" + Assesseeid, "@PremiseId=" + PremiseId, "@SecondMonth=" + ((MonthId.ToInt32() < 4) ? Fyear + 1 : Fyear), "@SecondMonthNumber=" + MonthId, "@FormType=" + FormType));
+                            _param.Add(G.CommonConstants.Parameter, string.Join("&", "@AssesseeId=" + Assesseeid, "@PremiseId=" + PremiseId, "@SecondMonth=" + ((Convert.ToInt32(MonthId) < 4) ? Fyear + 1 : Fyear), "@SecondMonthNumber=" + MonthId, "@FormType=" + FormType));
                         }
                     }
                     else if (FormType == (int)G.Constant.FormType.Form13)

@@ -15,7 +15,7 @@ namespace GSTDALC
     /// usage checks, and deletes. Every method logs and swallows exceptions, returning its default
     /// value.
     /// </summary>
-    public class GST_AdvanceTaxImp_DALC : BaseDALC
+    public partial class GST_AdvanceTaxImp_DALC : BaseDALC
     {
         /// <summary>
         /// Shared by every method and replaced at the start of each call, so one instance must not

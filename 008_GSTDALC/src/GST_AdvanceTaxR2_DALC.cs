@@ -11,7 +11,7 @@ namespace GSTDALC
     /// R2 variant of the advance-tax data access. Its methods mirror the other advance class but
     /// call the r2-suffixed queries, and each one logs and swallows exceptions.
     /// </summary>
-    public class GST_AdvanceTaxR2_DALC : BaseDALC
+    public partial class GST_AdvanceTaxR2_DALC : BaseDALC
     {
         /// <summary>
         /// Replaced at the start of each call; concurrent calls on one instance would share it.

@@ -14,7 +14,7 @@ using BrasatiaException;
 namespace GSTDALC
 {
 
-    public class GST_Annexure_DALC : BaseDALC
+    public partial class GST_Annexure_DALC : BaseDALC
     {
         /// <summary>
         /// Holds the query dictionary of the current call. Each method replaces it with a fresh

@@ -6,7 +6,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class GST_ApiLoginMaster_DALC : BaseDALC
+    public partial class GST_ApiLoginMaster_DALC : BaseDALC
     {
         Dictionary<string, string> logTable;
         public GST_ApiLoginMaster_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

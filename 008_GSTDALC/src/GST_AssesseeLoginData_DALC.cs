@@ -5,7 +5,7 @@ using GSTDALC;
 using WebtelException;
 namespace GSTDALC
 {
-    public class GST_AssesseeLoginData_DALC : BaseDALC
+    public partial class GST_AssesseeLoginData_DALC : BaseDALC
     {
 
         Dictionary<string, string> logTable;

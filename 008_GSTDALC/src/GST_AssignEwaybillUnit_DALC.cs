@@ -6,7 +6,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class GST_AssignEwaybillUnit_DALC : BaseDALC
+    public partial class GST_AssignEwaybillUnit_DALC : BaseDALC
     {
         public GSTApplicatationClass obj_GSTApplicatationClass;
         public GST_AssignEwaybillUnit_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

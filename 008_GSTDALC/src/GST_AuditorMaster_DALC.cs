@@ -7,7 +7,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    public class GST_AuditorMaster_DALC : BaseDALC
+    public partial class GST_AuditorMaster_DALC : BaseDALC
     {
         Dictionary<string, string> logTable;
         public GST_AuditorMaster_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -5,7 +5,7 @@ using GSTDALC;
 using WebtelException;
 namespace GSTDALC
 {
-    public class GST_AuthRepresentative_DALC : BaseDALC
+    public partial class GST_AuthRepresentative_DALC : BaseDALC
     {
 
         Dictionary<string, string> logTable;

@@ -5,7 +5,7 @@ using GSTDALC;
 using WebtelException;
 namespace GSTDALC
 {
-    public class GST_AuthorisedSignatory_DALC : BaseDALC
+    public partial class GST_AuthorisedSignatory_DALC : BaseDALC
     {
         Dictionary<string, string> logTable;
         Dictionary<string, string> logTableById;

@@ -6,7 +6,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class GST_B2CSAmmdended_DALC : BaseDALC
+    public partial class GST_B2CSAmmdended_DALC : BaseDALC
     {
         Dictionary<string, string> logTable;
         public GST_B2CSAmmdended_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

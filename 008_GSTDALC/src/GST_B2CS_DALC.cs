@@ -3,7 +3,7 @@ using System.Collections.Generic;
 
 namespace GSTDALC
 {
-    public class GST_B2CS_DALC:BaseDALC
+    public partial class GST_B2CS_DALC:BaseDALC
     {
         Dictionary<string, string> logTable;
         public GST_B2CS_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

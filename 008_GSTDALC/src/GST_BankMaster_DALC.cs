@@ -6,7 +6,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class GST_BankMaster_DALC : BaseDALC
+    public partial class GST_BankMaster_DALC : BaseDALC
     {
         Dictionary<string, string> logTable;
         public GST_BankMaster_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

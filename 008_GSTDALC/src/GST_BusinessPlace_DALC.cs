@@ -11,7 +11,7 @@ namespace GSTDALC
 	/// Data access for business places. Every method catches and logs its own exceptions, so a
 	/// failed query comes back to the caller as an empty DataSet or as false, not as an exception.
 	/// </summary>
-	public class GST_BusinessPlace_DALC : BaseDALC
+	public partial class GST_BusinessPlace_DALC : BaseDALC
     {
         //This line is common to all these classes..
         private Dictionary<string, string> clsparameters;

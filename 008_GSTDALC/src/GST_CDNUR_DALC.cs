@@ -9,7 +9,7 @@ namespace GSTDALC
 	/// <summary>
 	/// Data access for CDNUR credit and debit notes.
 	/// </summary>
-	public class GST_CDNUR_DALC : BaseDALC
+	public partial class GST_CDNUR_DALC : BaseDALC
     {
         //This line is common to all these classes..
         private Dictionary<string, string> clsparameters;

@@ -10,7 +10,7 @@ namespace GSTDALC
 	/// Data access for B1 certificate data. It differs from the B2 class only in the approval
 	/// process ids and the auditor filter.
 	/// </summary>
-	public class GST_CertificateB1Master_DALC : BaseDALC
+	public partial class GST_CertificateB1Master_DALC : BaseDALC
     {
 
         //This line is common to all these classes..

@@ -10,7 +10,7 @@ namespace GSTDALC
 	/// Data access for B2 certificate data. It follows the same shape as the B1 class, with its own
 	/// process ids.
 	/// </summary>
-	public class GST_CertificateB2Master_DALC : BaseDALC
+	public partial class GST_CertificateB2Master_DALC : BaseDALC
     {
 
         //This line is common to all these classes..

@@ -9,7 +9,7 @@ namespace GSTDALC
 	/// <summary>
 	/// Data access for challan details: list, lookup by id and delete.
 	/// </summary>
-	public class GST_ChallanDetails_DALC : BaseDALC
+	public partial class GST_ChallanDetails_DALC : BaseDALC
     {
         //This line is common to all these classes..
         private Dictionary<string, string> clsparameters;

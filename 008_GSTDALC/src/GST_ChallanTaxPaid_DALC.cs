@@ -9,7 +9,7 @@ namespace GSTDALC
 	/// <summary>
 	/// Data access for challan tax-paid records, built the same way as the challan details class.
 	/// </summary>
-	public class GST_ChallanTaxPaid_DALC : BaseDALC
+	public partial class GST_ChallanTaxPaid_DALC : BaseDALC
     {
         //This line is common to all these classes..
         private Dictionary<string, string> clsparameters;

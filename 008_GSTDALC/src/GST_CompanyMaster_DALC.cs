@@ -15,7 +15,7 @@ namespace GSTDALC
     /// Class for CompanyMaster DALC
     /// </summary>
     [Serializable]
-    public class GST_CompanyMaster_DALC : BaseDALC
+    public partial class GST_CompanyMaster_DALC : BaseDALC
     {
         /// <summary>
         /// Rebuilt by each query method, so instances are not shared across concurrent calls.

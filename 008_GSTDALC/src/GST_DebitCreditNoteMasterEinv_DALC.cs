@@ -14,7 +14,7 @@ namespace GSTDALC
     /// Data access for debit and credit notes of one taxpayer's premises. Each call rebuilds the
     /// shared condition field, so one instance must not serve two calls at once.
     /// </summary>
-    public class GST_DebitCreditNoteMasterEinv_DALC : BaseDALC
+    public partial class GST_DebitCreditNoteMasterEinv_DALC : BaseDALC
     {
         Dictionary<string, string> csnWhereConditionCol;
 

@@ -14,7 +14,7 @@ namespace GSTDALC
     /// <summary>
     /// Data access for stored GST documents, looked up by premises or by document id.
     /// </summary>
-    public class GST_Document_DALC : BaseDALC
+    public partial class GST_Document_DALC : BaseDALC
     {
         Dictionary<string, string> csnWhereConditionCol;
 

@@ -15,7 +15,7 @@ namespace GSTDALC
     /// array.
     /// </summary>
     [Serializable]
-    public class GST_EmailDesign_DALC : BaseDALC
+    public partial class GST_EmailDesign_DALC : BaseDALC
     {
 
         public GST_EmailDesign_DALC(GSTApplicatationClass obj_)

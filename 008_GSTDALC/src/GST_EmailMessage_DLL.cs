@@ -7,7 +7,7 @@ using WebGSTUtil;
 
 namespace GSTDALC
 {
-    public class GST_EmailMessage_DLL : BaseDALC
+    public partial class GST_EmailMessage_DLL : BaseDALC
     {
         public GST_EmailMessage_DLL(GSTApplicatationClass obj_)
             : base(obj_)

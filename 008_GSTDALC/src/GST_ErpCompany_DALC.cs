@@ -8,7 +8,7 @@ using WebGSTUtil;
 namespace GSTDALC
 {
     [System.Serializable]
-    public class GST_ErpCompany_DALC : BaseDALC
+    public partial class GST_ErpCompany_DALC : BaseDALC
     {
 
         public GST_ErpCompany_DALC(GSTApplicatationClass obj_)

@@ -10,7 +10,7 @@ namespace GSTDALC
     /// <summary>
     /// Data Access Layer provides database access functionality.
     /// </summary>
-    public class GST_EwayBillBulkMaster_DALC : BaseDALC
+    public partial class GST_EwayBillBulkMaster_DALC : BaseDALC
     {
         #region Member Fields
         Dictionary<string, string> dic_query;

@@ -6,7 +6,7 @@ using System.Collections.Generic;
 using System.Data;
 namespace GSTDALC
 {
-	public class GST_EwayOutwardSupply_DALC : BaseDALC
+	public partial class GST_EwayOutwardSupply_DALC : BaseDALC
 	{
 		private Dictionary<string, string> clm;
 		public GST_EwayOutwardSupply_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass)

@@ -14,7 +14,7 @@ using System.Data.SqlClient;
 
 namespace GSTDALC
 {
-    public class GST_EwayStagingErrorList_DALC : BaseDALC
+    public partial class GST_EwayStagingErrorList_DALC : BaseDALC
     {
         #region Declaration
         private dynamic objDataAdapter;

@@ -11,7 +11,7 @@ namespace GSTDALC
     /// throws, the exception is logged and an empty DataSet is returned, so callers must check
     /// table and row counts.
     /// </summary>
-    public class GST_GSTRFilingErrorMaster_DALC : BaseDALC
+    public partial class GST_GSTRFilingErrorMaster_DALC : BaseDALC
     {
         private Dictionary<string, string> _selectParams;
         private Dictionary<string, string> _selectParamsId;

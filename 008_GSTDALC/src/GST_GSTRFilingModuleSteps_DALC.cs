@@ -16,7 +16,7 @@ namespace GSTDALC
     /// Data access for filing steps and for the submit, filed and save status of a premises for one
     /// month, year and return type.
     /// </summary>
-    public class GST_GSTRFilingModuleSteps_DALC : BaseDALC
+    public partial class GST_GSTRFilingModuleSteps_DALC : BaseDALC
     {
         private Dictionary<string, string> _selectParams;
         private Dictionary<string, string> _selectParamsId;

@@ -14,7 +14,7 @@ namespace GSTDALC
     /// <summary>
     /// Data access for filing status rows.
     /// </summary>
-    public class GST_GSTRFilingStatus_DALC : BaseDALC
+    public partial class GST_GSTRFilingStatus_DALC : BaseDALC
     {
         private Dictionary<string, string> _selectParams;
         private Dictionary<string, string> _selectParamsId;

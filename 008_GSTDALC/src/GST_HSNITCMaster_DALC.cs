@@ -10,7 +10,7 @@ namespace GSTDALC
     /// <summary>
     /// Manage Access on Data for Class GST_HSNITCMaster_DALC
     /// </summary>
-   public class GST_HSNITCMaster_DALC : BaseDALC
+   public partial class GST_HSNITCMaster_DALC : BaseDALC
     {
         /// <summary>
         /// This is variable is dictionary and its purpose is to store the Field names and values of the columns of the table GST_HSNITCMaster

@@ -17,7 +17,7 @@ namespace GSTDALC
     /// Data access for credit-reversal records; results come back under their own table key, not
     /// the generic table-name key.
     /// </summary>
-    public class GST_ITC_ReversalR2_DALC : BaseDALC
+    public partial class GST_ITC_ReversalR2_DALC : BaseDALC
     {
 
         Dictionary<string, string> dic;
@@ -36,7 +36,7 @@ namespace GSTDALC
         public DataSet GetDataGST_ITC_ReversalR2List(ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic = GSTUtility.GetModeParameterTable();
+            dic = GetModeParameterTable();
             try
             {
                 dic[GSTConstants.ITCREVERSALR2_TBL] = GSTConstants.GST_ITCREVERSALR2_TN;
@@ -63,7 +63,7 @@ namespace GSTDALC
         public DataSet GetDataGST_ITC_ReversalR2ById(Double prmId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic1 = GSTUtility.GetModeParameterTable();
+            dic1 = GetModeParameterTable();
             try
             {
                 // prmId is appended as text to the primary-key condition; with no match the table

@@ -16,7 +16,7 @@ namespace GSTDALC
   /// Reaches external accounting-package databases through connection strings supplied by the
   /// caller, separately from the application's own data store.
   /// </summary>
-  public class GST_ImportFromAccPkg_DALC : BaseDALC
+  public partial class GST_ImportFromAccPkg_DALC : BaseDALC
     {
         #region Class Constructor
         /// <summary>

@@ -10,7 +10,7 @@ using Support;
 
 namespace GSTDALC
 {
-    public    class GST_InputDistribution_DALC : BaseDALC
+    public    partial class GST_InputDistribution_DALC : BaseDALC
     {
         Dictionary<string, string> cmv;
         public GST_InputDistribution_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass) 

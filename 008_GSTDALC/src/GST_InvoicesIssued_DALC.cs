@@ -18,7 +18,7 @@ namespace GSTDALC
     /// Data access for issued sales invoices. Failures are written to the log instead of thrown, so
     /// callers get an empty DataSet or false.
     /// </summary>
-    public class GST_InvoicesIssued_DALC : BaseDALC
+    public partial class GST_InvoicesIssued_DALC : BaseDALC
     {
 
         /// <summary>
@@ -38,7 +38,7 @@ namespace GSTDALC
         public DataSet GetDataGST_InvoicesIssuedList(ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic = GSTUtility.GetModeParameterTable();
+            dic = GetModeParameterTable();
             try
             {
                 dic[DALConstants.TABLE_NAME_PARM] = GSTConstants.GST_INVOICESISSUED_TN;
@@ -65,7 +65,7 @@ namespace GSTDALC
         public DataSet GetDataGST_InvoicesIssuedById(Double prmId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic1 = GSTUtility.GetModeParameterTable();
+            dic1 = GetModeParameterTable();
             try
             {
                 dic1[DALConstants.TABLE_NAME_PARM] = GSTConstants.GST_INVOICESISSUED_TN + DALConstants.TABLE_PKCOND_PARM + prmId;
@@ -91,7 +91,7 @@ namespace GSTDALC
         public DataSet GetDataFoeInvoicePrint(Double assesseeId, Double premiseId, Double fyear, Double MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic = GSTUtility.GetModeParameterTable();
+            dic = GetModeParameterTable();
             try
             {
                 // The filter is built from the MSSQL parameter names even though it goes into a
@@ -132,7 +132,7 @@ namespace GSTDALC
         public DataSet GetDataGST_InvoicesIssuedByAssesseeIDPremiseIDFYear(Double assesseeId, Double premiseId, Double fyear, Double MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic = GSTUtility.GetModeParameterTable();
+            dic = GetModeParameterTable();
             try
             {
                 dic[DALConstants.TABLE_NAME_PARM] = GSTConstants.GST_INVOICESISSUED_TN + DALConstants.TABLE_PKCOND_PARM + GSTConstants.FLDNM_ASSESSEEID + DALConstants.EQUAL_SING +
@@ -184,7 +184,7 @@ namespace GSTDALC
         public DataSet GetDataQtrly(Int64 assesseeId, Int64 premiseId, Int32 fyear, String MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic = GSTUtility.GetModeParameterTable();
+            dic = GetModeParameterTable();
             try
             {
                 // Drops every character except digits, commas and spaces before the text goes into
@@ -222,7 +222,7 @@ namespace GSTDALC
         {
             Boolean status = false;
             DataSet tmps = Utility.GetEmptyDataSet();
-            dic = GSTUtility.GetModeParameterTable();
+            dic = GetModeParameterTable();
             try
             {
                 // The quarter-saved field is compared to MonthId, and the trailing grouping clause
@@ -270,7 +270,7 @@ namespace GSTDALC
         public DataSet GetGSTR1Data(Int64 AssesseeId, Int64 PremiseId, Int32 Fyear, Int32 MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic = GSTUtility.GetModeParameterTable();
+            dic = GetModeParameterTable();
             try
             {
                 dic[GSTConstants.GSTR1_TBL] = MSSQLConstants.TransactionTables.GST_GSTR1_SP + MSSQLConstants.SPparameterName.AssesseeId + AssesseeId

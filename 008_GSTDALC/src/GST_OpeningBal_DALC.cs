@@ -5,7 +5,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class GST_OpeningBal_DALC : BaseDALC
+    public partial class GST_OpeningBal_DALC : BaseDALC
     {
 
         Dictionary<string, string> htParam;

@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Data access for partners. Rows in gst_partner_master are keyed by assessee, premise and KMP
     /// id.
     /// </summary>
-    public class GST_Partner_DALC : BaseDALC
+    public partial class GST_Partner_DALC : BaseDALC
     {
 
         Dictionary<string, string> htParam;

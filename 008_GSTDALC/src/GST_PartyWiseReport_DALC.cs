@@ -5,7 +5,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class GST_PartyWiseReport_DALC : BaseDALC
+    public partial class GST_PartyWiseReport_DALC : BaseDALC
     {
 
         Dictionary<string, string> htParam;

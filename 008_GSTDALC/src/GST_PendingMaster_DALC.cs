@@ -9,7 +9,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class GST_PendingMaster_DALC : BaseDALC
+    public partial class GST_PendingMaster_DALC : BaseDALC
     {
         private Dictionary<string, string> _htParam;
 

@@ -8,7 +8,7 @@ using GSTEntity;
 
 namespace GSTDALC
 {
-    public class GST_PremiseMaster_DALC : BaseDALC
+    public partial class GST_PremiseMaster_DALC : BaseDALC
     {
         public GSTApplicatationClass obj_GSTApplicatationClass;
         public GST_PremiseMaster_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

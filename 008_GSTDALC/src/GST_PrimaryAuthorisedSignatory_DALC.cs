@@ -14,7 +14,7 @@ using System.Data.OleDb;
 
 namespace GSTDALC
 {
-    public class GST_PrimaryAuthorisedSignatory_DALC : BaseDALC
+    public partial class GST_PrimaryAuthorisedSignatory_DALC : BaseDALC
     {
         private Dictionary<string, string> cns;
         private Dictionary<string, string> cnt;

@@ -11,7 +11,7 @@ namespace GSTDALC
     /// Reads imported-goods purchase rows, either one record by id or all records for a premises
     /// and period.
     /// </summary>
-    public class GST_PurchaseIMPG2B_DALC : BaseDALC
+    public partial class GST_PurchaseIMPG2B_DALC : BaseDALC
     {
         #region Class Constructor
         public GST_PurchaseIMPG2B_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

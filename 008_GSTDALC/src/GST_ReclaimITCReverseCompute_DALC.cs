@@ -9,7 +9,7 @@ namespace GSTDALC
     /// <summary>
     /// Data access for the monthly computation of reclaimed input-credit reversals.
     /// </summary>
-    public class GST_ReclaimITCReverseCompute_DALC : BaseDALC
+    public partial class GST_ReclaimITCReverseCompute_DALC : BaseDALC
     {
 
         Dictionary<string, string> Param;

@@ -9,7 +9,7 @@ using MySql.Data.Common;
 
 namespace GSTDALC
 {
-    public class GST_ReportTemplate_DALC: BaseDALC
+    public partial class GST_ReportTemplate_DALC: BaseDALC
     {
         Dictionary<string, string> _HashJoins;
 

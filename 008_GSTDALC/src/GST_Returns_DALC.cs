@@ -14,7 +14,7 @@ namespace GSTDALC
     /// Each query method builds a keyed set of SQL texts and hands it to dataGenerator in one call;
     /// the keys come back as the DataTable names that callers read.
     /// </summary>
-    public class GST_Returns_DALC : BaseDALC
+    public partial class GST_Returns_DALC : BaseDALC
     {
         /// <summary>
         /// Replaced at the start of every query method, so one instance should run one method at a
@@ -267,14 +267,14 @@ namespace GSTDALC
                 // the level does not currently change the result.
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.General)
                 {
-                    if (ApplicationRegistration_DALC.GlobalPartyLevel == 1)
+                    if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 1)
                     {
                         // The inner joins keep only invoices that have both an item-value row and
                         // an input-credit row in the same month; an invoice missing either is left
                         // out.
                         QueryCollection.Add("PurchaseGST2", "Select * from    (Select B2B_InvoiceId  from t_purchase_b2b_invoice_header where is_deleted ='N' and PO_IsReversedCharge ='N' and RegID ='" + AssesseeId + "' and PremiseId ='" + PremiseId + "' and FY ='" + Fyear + "' and MonthId ='" + MonthId + "' ) PInvHdr join (Select  B2B_InvoiceId from t_purchase_b2b_itemvalue ptcv join t_purchase_b2b_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremiseId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremiseId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxVal on PInvHdr.B2B_InvoiceId = PoTaxVal.B2B_InvoiceId join (Select  B2B_InvoiceId from t_purchase_b2b_inputcredit ptcv join t_purchase_b2b_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxValueInput on PInvHdr.B2B_InvoiceId = PoTaxValueInput.B2B_InvoiceId");
                     }
-                    else if (ApplicationRegistration_DALC.GlobalPartyLevel == 2)
+                    else if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 2)
                     {
                         QueryCollection.Add("PurchaseGST2", "Select * from    (Select B2B_InvoiceId  from t_purchase_b2b_invoice_header where is_deleted ='N' and PO_IsReversedCharge ='N' and RegID ='" + AssesseeId + "' and PremiseId ='" + PremiseId + "' and FY ='" + Fyear + "' and MonthId ='" + MonthId + "' ) PInvHdr join (Select  B2B_InvoiceId from t_purchase_b2b_itemvalue ptcv join t_purchase_b2b_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremiseId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremiseId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxVal on PInvHdr.B2B_InvoiceId = PoTaxVal.B2B_InvoiceId join (Select  B2B_InvoiceId from t_purchase_b2b_inputcredit ptcv join t_purchase_b2b_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxValueInput on PInvHdr.B2B_InvoiceId = PoTaxValueInput.B2B_InvoiceId");
                     }
@@ -283,11 +283,11 @@ namespace GSTDALC
                         QueryCollection.Add("PurchaseGST2", "Select * from    (Select B2B_InvoiceId  from t_purchase_b2b_invoice_header where is_deleted ='N' and PO_IsReversedCharge ='N' and RegID ='" + AssesseeId + "' and PremiseId ='" + PremiseId + "' and FY ='" + Fyear + "' and MonthId ='" + MonthId + "' ) PInvHdr join (Select  B2B_InvoiceId from t_purchase_b2b_itemvalue ptcv join t_purchase_b2b_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremiseId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremiseId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxVal on PInvHdr.B2B_InvoiceId = PoTaxVal.B2B_InvoiceId join (Select  B2B_InvoiceId from t_purchase_b2b_inputcredit ptcv join t_purchase_b2b_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxValueInput on PInvHdr.B2B_InvoiceId = PoTaxValueInput.B2B_InvoiceId");
                     }
                 }
-                else if (ApplicationRegistration_DALC.GlobalPartyLevel == 1)
+                else if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 1)
                 {
                     QueryCollection.Add("PurchaseGST2", "Select * from    (Select Eco_InvoiceId  from t_purchase_ecommerce_invoice_header where is_deleted ='N' and PO_IsReversedCharge ='N' and RegID ='" + AssesseeId + "' and PremiseId ='" + PremiseId + "' and FY ='" + Fyear + "' and MonthId ='" + MonthId + "' ) PInvHdr join (Select  Eco_InvoiceId from t_purchase_ecommerce_itemvalue ptcv join t_purchase_ecommerce_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremiseId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremiseId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxVal on PInvHdr.Eco_InvoiceId = PoTaxVal.Eco_InvoiceId join (Select  Eco_InvoiceId from t_purchase_ecommerce_inputcredit ptcv join t_purchase_ecommerce_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxValueInput on PInvHdr.Eco_InvoiceId = PoTaxValueInput.Eco_InvoiceId");
                 }
-                else if (ApplicationRegistration_DALC.GlobalPartyLevel == 2)
+                else if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 2)
                 {
                     QueryCollection.Add("PurchaseGST2", "Select * from    (Select Eco_InvoiceId  from t_purchase_ecommerce_invoice_header where is_deleted ='N' and PO_IsReversedCharge ='N' and RegID ='" + AssesseeId + "' and PremiseId ='" + PremiseId + "' and FY ='" + Fyear + "' and MonthId ='" + MonthId + "' ) PInvHdr join (Select  Eco_InvoiceId from t_purchase_ecommerce_itemvalue ptcv join t_purchase_ecommerce_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremiseId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremiseId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxVal on PInvHdr.Eco_InvoiceId = PoTaxVal.Eco_InvoiceId join (Select  Eco_InvoiceId from t_purchase_ecommerce_inputcredit ptcv join t_purchase_ecommerce_invoice_header  purch on ptcv.RegID = purch.RegID and ptcv.PremId = purch.PremiseId and ptcv.FY = purch.FY and ptcv.MonthId = purch.MonthId where ptcv.RegID = '" + AssesseeId + "' and ptcv.PremId = '" + PremiseId + "' and ptcv.FY = '" + Fyear + "' and ptcv.MonthId = '" + MonthId + "') PoTaxValueInput on PInvHdr.Eco_InvoiceId = PoTaxValueInput.Eco_InvoiceId");
                 }

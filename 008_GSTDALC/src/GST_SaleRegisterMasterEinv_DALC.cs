@@ -7,7 +7,7 @@ using System.Data.OleDb;
 
 namespace GSTDALC
 {
-   public class GST_SaleRegisterMasterEinv_DALC : BaseDALC
+   public partial class GST_SaleRegisterMasterEinv_DALC : BaseDALC
     {
        /// <summary>
        /// This field is rebuilt on every call, so two calls overlapping on one instance would share

@@ -9,7 +9,7 @@ using System.Data.SqlClient;
 
 namespace GSTDALC
 {
-    public class GST_SaleRegister_Rep_DALC : BaseDALC
+    public partial class GST_SaleRegister_Rep_DALC : BaseDALC
     {
         /// <summary>
         /// The SQL_VALUE_PARAM Object
@@ -19,7 +19,7 @@ namespace GSTDALC
         public GST_SaleRegister_Rep_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass) { }
 
         public DataSet GetInvoicelist(long AsseseeId, long Premiseid, int Fyear, int Monthid, 
-            ref BrasatiaException webexception)
+            ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet ws = di.ReturnDataset();
             SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();

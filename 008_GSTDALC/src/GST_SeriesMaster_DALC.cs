@@ -10,7 +10,7 @@ using System.Data.SqlClient;
 
 namespace GSTDALC
 {
-    public class GST_SeriesMaster_DALC : BaseDALC
+    public partial class GST_SeriesMaster_DALC : BaseDALC
     {
         /// <summary>
         /// The SQL_VALUE_PARAM Object
@@ -19,7 +19,7 @@ namespace GSTDALC
 
         public GST_SeriesMaster_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass) { }
 
-        public DataSet GetSeriesMasterData(long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException webexception)
+        public DataSet GetSeriesMasterData(long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet getdata_Set = di.ReturnDataset();
             SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
@@ -38,7 +38,7 @@ namespace GSTDALC
             return getdata_Set;
         }
 
-        internal bool ExecuteParameterizedQuery(long AssesseeId, long PremiseId, int Fyear, int Update_Type, ref BrasatiaException ex)
+        internal bool ExecuteParameterizedQuery(long AssesseeId, long PremiseId, int Fyear, int Update_Type, ref BrasatiaException.BrasatiaException ex)
         {
             bool retvalue = false;
             ArrayList AL = ar.ReturnArrayList();
@@ -56,7 +56,7 @@ namespace GSTDALC
             }
             return retvalue;
         }
-        internal bool ExecuteQueryWithIdList(long AssesseeId, long PremiseId, int Fyear, ArrayList Ret_Type, ref BrasatiaException ex)
+        internal bool ExecuteQueryWithIdList(long AssesseeId, long PremiseId, int Fyear, ArrayList Ret_Type, ref BrasatiaException.BrasatiaException ex)
         {
             bool retvalue = false;
             String Value_Parameter = string.Empty;
@@ -91,7 +91,7 @@ namespace GSTDALC
             }
             return retvalue;
         }
-        internal DataSet GetSeriesMasterByFilters(string[] SeriesMasterdata, ref BrasatiaException ex)
+        internal DataSet GetSeriesMasterByFilters(string[] SeriesMasterdata, ref BrasatiaException.BrasatiaException ex)
         {
             DataSet getdata_Set = di.ReturnDataset();
             SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();

@@ -8,7 +8,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    public class GST_SettingMaster_DALC : BaseDALC
+    public partial class GST_SettingMaster_DALC : BaseDALC
     {
         /// <summary>
         /// The SQL_VALUE_PARAM Object
@@ -20,7 +20,7 @@ namespace GSTDALC
 
         #region GetData
 
-        public DataSet GetDataGST_SettingMasterList(long pmb_AssessId, long pmb_PremiseId, ref BrasatiaException webexception)
+        public DataSet GetDataGST_SettingMasterList(long pmb_AssessId, long pmb_PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet getdata_Set = di.ReturnDataset();
             SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
@@ -59,7 +59,7 @@ namespace GSTDALC
 
 
         public DataSet GetDataGST_GetPurchseActionStatus(long pmb_AssessId, long pmb_PremiseId, int RetPrd, int IsForm2A2B, 
-            ref BrasatiaException webexception)
+            ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet getdata_Set = di.ReturnDataset();
             SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
@@ -89,7 +89,7 @@ namespace GSTDALC
 
 
 
-        public DataSet GetDataGST_GetPurchseActionType(long pmb_AssessId, long pmb_PremiseId, int RetPrd, ref BrasatiaException webexception)
+        public DataSet GetDataGST_GetPurchseActionType(long pmb_AssessId, long pmb_PremiseId, int RetPrd, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet getdata_Set = di.ReturnDataset();
             SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
@@ -118,7 +118,7 @@ namespace GSTDALC
             }
             return getdata_Set;
         }
-        public Boolean ExecuteQuery(ArrayList AL, ref BrasatiaException webexception)
+        public Boolean ExecuteQuery(ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
         {
             bool retvalue = false;
             try
@@ -140,7 +140,7 @@ namespace GSTDALC
         /// <param name="AL">The ArrayList</param>
         /// <param name="webexception">The Refrence Of Exception</param>
         /// <returns>Returns true / False based on whether the queries were executed</returns>
-        public Boolean ExecuteDuplicateQuery(ArrayList AL, ref BrasatiaException webexception)
+        public Boolean ExecuteDuplicateQuery(ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
         {
             bool retvalue = false;
             try
@@ -157,7 +157,7 @@ namespace GSTDALC
             return retvalue;
         }
 
-        public DataSet GetDataSet(ArrayList QueryList, ref BrasatiaException webexception)
+        public DataSet GetDataSet(ArrayList QueryList, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet getdata_Set = di.ReturnDataset();
             Dictionary<string, string> SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
@@ -186,7 +186,7 @@ namespace GSTDALC
         }
 
         public DataSet LoadSettingsLogData(long FromDate, long ToDate, int Fyear, int MonthId, long AssesseeId, long PremiseId,
-            ref BrasatiaException webexception)
+            ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet getdata_Set = di.ReturnDataset();
             Dictionary<string, string> SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();

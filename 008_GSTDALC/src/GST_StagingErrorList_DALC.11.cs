@@ -52,7 +52,7 @@ namespace GSTDALC
                         int num = mySqlCommand.ExecuteNonQuery();
                         flag = true;
                         // Code "1100" on the shared error object marks a successful execution.
-                        GSTUtility.ErrorInException(webex, "1100");
+                        ErrorInException(webex, "1100");
                     }
                     else if (Convert.ToString(providerName).ToUpper() == "MSSQLSERVER")
                     {
@@ -73,7 +73,7 @@ namespace GSTDALC
                         sqlCommand.Transaction = sqlTransaction;
                         int num = sqlCommand.ExecuteNonQuery();
                         flag = true;
-                        GSTUtility.ErrorInException(webex, "1100");
+                        ErrorInException(webex, "1100");
                     }
                     else if (Convert.ToString(providerName).ToUpper() == "ORACLE")
                     {
@@ -98,7 +98,7 @@ namespace GSTDALC
                         if (cmd.ExecuteNonQuery() > 0)
                         {
                             flag = true;
-                            GSTUtility.ErrorInException(webex, "1100");
+                            ErrorInException(webex, "1100");
                         }
                     }
                 }
@@ -107,8 +107,8 @@ namespace GSTDALC
                     flag = false;
                     // Code "1009" marks a failure; the full exception text is also stored on the
                     // error object.
-                    GSTUtility.ErrorInException(webex, "1009");
-                    GSTUtility.SetWebErrEx(webex, ex.ToString());
+                    ErrorInException(webex, "1009");
+                    SetWebErrEx(webex, ex.ToString());
                     // Each failure appends the script, provider name, exception text and database
                     // name to a text file in the application base directory.
                     File.AppendAllText(AppDomain.CurrentDomain.BaseDirectory + "ErrorlistDtls.txt", string.Concat(new string[] { s, "File Name", providerName, "Destination :", Environment.NewLine, "reqDetails", ex.ToString() }) + logger.Database + Environment.NewLine);

@@ -118,7 +118,7 @@ namespace GSTDALC
         /// </summary>
         private string GetConfigFilePath()
         {
-            string directoryPath = FileSettingsHelper.Instance.GetDBPath() + GSTUtility.FileSettingsHelper.NAMINGGSTSETTINGS;
+            string directoryPath = FileSettingsHelper.Instance.GetDBPath() + FileSettingsHelper.NAMINGGSTSETTINGS;
             if (File.Exists(directoryPath))
             {
                 return directoryPath;

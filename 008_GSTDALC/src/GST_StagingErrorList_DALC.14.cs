@@ -27,7 +27,7 @@ namespace GSTDALC
         /// </summary>
         /// <param name="FormType"></param>
         /// <returns></returns>
-        public bool DALC_updatestagingdataforPurchaseRegister(string FormType, ref WebtelException.WebtelException webex, List<EntityPChild> objEntity)
+        public bool DALC_updatestagingdataforPurchaseRegister(string FormType, ref global::WebtelException.WebtelException webex, List<EntityPChild> objEntity)
         {
             bool blnStatus = true;
             string strSql = string.Empty;

@@ -182,11 +182,6 @@ namespace GSTDALC
             return result;
         }
 
-        private static string EscapeSql(string value)
-        {
-            return value == null ? "" : value.Replace("'", "''");
-        }
-
         private string EscapeSqlLiteral(string value)
         {
             string escaped = EscapeSql(value);

@@ -15,19 +15,6 @@ namespace GSTDALC
 {
     public partial class GST_StagingErrorList_DALC : BaseDALC
     {
-        /// <summary>
-        /// Returns the value as text for use inside a quoted SQL literal of the current provider.
-        /// </summary>
-        private String EscapeLiteral(object value)
-        {
-            String text = Convert.ToString(value);
-            if (text == null)
-            {
-                return "";
-            }
-            return StringUtilities.getInstance().IsEqual(rConnect.getInstance().getconnection(providerName), MYSQL_MOD) ? MySqlHelper.EscapeString(text) : text.Replace("'", "''");
-        }
-
         #region updatestagingdataforHSNSummarySale
         /// <summary>
         /// DALC_updatestagingdataforHSNSummarySale

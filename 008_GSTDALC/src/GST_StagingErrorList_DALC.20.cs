@@ -479,11 +479,6 @@ namespace GSTDALC
            return functionReturnValue;
        }
 
-       private static string EscapeSql(object value)
-       {
-           return Convert.ToString(value).Replace("'", "''");
-       }
-
        private string EscapeLiteral(object value)
        {
            string text = Convert.ToString(value);

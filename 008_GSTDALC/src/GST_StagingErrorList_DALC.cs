@@ -18,9 +18,9 @@ namespace GSTDALC
     {
         #region Global Variables
 
-        private object logger = null;
-        private object dataAdapter = null;
-        private object dataHandle = null;
+        private dynamic logger = null;
+        private dynamic dataAdapter = null;
+        private dynamic dataHandle = null;
         private MySqlTransaction mySqlTransaction = null;
         private SqlTransaction sqlTransaction = null;
         private OracleTransaction oracleTransaction = null;

@@ -10,7 +10,7 @@ namespace GSTDALC
     /// <summary>
     /// The GST_TDSDeposit_DALC Data Access layer class responsible for all Database related events
     /// </summary>
-    public class GST_TDSDeposit_DALC : BaseDALC
+    public partial class GST_TDSDeposit_DALC : BaseDALC
     {
         /// <summary>
         /// Shared by both methods and replaced with a new dictionary at the start of each call.
@@ -32,7 +32,7 @@ namespace GSTDALC
             {
                 // Two keys are written: the GSTUtility key carries Id as InvoiceId, the
                 // APP_URLList key carries it as deposittrnno.
-                GST_TDSDeposit_Att_Value[GSTUtility.PARAMETER_SP_NAME] = "GST_TDSDepositById?AsseId=" + Assesseeid + "&PremId=" + PremiseId + "&Fyear=" + Fyear + "&MonthId=" + MonthId + "&InvoiceId=" + Id + "";
+                GST_TDSDeposit_Att_Value[PARAMETER_SP_NAME] = "GST_TDSDepositById?AsseId=" + Assesseeid + "&PremId=" + PremiseId + "&Fyear=" + Fyear + "&MonthId=" + MonthId + "&InvoiceId=" + Id + "";
                 
                 // If both keys name the same string, this assignment overwrites the InvoiceId form
                 // above.
@@ -60,7 +60,7 @@ namespace GSTDALC
             {
                 // Both keys get the same query text, so whichever key the entity layer reads, the
                 // list query is the same.
-                GST_TDSDeposit_Att_Value[GSTUtility.PARAMETER_SP_NAME] = "GST_TDSDepositList?AsseId=" + Assesseeid + "&PremId=" + PremiseId + "&Fyear=" + Fyear + "&MonthId=" + MonthId + "";
+                GST_TDSDeposit_Att_Value[PARAMETER_SP_NAME] = "GST_TDSDepositList?AsseId=" + Assesseeid + "&PremId=" + PremiseId + "&Fyear=" + Fyear + "&MonthId=" + MonthId + "";
                 
                 GST_TDSDeposit_Att_Value[APP_URLList.SP_NAME] = "GST_TDSDepositList?AsseId=" + Assesseeid + "&PremId=" + PremiseId + "&Fyear=" + Fyear + "&MonthId=" + MonthId + "";
                 objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, GST_TDSDeposit_Att_Value, ref webexception);

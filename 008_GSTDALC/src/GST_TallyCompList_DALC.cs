@@ -10,7 +10,7 @@ using Oracle.ManagedDataAccess.Client;
 namespace GSTDALC
 {
 
-    public class GST_TallyCompList_DALC : BaseDALC
+    public partial class GST_TallyCompList_DALC : BaseDALC
     {
 
         Dictionary<string, string> queryCollection;

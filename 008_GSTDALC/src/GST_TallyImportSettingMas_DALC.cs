@@ -18,7 +18,7 @@ namespace GSTDALC
     /// Data access for data imported from accounting software; each public method builds its query
     /// text into a fresh parameter dictionary and passes it to the base class.
     /// </summary>
-    public class GST_TallyImportSettingMas_DALC : BaseDALC
+    public partial class GST_TallyImportSettingMas_DALC : BaseDALC
     {
         Dictionary<string, string> dic;
 
@@ -36,7 +36,7 @@ namespace GSTDALC
         public DataSet GetImprotFromTallyData(Double AssesseeId, Double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = Utility.GetEmptyDataSet();
-            dic = GSTUtility.GetModeParameterTable();
+            dic = GetModeParameterTable();
             try
             {
                 // Only MSSQL and MYSQL get a query; for any other database type no entry is added

@@ -6,7 +6,7 @@ namespace GSTDALC
     /// <summary>
     /// The GST_TallyLedgerMaster Data Access layer class responsible for all Database related events
    	/// </summary>
-    public class GST_TallyLedgerMaster_DALC : BaseDALC
+    public partial class GST_TallyLedgerMaster_DALC : BaseDALC
     {
         /// <summary>
         /// Each method builds a new dictionary in its own field before use, so no entries carry
@@ -27,7 +27,7 @@ namespace GSTDALC
             GST_TallyLedgerMaster_Att_Value = new Dictionary<string, string>();
             try
             {
-                GST_TallyLedgerMaster_Att_Value[GSTUtility.PARAMETER_SP_NAME] = "GST_TallyLedgerMaster";
+                GST_TallyLedgerMaster_Att_Value[PARAMETER_SP_NAME] = "GST_TallyLedgerMaster";
                 objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, GST_TallyLedgerMaster_Att_Value, ref webexception);
                 objLogFile.Log(ClassName, Constant.Successfull);
             }
@@ -50,7 +50,7 @@ namespace GSTDALC
             try
             {
                 // The trailing empty string adds nothing to the query text.
-                GST_TallyLedgerMaster_Att_Value1[GSTUtility.PARAMETER_SP_NAME] = "GST_TallyLedgerMaster?LedgerName=" + prmId + "";
+                GST_TallyLedgerMaster_Att_Value1[PARAMETER_SP_NAME] = "GST_TallyLedgerMaster?LedgerName=" + prmId + "";
                 objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, GST_TallyLedgerMaster_Att_Value1, ref webexception);
                 objLogFile.Log(ClassName, Constant.Successfull);
             }

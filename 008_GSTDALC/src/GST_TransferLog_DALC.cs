@@ -10,7 +10,7 @@ namespace GSTDALC
     /// <summary>
     /// The GST_TransferLog Data Access layer class responsible for fetching Transfer log details
    	/// </summary>
-    public class GST_TransferLog_DALC : BaseDALC
+    public partial class GST_TransferLog_DALC : BaseDALC
     {
         Dictionary<string, string> GST_TransferLog_Att_Value;
         public GST_TransferLog_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass)
@@ -27,7 +27,7 @@ namespace GSTDALC
             try
             {
                 // The query text is constant, so every call sends the same request.
-                GST_TransferLog_Att_Value[GSTUtility.PARAMETER_SP_NAME] = "SP_MasterLog?Id=0";
+                GST_TransferLog_Att_Value[PARAMETER_SP_NAME] = "SP_MasterLog?Id=0";
                 objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, GST_TransferLog_Att_Value, ref webexception);
                 objLogFile.Log(ClassName, Constant.Successfull);
             }

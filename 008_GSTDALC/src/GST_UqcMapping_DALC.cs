@@ -12,7 +12,7 @@ namespace GSTDALC
     /// Reads unit-of-quantity mappings. It uses its own parameter dictionary, so calls on one
     /// instance share that dictionary and overwrite each other.
     /// </summary>
-    public class GST_UqcMapping_DALC : BaseDALC
+    public partial class GST_UqcMapping_DALC : BaseDALC
     {
         #region DataDeclaration
         Dictionary<string, string> dctParameters_UQCMapping;

@@ -10,7 +10,7 @@ namespace GSTDALC
     /// Reads the periods (financial year and month) in which a user is locked or unlocked, and the
     /// list of users.
     /// </summary>
-    public class GST_UserLockMaster_DALC : BaseDALC
+    public partial class GST_UserLockMaster_DALC : BaseDALC
     {
         #region DataDeclaration
 

@@ -10,7 +10,7 @@ namespace GSTDALC
     /// <summary>
     /// Loads the admin account record used by login authentication.
     /// </summary>
-    public class GST_UserLogin_DALC : BaseDALC
+    public partial class GST_UserLogin_DALC : BaseDALC
     {
         #region DataDeclaration
         Dictionary<string, string> dctParameters;

@@ -11,7 +11,7 @@ namespace GSTDALC
     /// User queries: login lookup, checking that a user name is unique, enabling and disabling
     /// accounts, and reading login logs.
     /// </summary>
-    public class GST_UserMaster_DALC : BaseDALC
+    public partial class GST_UserMaster_DALC : BaseDALC
     {
         #region DataDeclaration
 

@@ -23,7 +23,7 @@ namespace GSTDALC
     /// <summary>  
     /// This data access layer cum control class provides the functionality of the WGST organisation entity and its database backup and restore. 
     /// </summary>    
-    public class GST_WgstOrg_DALC : BaseDALC
+    public partial class GST_WgstOrg_DALC : BaseDALC
     {
 
         #region data members

@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Data access for the current-month advance query; each call builds a fresh input map and
     /// hands it to SelectRecords from the base class.
     /// </summary>
-    public class GST_advanceadment_DALC : BaseDALC
+    public partial class GST_advanceadment_DALC : BaseDALC
     {
         Dictionary<string, string> hshInput = null;
         public GST_advanceadment_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

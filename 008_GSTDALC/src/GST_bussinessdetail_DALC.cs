@@ -10,7 +10,7 @@ namespace GSTDALC
     /// <summary>
     /// Data access for business type mappings joined to assessee data.
     /// </summary>
-    public class GST_bussinessdetail_DALC : BaseDALC
+    public partial class GST_bussinessdetail_DALC : BaseDALC
     {
         //This line is common to all these classes..
         private Dictionary<string, string> clsparameters;

@@ -10,7 +10,7 @@ namespace GSTDALC
     /// Data access for the rate-wise statement and report; each call builds a fresh parameter map,
     /// so one instance should not serve concurrent calls.
     /// </summary>
-    public class GST_ratewise_DALC : BaseDALC
+    public partial class GST_ratewise_DALC : BaseDALC
     {
         Dictionary<string, string> params1;
 

@@ -11,7 +11,7 @@ namespace GSTDALC
     /// <summary>
     /// smaster Data Access Layer Implementation
     /// </summary>
-    public class GST_smaster_DALC : BaseDALC
+    public partial class GST_smaster_DALC : BaseDALC
     {
 
         /// <summary>
@@ -33,7 +33,7 @@ namespace GSTDALC
         /// <param name="RegID_val">The registration id</param>
         /// <param name="webexception">The Reference Of BrasatiaException</param>
         /// <returns>The smaster DataSet</returns>
-        public DataSet GetData(String CDKey_val, String RegID_val, ref BrasatiaException webexception)
+        public DataSet GetData(String CDKey_val, String RegID_val, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet getdata_Set = di.ReturnDataset();
             SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();

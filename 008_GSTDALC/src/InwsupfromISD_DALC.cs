@@ -9,7 +9,7 @@ using BrasatiaException;
 
 namespace GSTDALC
 {
-    public class InwsupfromISD_DALC : BaseDALC
+    public partial class InwsupfromISD_DALC : BaseDALC
     {
         Dictionary<string, string> hstSearchResult;
 

@@ -18,7 +18,7 @@ namespace GSTDALC
     /// directory value is expected to end in one.
     /// </summary>
     [Serializable]
-    public class LocalUpdate_DALC : BaseDALC
+    public partial class LocalUpdate_DALC : BaseDALC
     {
         /// <summary>
         /// Incoming archives are written under this folder by Set_ZipFile, and CreateTempFolder

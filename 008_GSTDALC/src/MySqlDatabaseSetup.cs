@@ -9,7 +9,7 @@ namespace GSTDALC
     using BrasatiaException;
 
     [Serializable]
-    internal sealed class MySqlDatabaseSetup
+    internal sealed partial class MySqlDatabaseSetup
     {
         /// <summary>
         /// Creates a parameter with an explicit MySqlDbType rather than letting the connector infer

@@ -9,7 +9,7 @@ using MySql.Data.MySqlClient;
 namespace GSTDALC
 {
     [Serializable()]
-    public class OrganisationMaster_DALC : BaseDALC
+    public partial class OrganisationMaster_DALC : BaseDALC
     {
         GSTApplicatationClass obj_GSTApplicatationClass;
         public OrganisationMaster_DALC(GSTApplicatationClass obj_GSTApplicatationClass)
@@ -51,7 +51,7 @@ namespace GSTDALC
 										// With several parents, the last one's ID is what gets
 										// cast to int below to name and set up the organisation
 										// database.
-										webexception.ExceptionMessage = lRetvalue;
+										webexception.ExceptionMessage = lRetvalue.ToString();
 										foreach (EntityBaseNew obj_entityitem in obj_EntityPChild.ChildList)
 										{
 											// Children take the ID the parent just received, so
@@ -94,9 +94,9 @@ namespace GSTDALC
                         // Database creation runs before the commit in the finally block. If the
                         // database already exists, Ret becomes ProcessFailed and the saved records
                         // roll back.
-                        if(CreateDataBaseOrganiztion((int)webexception.ExceptionMessage, ref webexception))
+                        if(CreateDataBaseOrganiztion(Convert.ToInt32(webexception.ExceptionMessage), ref webexception))
                         {
-                          if (!BaseDatabaseSetUp.CreateAssesseeTable(new GSTApplicatationClass((int)webexception.ExceptionMessage, obj_GSTApplicatationClass), objAssesseeMasterList, ref webexception))
+                          if (!BaseDatabaseSetUp.CreateAssesseeTable(new GSTApplicatationClass(Convert.ToInt32(webexception.ExceptionMessage), obj_GSTApplicatationClass), objAssesseeMasterList, ref webexception))
                             {
                                 webexception.Ret = ReturnType.ProcessFailed;
                             }

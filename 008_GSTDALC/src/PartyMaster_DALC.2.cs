@@ -34,23 +34,23 @@ namespace GSTDALC
                 {
                     switch (ApplicationRegistration_DALC.GlobalPartyLevel)
                     {
-                        case GSTUtility.PartyLevel.LOCALPARTY:
+                        case PartyLevel.LOCALPARTY:
                             // If ApplicationDatatype is neither BHARATKOSH nor WINFORM, no key is
                             // added here. SaveData is then still called with an empty dictionary.
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
-                                requestParams.Add(GSTUtility.DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_LOCALPARTY_DATA");
-                                requestParams.Add(GSTUtility.ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_LOCALPARTY");
+                                requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_LOCALPARTY_DATA");
+                                requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_LOCALPARTY");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
-                                requestParams.Add(GSTUtility.DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_LOCALPARTY_WINFORM_DATA");
-                                requestParams.Add(GSTUtility.ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_LOCALPARTY_WINFORM");
+                                requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_LOCALPARTY_WINFORM_DATA");
+                                requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_LOCALPARTY_WINFORM");
                             }
                             break;
 
-                        case GSTUtility.PartyLevel.ASSESSEELEVEL:
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                        case PartyLevel.ASSESSEELEVEL:
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
                                 // Arguments are joined into the name using the default
                                 // double-to-string conversion, so an Assesseeid of 12 is written
@@ -59,7 +59,7 @@ namespace GSTDALC
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_ASSESSEEELV_DATA" + "(" + Assesseeid + ")");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_ASSESSEELV" + "(" + Assesseeid + ")");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_ASSESSEE_WINFORM_DATA" + "(" + Assesseeid + ")");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_ASSESSEE_WINFORM" + "(" + Assesseeid + ")");
@@ -69,12 +69,12 @@ namespace GSTDALC
                         // Every level other than LOCALPARTY and ASSESSEELEVEL ends up here. These
                         // names take both ids, for example "(12,3)".
                         default:
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_ASSESSEEELV_DATA" + "(" + Assesseeid + "," + PremiseId + ")");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_ASSESSEELV" + "(" + Assesseeid + "," + PremiseId + ")");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_ASSESSEE_WINFORM_DATA" + "(" + Assesseeid + "," + PremiseId + ")");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_ASSESSEE_WINFORM" + "(" + Assesseeid + "," + PremiseId + ")");
@@ -89,26 +89,26 @@ namespace GSTDALC
                     // level and application-type split as the unregistered branch above.
                     switch (ApplicationRegistration_DALC.GlobalPartyLevel)
                     {
-                        case GSTUtility.PartyLevel.LOCALPARTY:
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                        case PartyLevel.LOCALPARTY:
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_LOCALPARTY_REG_DATA");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_LOCALPARTY_REG");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_LOCALPARTY_WINFORM_REG_DATA");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_LOCALPARTY_WINFORM_REG");
                             }
                             break;
 
-                        case GSTUtility.PartyLevel.ASSESSEELEVEL:
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                        case PartyLevel.ASSESSEELEVEL:
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_ASSESSEEELV_REG_DATA" + "(" + Assesseeid + ")");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_ASSESSEELV_REG" + "(" + Assesseeid + ")");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_ASSESSEE_WINFORM_REG_DATA" + "(" + Assesseeid + ")");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_ASSESSEE_WINFORM_REG" + "(" + Assesseeid + ")");
@@ -116,12 +116,12 @@ namespace GSTDALC
                             break;
 
                         default:
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_PREMISEELV_REG_DATA" + "(" + Assesseeid + "," + PremiseId + ")");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_ASSESSEELV_REG" + "(" + Assesseeid + "," + PremiseId + ")");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_PREMISE_WINFORM_REG_DATA" + "(" + Assesseeid + "," + PremiseId + ")");
                                 requestParams.Add(ProcedureParameters.PROCEDUREOBJECTNAME, "STP_GST_UPDREGUNREG_ASSESSEE_WINFORM_REG" + "(" + Assesseeid + "," + PremiseId + ")");
@@ -211,7 +211,7 @@ namespace GSTDALC
                     switch (ApplicationRegistration_DALC.GlobalPartyLevel)
                     {
 
-                        case GSTUtility.PartyLevel.LOCALPARTY:
+                        case PartyLevel.LOCALPARTY:
                             // Local party: 14 values, in the order Fyear, MonthId, Assesseeid,
                             // PremiseId, then three groups of (Fyear or MonthId, Assesseeid,
                             // PremiseId) sets.
@@ -219,7 +219,7 @@ namespace GSTDALC
 
                             break;
 
-                        case GSTUtility.PartyLevel.ASSESSEELEVEL:
+                        case PartyLevel.ASSESSEELEVEL:
                             // Assessee level: the same 14 values followed by one more Assesseeid,
                             // giving 15.
                             requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETB2BSUMMARY_LOCALPARTY_DATA" + "(" + Fyear + "," + MonthId + "," + Assesseeid + "," + PremiseId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Assesseeid + "," + PremiseId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Assesseeid + ")");
@@ -242,29 +242,29 @@ namespace GSTDALC
                     // argument.
                     switch (ApplicationRegistration_DALC.GlobalPartyLevel)
                     {
-                        case GSTUtility.PartyLevel.LOCALPARTY:
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                        case PartyLevel.LOCALPARTY:
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
                                 // Local party, registered: 12 values, Fyear, MonthId, Assesseeid,
                                 // PremiseId followed by two groups of Fyear, Assesseeid,
                                 // PremiseId, MonthId.
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETB2BVOUCHER_LOCALPARTY_DATA" + "(" + Fyear + "," + MonthId + "," + Assesseeid + "," + PremiseId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + ")");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETB2BVOUCHER_LOCALPARTY_DATA" + "(" + Fyear + "," + MonthId + "," + Assesseeid + "," + PremiseId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + ",WINFORM)");
                             }
 
                             break;
 
-                        case GSTUtility.PartyLevel.ASSESSEELEVEL:
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                        case PartyLevel.ASSESSEELEVEL:
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
                                 // Assessee level, registered: the 12 local-party values plus
                                 // Assesseeid, giving 13.
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETB2BVOUCHER_ASSESSEEELV_DATA" + "(" + Fyear + "," + MonthId + "," + Assesseeid + "," + PremiseId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Assesseeid + ")");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETB2BVOUCHER_ASSESSEEELV_DATA" + "(" + Fyear + "," + MonthId + "," + Assesseeid + "," + PremiseId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Assesseeid + ",WINFORM)");
                             }
@@ -274,11 +274,11 @@ namespace GSTDALC
                         // Other levels share the assessee-level query name but append PremiseId as
                         // well, giving 14 values before the optional WINFORM.
                         default:
-                            if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.BHARATKOSH)
+                            if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.BHARATKOSH)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETB2BVOUCHER_ASSESSEEELV_DATA" + "(" + Fyear + "," + MonthId + "," + Assesseeid + "," + PremiseId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Assesseeid + "," + PremiseId + ")");
                             }
-                            else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtility.ApplicationType.WINFORM)
+                            else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationType.WINFORM)
                             {
                                 requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETB2BVOUCHER_ASSESSEEELV_DATA" + "(" + Fyear + "," + MonthId + "," + Assesseeid + "," + PremiseId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Fyear + "," + Assesseeid + "," + PremiseId + "," + MonthId + "," + Assesseeid + "," + PremiseId + ",WINFORM)");
                             }

@@ -72,11 +72,11 @@ namespace GSTDALC
             this.requestParams = new Dictionary<string, string>();
             try
             {
-                if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
+                if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
                 {
                     this.requestParams.Add("operation", "SELECT VendorMaster.*, '' AS linkselected FROM VendorMaster");
                 }
-                else if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
+                else if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
                 {
                     this.requestParams.Add("operation", "SELECT VendorMaster.*, '' AS linkselected FROM VendorMaster WHERE AssesseeId = " + Assesseeid + "");
                 }
@@ -108,13 +108,13 @@ namespace GSTDALC
 
             try
             {
-                if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
+                if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
                 {
                     this.requestParams.Add("operation", "SELECT Distinct Gstin FROM VendorMaster WHERE VendorMasterId = " + vendorMasterId + "");
                     this.requestParams.Add("DataAndGSTIN", "SELECT ID_KEY, '' AS linkselected, GSTIN FROM VENDORMASTER_GSTINDETAILS  WHERE VendorMasterId = " + vendorMasterId + " AND VendorLinkFlag = 1");
                     this.requestParams.Add("DataRegsisterParty", "select ID_KEY,'' as linkselected , GSTIN from registered_party_master_gstin_details grm where VendorMasterId = " + vendorMasterId + " AND VendorLinkFlag = 1");
                 }
-                else if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
+                else if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
                 {
                     this.requestParams.Add("operation", "SELECT Distinct Gstin FROM VendorMaster WHERE AssesseeId = " + assesseeid + " AND VendorMasterId = " + vendorMasterId + "");
                     this.requestParams.Add("DataAndGSTIN", "SELECT ID_KEY, '' AS linkselected, GSTIN FROM VENDORMASTER_GSTINDETAILS WHERE AssesseeId = " + assesseeid + " AND VendorMasterId = " + vendorMasterId + " AND VendorLinkFlag = 1");
@@ -146,11 +146,11 @@ namespace GSTDALC
             this.requestParams = new Dictionary<string, string>();
             try
             {
-                if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
+                if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
                 {
                     this.requestParams.Add("operation", "SELECT * FROM RegisteredPartyMaster WHERE PartyCode = '" + SqlText(args_PartyCode) + "' LIMIT 1");
                 }
-                else if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
+                else if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
                 {
                     this.requestParams.Add("operation", "SELECT * FROM RegisteredPartyMaster WHERE AssesseeId = " + assesseeid + " AND PartyCode = '" + SqlText(args_PartyCode) + "' LIMIT 1");
                 }
@@ -280,7 +280,7 @@ namespace GSTDALC
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.Local)
                 {
-                    if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
+                    if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
                     {
                         // In this branch the GSTIN column is aliased GSTIN; every other branch
                         // uses PartyGSTIN, so a ColumnName of a GSTIN alias only works where that
@@ -290,7 +290,7 @@ namespace GSTDALC
                                    + " WHERE " + SqlIdentifier(ColumnName) + " like '%" + SqlText(PartyName) + "%' ORDER BY PartyName ASC LIMIT 25");
 
                     }
-                    else if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
+                    else if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
                     {
                         this.requestParams.Add("operation", "SELECT * From(SELECT registeredpartymaster.registeredpartymasterId as PartyID,registeredpartymaster.registeredpartymasterId as 'PartyId',"
                         + " registeredpartymaster.gstin as PartyGSTIN,registeredpartymaster.PartyName as 'PartyName',bIsOIDAR as 'OIDAR',bIsEOU as 'EOU',bIsSalesExport as 'SalesExport' FROM registeredpartymaster WHERE registeredpartymaster.assesseeid=" + Assesseeid + "  AND  registeredpartymaster.gstin IN (SELECT gstin From Party)) as k"
@@ -305,13 +305,13 @@ namespace GSTDALC
                 }
                 else
                 {
-                    if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
+                    if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
                     {
                         this.requestParams.Add("operation", "SELECT * From(SELECT registeredpartymaster.registeredpartymasterId as PartyID,registeredpartymaster.registeredpartymasterId as 'PartyId',"
                                    + " registeredpartymaster.gstin as 'PartyGSTIN',registeredpartymaster.PartyName as 'PartyName',bIsOIDAR as 'OIDAR',bIsEOU as 'EOU',bIsSalesExport as 'SalesExport' FROM registeredpartymaster WHERE registeredpartymaster.IsVendor=0  AND  registeredpartymaster.gstin IN (SELECT gstin From Party)) as k"
                                    + " WHERE " + SqlIdentifier(ColumnName) + " like '%" + SqlText(PartyName) + "%' ORDER BY PartyName ASC LIMIT 25");
                     }
-                    else if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
+                    else if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
                     {
                         this.requestParams.Add("operation", "SELECT * From(SELECT registeredpartymaster.registeredpartymasterId as PartyID,registeredpartymaster.registeredpartymasterId as 'PartyId',"
                         + " registeredpartymaster.gstin as PartyGSTIN,registeredpartymaster.PartyName as 'PartyName',bIsOIDAR as 'OIDAR',bIsEOU as 'EOU',bIsSalesExport as 'SalesExport' FROM registeredpartymaster WHERE registeredpartymaster.assesseeid=" + Assesseeid + "   AND registeredpartymaster.IsVendor=0 AND  registeredpartymaster.gstin IN (SELECT gstin From Party)) as k"
@@ -348,13 +348,13 @@ namespace GSTDALC
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.Local)
                 {
-                    if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
+                    if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
                     {
                         this.requestParams.Add("operation", "SELECT * From(SELECT registeredpartymaster.registeredpartymasterId as PartyID,registeredpartymaster.registeredpartymasterId as 'PartyId',"
                                    + " registeredpartymaster.gstin as 'GSTIN',registeredpartymaster.PartyName as 'PartyName',bIsOIDAR as 'OIDAR',bIsEOU as 'EOU',bIsSalesExport as 'SalesExport' FROM registeredpartymaster WHERE  registeredpartymaster.gstin IN (SELECT gstin From Party)) as k"
                                    + " WHERE " + SqlIdentifier(ColumnName) + " like '%" + SqlText(PartyName) + "%' AND GSTIN <> '" + SqlText(PartyGSTIN) + "' ORDER BY PartyName ASC LIMIT 25");
                     }
-                    else if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
+                    else if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
                     {
                         this.requestParams.Add("operation", "SELECT * From(SELECT registeredpartymaster.registeredpartymasterId as PartyID,registeredpartymaster.registeredpartymasterId as 'PartyId',"
                         + " registeredpartymaster.gstin as PartyGSTIN,registeredpartymaster.PartyName as 'PartyName',bIsOIDAR as 'OIDAR',bIsEOU as 'EOU',bIsSalesExport as 'SalesExport' FROM registeredpartymaster WHERE registeredpartymaster.assesseeid=" + Assesseeid + "  AND  registeredpartymaster.gstin IN (SELECT gstin From Party)) as k"
@@ -369,13 +369,13 @@ namespace GSTDALC
                 }
                 else
                 {
-                    if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
+                    if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "CH")
                     {
                         this.requestParams.Add("operation", "SELECT * From(SELECT registeredpartymaster.registeredpartymasterId as PartyID,registeredpartymaster.registeredpartymasterId as 'PartyId',"
                                    + " registeredpartymaster.gstin as 'PartyGSTIN',registeredpartymaster.PartyName as 'PartyName',bIsOIDAR as 'OIDAR',bIsEOU as 'EOU',bIsSalesExport as 'SalesExport' FROM registeredpartymaster WHERE registeredpartymaster.IsVendor=0  AND  registeredpartymaster.gstin IN (SELECT gstin From Party)) as k"
                                    + " WHERE " + SqlIdentifier(ColumnName) + " like '%" + SqlText(PartyName) + "%' AND PartyGSTIN <> '" + SqlText(PartyGSTIN) + "' ORDER BY PartyName ASC LIMIT 25");
                     }
-                    else if (Enum.GetName(typeof(PartyLevel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
+                    else if (Enum.GetName(typeof(PartyMasterLavel), ApplicationRegistration_DALC.GlobalPartyLevel).ToString() == "AH")
                     {
                         this.requestParams.Add("operation", "SELECT * From(SELECT registeredpartymaster.registeredpartymasterId as PartyID,registeredpartymaster.registeredpartymasterId as 'PartyId',"
                         + " registeredpartymaster.gstin as PartyGSTIN,registeredpartymaster.PartyName as 'PartyName',bIsOIDAR as 'OIDAR',bIsEOU as 'EOU',bIsSalesExport as 'SalesExport' FROM registeredpartymaster WHERE registeredpartymaster.assesseeid=" + Assesseeid + "   AND registeredpartymaster.IsVendor=0 AND  registeredpartymaster.gstin IN (SELECT gstin From Party)) as k"

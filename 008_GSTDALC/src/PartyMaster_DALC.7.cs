@@ -8,9 +8,8 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public class PartyMaster_DALC: BaseDALC
+    public partial class PartyMaster_DALC: BaseDALC
     {
-        Dictionary<string, string> requestParams;
         /// <summary>
         /// Returns the parties whose GSTIN is in the comma-separated GSTINLIst. On failure the
         /// exception is logged and an empty DataSet is returned.
@@ -40,7 +39,7 @@ namespace GSTDALC
             {
                 return "";
             }
-            bool isMySql = (int)this.AppDatabasetype == (int)GSTUtility.GSTDatabaseType.MYSQL;
+            bool isMySql = (int)this.AppDatabasetype == (int)GSTDatabaseType.MYSQL;
             // Each comma-separated item is trimmed of spaces and then of surrounding quote
             // characters before it is re-quoted. For example, "27AB1, 'X'Y'" becomes
             // "'27AB1','X''Y'". Backslashes are doubled only for MySQL, because MySQL treats a
@@ -179,7 +178,7 @@ namespace GSTDALC
             bool result = false;
             GSTEntity.EntityBaseNew as_entity;
             long OutputParam = 0;
-            if ((int)this.AppDatabasetype == (int)GSTUtility.GSTDatabaseType.MYSQL)
+            if ((int)this.AppDatabasetype == (int)GSTDatabaseType.MYSQL)
             {
                 
                 try{
@@ -335,7 +334,7 @@ namespace GSTDALC
             }
             // This is the Oracle path. Commands are built through OraSetup and the transaction
             // runs on SqlDbUtil.
-            if ((int)this.AppDatabasetype == (int)GSTUtility.GSTDatabaseType.ORACLE)
+            if ((int)this.AppDatabasetype == (int)GSTDatabaseType.ORACLE)
             {
                 try
                 {
@@ -460,11 +459,11 @@ namespace GSTDALC
         {
             bool result = false;
             DataSet ds = new DataSet();
-            if ((int)this.AppDatabasetype == (int)GSTUtility.GSTDatabaseType.MYSQL)
+            if ((int)this.AppDatabasetype == (int)GSTDatabaseType.MYSQL)
             {
                 // The function call sits outside the try block, so exceptions it throws reach the
                 // caller.
-                ds = base.ExecuteFunciton("Merge_anotherParty", Assesseeid, PremiseId, PRIMAYPARTY, MERGEPARTY, ref webexception);
+                ds = base.ExecuteProcedure1("Merge_anotherParty", Assesseeid, PremiseId, PRIMAYPARTY, MERGEPARTY, ref webexception);
                 try
                 {
                     if (ds != null)

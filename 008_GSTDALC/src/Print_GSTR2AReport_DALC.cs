@@ -12,7 +12,7 @@ namespace GSTDALC
     /// <summary>
     /// This is class is for use of Entity Class "Print_GSTR2AReport_DALC"
     /// </summary>
-    public class Print_GSTR2AReport_DALC : BaseDALC
+    public partial class Print_GSTR2AReport_DALC : BaseDALC
     {
         /// <summary>
         /// This is the constructor

@@ -16,7 +16,7 @@ namespace GSTDALC
     /// _objDBLayer. Exceptions raised inside each try block are logged through _objELog and
     /// reported through PageBase.DisplayErrorMessage instead of being passed on.
     /// </summary>
-    public class Print_GSTReport_DALC : BaseDALC
+    public partial class Print_GSTReport_DALC : BaseDALC
     {
         /// <summary>
         /// The application object is handed straight to BaseDALC. That base class supplies the
@@ -786,14 +786,14 @@ namespace GSTDALC
             // exception is caught and logged, and the empty DataSet created above is returned.
             try
             {
-                if (ApplicationRegistration_DALC.ApplicationDatatype == (int)enumAppDatabaseType.MYSQL)
+                if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)enumAppDatabaseType.MYSQL)
                 {
                     List<MySqlParameter> _objSqlParameterCollection = new List<MySqlParameter>();
                     this._objDBLayer.AddInUMySqlParameterCollection(_objSqlParameterCollection, new MySqlParameter("@Month", Month));
                     this._objDBLayer.AddInUMySqlParameterCollection(_objSqlParameterCollection, new MySqlParameter("@Fyear", Fyear));
                     _dsResult = _objMySQLDBLayer.GetDataSet(this, ProcName, _objSqlParameterCollection, ref webexception);
                 }
-                else if (ApplicationRegistration_DALC.ApplicationDatatype == (int)enumAppDatabaseType.MSSQL)
+                else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)enumAppDatabaseType.MSSQL)
                 {
                     List<SqlParameter> _objSqlParameterCollection = new List<SqlParameter>();
                     this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@Month", Month));

@@ -23,8 +23,7 @@ namespace GSTDALC
     /// <summary>
     /// This is DAL class for insreting update and get methods data base 
     /// </summary>
-    [Serializable]
-    public class PurchageRegisterMaster2B_DALC : BaseDALC
+    public partial class PurchageRegisterMaster2B_DALC : BaseDALC
     {
         #region [ Private Declarations ]
 
@@ -33,7 +32,6 @@ namespace GSTDALC
         /// second Add with the same key throws, is caught below, and the method then returns the
         /// empty DataSet.
         /// </summary>
-        private Dictionary<string, string> lstQuery;
 
         #endregion
         

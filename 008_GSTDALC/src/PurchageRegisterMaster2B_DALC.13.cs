@@ -9,10 +9,8 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    [Serializable]
-    public class PurchageRegisterMaster2B_DALC : BaseDALC
+    public partial class PurchageRegisterMaster2B_DALC : BaseDALC
     {
-        Dictionary<string, string> lstQuery;
         #region Get 2B Dr<Dr Notes Awaiting Approval>
         /// <summary>
         /// Builds one or more summary queries of credit notes (post-sale-discount only) and debit

@@ -26,7 +26,7 @@ namespace GSTDALC
                 // branches adds "RTO_B2B".
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.Division)
                 {
-                    if (ApplicationRegistration_DALC.GlobalPartyLevel == 1)
+                    if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 1)
                     {
                         // reversetaxableamt adds basicamt*cessrate/100 to taxableamt four times.
                         // For example, taxableamt 1000, basicamt 1000 and cessrate 1 give 1000 +
@@ -34,7 +34,7 @@ namespace GSTDALC
                         // "B2B".
                         lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0 ", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));
                     }
-                    else if (ApplicationRegistration_DALC.GlobalPartyLevel == 2)
+                    else if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 2)
                     {
                         // Placeholder {0} is the assessee id, so REGIONID is compared with the
                         // assessee id here.
@@ -49,13 +49,13 @@ namespace GSTDALC
                 }
                 else
                 {
-                    if (ApplicationRegistration_DALC.GlobalPartyLevel == 1)
+                    if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 1)
                     {
                         // Rows come only from premises with ISISD = 0, for the same assessee,
                         // premise, financial year and MONTHID.
                         lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0)", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));
                     }
-                    else if (ApplicationRegistration_DALC.GlobalPartyLevel == 2)
+                    else if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 2)
                     {
                         // PLANTID is compared with the assessee id ({0}).
                         lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0 and PR.PLANTID = {0})", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));

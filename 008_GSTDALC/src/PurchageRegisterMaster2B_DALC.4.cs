@@ -70,7 +70,7 @@ namespace GSTDALC
                     // The trader-code queries depend on the database type. Under SQL Server both
                     // the trader-code list and the execute-scalar entry are added; under Oracle
                     // only the trader-code list is. Any other ApplicationDatatype adds neither.
-                    if (ApplicationRegistration_DALC.ApplicationDatatype == (int)ADataType.Sqlserver)
+                    if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)ADataType.Sqlserver)
                     {
                         // Under SQL Server the trader-code argument ends in a trailing ','. Oracle
                         // gets a rownum tail in that position instead, so this tail must stay in
@@ -106,7 +106,7 @@ namespace GSTDALC
                                               )
                                      );
                     }
-                    else if (ApplicationRegistration_DALC.ApplicationDatatype == (int)ADataType.Oracle)
+                    else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)ADataType.Oracle)
                     {
                         // The Oracle tail keeps its trailing space and is concatenated with no
                         // space after PremiseId. For example PremiseId 7 gives "...:7and rownum <=
@@ -200,7 +200,7 @@ namespace GSTDALC
 
                     // This database split mirrors the one in the filing branch. The SQL Server and
                     // Oracle tails must stay identical between the two branches.
-                    if (ApplicationRegistration_DALC.ApplicationDatatype == (int)ADataType.Sqlserver)
+                    if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)ADataType.Sqlserver)
                     {
                         lstQuery.Add(QueryObjectName.SELECT2B_INVOICE_TRADERCODE.ToString()
                                          , string.Concat(
@@ -230,7 +230,7 @@ namespace GSTDALC
                                               )
                                      );
                     }
-                    else if (ApplicationRegistration_DALC.ApplicationDatatype == (int)ADataType.Oracle)
+                    else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)ADataType.Oracle)
                     {
                         lstQuery.Add(QueryObjectName.SELECT2B_INVOICE_TRADERCODE.ToString()
                                          , string.Concat(

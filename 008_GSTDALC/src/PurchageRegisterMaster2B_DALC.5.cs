@@ -7,14 +7,12 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    [Serializable]
-    public class PurchageRegisterMaster2B_DALC : BaseDALC
+    public partial class PurchageRegisterMaster2B_DALC : BaseDALC
     {
          /// <summary>
          /// This field is replaced with a new map at the start of each public method, so a call
          /// never sees the keys of an earlier call.
          /// </summary>
-         Dictionary<string, string> lstQuery;
         #region Public Methods 
         /// <summary>
         /// Builds the filter map for one taxpayer, premise, year and month, then fetches the result

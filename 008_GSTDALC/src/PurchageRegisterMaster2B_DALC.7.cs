@@ -3,19 +3,16 @@ using System.Collections.Generic;
 using System.Data;
 using GSTUtility;
 using MySql.Data.MySqlClient;
-using MySqlHelper;
 using BrasatiaException;
 
 
 namespace GSTDALC
 {
-    [Serializable]
-    public class PurchageRegisterMaster2B_DALC : BaseDALC
+    public partial class PurchageRegisterMaster2B_DALC : BaseDALC
     {
 
         #region "VARIABLES"
 
-        private Dictionary<string, string> lstQuery;
 
         #endregion
 

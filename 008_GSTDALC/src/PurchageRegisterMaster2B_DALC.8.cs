@@ -48,7 +48,7 @@ namespace GSTDALC
                 // arguments the function receives.
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
-                    switch (ApplicationRegistration_DALC.GlobalPartyLevel)
+                    switch ((int)ApplicationRegistration_DALC.GlobalPartyLevel)
                     {
                         // Level 0 passes six arguments: assessee, premise, the year twice and the
                         // month twice. The year and month appear twice because the function takes
@@ -70,7 +70,7 @@ namespace GSTDALC
                 }
                 else
                 {
-                    switch (ApplicationRegistration_DALC.GlobalPartyLevel)
+                    switch ((int)ApplicationRegistration_DALC.GlobalPartyLevel)
                     {
                         case 0:
                             lstQuery.Add("/*20180926/BS_NS_78*/", "Union SELECT S.NoOfNilInvoices,(CONVERT(IFNULL(S.GrossAmount,0),DECIMAL(18,2))) As GrossAmount,(CONVERT(IFNULL(S.Taxablevalue_NR,0),DECIMAL(18,2))) As Taxablevalue,(CONVERT(IFNULL(S.igst_NR,0),DECIMAL(18,2))) As igst,(CONVERT(IFNULL(S.cgst_NR,0),DECIMAL(18,2))) As cgst,(CONVERT(IFNULL(S.sgst_NR,0),DECIMAL(18,2))) As sgst,(CONVERT(IFNULL(S.cess_NR,0),DECIMAL(18,2))) As cess,'Supply Reverse Charged-Unregistered[Summary Only(Pending)]' As 'NatureOfSupplies' from [dbo].[USP_GSTR_2_SETTLED_INVOICES_NS_78] (" + AsseseeId + "," + Premiseid + "," + Fyear + "," + Fyear + "," + Monthid + "," + Monthid + ") S ");

@@ -6,10 +6,8 @@ using GSTUtility;
 using System.Data.SqlClient;
 namespace GSTDALC
 {
-    [Serializable()]
-    public class PurchageRegisterMaster2B_DALC : BaseDALC
+    public partial class PurchageRegisterMaster2B_DALC : BaseDALC
     {
-        Dictionary<string, string> lstQuery;
 
         public DataSet Get2BInvoiceListMonthlyComparision(double AsseseeId, double Premiseid, int Fyear, int Monthid, int IsISD, ref BrasatiaException.BrasatiaException webexception, int Carry2BData = 0, int Carry2BDate = 0)
         {

@@ -9,7 +9,7 @@ namespace GSTDALC
 {
     #region ..B2b.. PurchageRegisterMaster_DALC
     [Serializable]
-    public class PurchageRegisterMaster2B_DALC : BaseDALC
+    public partial class PurchageRegisterMaster2B_DALC : BaseDALC
     {
         /// <summary>
         /// Each method builds this dictionary anew. Dictionary.Add throws on a duplicate key, so

@@ -18,15 +18,13 @@ using System.Windows.Forms;
 
 namespace GSTDALC
 {
-    [Serializable()]
-    public class PurchageRegisterMaster_DALC : BaseDALC
+    public partial class PurchageRegisterMaster_DALC : BaseDALC
     {
         /// <summary>
         /// Holds the statements for a single call, keyed by name. The keys must stay unique,
         /// because Dictionary.Add throws on a duplicate key and the catch would then drop the whole
         /// batch.
         /// </summary>
-        Dictionary<string, string> lstQuery;
 
 
         /// <summary>

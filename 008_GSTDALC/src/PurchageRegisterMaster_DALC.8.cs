@@ -13,8 +13,7 @@ namespace GSTDALC
     /// <summary>
     /// This Class Provide DALC for Purchage register.
     /// </summary>
-    [Serializable()]
-    public class PurchageRegisterMaster_DALC : BaseDALC
+    public partial class PurchageRegisterMaster_DALC : BaseDALC
     {
 
         /// <summary>

@@ -11,7 +11,7 @@ using GSTEntity;
 namespace GSTDALC
 {
     [Serializable()]
-    public class PurchageRegisterMaster_DALC : BaseDALC
+    public partial class PurchageRegisterMaster_DALC : BaseDALC
     {
         /// <summary>
         /// Each query method replaces this dictionary before adding to it. Each key names a query,

@@ -13,7 +13,7 @@ namespace GSTDALC
   /// Reads one taxpayer's accounting data from the SQL Server database named for it in
   /// AssesseeState.xml.
   /// </summary>
-  public  class SAGE: BaseDALC
+  public  partial class SAGE: BaseDALC
     {
       public SAGE(GSTApplicatationClass obj_GSTApplicatationClass)
             : base(obj_GSTApplicatationClass)

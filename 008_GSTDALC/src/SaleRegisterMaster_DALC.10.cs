@@ -39,14 +39,14 @@ namespace GSTDALC
                     // of the query is the same.
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == GSTUtility.PartyMasterType.Seller)
                     {
-                        cpu[GSTUtility.PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=0&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Spyown=1";
+                        cpu[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=0&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Spyown=1";
                     }
                     else
                     {
-                        cpu[GSTUtility.PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=1&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Spyown=1";
+                        cpu[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=1&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Spyown=1";
                     }
-                    cpu[GSTUtility.PARAMETER_URL_2] = "Sale_Invoice_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Invno=" + InvoiceNo + "&Invfyear=" + InvFyear + "&MonthId=" + InvMonth;
-                    cpu[GSTUtility.PARAMETER_URL_3] = "GST_SaleRegdetailsvlaue_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Invmonthid=" + InvMonth;
+                    cpu[PARAMETER_URL_2] = "Sale_Invoice_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Invno=" + InvoiceNo + "&Invfyear=" + InvFyear + "&MonthId=" + InvMonth;
+                    cpu[PARAMETER_URL_3] = "GST_SaleRegdetailsvlaue_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Invmonthid=" + InvMonth;
                 }
                 // A negative InvoiceId matches neither branch, so only the TCS query below may be
                 // set.
@@ -54,25 +54,25 @@ namespace GSTDALC
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == GSTUtility.PartyMasterType.Seller)
                     {
-                        cpu[GSTUtility.PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=0&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Spyown=1";
+                        cpu[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=0&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Spyown=1";
                     }
                     else
                     {
-                        cpu[GSTUtility.PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=1&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Spyown=1";
+                        cpu[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=1&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Spyown=1";
                     }
-                    cpu[GSTUtility.PARAMETER_URL_2] = "Sale_Invoice_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&InvId=" + InvoiceId + "&Invfyear=" + Fyear + "&MonthId=" + MonthId;
-                    cpu[GSTUtility.PARAMETER_URL_3] = "GST_SaleRegdetailsvlaue_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Invmonthid=" + MonthId;
+                    cpu[PARAMETER_URL_2] = "Sale_Invoice_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&InvId=" + InvoiceId + "&Invfyear=" + Fyear + "&MonthId=" + MonthId;
+                    cpu[PARAMETER_URL_3] = "GST_SaleRegdetailsvlaue_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Invmonthid=" + MonthId;
                 }
                 // The TCS query always keys on InvoiceNo, InvFyear and InvMonth, even when the
                 // invoice was selected by id; Seccion is 1 for MySql and 2 for SqlServer, and any
                 // other database type adds no TCS query.
-                if (AppDatabasetype == GSTUtility.DataBaseType.MySql)
+                if (AppDatabasetype == GSTUtility.DatabaseType.MySql)
                 {
-                    cpu[GSTUtility.PARAMETER_URL_5] = "sale_Register_tcs_details_verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invmonthid=" + InvMonth + "&Invno=" + InvoiceNo + "&Seccion=1";
+                    cpu[PARAMETER_URL_5] = "sale_Register_tcs_details_verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invmonthid=" + InvMonth + "&Invno=" + InvoiceNo + "&Seccion=1";
                 }
-                else if (AppDatabasetype == GSTUtility.DataBaseType.SqlServer)
+                else if (AppDatabasetype == GSTUtility.DatabaseType.MsSql)
                 {
-                    cpu[GSTUtility.PARAMETER_URL_5] = "sale_Register_tcs_details_verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invmonthid=" + InvMonth + "&Invno=" + InvoiceNo + "&Seccion=2";
+                    cpu[PARAMETER_URL_5] = "sale_Register_tcs_details_verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invmonthid=" + InvMonth + "&Invno=" + InvoiceNo + "&Seccion=2";
                 }
                 // All queries set in cpu go to the entity layer in one call; their results come
                 // back together in one DataSet.
@@ -109,17 +109,17 @@ namespace GSTDALC
                 {
                     // A Monthid of 0 leaves out the MonthId filter, so the query covers the whole
                     // financial year; e.g. Fyear 2023 with Monthid 0 sends no MonthId at all.
-                    cpu[GSTUtility.PARAMETER_URL] = "Gst_saleregister_details_ByAssistId?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&RegisterType=1";
+                    cpu[PARAMETER_URL] = "Gst_saleregister_details_ByAssistId?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&RegisterType=1";
 
                 }
                 else
                 {
-                    cpu[GSTUtility.PARAMETER_URL] = "Gst_Purchaseregister_details_ByAssistId?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&RegisterType=1";
+                    cpu[PARAMETER_URL] = "Gst_Purchaseregister_details_ByAssistId?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&RegisterType=1";
                 }
                 // Product type and product queries use the same year and month filter as the
                 // register query.
-                cpu[GSTUtility.PARAMETER_URL_2] = "Get_GSTProductType?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&Spyown=1";
-                cpu[GSTUtility.PARAMETER_URL_3] = "Get_GSTProductByID?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&Spyown=1";
+                cpu[PARAMETER_URL_2] = "Get_GSTProductType?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&Spyown=1";
+                cpu[PARAMETER_URL_3] = "Get_GSTProductByID?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&Spyown=1";
                 objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, cpu, ref webexception);
                 objLogFile.Log(ClassName, Constant.Successfull);
             }
@@ -146,7 +146,7 @@ namespace GSTDALC
             cpu = new Dictionary<string, string>();
             try
             {
-                cpu[GSTUtility.PARAMETER_SP_NAME] = "GST_EXCELREPORT?Function=30&Job=EMAILCheck&Request=" + s + "&SchType=Report";
+                cpu[PARAMETER_SP_NAME] = "GST_EXCELREPORT?Function=30&Job=EMAILCheck&Request=" + s + "&SchType=Report";
                 dsAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, cpu, ref webexception);
                 // The ref values are changed only when the first table has at least one row;
                 // otherwise the caller's values stay as they were.

@@ -6,7 +6,7 @@ namespace GSTDALC
     using System.Globalization;
     using WebtelException;
 
-    public class SaleRegisterMaster_DALC : BaseDALC
+    public partial class SaleRegisterMaster_DALC : BaseDALC
     {
         private System.Collections.Generic.Dictionary<string, string> mySelectQuery;
 
@@ -16,7 +16,7 @@ namespace GSTDALC
         /// an empty DataSet rather than throwing. An unrecognised ReturnType or back end leaves the
         /// query set empty, and that empty set is still passed to ExecuteQuery.
         /// </summary>
-        public DataSet GSTR1_GetHSNSummaryDataQtrly(long AssesseeId, long PremiseId, int Fyear, string MonthId, int ReturnType, ref WebtelException.WebtelException webexception)
+        public DataSet GSTR1_GetHSNSummaryDataQtrly(long AssesseeId, long PremiseId, int Fyear, string MonthId, int ReturnType, ref global::WebtelException.WebtelException webexception)
         {
             DataSet s = new DataSet();
             // The query set is a field, so it is rebuilt on every call. Concurrent calls on the

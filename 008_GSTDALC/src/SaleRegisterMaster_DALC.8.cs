@@ -8,7 +8,7 @@ using MySql.Data.MySqlClient;
 
 namespace GSTDALC
 {
-    public class SaleRegisterMaster_DALC : BaseDALC
+    public partial class SaleRegisterMaster_DALC : BaseDALC
     {
         /// <summary>
         /// This field is replaced at the start of every query method, so two calls running at once

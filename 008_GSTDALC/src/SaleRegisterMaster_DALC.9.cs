@@ -16,7 +16,7 @@ namespace GSTDALC
     /// <summary>
     ///   Defines the <see cref="SaleRegisterMaster_DALC" />
     /// </summary>
-    public class SaleRegisterMaster_DALC : BaseDALC
+    public partial class SaleRegisterMaster_DALC : BaseDALC
     {
         #region Private Member Variable
 

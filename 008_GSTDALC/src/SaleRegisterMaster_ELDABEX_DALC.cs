@@ -7,7 +7,7 @@ using System.Text.RegularExpressions;
 
 namespace GSTDALC
 {
-   public  class SaleRegisterMaster_ELDABEX_DALC : BaseDALC
+   public  partial class SaleRegisterMaster_ELDABEX_DALC : BaseDALC
     {
        
         /// <summary>

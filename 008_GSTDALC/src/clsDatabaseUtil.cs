@@ -18,7 +18,7 @@ namespace GSTDALC
     /// static and shared by all instances.
     /// </summary>
     [Serializable()]
-    public class clsDatabaseUtil : MarshalByRefObject
+    public partial class clsDatabaseUtil : MarshalByRefObject
     {
         SqlConnection CurrentCon;
         SqlTransaction TR;

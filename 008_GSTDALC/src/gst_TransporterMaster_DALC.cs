@@ -14,7 +14,7 @@ namespace GSTDALC
     /// Data access for transporter and vehicle records of one assessee and premise. Each query
     /// passes its filter to the base class as a selection-condition string.
     /// </summary>
-    public class gst_TransporterMaster_DALC : BaseDALC
+    public partial class gst_TransporterMaster_DALC : BaseDALC
     {
         #region DataDeclaration
 

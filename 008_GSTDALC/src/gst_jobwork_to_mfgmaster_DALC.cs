@@ -10,7 +10,7 @@ namespace GSTDALC
     /// Data access for job-work returns. Each read builds a filter clause in the parameter
     /// dictionary and hands it to OBJWEBTEL; the delete runs one batch of SQL statements.
     /// </summary>
-    public class gst_jobwork_to_mfgmaster_DALC : BaseDALC
+    public partial class gst_jobwork_to_mfgmaster_DALC : BaseDALC
     {
         Dictionary<string, string> htParam;
 

@@ -17,7 +17,7 @@ namespace GSTDALC
     /// from fragments returned by bs.GetString, runs them through bs.getdata as one batch, and
     /// returns the resulting DataSet.
     /// </summary>
-    public class gst_jobworkmaster_DALC : BaseDALC
+    public partial class gst_jobworkmaster_DALC : BaseDALC
     {
         #region ' Dictionary Declaration '
 

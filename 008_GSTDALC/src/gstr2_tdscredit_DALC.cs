@@ -14,7 +14,7 @@ namespace GSTDALC
     /// Same pattern as the other data classes: each call builds a new dictionary and runs it
     /// through PerformLinqDataBind.
     /// </summary>
-    public class gstr2_tdscredit_DALC : BaseDALC
+    public partial class gstr2_tdscredit_DALC : BaseDALC
     {
         #region GlobalDeclaration
 

@@ -26,7 +26,7 @@
         /// <summary>
         /// Summary description for loadandcheck_registration_DALC.
         /// </summary>
-        public class loadandcheck_registration_DALC : BaseDALC
+        public partial class loadandcheck_registration_DALC : BaseDALC
         {
             #region All Global Type Variables Declaration
 
@@ -58,13 +58,13 @@
             /// <returns>DataSet</returns>
             public DataSet DALC_loadandcheck_registration_GetDataSet(string ProcName, long AssesseeId, long PremiseId, ref WebtelException.WebtelException webexception)
             {
-                // Starts as an empty DataSet. If AppDatabasetype is neither 1 nor 2, this empty
+                // Starts as an empty DataSet. If AppDatabasetype is neither MySQL nor SQL Server, this empty
                 // set passes through to the naming step.
                 DataSet ds = new DataSet();
 
-                // AppDatabasetype 1 selects the MySQL path and 2 selects SQL Server. No other
+                // The MySQL type selects the MySQL path and the SQL Server type the SQL Server one. No other
                 // value runs a procedure.
-                if (AppDatabasetype == 1)
+                if (AppDatabasetype == DatabaseType.MySql)
                 {
                     // The procedure takes the assessee and premise ids under the parameter names
                     // defined on LoadAndCheckRegistrationEntity.
@@ -83,7 +83,7 @@
                     ds = MySqlProcedureRunner.GetDataSet(this, ProcName, param, ref webexception);
                 }
 
-                else if (AppDatabasetype == 2)
+                else if (AppDatabasetype == DatabaseType.MsSql)
                 {
                     // The SQL Server branch passes an empty parameter list. AssesseeId and
                     // PremiseId are not sent on this path.

@@ -31,9 +31,9 @@ Module ApplicationModule
         IsCombo = False
         Dim sfiletype As String = ""
         Try
-            If System.IO.File.Exists(Application.StartupPath + "\config\WINaj96psz.dll") Then
+            If System.IO.File.Exists(Application.StartupPath + "\Config\WINaj96psz.dll") Then
                 Dim xdoc As New XmlDocument
-                xdoc.Load(Application.StartupPath + "\config\WINaj96psz.dll")
+                xdoc.Load(Application.StartupPath + "\Config\WINaj96psz.dll")
                 sfiletype = xdoc.GetElementsByTagName("UConfig")(0).InnerText.Trim
 
                 If sfiletype = "ere089klsdf983kljl" Then
@@ -73,7 +73,7 @@ Module ApplicationModule
     End Function
     Public Function CheckInstance() As Boolean
         CheckInstance = False
-        If Diagnostics.Process.GetProcessesByName(Diagnostics.Process.GetCurrentProcess.ProcessName).Length > 1 Then
+        If GetProgramProcesses().Length > 1 Then
             CheckInstance = True
         End If
     End Function
@@ -120,13 +120,13 @@ Module ApplicationModule
     End Sub
 
     Public Sub CreateFolderStructure()
-        If Not Directory.Exists(Application.StartupPath + "\setting") Then
-            Directory.CreateDirectory(Application.StartupPath + "\setting")
-            File.SetAttributes(Application.StartupPath + "\setting", FileAttributes.Normal)
+        If Not Directory.Exists(Application.StartupPath + "\Setting") Then
+            Directory.CreateDirectory(Application.StartupPath + "\Setting")
+            File.SetAttributes(Application.StartupPath + "\Setting", FileAttributes.Normal)
         End If
-        If Not Directory.Exists(Application.StartupPath + "\settings") Then
-            Directory.CreateDirectory(Application.StartupPath + "\settings")
-            File.SetAttributes(Application.StartupPath + "\settings", FileAttributes.Normal)
+        If Not Directory.Exists(Application.StartupPath + "\Settings") Then
+            Directory.CreateDirectory(Application.StartupPath + "\Settings")
+            File.SetAttributes(Application.StartupPath + "\Settings", FileAttributes.Normal)
         End If
         If Directory.Exists(Application.StartupPath + "\WGSTTemp") Then
             Try

@@ -556,8 +556,8 @@ chk:
             WriteErrorLog("ChkLastReg 1", "Serverlog")
             If Not WebGSTUtil.UtiFunction.IsInternetAvailable = True Then
                 WriteErrorLog("ChkLastReg :IsInternetAvailable = False", "Serverlog")
-                If File.Exists(Application.StartupPath & "\config\RegGSTRV.enc") = True Or File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinGSTRV.enc") = True Then
-                    WriteErrorLog("ChkLastReg :IsInternetAvailable = False 1 " & File.Exists(Application.StartupPath & "\config\RegGSTRV.enc").ToString, "Serverlog")
+                If File.Exists(Application.StartupPath & "\Config\RegGSTRV.enc") = True Or File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinGSTRV.enc") = True Then
+                    WriteErrorLog("ChkLastReg :IsInternetAvailable = False 1 " & File.Exists(Application.StartupPath & "\Config\RegGSTRV.enc").ToString, "Serverlog")
                     WriteErrorLog("ChkLastReg :IsInternetAvailable = False 2 " & System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "  " & File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinGSTRV.enc").ToString, "Serverlog")
                     Me.tmr_Exit.Enabled = True
                     Dim Det As New frm_Duplicate
@@ -592,9 +592,9 @@ chk:
                     CHK_LastRegistration.Proxy = newProxy
                 End If
 
-                If File.Exists(Application.StartupPath & "\config\RegGSTRV.enc") = True Then
+                If File.Exists(Application.StartupPath & "\Config\RegGSTRV.enc") = True Then
                     Try
-                        System.IO.File.Delete(Application.StartupPath & "\config\RegGSTRV.enc")
+                        System.IO.File.Delete(Application.StartupPath & "\Config\RegGSTRV.enc")
                     Catch ex As Exception
                         WriteErrorLog("ChkLastReg :IsInternetAvailable = True error while delete config file" & ex.Message, "Serverlog")
                     End Try
@@ -614,7 +614,7 @@ chk:
 
                 Else
                     Try
-                        System.IO.File.Create(Application.StartupPath & "\config\RegGSTRV.enc")
+                        System.IO.File.Create(Application.StartupPath & "\Config\RegGSTRV.enc")
                     Catch ex As Exception
                     End Try
                     Try
@@ -639,7 +639,7 @@ chk:
         End Try
         Try
             If Not WebGSTUtil.UtiFunction.IsInternetAvailable = True Then
-                If File.Exists(Application.StartupPath & "\config\RegSTRVV.enc") = True Or File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinSTRVV.enc") = True Then
+                If File.Exists(Application.StartupPath & "\Config\RegSTRVV.enc") = True Or File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinSTRVV.enc") = True Then
                     tmr_Exit.Enabled = True
                     Dim Det As New frm_Duplicate
                     Det.lbl_CDKey.Text = CDId
@@ -652,9 +652,9 @@ chk:
 
                 AuthenticationHeaderValue.UserName = "REGISTRATION_SERVICE_USER"
                 AuthenticationHeaderValue.Password = "REGISTRATION_SERVICE_PASSWORD"
-                If File.Exists(Application.StartupPath & "\config\RegSTRVV.enc") = True Or File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinSTRVV.enc") = True Then
+                If File.Exists(Application.StartupPath & "\Config\RegSTRVV.enc") = True Or File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinSTRVV.enc") = True Then
                     Try
-                        System.IO.File.Delete(Application.StartupPath & "\config\RegSTRVV.enc")
+                        System.IO.File.Delete(Application.StartupPath & "\Config\RegSTRVV.enc")
                     Catch
                     End Try
                     Try
@@ -686,15 +686,15 @@ chk:
                 End If
 
                 If CHK_LastRegistration.CheckCDKey(CDId) Then
-                    If File.Exists(Application.StartupPath & "\config\RegSTRVV.enc") = True Then
-                        System.IO.File.Delete(Application.StartupPath & "\config\RegSTRVV.enc")
+                    If File.Exists(Application.StartupPath & "\Config\RegSTRVV.enc") = True Then
+                        System.IO.File.Delete(Application.StartupPath & "\Config\RegSTRVV.enc")
                     End If
                     If File.Exists(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinSTRVV.enc") = True Then
                         System.IO.File.Delete(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System) & "\WinSTRVV.enc")
                     End If
                 Else
                     Try
-                        IO.File.Create(Application.StartupPath & "\config\RegSTRVV.enc")
+                        IO.File.Create(Application.StartupPath & "\Config\RegSTRVV.enc")
                     Catch ex As Exception
                     End Try
                     Try
@@ -733,9 +733,9 @@ chk:
 
             AuthenticationHeaderValue.UserName = "BLOCK_SERVICE_USER"
             AuthenticationHeaderValue.Password = "BLOCK_SERVICE_PASSWORD"
-            If File.Exists(Application.StartupPath & "\config\RegGSTRVblk.enc") = True Then
+            If File.Exists(Application.StartupPath & "\Config\RegGSTRVblk.enc") = True Then
                 Try
-                    System.IO.File.Delete(Application.StartupPath & "\config\RegGSTRVblk.enc")
+                    System.IO.File.Delete(Application.StartupPath & "\Config\RegGSTRVblk.enc")
                 Catch ex As Exception
                     WriteErrorLog("DownloadBlockCD :IsInternetAvailable = True error while delete config file" & ex.Message, "Serverlog")
                 End Try
@@ -778,7 +778,7 @@ chk:
                 If Iscdkeyblock.ToLower = "true" Then
 
                     Try
-                        System.IO.File.Create(Application.StartupPath & "\config\RegGSTRVblk.enc")
+                        System.IO.File.Create(Application.StartupPath & "\Config\RegGSTRVblk.enc")
                     Catch ex As Exception
                     End Try
 

@@ -8,8 +8,6 @@ using System.Net.Http.Headers;
 using System.Security.Cryptography;
 using System.Security.Cryptography.Pkcs;
 using System.Security.Cryptography.X509Certificates;
-using iTextSharp.text;
-using iTextSharp.text.pdf;
 
 using System.Data;
 using System.Data.SqlClient;

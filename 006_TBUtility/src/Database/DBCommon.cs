@@ -20,7 +20,7 @@ using Oracle.ManagedDataAccess.Client;
 
 namespace TBUtility.Database
 {
-    public class DBCommon : IDisposable
+    public partial class DBCommon : IDisposable
     {
         private bool disposed;
         private SafeHandle handle;
@@ -157,7 +157,7 @@ namespace TBUtility.Database
                         GST_ImportFromAccPkg_BLL gst_ImportFromAccPkg_BLL = new GST_ImportFromAccPkg_BLL();
                         CLog.AppendToFile("DBInterface : GetData : Query : " + query);
                         CLog.AppendToFile("DBInterface : GetData : DatabaseType : " + this.DatabaseType.ToString());
-                        dataSet = gst_ImportFromAccPkg_BLL.GetData(this.ConnectionString, this.DatabaseType, query);
+                        dataSet = gst_ImportFromAccPkg_BLL.GetDataFromAccPkg(this.ConnectionString, this.DatabaseType, query);
                     }
                 }
             }
@@ -244,7 +244,7 @@ namespace TBUtility.Database
             ArrayList dataField = new SettingMaster().GetDataField();
             GST_SettingMaster_BLL gst_SettingMaster_BLL = new GST_SettingMaster_BLL();
             int selectedGSTRIndex = ReadCommon.GetSelectedGSTRIndex(dataField, "PkgId=" + this._PkgId);
-            DataSet dataSet = gst_SettingMaster_BLL.GetSettingMaster(dataField, ref this.DBException);
+            DataSet dataSet = gst_SettingMaster_BLL.GetDataSet(dataField, out this.DBException);
             if ("OK".Equals(this.DBException.Message) && dataSet != null)
             {
                 if (dataSet.Tables[0].Rows.Count > 0)
@@ -335,7 +335,7 @@ namespace TBUtility.Database
             GST_SettingMaster_BLL gst_SettingMaster_BLL = new GST_SettingMaster_BLL();
             int selectedGSTRIndex = ReadCommon.GetSelectedGSTRIndex(dataField, string.Format("GSTMonth={0} and FYFrom= '{1}'", pkgType, queryType));
             CLog.AppendToFile("DBInterface : _GetQuery : Filter : " + string.Format("GSTMonth={0} and FYFrom= '{1}'", pkgType, queryType));
-            DataSet dataSet = gst_SettingMaster_BLL.GetSettingMaster(dataField, ref this.DBException);
+            DataSet dataSet = gst_SettingMaster_BLL.GetDataSet(dataField, out this.DBException);
             if ("OK".Equals(this.DBException.Message) && dataSet != null)
             {
                 if (dataSet.Tables[0].Rows.Count > 0)
@@ -508,7 +508,7 @@ namespace TBUtility.Database
             }
             else
             {
-                result = new GST_ImportFromAccPkg_BLL().getDBVersion(this.ConnectionString, this.DatabaseType);
+                result = new GST_ImportFromAccPkg_BLL().Open(this.ConnectionString, this.DatabaseType);
             }
             return result;
         }

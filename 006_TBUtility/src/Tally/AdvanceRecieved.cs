@@ -342,7 +342,7 @@ namespace TBUtility.Tally
 
 		private void ParseXmltoList(int _DataImportType = 0, string nav_usertype = "", string NavisionType = "")
 		{
-			if (_DataImportType == (int)DataImportTypes.Import_Tally_File)
+			if (_DataImportType == (int)DataImportType.Import_Tally_File)
 			{
 				try
 				{

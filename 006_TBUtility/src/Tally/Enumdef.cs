@@ -21,7 +21,23 @@ namespace TBUtility.Tally
         Sales_High_Seas = 12,
         Interstate_Sales_Exempt = 13,
         Interstate_Sales_Taxable = 14,
-        Interstate_Branch_Transfer_Outward = 15
+        Interstate_Branch_Transfer_Outward = 15,
+        // The GST return sections that Tally_Util maps.
+        B2B = 16,
+        B2B_SEZ_SHIPPED = 17,
+        B2B_SEZ_UNSHIPPED = 18,
+        B2C = 19,
+        B2CS = 20,
+        B2CSA = 21,
+        B2C_SEZ_SHIPPED = 22,
+        B2C_SEZ_UNSHIPPED = 23,
+        B2C_SHIPPED = 24,
+        B2C_UNSHIPPED = 25,
+        CON = 26,
+        CONSIGNEE_INFORMATION = 27,
+        CONSIGNOR_INFORMATION = 28,
+        CUSTOMER_INFORMATION = 29,
+        DOC = 30
     }
     /// <summary>
     /// Numbers overlap with the sale enum, so a stored number alone does not say which kind it is.
@@ -43,7 +59,24 @@ namespace TBUtility.Tally
         Purchase_Tax_Free = 13,
         Purchase_Deemed_Export = 14,
         Interstate_Purchase_E1 = 15,
-        Interstate_Purchase_E2 = 16        
+        Interstate_Purchase_E2 = 16,
+        // The GST return sections that Tally_Util maps.
+        B2B = 17,
+        B2B_SEZ_SHIPPED = 18,
+        CUSTOMER_INFORMATION = 19,
+        B2C = 20,
+        B2C_SEZ_SHIPPED = 21,
+        B2C_SEZ_UNSHIPPED = 22,
+        B2C_SHIPPED = 23,
+        B2C_UNSHIPPED = 24,
+        DOC = 25,
+        EXEMP = 26,
+        EXPORT_INFORMATION = 27,
+        EXPWOP = 28,
+        EXPWP = 29,
+        EXPWP_SEZ_SHIPPED = 30,
+        EXPWP_SEZ_UNSHIPPED = 31,
+        HSN = 32
     }
     #endregion NatureOfTransaction
 
@@ -63,7 +96,14 @@ namespace TBUtility.Tally
         SofGen = 26,
         Sage = 27,
         Oracle = 24,
-        Other = 28
+        Other = 28,
+        // The other account packages that the import settings offer.
+        NONE = 29,
+        VisualAccounting = 30,
+        VisualCA = 31,
+        IPEasyBooks = 32,
+        IPTradeVISTAAcct = 33,
+        ABSCloud = 34
     }
 
     public enum Tally_GroupUnder

@@ -1,6 +1,6 @@
 namespace TBUtility.Tally
 {
-    public static class GlobalVeriable
+    public static partial class GlobalVeriable
     {
         public static string ApplicationName = "";
     }

@@ -13,13 +13,9 @@ namespace TBUtility.Tally
     /// method runs. Each method also writes header values onto objP's PurchaseVoucherMasters as a
     /// side effect.
     /// </summary>
-    public class PurchaseRegister : TallyBase
+    public partial class PurchaseRegister : TallyBase
     {
         #region GLOBAL
-
-        List<string> ExpenseList;
-        DataSet BusyDataSet;
-        DataTable voucherTable;
         #endregion
 
         #region PurchaseRegister

@@ -8,7 +8,7 @@ using System.Xml;
 
 namespace TBUtility.Tally
 {
-    public class Tally_Util
+    public partial class Tally_Util
     {
         #region NatureOfTransaction_Sale
         /// <summary>

@@ -7,7 +7,7 @@ namespace ELDABEX.API
     /// HTTP status and the raw JSON, and reports request and response sizes through its out
     /// parameters.
     /// </summary>
-    public class GSTR2A_ApiClient : ELDABEXReturnsClient
+    public partial class GSTR2A_ApiClient : ELDABEXReturnsClient
     {
         private ELDABEXAuthClient auc;
         public GSTR2A_ApiClient(ELDABEXAuthClient provider, string gstin, string ret_period)

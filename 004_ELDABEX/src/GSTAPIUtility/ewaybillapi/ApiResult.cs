@@ -1,6 +1,6 @@
 namespace GSTAPIUtility.ewaybillapi
 {
-  public class ApiResult<T>
+  public partial class ApiResult<T>
   {
     public int HttpStatusCode { get; set; }
 
@@ -14,6 +14,6 @@ namespace GSTAPIUtility.ewaybillapi
 
     public string errorDesc { get; set; }
 
-    public string ReqHeader { get; set; }
+    public System.Collections.Generic.Dictionary<string, System.Collections.Generic.IEnumerable<string>> ReqHeader { get; set; }
   }
 }

@@ -3,7 +3,7 @@ using System.Text;
 
 namespace GSTAPIUtility.ewaybillapi
 {
-  public class ewaybillConstants
+  public partial class ewaybillConstants
   {
     public static string base_url = "";
     public static string client_id = "";

@@ -467,6 +467,7 @@ Namespace com.lansavia
         End Property
     End Class
 
+#If False Then ' built once, from ActivateSapb1Lic.Designer.vb
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3761.0"),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
@@ -489,6 +490,7 @@ Namespace com.lansavia
             End Get
         End Property
     End Class
+#End If
 
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3761.0"),  _
@@ -534,6 +536,7 @@ Namespace com.lansavia
         End Property
     End Class
 
+#If False Then ' built once, from ActivateFinSysLic.Designer.vb
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3761.0"),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
@@ -554,6 +557,7 @@ Namespace com.lansavia
             End Get
         End Property
     End Class
+#End If
 
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3761.0"),  _
@@ -695,6 +699,7 @@ Namespace com.lansavia
         End Property
     End Class
 
+#If False Then ' built once, from ActivateSenderID.Designer.vb
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3761.0"),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
@@ -716,6 +721,7 @@ Namespace com.lansavia
             End Get
         End Property
     End Class
+#End If
 
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3761.0"),  _

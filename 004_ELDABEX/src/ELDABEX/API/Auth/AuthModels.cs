@@ -41,7 +41,7 @@ namespace ELDABEX.API.Auth
     /// <summary>
     /// Adds a password to the OTP request fields; nothing here checks or clears it.
     /// </summary>
-    public class PublicAPIAuthRequestModel : OTPRequestModel
+    public partial class PublicAPIAuthRequestModel : OTPRequestModel
     {
         public PublicAPIAuthRequestModel()
         {
@@ -69,7 +69,7 @@ namespace ELDABEX.API.Auth
     }
 
     [Serializable]
-    public class TokenResponseModel : OTPResponseModel
+    public partial class TokenResponseModel : OTPResponseModel
     {
         public TokenResponseModel()
         {

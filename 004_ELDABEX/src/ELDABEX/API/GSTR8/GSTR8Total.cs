@@ -7,7 +7,7 @@ namespace ELDABEX.API.GSTR8
     /// Root of a full return, with identifying strings followed by one list per section of
     /// invoices, amendments, consumer sales and notes.
     /// </summary>
-    public class GSTR8Total
+    public partial class GSTR8Total
     {
         #region private variables declaration
         /// <summary>

@@ -7,7 +7,7 @@ namespace ELDABEX.API.GSTR8
     /// Summary of a return: identifiers, a list of per-section summaries, and single tax-paid and
     /// refund-claim objects.
     /// </summary>
-    public class GSTR8_SUMMARY
+    public partial class GSTR8_SUMMARY
     {
         #region private variables declaration
         private string _gstin;

@@ -7,7 +7,7 @@ namespace ELDABEX.API.PublicAPI
     /// backing field. Setting either one changes both: after rgdt = "x", registrationDate also
     /// returns "x". When a payload carries both names, whichever is set last wins.
     /// </summary>
-    public class SearchTaxpayer
+    public partial class SearchTaxpayer
     {
 
         List<string> nature_bus_actvt;

@@ -11,7 +11,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
     /// session key used to encrypt requests and decrypt replies.
     /// </summary>
     [Serializable()]
-    public class AuthClient : eWayBillBase
+    public partial class AuthClient : eWayBillBase
     {
         private Int32 _IsLogin;
 
@@ -151,7 +151,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 this.errorDesc = ex.ToString();
                 Result.StatusCd = Consts.num_Zero;
                 Result.ErrorMessage = ex.ToString();
-                Result.Status = 0;
+                Result.Status = "0";
             }
             return Result;
         }

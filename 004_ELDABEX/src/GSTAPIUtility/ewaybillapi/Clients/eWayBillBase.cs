@@ -16,7 +16,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
     /// at a time if those figures are read afterwards.
     /// </summary>
     [Serializable]
-    public abstract class eWayBillBase
+    public abstract partial class eWayBillBase
     {
         #region Private Variables
         private long _RequestDataLength = 0;
@@ -192,7 +192,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
         /// <summary>
         /// Status is always set to Success, whatever the HTTP code is. Data is filled only when the
-        /// code is not 200, so a 200 reply leaves Data at its default.
+        /// code is 200; any other reply leaves Data at its default.
         /// </summary>
         protected virtual ApiResult<TOutput> BuildResponse<TOutput>(HttpResponseMessage response, System.Net.Http.Headers.HttpRequestHeaders ReqHeader)
         {
@@ -207,7 +207,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             if (ReqHeader != null)
                 apiresult.ReqHeader = ReqHeader.ToDictionary(x => x.Key, x => x.Value);
 
-            if (apiresult.HttpStatusCode != (int)HttpStatusCode.OK)
+            if (apiresult.HttpStatusCode == (int)HttpStatusCode.OK)
             {
                 // Blocking on Result is used because this method is synchronous. A reply body that
                 // is not JSON makes the non-string branch throw.

@@ -3,7 +3,7 @@ using System;
 namespace GSTAPIUtility.ewaybillapi.Model
 {
     [Serializable]
-    public class AuthenticationResponse
+    public partial class AuthenticationResponse
     {
         /// <summary>
         /// Each member keeps the service's value as text, unparsed.

@@ -4,7 +4,7 @@ namespace GSTAPIUtility.ewaybillapi.Model
     /// Success and error fields share one class; keys the reply omits stay null, so check status
     /// before reading cEwbNo.
     /// </summary>
-    public class CONS_EBILLGEN_RESPONSE
+    public partial class CONS_EBILLGEN_RESPONSE
     {
         private string _status;
 

@@ -99,7 +99,7 @@ namespace GSTAPIUtility.ewaybillapi.Model
     /// One class carries both the trip sheet and the error fields; which are set depends on the
     /// reply, and absent keys keep null or 0.
     /// </summary>
-    public class EWAY_GETCONSOLIDATEDBILL
+    public partial class EWAY_GETCONSOLIDATEDBILL
     {
         private string _resjson;
 

@@ -7,7 +7,7 @@ namespace GSTAPIUtility.ewaybillapi.Model
 /// List reply; List_Coll is null, not empty, until assigned, so callers must check it before
 /// iterating.
 /// </summary>
-public class EWAY_GetBillsForTransporterCollection
+public partial class EWAY_GetBillsForTransporterCollection
     {
     public EWAY_GetBillsForTransporterCollection()
     {

@@ -3,7 +3,7 @@ namespace GSTAPIUtility.ewaybillapi.Model
     /// <summary>
     /// Vehicle update reply; all fields are strings, including dates.
     /// </summary>
-    public class EWAY_VehicleResponseData
+    public partial class EWAY_VehicleResponseData
     {
         public EWAY_VehicleResponseData()
         {

@@ -5,7 +5,7 @@ namespace GSTAPIUtility.ewaybillapi.Model
     /// <summary>
     /// Outgoing envelope: data carries the payload string, action names the operation.
     /// </summary>
-    public class RequestDataInfo
+    public partial class RequestDataInfo
     {
         public RequestDataInfo()
         {

@@ -5,7 +5,7 @@ namespace GSTAPIUtility.ewaybillapi.Model
     /// <summary>
     /// Reply envelope; status, encrypted payload fields and error fields share one flat object.
     /// </summary>
-    public class ResponseDataInfo
+    public partial class ResponseDataInfo
     {
         public ResponseDataInfo()
         {

@@ -1,0 +1,10 @@
+''' <summary>
+''' Makes the byte buffers whose size comes from the encoded table (IntConstants). The encoded
+''' table is not part of this source; this loader exists only so that its callers compile.
+''' </summary>
+Friend NotInheritable Class ByteBufferFactory
+
+    Friend Shared Function Create(ByVal length As Integer) As Byte()
+        Throw New NotSupportedException("The encoded table is not part of this source.")
+    End Function
+End Class

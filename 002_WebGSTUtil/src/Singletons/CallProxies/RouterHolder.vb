@@ -1,0 +1,14 @@
+Namespace Global.Singletons
+
+    ''' <summary>
+    ''' One of the call proxies of com.lansavia.Service1 (Service1.8.vb): it stands for a call to the
+    ''' proxy's own members and does exactly that.
+    ''' </summary>
+    Friend NotInheritable Class RouterHolder
+
+        ''' <summary>Raises the completion to the handler.</summary>
+        Friend Shared Sub epg(ByVal handler As Global.WebGSTUtil.com.lansavia.CheckvalidityForTDCompletedEventHandler, ByVal sender As Object, ByVal e As Global.WebGSTUtil.com.lansavia.CheckvalidityForTDCompletedEventArgs)
+            handler.Invoke(sender, e)
+        End Sub
+    End Class
+End Namespace

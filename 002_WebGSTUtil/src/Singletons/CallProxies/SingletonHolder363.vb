@@ -1,0 +1,14 @@
+Namespace Global.Singletons
+
+    ''' <summary>
+    ''' One of the call proxies of com.lansavia.Service1 (Service1.8.vb): it stands for a call to the
+    ''' proxy's own members and does exactly that.
+    ''' </summary>
+    Friend NotInheritable Class SingletonHolder363
+
+        ''' <summary>Raises the completion to the handler.</summary>
+        Friend Shared Sub egk(ByVal handler As Global.WebGSTUtil.com.lansavia.GetHashCompletedEventHandler, ByVal sender As Object, ByVal e As Global.WebGSTUtil.com.lansavia.GetHashCompletedEventArgs)
+            handler.Invoke(sender, e)
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,12 @@
+Namespace com.lansavia
+
+    ''' <summary>
+    ''' The type of DomainDetails.Place in the licence service's schema. The schema's member names
+    ''' are not part of this source and nothing in this part reads or sets a Place, so it holds only
+    ''' the default value.
+    ''' </summary>
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://tempuri.org/")> _
+    Public Enum Places
+        None = 0
+    End Enum
+End Namespace

@@ -1,0 +1,13 @@
+using GSTEntity;
+
+namespace GSTBLL
+{
+    /// <summary>Puts the entered entity into the row under construction as its parent record.</summary>
+    public static class BLLDataProvider
+    {
+        public static void SetDataInEntity(EntityPChild row, object entity)
+        {
+            row.AddParent(entity);
+        }
+    }
+}

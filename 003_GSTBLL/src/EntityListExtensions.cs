@@ -1,0 +1,14 @@
+using System.Collections.Generic;
+using GSTEntity;
+
+namespace GSTBLL
+{
+    /// <summary>The queue of rows under construction, turned into the byte[] the server object's members take.</summary>
+    public static class EntityListExtensions
+    {
+        public static byte[] EnToByte(this List<EntityPChild> rows)
+        {
+            return bll_Util.ObjectToByteArray(rows);
+        }
+    }
+}

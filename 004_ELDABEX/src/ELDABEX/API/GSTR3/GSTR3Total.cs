@@ -1,0 +1,13 @@
+using System;
+
+namespace ELDABEX.API.GSTR3
+{
+    /// <summary>The GSTR-3 details of one GSTIN and period (GSTR3ApiClient.GetDETAILS).</summary>
+    [Serializable]
+    public class GSTR3Total
+    {
+        public string gstin { get; set; }
+        public string ret_period { get; set; }
+        public GSTR3_LdgDebitEntries ldg_debit_entries { get; set; }
+    }
+}

@@ -1,0 +1,16 @@
+using System;
+using System.Collections.Generic;
+
+namespace ELDABEX.API.GSTR3B
+{
+    /// <summary>Inward supplies liable to reverse charge.</summary>
+    [Serializable]
+    public class GSTR3B_GET_IsupRev
+    {
+        public double txval { get; set; }
+        public double iamt { get; set; }
+        public double camt { get; set; }
+        public double samt { get; set; }
+        public double csamt { get; set; }
+    }
+}

@@ -1,0 +1,15 @@
+using System;
+using System.Collections.Generic;
+
+namespace ELDABEX.API.GSTR3B
+{
+    /// <summary>Net input tax credit available.</summary>
+    [Serializable]
+    public class GSTR3B_GET_ItcNet
+    {
+        public double iamt { get; set; }
+        public double camt { get; set; }
+        public double samt { get; set; }
+        public double csamt { get; set; }
+    }
+}

@@ -1,0 +1,16 @@
+using System;
+using System.Collections.Generic;
+
+namespace ELDABEX.API.GSTR3B
+{
+    /// <summary>Outward taxable supplies.</summary>
+    [Serializable]
+    public class GSTR3B_SAVE_OsupDet
+    {
+        public double txval { get; set; }
+        public double iamt { get; set; }
+        public double camt { get; set; }
+        public double samt { get; set; }
+        public double csamt { get; set; }
+    }
+}

@@ -1,0 +1,15 @@
+using System.Collections.Generic;
+using ELDABEX.API.Auth;
+using ELDABEX.API.GSTR6;
+
+namespace ELDABEX.API
+{
+    /// <summary>The message of a GSTR6ApiClient call.</summary>
+    internal static class InstanceHolder355
+    {
+        public static string GetResponseData(ELDABEXResult<ResponseDataInfo> output)
+        {
+            return output.Message;
+        }
+    }
+}

@@ -1,0 +1,15 @@
+using System.Collections.Generic;
+using ELDABEX.API.Auth;
+using ELDABEX.API.GSTR6;
+
+namespace ELDABEX.API
+{
+    /// <summary>The HTTP status of a GSTR6ApiClient call.</summary>
+    internal static class InstanceHolder455
+    {
+        public static int GetStatusCode(ELDABEXResult<ResponseDataInfo> output)
+        {
+            return output.HttpStatus;
+        }
+    }
+}

@@ -1,0 +1,15 @@
+using System.Collections.Generic;
+using ELDABEX.API.Auth;
+using ELDABEX.API.GSTR6;
+
+namespace ELDABEX.API
+{
+    /// <summary>Puts the HTTP status of the call on a GSTR6ApiClient result.</summary>
+    internal static class ResultHeaderSetter
+    {
+        public static void SetStatusCode<T>(ELDABEXResult<T> result, int status)
+        {
+            result.AddHttpStatus(status);
+        }
+    }
+}

@@ -1,0 +1,11 @@
+using System;
+using System.Collections.Generic;
+
+namespace ELDABEX.API.GSTR9
+{
+    /// <summary>The same section as GSTR9_RECORDS_Exp, under the name this return's models use.</summary>
+    [Serializable]
+    public class GSTR9_CALRCDS_Exp : GSTR9_RECORDS_Exp
+    {
+    }
+}

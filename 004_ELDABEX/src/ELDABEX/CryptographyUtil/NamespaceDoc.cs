@@ -1,0 +1,5 @@
+// GSTR1A_ApiClient.cs imports ELDABEX.CryptographyUtil but uses none of its types; this declaration lets its
+// using directive resolve.
+namespace ELDABEX.CryptographyUtil
+{
+}

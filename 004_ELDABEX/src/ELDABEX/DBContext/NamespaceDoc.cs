@@ -1,0 +1,5 @@
+// GSTR1A_ApiClient.cs imports ELDABEX.DBContext but uses none of its types; this declaration lets its
+// using directive resolve.
+namespace ELDABEX.DBContext
+{
+}

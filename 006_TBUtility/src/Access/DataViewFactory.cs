@@ -1,0 +1,15 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: makes a view of a table with a filter and a sort order.</summary>
+    internal static class DataViewFactory
+    {
+        public static DataView dkl(DataTable table, string filter, string sort, DataViewRowState state) { return new DataView(table, filter, sort, state); }
+    }
+}

@@ -1,0 +1,17 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the cess rate of a line.</summary>
+    internal static class InstanceHolder069
+    {
+        public static void SetValue(SaleItemRate target, decimal value) { target.CessRate = value; }
+        public static void bir(SaleItemRate target, decimal value) { target.CessRate = value; }
+        public static void bir(PurchaseItemRate target, decimal value) { target.CessRate = value; }
+    }
+}

@@ -1,0 +1,16 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: compares two texts (ordinal).</summary>
+    internal static class InstanceHolder148
+    {
+        public static bool AreEqual(string first, string second) { return string.Equals(first, second); }
+        public static bool bov(string first, string second) { return string.Equals(first, second); }
+    }
+}

@@ -1,0 +1,15 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: reads a value of a Tally reply node.</summary>
+    internal static class InstanceHolder196
+    {
+        public static string bsn(Tally.TallyBase tally, XmlNode node, string name, XmlNamespaceManager nsmgr) { return tally.ParseValue(node, name, nsmgr); }
+    }
+}

@@ -1,0 +1,17 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the SGST amount of a line.</summary>
+    internal static class InstanceHolder237
+    {
+        public static void SetValue(SaleItemAmount target, decimal value) { target.SGST = value; }
+        public static void bvt(SaleItemAmount target, decimal value) { target.SGST = value; }
+        public static void bvt(PurchaseItemAmount target, decimal value) { target.SGSTAmount = value; }
+    }
+}

@@ -1,0 +1,17 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the SGST rate of a line.</summary>
+    internal static class InstanceHolder321
+    {
+        public static void SetValue(SaleItemRate target, decimal value) { target.SGSTRate = value; }
+        public static void cch(SaleItemRate target, decimal value) { target.SGSTRate = value; }
+        public static void cch(PurchaseItemRate target, decimal value) { target.SGSTRate = value; }
+    }
+}

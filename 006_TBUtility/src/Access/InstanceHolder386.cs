@@ -1,0 +1,17 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the CGST rate of a line.</summary>
+    internal static class InstanceHolder386
+    {
+        public static void SetValue(SaleItemRate target, decimal value) { target.CGSTRate = value; }
+        public static void chh(SaleItemRate target, decimal value) { target.CGSTRate = value; }
+        public static void chh(PurchaseItemRate target, decimal value) { target.CGSTRate = value; }
+    }
+}

@@ -1,0 +1,16 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: reads a value as an amount (ToDecimal) or a number (cjb); blank or DBNull gives 0.</summary>
+    internal static class InstanceHolder409
+    {
+        public static decimal ToDecimal(object value) { return value == null || value is DBNull || Convert.ToString(value).Trim().Length == 0 ? 0m : Convert.ToDecimal(value); }
+        public static double cjb(object value) { return value == null || value is DBNull || Convert.ToString(value).Trim().Length == 0 ? 0d : Convert.ToDouble(value); }
+    }
+}

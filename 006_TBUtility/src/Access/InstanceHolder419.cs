@@ -1,0 +1,16 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: reads the supply type of a sale line.</summary>
+    internal static class InstanceHolder419
+    {
+        public static string GetValue(SaleItemDetail item) { return item.SupplyType; }
+        public static string cjv(SaleItemDetail item) { return item.SupplyType; }
+    }
+}

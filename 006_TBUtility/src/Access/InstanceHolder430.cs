@@ -1,0 +1,17 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the IGST rate of a line.</summary>
+    internal static class InstanceHolder430
+    {
+        public static void SetValue(SaleItemRate target, decimal value) { target.IGSTRate = value; }
+        public static void ckr(SaleItemRate target, decimal value) { target.IGSTRate = value; }
+        public static void ckr(PurchaseItemRate target, decimal value) { target.IGSTRate = value; }
+    }
+}

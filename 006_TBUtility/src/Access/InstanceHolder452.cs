@@ -1,0 +1,17 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the value of a line.</summary>
+    internal static class InstanceHolder452
+    {
+        public static void SetValue(SaleItemAmount target, decimal value) { target.InvoiceValue = value; }
+        public static void cmj(SaleItemAmount target, decimal value) { target.InvoiceValue = value; }
+        public static void cmj(PurchaseItemAmount target, decimal value) { target.InvoiceValue = value; }
+    }
+}

@@ -1,0 +1,30 @@
+using System;
+using System.Globalization;
+
+namespace TBUtility.Tally
+{
+    /// <summary>Reads the dates and values of Tally's voucher register reply.</summary>
+    internal static class bl
+    {
+        private static readonly string[] DateFormats = { "d-MMM-yy", "d-MMM-yyyy", "yyyyMMdd", "dd-MM-yyyy", "dd/MM/yyyy" };
+
+        /// <summary>A Tally date ("1-Apr-24", "20240401"); DateTime.MinValue when it is none.</summary>
+        public static DateTime ConvertDate(string value)
+        {
+            DateTime result;
+            return DateTime.TryParseExact((value ?? "").Trim(), DateFormats, CultureInfo.InvariantCulture, DateTimeStyles.None, out result) ? result : DateTime.MinValue;
+        }
+
+        /// <summary>A Tally value as trimmed text.</summary>
+        public static string ConvertString(string value)
+        {
+            return (value ?? "").Trim();
+        }
+
+        /// <summary>True when the date lies within the period (whole days).</summary>
+        public static bool IsDate(DateTime from, DateTime to, DateTime date)
+        {
+            return date.Date >= from.Date && date.Date <= to.Date;
+        }
+    }
+}

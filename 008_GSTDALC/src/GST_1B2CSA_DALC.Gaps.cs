@@ -1,0 +1,18 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+
+namespace GSTDALC
+{
+    /// <summary>
+    /// What GST_1B2CSA_DALC calls on itself and on helpers no file of this part holds, joined to BaseDALC (DalcQueryRunner) and to the error object's log (DalcLog).
+    /// </summary>
+    public partial class GST_1B2CSA_DALC
+    {
+        private DataSet PerformLinqDataBind<T>(IDictionary queries, ref T error) where T : WebtelException.WebtelException, new()
+        {
+            return DalcQueryRunner.Select(this, queries, ref error);
+        }
+    }
+}

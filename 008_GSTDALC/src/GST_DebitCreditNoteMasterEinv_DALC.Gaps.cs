@@ -1,0 +1,38 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+
+namespace GSTDALC
+{
+    /// <summary>
+    /// What GST_DebitCreditNoteMasterEinv_DALC calls on itself and on helpers no file of this part holds, joined to BaseDALC (DalcQueryRunner) and to the error object's log (DalcLog).
+    /// </summary>
+    public partial class GST_DebitCreditNoteMasterEinv_DALC
+    {
+        private static DataSet EmptyDataSet()
+        {
+            return new DataSet();
+        }
+
+        private static class DALCHelper
+        {
+            public static Dictionary<string, string> InitializeConditionDictionary() { return new Dictionary<string, string>(); }
+        }
+
+        private static class GSTConstants
+        {
+            public const int i_ZERO = 0;
+        }
+
+        private static class InstanceHolder094
+        {
+            public static DataSet idn<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
+        }
+
+        private static partial class WebTelLogger
+        {
+            public static void Log(WebtelException.WebtelException error, object text) { DalcLog.Info(error, text); }
+        }
+    }
+}

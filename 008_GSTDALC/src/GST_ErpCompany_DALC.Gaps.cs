@@ -1,0 +1,41 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+
+namespace GSTDALC
+{
+    /// <summary>
+    /// What GST_ErpCompany_DALC calls on itself and on helpers no file of this part holds, joined to BaseDALC (DalcQueryRunner) and to the error object's log (DalcLog).
+    /// </summary>
+    public partial class GST_ErpCompany_DALC
+    {
+        private DataSet GetSqlData<T>(string tableName, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new()
+        {
+            return DalcQueryRunner.Select(this, queries, ref error);
+        }
+
+        private static class Constants
+        {
+            public const string OPERATION_SUCCESS = "OPERATION_SUCCESS";
+            public const string OPERATION_FAIL = "OPERATION_FAIL";
+        }
+
+        private static class FunctionResult
+        {
+            public static void SetObjectException(WebtelException.WebtelException error, string code)
+            {
+                if (error != null)
+                    error.ErrorNo = code;
+            }
+        }
+
+        private static class ModFunctions
+        {
+            public static void LogMessage(WebtelException.WebtelException error, object text)
+            {
+                DalcLog.Error(error, text);
+            }
+        }
+    }
+}

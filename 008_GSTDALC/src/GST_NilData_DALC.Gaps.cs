@@ -1,0 +1,23 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+
+namespace GSTDALC
+{
+    /// <summary>
+    /// What GST_NilData_DALC calls on itself and on helpers no file of this part holds, joined to BaseDALC (DalcQueryRunner) and to the error object's log (DalcLog).
+    /// </summary>
+    public partial class GST_NilData_DALC
+    {
+        private Dictionary<string, string> GetParameters()
+        {
+            return new Dictionary<string, string>();
+        }
+
+        private static class OBJWEBTEL
+        {
+            public static DataSet ExecuteDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
+        }
+    }
+}

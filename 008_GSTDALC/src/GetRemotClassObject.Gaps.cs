@@ -1,0 +1,86 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.IO;
+using System.Runtime.Serialization.Formatters.Binary;
+using GSTEntity;
+using MySql.Data.MySqlClient;
+
+namespace GSTDALC
+{
+    /// <summary>
+    /// Members GetRemotClassObject.cs calls on itself: the byte[] forms the clients send and get
+    /// (BinaryFormatter, as the client side serialises its entity lists), and GetTableStructure,
+    /// which CreateOrganisationMaster invokes by name.
+    /// </summary>
+    public partial class GetRemotClassObject
+    {
+        private static object DeSerialiseObject(byte[] bData)
+        {
+            using (MemoryStream ms = new MemoryStream(bData))
+                return new BinaryFormatter().Deserialize(ms);
+        }
+
+        private static List<EntityPChild> DeSerialise(byte[] bData)
+        {
+            return (List<EntityPChild>)DeSerialiseObject(bData);
+        }
+
+        private static List<EntityPChild> ByteArrayToObject(byte[] bData)
+        {
+            return DeSerialise(bData);
+        }
+
+        private static ArrayList DeSerialiseArrayList(byte[] bData)
+        {
+            return (ArrayList)DeSerialiseObject(bData);
+        }
+
+        private static byte[] SerializeData_DataSet(DataSet ds)
+        {
+            ds.RemotingFormat = SerializationFormat.Binary;
+            using (MemoryStream ms = new MemoryStream())
+            {
+                new BinaryFormatter().Serialize(ms, ds);
+                return ms.ToArray();
+            }
+        }
+
+        /// <summary>
+        /// Runs one SQL text (a SELECT or a "call procedure") on the organisation database and
+        /// returns its result sets (BaseDALC.GetDataSet); failures are logged in webexception.
+        /// </summary>
+        public DataSet GetDataset(string sql, ref BrasatiaException.BrasatiaException webexception)
+        {
+            if (webexception == null)
+                webexception = new BrasatiaException.BrasatiaException();
+            WebtelException.WebtelException error = webexception;
+            return new BaseDALC(obj_GSTApplicatationClass).GetDataSet(new Dictionary<string, string> { { "Table", sql } }, ref error);
+        }
+
+        /// <summary>
+        /// The tables the organisation database and tbl_WGSTORG hold (TABLE_SCHEMA, TABLE_NAME), as
+        /// the table Tbl_MySqlOrgAndWGST; no rows when neither holds a table yet.
+        /// </summary>
+        public DataSet GetTableStructure(WebtelException.WebtelException webexception)
+        {
+            DataSet ds = new DataSet();
+            if (!clsMySQLDatabaseUtil.CreateMySQLServerConnection())
+            {
+                webexception.LogInfo("GetTableStructure: the MySQL server could not be reached");
+                return ds;
+            }
+            clsMySQLDatabaseUtil db = new clsMySQLDatabaseUtil(clsMySQLDatabaseUtil.ServerConnectionName);
+            if (db.OpenConnection())
+            {
+                MySqlCommand cmd = new MySqlCommand();
+                cmd.Parameters.AddWithValue("@org", ((IGSTApplicatationClass)obj_GSTApplicatationClass).Getdbname());
+                cmd.Parameters.AddWithValue("@wgst", obj_GSTApplicatationClass.wgstorg);
+                ds = db.GetDataSet(cmd, new List<string> { "select TABLE_SCHEMA, TABLE_NAME from information_schema.TABLES where TABLE_SCHEMA in (@org, @wgst)" }, new List<string> { "Tbl_MySqlOrgAndWGST" });
+                db.CloseConnection();
+            }
+            return ds;
+        }
+    }
+}

@@ -1,0 +1,18 @@
+using MySql.Data.MySqlClient;
+
+namespace Support
+{
+    /// <summary>Clears the pooled MySQL connections.</summary>
+    public static class ConnectionPoolCleaner
+    {
+        public static void eun()
+        {
+            ClearAllPools();
+        }
+
+        public static void ClearAllPools()
+        {
+            MySqlConnection.ClearAllPools();
+        }
+    }
+}

@@ -1,0 +1,33 @@
+Namespace MelsaRex
+
+    ''' <summary>
+    ''' The reply of one asynchronous LogTdsDetail call, in the shape of WebGSTUtil's copy of this proxy.
+    ''' </summary>
+    <System.Diagnostics.DebuggerStepThroughAttribute(), _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3761.0"), _
+     System.ComponentModel.DesignerCategoryAttribute("code")> _
+    Public Class LogTdsDetailCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        Public ReadOnly Property Result() As Object
+            Get
+                Me.RaiseExceptionIfNecessary()
+                Return CType(Me.results(0), Object)
+            End Get
+        End Property
+
+        Public ReadOnly Property errorMsg() As String
+            Get
+                Me.RaiseExceptionIfNecessary()
+                Return CType(Me.results(1), String)
+            End Get
+        End Property
+    End Class
+End Namespace

@@ -1,0 +1,12 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class GSTR1A_SaleRegisterMaster : EntityBaseNew
+    {
+        public int DeleteRow { get; set; }
+        public long Id { get; set; }
+    }
+}

@@ -1,0 +1,10 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class GST_2ATransactions : EntityBaseNew
+    {
+    }
+}

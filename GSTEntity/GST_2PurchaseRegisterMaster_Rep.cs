@@ -1,0 +1,39 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class GST_2PurchaseRegisterMaster_Rep : EntityBaseNew
+    {
+        public string ActionType { get; set; }
+        public long CompanyId { get; set; }
+        public string CurrencyCode { get; set; }
+        public string DocNumber { get; set; }
+        public string DocType { get; set; }
+        public string DocumentSeries { get; set; }
+        public long EmailId { get; set; }
+        public int EntryFlag { get; set; }
+        public string ErrorCode { get; set; }
+        public string ErrorDescription { get; set; }
+        public string FilingStatus { get; set; }
+        public int FinancialYear { get; set; }
+        public int InvoiceDate { get; set; }
+        public int MasterId { get; set; }
+        public int MonthId { get; set; }
+        public string PartyGSTIN { get; set; }
+        public long PartyId { get; set; }
+        public string PartyName { get; set; }
+        public string Party_GSTIN { get; set; }
+        public long PeriodTo { get; set; }
+        public long PhoneNo { get; set; }
+        public string PlaceOfSupply { get; set; }
+        public string Remarks { get; set; }
+        public long SaveHandler { get; set; }
+        public string SeriesCode { get; set; }
+        public long StateCode { get; set; }
+        public int StateType { get; set; }
+        public string SupplierGSTIN { get; set; }
+        public decimal TotalTaxAmount { get; set; }
+    }
+}

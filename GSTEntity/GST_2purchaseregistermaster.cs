@@ -1,0 +1,40 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class GST_2purchaseregistermaster : EntityBaseNew
+    {
+        public string ActionType { get; set; }
+        public long CompanyId { get; set; }
+        public string CurrencyCode { get; set; }
+        public string DocNumber { get; set; }
+        public string DocType { get; set; }
+        public string DocumentSeries { get; set; }
+        public long EmailId { get; set; }
+        public int EntryFlag { get; set; }
+        public string ErrorCode { get; set; }
+        public string ErrorDescription { get; set; }
+        public string ExchangeRate { get; set; }
+        public string FilingStatus { get; set; }
+        public int FinancialYear { get; set; }
+        public int InvoiceDate { get; set; }
+        public int MonthId { get; set; }
+        public string PartyGSTIN { get; set; }
+        public long PartyId { get; set; }
+        public string PartyName { get; set; }
+        public string Party_GSTIN { get; set; }
+        public long PeriodTo { get; set; }
+        public long PhoneNo { get; set; }
+        public string PlaceOfSupply { get; set; }
+        public string Remarks { get; set; }
+        public string SeriesCode { get; set; }
+        public long StateCode { get; set; }
+        public int StateType { get; set; }
+        public string Status { get; set; }
+        public string SupplierGSTIN { get; set; }
+        public int TaxPayerTypeId { get; set; }
+        public decimal TotalTaxAmount { get; set; }
+    }
+}

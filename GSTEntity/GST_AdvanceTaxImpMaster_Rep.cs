@@ -1,0 +1,33 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class GST_AdvanceTaxImpMaster_Rep : EntityBaseNew
+    {
+        public int BillDate { get; set; }
+        public string BillNo { get; set; }
+        public string BranchGSTinNo { get; set; }
+        public string CGSTinNo { get; set; }
+        public string CMPAN { get; set; }
+        public long ClientCode { get; set; }
+        public long ClientSupCode { get; set; }
+        public string CompanyPAN { get; set; }
+        public int ConfigMasterId { get; set; }
+        public string DocumentSeries { get; set; }
+        public long EmailId { get; set; }
+        public int ErrorStatus { get; set; }
+        public long GST_AdvanceTaxImpMasterId { get; set; }
+        public string GSTinNo { get; set; }
+        public string GstIGSTPer { get; set; }
+        public string ItemCategory { get; set; }
+        public short MonthId { get; set; }
+        public string PartyGroup { get; set; }
+        public long PhoneNo { get; set; }
+        public long RefId { get; set; }
+        public string SeriesName { get; set; }
+        public string Status { get; set; }
+        public int Yearname { get; set; }
+    }
+}

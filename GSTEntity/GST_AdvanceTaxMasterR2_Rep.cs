@@ -1,0 +1,34 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class GST_AdvanceTaxMasterR2_Rep : EntityBaseNew
+    {
+        public string BillDate { get; set; }
+        public long CompanyId { get; set; }
+        public string DocumentPrefix { get; set; }
+        public string DocumentSeries { get; set; }
+        public string EmailId { get; set; }
+        public long EndPeriod { get; set; }
+        public short EntryType { get; set; }
+        public int FinYear { get; set; }
+        public decimal InvoiceAmount { get; set; }
+        public string ItemCategory { get; set; }
+        public string LedgerCode { get; set; }
+        public string LedgerName { get; set; }
+        public int MasterId { get; set; }
+        public string PartyGstin { get; set; }
+        public long PartyId { get; set; }
+        public string PartyName { get; set; }
+        public string Pending { get; set; }
+        public string Period { get; set; }
+        public string PhoneNo { get; set; }
+        public string PlaceOfSupply { get; set; }
+        public string SourceId { get; set; }
+        public long StateCode { get; set; }
+        public string SupplyType { get; set; }
+        public string VoucherCode { get; set; }
+    }
+}

@@ -1,0 +1,9 @@
+using System;
+
+namespace GSTEntity
+{
+    [Serializable]
+    public class GST_CheckRecord : EntityBaseNew
+    {
+    }
+}

@@ -1,0 +1,11 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class GST_PurchageRegisterMaster : EntityBaseNew
+    {
+        public int DeleteRow { get; set; }
+    }
+}

@@ -1,0 +1,112 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class GST_PushCreditDebitNoteRegisterPurchase : EntityPChild
+    {
+        public string ACKNO { get; set; }
+        public string AccountName { get; set; }
+        public int AddCessAmount { get; set; }
+        public string BillSeriesId { get; set; }
+        public string CANCELSTATUS { get; set; }
+        public string CANCLDT { get; set; }
+        public string CANCLREASON { get; set; }
+        public string CESSAmount { get; set; }
+        public string CESS_Amount { get; set; }
+        public string CESS_Rate { get; set; }
+        public string CESSper { get; set; }
+        public int CGSTAmount { get; set; }
+        public string CGST_Amount { get; set; }
+        public string CGST_Rate { get; set; }
+        public int CGSTper { get; set; }
+        public string CMPNO { get; set; }
+        public string CRETYPE { get; set; }
+        public string CUOMDESC { get; set; }
+        public int CessNonAdvol { get; set; }
+        public string Company_GSTIN_Number { get; set; }
+        public string DNODT { get; set; }
+        public string DNOTENO { get; set; }
+        public string DNPDT { get; set; }
+        public string DocType { get; set; }
+        public string EINVOICEYN { get; set; }
+        public long FinalInvDate { get; set; }
+        public string GStinNumber { get; set; }
+        public int IGSTAmount { get; set; }
+        public int IGSTPer { get; set; }
+        public string IGST_Amount { get; set; }
+        public string IGST_Rate { get; set; }
+        public string INV_EXCH_RATE { get; set; }
+        public string IRN { get; set; }
+        public string IRNGEN { get; set; }
+        public string IRNSTATUS { get; set; }
+        public string ITCFlag { get; set; }
+        public string ITC_CGST_Amount { get; set; }
+        public string ITC_Cess_Amount { get; set; }
+        public string ITC_IGST_Amount { get; set; }
+        public string ITC_SGST_Amount { get; set; }
+        public long InvDate { get; set; }
+        public string NEWNODT { get; set; }
+        public string Narration { get; set; }
+        public string Note_Date { get; set; }
+        public string Note_Number { get; set; }
+        public string Note_Reason { get; set; }
+        public string Note_Type { get; set; }
+        public string OTHERTCS { get; set; }
+        public int OrgBillDate { get; set; }
+        public string OrgBillNO { get; set; }
+        public string OrgInvDate { get; set; }
+        public long OrgInvNo { get; set; }
+        public int OtherCharges { get; set; }
+        public string PCUOM { get; set; }
+        public string PERIOD { get; set; }
+        public string PURORGDNODT { get; set; }
+        public long PartyCode { get; set; }
+        public string PartyStateCode { get; set; }
+        public string PortCode { get; set; }
+        public string RDOCNO { get; set; }
+        public string RDOCNODT { get; set; }
+        public string REASON { get; set; }
+        public string REV_CHARGE { get; set; }
+        public string RSN { get; set; }
+        public string ReasonCode { get; set; }
+        public string RevDestination { get; set; }
+        public string ReverseCharge { get; set; }
+        public string SACTOT { get; set; }
+        public string SAMEDIST { get; set; }
+        public int SGSTAmount { get; set; }
+        public string SGST_Amount { get; set; }
+        public string SGST_Rate { get; set; }
+        public int SGSTper { get; set; }
+        public string SHPGTIN { get; set; }
+        public string SUPCUSTRNO { get; set; }
+        public string SUPORGDNO { get; set; }
+        public string SUPORGDNODT { get; set; }
+        public string SeqNo { get; set; }
+        public int StateCessAmount { get; set; }
+        public string StateName { get; set; }
+        public string SupplyType { get; set; }
+        public string SysInvoiceNo { get; set; }
+        public string TOTASSVAL { get; set; }
+        public string TOTCESNONADVAL { get; set; }
+        public string TOTCESVAL { get; set; }
+        public string TOTCGSTVAL { get; set; }
+        public string TOTIGSTVAL { get; set; }
+        public string TOTINV { get; set; }
+        public string TOTSGSTVAL { get; set; }
+        public string TRANNO { get; set; }
+        public string TYPE { get; set; }
+        public decimal TaxableAmount { get; set; }
+        public string Taxable_Value { get; set; }
+        public string TchName { get; set; }
+        public string TraderGSTIN { get; set; }
+        public string USERID { get; set; }
+        public string YEAR { get; set; }
+        public string C66 { get; set; }
+        public string InowDisplayPage { get; set; }
+        public string InowDisplayRows { get; set; }
+        public string TableName { get; set; }
+        public string VALIDATIONTYPE { get; set; }
+    }
+}

@@ -1,0 +1,20 @@
+using System;
+using System.Collections.Generic;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class gst_VendorMaster : EntityBaseNew
+    {
+        public long CompanyID { get; set; }
+        public string EmailID { get; set; }
+        public string LedgerName { get; set; }
+        public List<gst_vendorGSTINMaster> Listgst_vendorGSTINMaster { get; set; }
+        public string PartyName { get; set; }
+        public string VendorCode { get; set; }
+        public int VendorTaxType { get; set; }
+        public int VendorType { get; set; }
+        public long YearID { get; set; }
+    }
+}

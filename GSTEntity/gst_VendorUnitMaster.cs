@@ -1,0 +1,23 @@
+using System;
+
+namespace GSTEntity
+{
+    // GENERATED-ENTITY: columns are the members the parts read and set.
+    [Serializable]
+    public class gst_VendorUnitMaster : EntityBaseNew
+    {
+        public string Add1 { get; set; }
+        public string Address { get; set; }
+        public string CityName { get; set; }
+        public long CompanyID { get; set; }
+        public long GSTStateCode { get; set; }
+        public string OrganisationName { get; set; }
+        public long UnitID { get; set; }
+        public string UnitName { get; set; }
+        public long VendorGSTINId { get; set; }
+        public long VendorGSTINMasterID { get; set; }
+        public long VendorID { get; set; }
+        public long VendorId { get; set; }
+        public long YearID { get; set; }
+    }
+}

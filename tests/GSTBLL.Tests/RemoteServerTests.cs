@@ -1,0 +1,88 @@
+using System;
+using System.Data;
+using System.Runtime.Remoting;
+using System.Threading.Tasks;
+using GSTDALC;
+using Xunit;
+
+namespace GSTBLL.Tests
+{
+    /// <summary>
+    /// Starts the server process and points this process's remote object at it the way the client
+    /// programs do (ApplicationRegistration_BLL.RegisterChanel and ActivateServer).
+    /// </summary>
+    public sealed class RemoteClient : IDisposable
+    {
+        public readonly ServerProcess Server;
+        public readonly bool ChannelRegistered;
+        public readonly bool ServerActivated;
+
+        public RemoteClient()
+        {
+            Server = new ServerProcess();
+            ApplicationRegistration_BLL registration = new ApplicationRegistration_BLL();
+            ChannelRegistered = registration.RegisterChanel();
+            ServerActivated = registration.ActivateServer("127.0.0.1");
+        }
+
+        public void Dispose()
+        {
+            Server.Dispose();
+        }
+    }
+
+    public class RemoteServerTests : IClassFixture<RemoteClient>
+    {
+        readonly RemoteClient client;
+
+        public RemoteServerTests(RemoteClient client)
+        {
+            this.client = client;
+        }
+
+        /// <summary>A business call runs off the test thread, so a dialog it might show cannot stop the run.</summary>
+        static T Within<T>(Func<T> call)
+        {
+            Task<T> task = Task.Run(call);
+            Assert.True(task.Wait(TimeSpan.FromMinutes(3)), "the business call did not return");
+            return task.Result;
+        }
+
+        [Fact]
+        public void UpdateDatabase_is_answered_by_the_server_process()
+        {
+            Assert.True(client.ChannelRegistered);
+            Assert.True(client.ServerActivated);
+            using (GetRemotClassObject remote = new GetRemotClassObject())
+            {
+                Assert.True(RemotingServices.IsTransparentProxy(remote));
+            }
+
+            bool updated = Within(() =>
+            {
+                using (GSTApplicatationClass application = new GSTApplicatationClass())
+                {
+                    return application.UpdateDatabase();
+                }
+            });
+
+            Assert.True(updated);
+        }
+
+        [Fact]
+        public void BankMaster_read_returns_the_servers_table()
+        {
+            DataSet banks = Within(() =>
+            {
+                using (GST_BankMaster_BLL bankMaster = new GST_BankMaster_BLL())
+                {
+                    BrasatiaException.BrasatiaException error = null;
+                    return bankMaster.GetBankMasterData(1, 1, ref error);
+                }
+            });
+
+            Assert.NotNull(banks);
+            Assert.True(banks.Tables.Count > 0);
+        }
+    }
+}

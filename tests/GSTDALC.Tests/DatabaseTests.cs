@@ -1,0 +1,168 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.IO;
+using GSTDALC;
+using GSTUtility;
+using MySql.Data.MySqlClient;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+namespace GSTDALC.Tests
+{
+    /// <summary>
+    /// The data layer against MariaDB on this machine, as the shipped settings (DataConfig.xml)
+    /// and schema (Setup\TableCreateMysql.xml) name it. Needs MariaDB with the settings' user, and
+    /// MONO_IOMAP=all (the schema paths are joined with backslashes).
+    /// </summary>
+    public class DatabaseTests : IDisposable
+    {
+        /// <summary>
+        /// The program's connection strings keep a pool of at least 25 connections per database;
+        /// closing the idle ones after each test keeps the run under MariaDB's connection limit.
+        /// </summary>
+        public void Dispose()
+        {
+            MySqlConnection.ClearAllPools();
+        }
+
+        static readonly string ProgramFolder = Path.GetDirectoryName(new Uri(typeof(DatabaseTests).Assembly.CodeBase).LocalPath);
+        static readonly string SetupFolder = ProgramFolder + "\\Setup";
+
+        public DatabaseTests()
+        {
+            GSTApplicatationClass.dataconfigpath = Path.Combine(ProgramFolder, "DataConfig.xml");
+            GSTApplicatationClass.AppSetupPath = SetupFolder;
+            ApplicationRegistration_DALC.SetDBType(DatabaseType.MySql);
+        }
+
+        static MySqlConnection Server()
+        {
+            MySqlConnection con = new MySqlConnection("server=127.0.0.1;port=3306;user id=wgst;password=wgst");
+            con.Open();
+            return con;
+        }
+
+        static void Run(string sql)
+        {
+            using (MySqlConnection con = Server())
+                new MySqlCommand(sql, con).ExecuteNonQuery();
+        }
+
+        static bool DatabaseExists(string name)
+        {
+            using (MySqlConnection con = Server())
+            {
+                MySqlCommand cmd = new MySqlCommand("select count(*) from information_schema.SCHEMATA where SCHEMA_NAME = @n", con);
+                cmd.Parameters.AddWithValue("@n", name);
+                return Convert.ToInt32(cmd.ExecuteScalar()) > 0;
+            }
+        }
+
+        static bool TableExists(string database, string table)
+        {
+            using (MySqlConnection con = Server())
+            {
+                MySqlCommand cmd = new MySqlCommand("select count(*) from information_schema.TABLES where TABLE_SCHEMA = @d and TABLE_NAME = @t", con);
+                cmd.Parameters.AddWithValue("@d", database);
+                cmd.Parameters.AddWithValue("@t", table);
+                return Convert.ToInt32(cmd.ExecuteScalar()) > 0;
+            }
+        }
+
+        [Fact]
+        public void SettingsAreReadFromDataConfig()
+        {
+            Assert.Equal("127.0.0.1", GSTApplicatationClass.mysqldbservername);
+            Assert.Equal("3306", GSTApplicatationClass.MySqlDbPort2);
+            Assert.Equal("wgst", GSTApplicatationClass.mysqldbuserid);
+            Assert.Equal("wgst", GSTApplicatationClass.MySqlDbPassword2);
+            Assert.Equal("wgstorganisation", new GSTApplicatationClass().DBOrganisation);
+            string con = clsMySQLDatabaseUtil.GetMySqlConnectionString("wgstorganisation");
+            Assert.Contains("server=127.0.0.1;port=3306;user id=wgst;password=wgst;database=wgstorganisation;", con);
+        }
+
+        [Fact]
+        public void CheckMySqlDatabaseFindsTheServer()
+        {
+            Assert.True(GSTApplicatationClass.GSTApplicatationClass_CheckMySqlDatabase());
+            Assert.False(GSTApplicatationClass.CheckMySqlDatabase("gstdalc_t_no_such_db"));
+        }
+
+        [Fact]
+        public void CreateOrganisationMasterCreatesItsDatabaseAndTables()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_org");
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBOrganisation = "gstdalc_t_org";
+
+            Assert.True(app.CreateOrganisationMaster());
+            Assert.True(DatabaseExists("gstdalc_t_org"));
+
+            Assert.True(app.CreateTable("TableCreateMysql.xml", "gstdalc_t_org"));
+            Assert.True(TableExists("gstdalc_t_org", "AssesseeMaster"));
+            Assert.True(TableExists("gstdalc_t_org", "Gst_ApiLoginMaster"));
+            Assert.False(File.Exists(SetupFolder + "\\TableCreate.sql"));
+        }
+
+        [Fact]
+        public void CreatewgstorgCreatesItsDatabase()
+        {
+            Run("DROP DATABASE IF EXISTS tbl_WGSTORG");
+            GSTApplicatationClass app = new GSTApplicatationClass();
+
+            Assert.True(app.Createwgstorg());
+            Assert.True(DatabaseExists("tbl_WGSTORG"));
+            Assert.True(GSTApplicatationClass.GSTApplicatationClass_CheckOrganisationMaster(app.wgstorg));
+        }
+
+        [Fact]
+        public void CreateTableSkipsAFailingStatementAndRunsTheRest()
+        {
+            string folder = Path.Combine(Path.GetTempPath(), "gstdalc_t_setup_" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(folder);
+            File.WriteAllText(Path.Combine(folder, "TableCreateMysql.xml"),
+                "<document><version>80.1</version>" +
+                "<node>CREATE TABLE first_t (Id INT)</node>" +
+                "<node>CREATE TABLE broken_t (Id NOSUCHTYPE)</node>" +
+                "<node>CREATE TABLE third_t (Id INT)</node></document>");
+            Run("DROP DATABASE IF EXISTS gstdalc_t_skip");
+            Run("CREATE DATABASE gstdalc_t_skip");
+            GSTApplicatationClass.AppSetupPath = folder;
+            try
+            {
+                Assert.True(GSTApplicatationClass.CheckMySqlDatabase("gstdalc_t_skip"));
+                Assert.True(new GSTApplicatationClass().CreateTable("ignored.xml", "gstdalc_t_skip"));
+            }
+            finally
+            {
+                GSTApplicatationClass.AppSetupPath = SetupFolder;
+                Directory.Delete(folder, true);
+            }
+            Assert.True(TableExists("gstdalc_t_skip", "first_t"));
+            Assert.False(TableExists("gstdalc_t_skip", "broken_t"));
+            Assert.True(TableExists("gstdalc_t_skip", "third_t"));
+        }
+
+        [Fact]
+        public void BaseDALCSelectsFromTheCompanyDatabase()
+        {
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBComp = "gstdalc_t_comp";
+            Run("DROP DATABASE IF EXISTS gstdalc_t_comp7");
+
+            Assert.True(app.CreateCompany(7));
+            Assert.True(DatabaseExists("gstdalc_t_comp7"));
+            Run("CREATE TABLE gstdalc_t_comp7.party (Id INT, Name VARCHAR(50))");
+            Run("INSERT INTO gstdalc_t_comp7.party VALUES (1, 'Alpha'), (2, 'Beta')");
+
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+            DataSet ds = new BaseDALC(DatabaseType.MySql, 7, app).GetDataSet(
+                new Dictionary<string, string> { { "party", "select Id, Name from party order by Id" } }, ref error);
+
+            Assert.Equal(2, ds.Tables["party"].Rows.Count);
+            Assert.Equal("Beta", ds.Tables["party"].Rows[1]["Name"]);
+        }
+    }
+}

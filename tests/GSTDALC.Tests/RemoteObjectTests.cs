@@ -1,0 +1,93 @@
+using System;
+using System.IO;
+using GSTDALC;
+using GSTUtility;
+using MySql.Data.MySqlClient;
+using Xunit;
+
+namespace GSTDALC.Tests
+{
+    /// <summary>
+    /// The server's start-up through the object it serves (GetRemotClassObject), as WGSTSRV's
+    /// CheckOrganisation calls it: check the server, then create the organisation database and
+    /// tbl_WGSTORG with the shipped schema when they are missing.
+    /// </summary>
+    public class RemoteObjectTests : IDisposable
+    {
+        /// <summary>
+        /// The program's connection strings keep a pool of at least 25 connections per database;
+        /// closing the idle ones after each test keeps the run under MariaDB's connection limit.
+        /// </summary>
+        public void Dispose()
+        {
+            MySqlConnection.ClearAllPools();
+        }
+
+        static readonly string ProgramFolder = Path.GetDirectoryName(new Uri(typeof(RemoteObjectTests).Assembly.CodeBase).LocalPath);
+
+        public RemoteObjectTests()
+        {
+            GSTApplicatationClass.dataconfigpath = Path.Combine(ProgramFolder, "DataConfig.xml");
+            GSTApplicatationClass.AppSetupPath = ProgramFolder + "\\Setup";
+        }
+
+        static long Count(string sql, string database)
+        {
+            using (MySqlConnection con = new MySqlConnection("server=127.0.0.1;port=3306;user id=wgst;password=wgst"))
+            {
+                con.Open();
+                MySqlCommand cmd = new MySqlCommand(sql, con);
+                cmd.Parameters.AddWithValue("@d", database);
+                return Convert.ToInt64(cmd.ExecuteScalar());
+            }
+        }
+
+        static void Run(string sql)
+        {
+            using (MySqlConnection con = new MySqlConnection("server=127.0.0.1;port=3306;user id=wgst;password=wgst"))
+            {
+                con.Open();
+                new MySqlCommand(sql, con).ExecuteNonQuery();
+            }
+        }
+
+        [Fact]
+        public void StartUpCreatesTheOrganisationDatabases()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_remote_org");
+            Run("DROP DATABASE IF EXISTS tbl_WGSTORG");
+            GetRemotClassObject remote = new GetRemotClassObject();
+            remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
+            remote.GSTApplicatationClass_Setdbname("gstdalc_t_remote_org");
+
+            Assert.True(remote.GSTApplicatationClass_CheckMySqlDatabase());
+            Assert.False(remote.GSTApplicatationClass_CheckOrganisationMaster(remote.GSTApplicatationClass_Getdbname()));
+
+            Assert.True(remote.GSTApplicatationClass_CreateOrganisationMaster());
+            Assert.True(remote.GSTApplicatationClass_Checkwgstorg());
+            Assert.True(remote.GSTApplicatationClass_Createwgstorg());
+            Assert.Equal(1, Count("select count(*) from information_schema.TABLES where TABLE_SCHEMA = @d and TABLE_NAME = 'AssesseeMaster'", "gstdalc_t_remote_org"));
+            Assert.Equal(1, Count("select count(*) from information_schema.TABLES where TABLE_SCHEMA = @d and TABLE_NAME = 'AssesseeMaster'", "tbl_WGSTORG"));
+
+            // Once the tables stand, a second start finds them and creates nothing.
+            Assert.False(remote.GSTApplicatationClass_CreateOrganisationMaster());
+        }
+
+        [Fact]
+        public void GetDatasetRunsAProcedureOnTheOrganisationDatabase()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_remote_ds");
+            Run("CREATE DATABASE gstdalc_t_remote_ds");
+            Run("CREATE PROCEDURE gstdalc_t_remote_ds.prc_list() SELECT 'GSTIN1' AS RegNo UNION ALL SELECT 'GSTIN2'");
+            GetRemotClassObject remote = new GetRemotClassObject();
+            remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
+            remote.GSTApplicatationClass_Setdbname("gstdalc_t_remote_ds");
+
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+            System.Data.DataSet ds = remote.GetDataset("call prc_list", ref error);
+
+            Assert.Equal(2, ds.Tables[0].Rows.Count);
+            Assert.Equal("GSTIN2", ds.Tables[0].Rows[1]["RegNo"]);
+        }
+    }
+}
