@@ -118,11 +118,15 @@ namespace BrasatiaException
                 Application.ProductName, MessageBoxButtons.RetryCancel, MessageBoxIcon.Error);
         }
 
-        /// <summary>Tells the user that the connection to the server failed.</summary>
-        public static DialogResult GetCommunicationFailure(object owner)
+        /// <summary>Tells the user that the connection to the server failed, and gives back a carrier holding that failure.</summary>
+        public static BrasatiaException GetCommunicationFailure(object owner)
         {
-            return MessageBox.Show(owner as IWin32Window, "The connection to the server failed.",
-                Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error);
+            const string text = "The connection to the server failed.";
+            MessageBox.Show(owner as IWin32Window, text, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error);
+            BrasatiaException failure = new BrasatiaException();
+            failure.LogError(text);
+            failure.ErrorMessage = text;
+            return failure;
         }
 
         /// <summary>Shows an exception the caller didn't expect and asks whether to try again.</summary>

@@ -68,6 +68,7 @@ namespace GSTEntity
         public List<object> GST_ItemwiseSaleRegister { get { return children; } }
         public List<object> GSTDebitCreditNoteRegisterMaster { get { return children; } }
         public List<object> Datacompanylogin { get { return children; } }
+        public List<object> TransporterDetailsCount { get { return children; } }
 
         public List<object> GetChild() { return children; }
         public List<object> GetFunction() { return children; }
@@ -107,6 +108,9 @@ namespace GSTEntity
         {
             children.Add(child);
         }
+
+        /// <summary>The holder's parent side, to add children under the parent set last.</summary>
+        public EntityParentBase GetParent() { return new EntityParentBase(this); }
 
         /// <summary>This holder, to add children to (GetTableData().addDetailData(x)).</summary>
         public EntityPChild GetTableData() { return this; }

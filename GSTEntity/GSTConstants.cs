@@ -3,6 +3,9 @@ namespace GSTEntity
     /// <summary>Codes the data layer's statement builders test entities against.</summary>
     public static class GSTConstants
     {
+        /// <summary>The result a count or id lookup keeps when it found nothing.</summary>
+        public const int NEGATIVERESULT = -1;
+
         /// <summary>What saving an entity does with its row.</summary>
         public enum ScriptType
         {

@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_2PurchaseRegisterMaster_Rep : EntityBaseNew
     {
@@ -31,7 +31,7 @@ namespace GSTEntity
         public string Remarks { get; set; }
         public long SaveHandler { get; set; }
         public string SeriesCode { get; set; }
-        public long StateCode { get; set; }
+        public string StateCode { get; set; }
         public int StateType { get; set; }
         public string SupplierGSTIN { get; set; }
         public decimal TotalTaxAmount { get; set; }

@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_2purchaseregistermaster : EntityBaseNew
     {
@@ -16,7 +16,7 @@ namespace GSTEntity
         public int EntryFlag { get; set; }
         public string ErrorCode { get; set; }
         public string ErrorDescription { get; set; }
-        public string ExchangeRate { get; set; }
+        public decimal ExchangeRate { get; set; }
         public string FilingStatus { get; set; }
         public int FinancialYear { get; set; }
         public int InvoiceDate { get; set; }
@@ -30,7 +30,7 @@ namespace GSTEntity
         public string PlaceOfSupply { get; set; }
         public string Remarks { get; set; }
         public string SeriesCode { get; set; }
-        public long StateCode { get; set; }
+        public string StateCode { get; set; }
         public int StateType { get; set; }
         public string Status { get; set; }
         public string SupplierGSTIN { get; set; }

@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_AdvanceTaxMasterR2 : EntityBaseNew
     {
@@ -26,7 +26,7 @@ namespace GSTEntity
         public string Period { get; set; }
         public string PhoneNo { get; set; }
         public string PlaceOfSupply { get; set; }
-        public long StateCode { get; set; }
+        public string StateCode { get; set; }
         public string SupplyType { get; set; }
         public string VoucherCode { get; set; }
     }

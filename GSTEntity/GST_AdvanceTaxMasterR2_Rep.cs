@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_AdvanceTaxMasterR2_Rep : EntityBaseNew
     {
@@ -27,7 +27,7 @@ namespace GSTEntity
         public string PhoneNo { get; set; }
         public string PlaceOfSupply { get; set; }
         public string SourceId { get; set; }
-        public long StateCode { get; set; }
+        public string StateCode { get; set; }
         public string SupplyType { get; set; }
         public string VoucherCode { get; set; }
     }

@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_BankMaster : EntityBaseNew
     {

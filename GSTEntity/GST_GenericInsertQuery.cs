@@ -11,10 +11,10 @@ namespace GSTEntity
         public int Qrytype { get; set; }
         public string Qrytblname { get; set; }
         public string Qrycolname { get; set; }
-        public string Qryvalue { get; set; }
+        public decimal Qryvalue { get; set; }
         public string Qryvalue2 { get; set; }
         public string Qryeqalto { get; set; }
-        public string Qryupdatevalue { get; set; }
+        public decimal Qryupdatevalue { get; set; }
         public string Qryupdatevalue1 { get; set; }
         public string Qryupdatevalue2 { get; set; }
         public string Qryduplicateupdatetocalmonthtab { get; set; }

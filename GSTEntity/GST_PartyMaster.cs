@@ -9,7 +9,7 @@ namespace GSTEntity
         public string ledgerCode { get; set; }
         public string LedgerName { get; set; }
         public string ParentCode { get; set; }
-        public long StateCode { get; set; }
+        public string StateCode { get; set; }
         public string StateName { get; set; }
         public string Statecode_as_TIN { get; set; }
         public string CountryISDCode { get; set; }
@@ -20,7 +20,7 @@ namespace GSTEntity
         public int IsCash { get; set; }
         public long UnitID { get; set; }
         public int VendorType { get; set; }
-        public long GSTStateCode { get; set; }
+        public string GSTStateCode { get; set; }
         public string ServiceTaxRegNumber { get; set; }
         public string ExportIdentificationNo { get; set; }
         public int GSTINRegisteredTypeID { get; set; }

@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushAdvanceAdjustmentMaster : EntityPChild
     {
@@ -22,8 +22,8 @@ namespace GSTEntity
         public string Adv_GSTIN_Returncomp { get; set; }
         public string C60 { get; set; }
         public string Description { get; set; }
-        public string InowDisplayPage { get; set; }
-        public string InowDisplayRows { get; set; }
+        public int InowDisplayPage { get; set; }
+        public int InowDisplayRows { get; set; }
         public string Stan_Tan_Compoptiontype { get; set; }
         public string TableName { get; set; }
         public string VALIDATIONTYPE { get; set; }

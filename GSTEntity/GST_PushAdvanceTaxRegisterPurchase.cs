@@ -2,21 +2,21 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushAdvanceTaxRegisterPurchase : EntityPChild
     {
         public decimal CGSTAmount { get; set; }
-        public string CGSTRate { get; set; }
+        public decimal CGSTRate { get; set; }
         public decimal CessAmount { get; set; }
         public decimal IGSTAmount { get; set; }
-        public string IGSTRate { get; set; }
+        public decimal IGSTRate { get; set; }
         public string LocationCode { get; set; }
         public string ProcessFlag { get; set; }
         public string ReturnPeriodMonth { get; set; }
         public string ReturnPeriodYear { get; set; }
         public decimal SGSTAmount { get; set; }
-        public string SGSTRate { get; set; }
+        public decimal SGSTRate { get; set; }
         public decimal TaxableValue { get; set; }
         public string adv_tax_sup_type { get; set; }
         public string autobillto { get; set; }
@@ -24,11 +24,11 @@ namespace GSTEntity
         public string autoorganisationId { get; set; }
         public string bill_no { get; set; }
         public string branch { get; set; }
-        public string cessRate { get; set; }
+        public decimal cessRate { get; set; }
         public decimal cess_amt { get; set; }
-        public string cess_rate { get; set; }
-        public int cgst_amt { get; set; }
-        public int cgst_rate { get; set; }
+        public decimal cess_rate { get; set; }
+        public decimal cgst_amt { get; set; }
+        public decimal cgst_rate { get; set; }
         public string compname { get; set; }
         public string date { get; set; }
         public string description { get; set; }
@@ -41,8 +41,8 @@ namespace GSTEntity
         public string gstin_uin { get; set; }
         public string hsn_code { get; set; }
         public string hsnsc { get; set; }
-        public int igst_amt { get; set; }
-        public int igst_rate { get; set; }
+        public decimal igst_amt { get; set; }
+        public decimal igst_rate { get; set; }
         public string invdt { get; set; }
         public string invno { get; set; }
         public string invsrname { get; set; }
@@ -64,8 +64,8 @@ namespace GSTEntity
         public string risp18 { get; set; }
         public string rknError { get; set; }
         public string rknrefno { get; set; }
-        public int sgst_amt { get; set; }
-        public int sgst_rate { get; set; }
+        public decimal sgst_amt { get; set; }
+        public decimal sgst_rate { get; set; }
         public string srcGSTIN { get; set; }
         public string states_code { get; set; }
         public string supply_category { get; set; }
@@ -74,5 +74,7 @@ namespace GSTEntity
         public string txpcode { get; set; }
         public string uom_name { get; set; }
         public string voucher_code { get; set; }
+        public string autobill { get; set; }
+        public string autodispatch { get; set; }
     }
 }

@@ -2,11 +2,11 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushCreditDebitNoteRegister : EntityPChild
     {
-        public int AddCessAmount { get; set; }
+        public decimal AddCessAmount { get; set; }
         public string BILLED_BY_GSTIN_NUMBER { get; set; }
         public string BILLED_BY_STATE_CODE { get; set; }
         public string BILLED_TO_GSTIN_NUMBER { get; set; }
@@ -15,16 +15,16 @@ namespace GSTEntity
         public string BILLING_PARTY_CODE { get; set; }
         public string BILLING_PARTY_GSTIN { get; set; }
         public string BILLING_PARTY_STATE_CODE { get; set; }
-        public string BillGoodsValue { get; set; }
-        public string CESSAmount { get; set; }
-        public int CGSTAmount { get; set; }
+        public decimal BillGoodsValue { get; set; }
+        public decimal CESSAmount { get; set; }
+        public decimal CGSTAmount { get; set; }
         public string CLOSING_PERIOD { get; set; }
         public string DESCRIPTION { get; set; }
         public string FILE_NO { get; set; }
-        public int IGSTAmount { get; set; }
-        public string INVOICE_AMOUNT { get; set; }
+        public decimal IGSTAmount { get; set; }
+        public decimal INVOICE_AMOUNT { get; set; }
         public string INVOICE_DATE { get; set; }
-        public string INVOICE_LAND_AMOUNT { get; set; }
+        public decimal INVOICE_LAND_AMOUNT { get; set; }
         public string INVOICE_MONTH { get; set; }
         public string INVOICE_NO { get; set; }
         public string INVOICE_NUMBER { get; set; }
@@ -34,9 +34,9 @@ namespace GSTEntity
         public string ITEM_NO { get; set; }
         public long PartyCode { get; set; }
         public string PartyName { get; set; }
-        public string RECEIPT_AMOUNT { get; set; }
+        public decimal RECEIPT_AMOUNT { get; set; }
         public string RECEIPT_DATE { get; set; }
-        public string RECEIPT_LAND_AMOUNT { get; set; }
+        public decimal RECEIPT_LAND_AMOUNT { get; set; }
         public string RECEIPT_MONTH { get; set; }
         public string RECEIPT_NUMBER { get; set; }
         public string RECEIPT_PARTY_CITY { get; set; }
@@ -44,14 +44,14 @@ namespace GSTEntity
         public string RECEIPT_PARTY_NAME { get; set; }
         public string RECEIPT_PARTY_STATE_CODE { get; set; }
         public string RECEIPT_YEAR { get; set; }
-        public int SGSTAmount { get; set; }
+        public decimal SGSTAmount { get; set; }
         public string SUGGESTION { get; set; }
-        public int StateCessAmount { get; set; }
+        public decimal StateCessAmount { get; set; }
         public string SysInvoiceNo { get; set; }
         public string TIN_NUMBER { get; set; }
         public string TYPE_OF_ERROR { get; set; }
         public decimal TaxableAmount { get; set; }
-        public string TotalInvAmount { get; set; }
+        public decimal TotalInvAmount { get; set; }
         public string TraderGSTIN { get; set; }
         public string TransportName { get; set; }
         public string UnitCode { get; set; }
@@ -61,14 +61,14 @@ namespace GSTEntity
         public string VOCH_DATE { get; set; }
         public string VOCH_MONTH { get; set; }
         public string VOCH_YEAR { get; set; }
-        public string VOUCHER_AMOUNT { get; set; }
-        public string VOUCHER_LAND_AMOUNT { get; set; }
+        public decimal VOUCHER_AMOUNT { get; set; }
+        public decimal VOUCHER_LAND_AMOUNT { get; set; }
         public string VOUCHER_NUMBER { get; set; }
         public string VOUCHER_RECEIPT_NO { get; set; }
         public decimal cessAmount { get; set; }
-        public string cessRate { get; set; }
+        public decimal cessRate { get; set; }
         public decimal cgstAmount { get; set; }
-        public string cgstRate { get; set; }
+        public decimal cgstRate { get; set; }
         public string createdBy { get; set; }
         public string cstNo { get; set; }
         public string debitcreditnodate { get; set; }
@@ -77,7 +77,7 @@ namespace GSTEntity
         public string fkSPSyste { get; set; }
         public string gstin { get; set; }
         public decimal igstAmount { get; set; }
-        public string igstRate { get; set; }
+        public decimal igstRate { get; set; }
         public string invDate { get; set; }
         public string invType { get; set; }
         public string legalRefNo { get; set; }
@@ -89,9 +89,13 @@ namespace GSTEntity
         public string remark { get; set; }
         public string reverseCharge { get; set; }
         public decimal sgstAmount { get; set; }
-        public string sgstRate { get; set; }
+        public decimal sgstRate { get; set; }
         public string spReason { get; set; }
         public decimal taxableValue { get; set; }
         public string tinNo { get; set; }
+        public string NARRATION { get; set; }
+        public string FROMDATE { get; set; }
+        public string TODATE { get; set; }
+        public string PUSHCODE { get; set; }
     }
 }

@@ -2,24 +2,24 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushCreditDebitNoteRegisterPurchase : EntityPChild
     {
         public string ACKNO { get; set; }
         public string AccountName { get; set; }
-        public int AddCessAmount { get; set; }
+        public decimal AddCessAmount { get; set; }
         public string BillSeriesId { get; set; }
         public string CANCELSTATUS { get; set; }
         public string CANCLDT { get; set; }
         public string CANCLREASON { get; set; }
-        public string CESSAmount { get; set; }
-        public string CESS_Amount { get; set; }
-        public string CESS_Rate { get; set; }
+        public decimal CESSAmount { get; set; }
+        public decimal CESS_Amount { get; set; }
+        public decimal CESS_Rate { get; set; }
         public string CESSper { get; set; }
-        public int CGSTAmount { get; set; }
-        public string CGST_Amount { get; set; }
-        public string CGST_Rate { get; set; }
+        public decimal CGSTAmount { get; set; }
+        public decimal CGST_Amount { get; set; }
+        public decimal CGST_Rate { get; set; }
         public int CGSTper { get; set; }
         public string CMPNO { get; set; }
         public string CRETYPE { get; set; }
@@ -33,19 +33,19 @@ namespace GSTEntity
         public string EINVOICEYN { get; set; }
         public long FinalInvDate { get; set; }
         public string GStinNumber { get; set; }
-        public int IGSTAmount { get; set; }
+        public decimal IGSTAmount { get; set; }
         public int IGSTPer { get; set; }
-        public string IGST_Amount { get; set; }
-        public string IGST_Rate { get; set; }
-        public string INV_EXCH_RATE { get; set; }
+        public decimal IGST_Amount { get; set; }
+        public decimal IGST_Rate { get; set; }
+        public decimal INV_EXCH_RATE { get; set; }
         public string IRN { get; set; }
         public string IRNGEN { get; set; }
         public string IRNSTATUS { get; set; }
         public string ITCFlag { get; set; }
-        public string ITC_CGST_Amount { get; set; }
-        public string ITC_Cess_Amount { get; set; }
-        public string ITC_IGST_Amount { get; set; }
-        public string ITC_SGST_Amount { get; set; }
+        public decimal ITC_CGST_Amount { get; set; }
+        public decimal ITC_Cess_Amount { get; set; }
+        public decimal ITC_IGST_Amount { get; set; }
+        public decimal ITC_SGST_Amount { get; set; }
         public long InvDate { get; set; }
         public string NEWNODT { get; set; }
         public string Narration { get; set; }
@@ -75,16 +75,16 @@ namespace GSTEntity
         public string ReverseCharge { get; set; }
         public string SACTOT { get; set; }
         public string SAMEDIST { get; set; }
-        public int SGSTAmount { get; set; }
-        public string SGST_Amount { get; set; }
-        public string SGST_Rate { get; set; }
+        public decimal SGSTAmount { get; set; }
+        public decimal SGST_Amount { get; set; }
+        public decimal SGST_Rate { get; set; }
         public int SGSTper { get; set; }
         public string SHPGTIN { get; set; }
         public string SUPCUSTRNO { get; set; }
         public string SUPORGDNO { get; set; }
         public string SUPORGDNODT { get; set; }
         public string SeqNo { get; set; }
-        public int StateCessAmount { get; set; }
+        public decimal StateCessAmount { get; set; }
         public string StateName { get; set; }
         public string SupplyType { get; set; }
         public string SysInvoiceNo { get; set; }
@@ -98,15 +98,16 @@ namespace GSTEntity
         public string TRANNO { get; set; }
         public string TYPE { get; set; }
         public decimal TaxableAmount { get; set; }
-        public string Taxable_Value { get; set; }
+        public decimal Taxable_Value { get; set; }
         public string TchName { get; set; }
         public string TraderGSTIN { get; set; }
         public string USERID { get; set; }
         public string YEAR { get; set; }
         public string C66 { get; set; }
-        public string InowDisplayPage { get; set; }
-        public string InowDisplayRows { get; set; }
+        public int InowDisplayPage { get; set; }
+        public int InowDisplayRows { get; set; }
         public string TableName { get; set; }
         public string VALIDATIONTYPE { get; set; }
+        public string JVCMPNO { get; set; }
     }
 }

@@ -2,13 +2,13 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushDataGSTR7 : EntityPChild
     {
         public string Date_ { get; set; }
         public string Type { get; set; }
-        public string aggregateTurnOverAmount { get; set; }
+        public decimal aggregateTurnOverAmount { get; set; }
         public string allTANRemarks { get; set; }
         public string cUSTOMER_TYPE { get; set; }
         public string cinLlpin { get; set; }
@@ -33,7 +33,7 @@ namespace GSTEntity
         public string taxPeriodFormsReturn { get; set; }
         public string tdsFactor { get; set; }
         public string totalAmountCrRefund { get; set; }
-        public string tranferDepositeAmount { get; set; }
+        public decimal tranferDepositeAmount { get; set; }
         public string typeOfDeduction { get; set; }
         public string vendorCode { get; set; }
     }

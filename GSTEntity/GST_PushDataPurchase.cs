@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushDataPurchase : EntityPChild
     {
@@ -26,17 +26,17 @@ namespace GSTEntity
         public string TradeTo { get; set; }
         public string Trader { get; set; }
         public string ActionType { get; set; }
-        public int CGST_Rate { get; set; }
+        public decimal CGST_Rate { get; set; }
         public int Central_IGST { get; set; }
         public decimal Cess { get; set; }
-        public int Cess_Rate { get; set; }
+        public decimal Cess_Rate { get; set; }
         public string CurrencyCode { get; set; }
         public string DocType { get; set; }
         public string Entry_DocNumber { get; set; }
         public string Entry_DocType { get; set; }
-        public string ExchangeRate { get; set; }
+        public decimal ExchangeRate { get; set; }
         public int IGST { get; set; }
-        public int IGST_Rate { get; set; }
+        public decimal IGST_Rate { get; set; }
         public int InvoiceDate { get; set; }
         public string OwnGSTIN { get; set; }
         public long PartyCode { get; set; }
@@ -46,20 +46,23 @@ namespace GSTEntity
         public string Party_TaxPayerType { get; set; }
         public string PlaceOfSupply { get; set; }
         public string Remarks { get; set; }
-        public int SGST_Rate { get; set; }
+        public decimal SGST_Rate { get; set; }
         public string SerialNo { get; set; }
         public int StateType { get; set; }
         public int State_UTGST { get; set; }
         public string Status { get; set; }
         public string SupplierGSTIN { get; set; }
         public string SupplyType { get; set; }
-        public int TaxableValue { get; set; }
-        public string TotalInvoiceValue { get; set; }
+        public decimal TaxableValue { get; set; }
+        public decimal TotalInvoiceValue { get; set; }
         public int Total_CentralGST_ITC { get; set; }
         public decimal Total_Cess_ITC { get; set; }
         public int Total_IGST_ITC { get; set; }
         public int Total_ITC { get; set; }
         public int Total_StateGST_ITC { get; set; }
         public string VoucherNo { get; set; }
+        public string CatatalogueNumber { get; set; }
+        public string DistributorId { get; set; }
+        public string NumberOfDays { get; set; }
     }
 }

@@ -2,16 +2,16 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushDataSale : EntityPChild
     {
         public string BILLTOGSTIN { get; set; }
         public string BILLTOSTATECODE { get; set; }
-        public int CESSAmount { get; set; }
-        public string CESSRate { get; set; }
-        public int CGSTAmount { get; set; }
-        public string CGSTRate { get; set; }
+        public decimal CESSAmount { get; set; }
+        public decimal CESSRate { get; set; }
+        public decimal CGSTAmount { get; set; }
+        public decimal CGSTRate { get; set; }
         public string DOCTYPE { get; set; }
         public string Description { get; set; }
         public string DocType { get; set; }
@@ -22,8 +22,8 @@ namespace GSTEntity
         public string GODOWNID { get; set; }
         public string GoodsOrService { get; set; }
         public string HSNCode { get; set; }
-        public int IGSTAmount { get; set; }
-        public string IGSTRate { get; set; }
+        public decimal IGSTAmount { get; set; }
+        public decimal IGSTRate { get; set; }
         public string INVOICEDATE { get; set; }
         public string InvoiceDate { get; set; }
         public string InvoiceNo { get; set; }
@@ -32,7 +32,7 @@ namespace GSTEntity
         public string ItemName { get; set; }
         public string LOCATIONCODE { get; set; }
         public string MONTH { get; set; }
-        public string NetAmount { get; set; }
+        public decimal NetAmount { get; set; }
         public string OriginalInvoiceNo { get; set; }
         public string OriginalTransactionType { get; set; }
         public string PARTYCODE { get; set; }
@@ -40,13 +40,13 @@ namespace GSTEntity
         public string PartyName { get; set; }
         public string PlaceOfSupply { get; set; }
         public string PortCode { get; set; }
-        public int Quantity { get; set; }
+        public decimal Quantity { get; set; }
         public string REFERENCEDATE { get; set; }
         public string REFERENCENO { get; set; }
         public string REMARKS { get; set; }
         public string ReverseCharge { get; set; }
-        public int SGSTAmount { get; set; }
-        public string SGSTRate { get; set; }
+        public decimal SGSTAmount { get; set; }
+        public decimal SGSTRate { get; set; }
         public string SHIPTOSTATECODE { get; set; }
         public long StateCode { get; set; }
         public string SupplyType { get; set; }
@@ -58,10 +58,10 @@ namespace GSTEntity
         public string UQC { get; set; }
         public string VEHICLENO { get; set; }
         public string billport { get; set; }
-        public string cessamt { get; set; }
-        public string cgstamt { get; set; }
+        public decimal cessamt { get; set; }
+        public decimal cgstamt { get; set; }
         public string changeflag { get; set; }
-        public string currencyvalue { get; set; }
+        public decimal currencyvalue { get; set; }
         public string docissuedate { get; set; }
         public string ecomgstn { get; set; }
         public string eldabex { get; set; }
@@ -70,7 +70,7 @@ namespace GSTEntity
         public string filename { get; set; }
         public string grossamt { get; set; }
         public string hsn { get; set; }
-        public string igstamt { get; set; }
+        public decimal igstamt { get; set; }
         public string invoicedate { get; set; }
         public string invoiceno { get; set; }
         public string invoicetype { get; set; }
@@ -89,17 +89,21 @@ namespace GSTEntity
         public string sbdocdate { get; set; }
         public string sbdocnum { get; set; }
         public string sez { get; set; }
-        public string sgstamt { get; set; }
+        public decimal sgstamt { get; set; }
         public string shippingbilldate { get; set; }
         public string shippingbillno { get; set; }
         public string shippingportcode { get; set; }
         public string statecode { get; set; }
-        public string taxableamount { get; set; }
+        public decimal taxableamount { get; set; }
         public string taxbefdisc { get; set; }
         public string termsofdelivery { get; set; }
-        public string totalquantity { get; set; }
+        public decimal totalquantity { get; set; }
         public string transporterid { get; set; }
         public string transportername { get; set; }
         public string unit { get; set; }
+        public string Entitytype { get; set; }
+        public string xmlincomplete { get; set; }
+        public string xmlguardianstatus { get; set; }
+        public string xmlrestartcount { get; set; }
     }
 }

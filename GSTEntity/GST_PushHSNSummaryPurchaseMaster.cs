@@ -2,31 +2,36 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushHSNSummaryPurchaseMaster : EntityPChild
     {
-        public string CESSAMT { get; set; }
-        public string CESSRATE { get; set; }
+        public decimal CESSAMT { get; set; }
+        public decimal CESSRATE { get; set; }
         public string CESSUNIT { get; set; }
-        public string CGSTAMT { get; set; }
-        public string CGSTRATE { get; set; }
+        public decimal CGSTAMT { get; set; }
+        public decimal CGSTRATE { get; set; }
         public string DATABASERECORDID { get; set; }
         public string ERROR_CODE { get; set; }
         public string HSN { get; set; }
         public string HSNVOLUMEUNIT { get; set; }
         public string HSN_DESCRIPTION { get; set; }
-        public string IGSTAMT { get; set; }
-        public string IGSTRATE { get; set; }
+        public decimal IGSTAMT { get; set; }
+        public decimal IGSTRATE { get; set; }
         public string Key { get; set; }
-        public string SGSTAMT { get; set; }
-        public string SGSTRATE { get; set; }
-        public string TAXABLEVALUE { get; set; }
+        public decimal SGSTAMT { get; set; }
+        public decimal SGSTRATE { get; set; }
+        public decimal TAXABLEVALUE { get; set; }
         public string UQC { get; set; }
         public string C36 { get; set; }
-        public string InowDisplayPage { get; set; }
-        public string InowDisplayRows { get; set; }
+        public int InowDisplayPage { get; set; }
+        public int InowDisplayRows { get; set; }
         public string TableName { get; set; }
         public string VALIDATIONTYPE { get; set; }
+        public string VERSION { get; set; }
+        public string FILE_DATAID { get; set; }
+        public string RETURNTYPE { get; set; }
+        public string RETURNPERIOD { get; set; }
+        public GST_STAGING_INWARD GST_STAGING_INWARD { get; set; }
     }
 }

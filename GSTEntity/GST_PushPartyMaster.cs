@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_PushPartyMaster : EntityPChild
     {
@@ -32,7 +32,7 @@ namespace GSTEntity
         public string REGISTRATIONTYPE { get; set; }
         public string STATECODE { get; set; }
         public string ServiceTaxRegNumber { get; set; }
-        public long StateCode { get; set; }
+        public string StateCode { get; set; }
         public string UNITADDRESS { get; set; }
         public string UNITNAME { get; set; }
         public long UnitID { get; set; }

@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class GST_SaleRegisterMaster : EntityBaseNew
     {
@@ -18,7 +18,7 @@ namespace GSTEntity
         public string EwayBillNo { get; set; }
         public int FinYear { get; set; }
         public long GodownId { get; set; }
-        public string IGSTAmt { get; set; }
+        public decimal IGSTAmt { get; set; }
         public decimal InvoiceValue { get; set; }
         public string LocationCode { get; set; }
         public int MonthId { get; set; }

@@ -2,7 +2,7 @@ using System;
 
 namespace GSTEntity
 {
-    // GENERATED-ENTITY: columns are the members the parts read and set.
+    /// <summary>A row of the table of this name; its columns are the members the business and data layers read and set.</summary>
     [Serializable]
     public class gst_VendorUnitMaster : EntityBaseNew
     {
@@ -10,7 +10,7 @@ namespace GSTEntity
         public string Address { get; set; }
         public string CityName { get; set; }
         public long CompanyID { get; set; }
-        public long GSTStateCode { get; set; }
+        public string GSTStateCode { get; set; }
         public string OrganisationName { get; set; }
         public long UnitID { get; set; }
         public string UnitName { get; set; }

@@ -1,9 +1,9 @@
 namespace GSTUtility
 {
-    /// <summary>The database kind a helper builds statements for.</summary>
-    public enum DataType
+    /// <summary>DatabaseType's values under the names some data-layer files compare the server's database type with.</summary>
+    public static class DataType
     {
-        Sql = 1,
-        MySql = 2
+        public const DatabaseType Sql = DatabaseType.MsSql;
+        public const DatabaseType MySql = DatabaseType.MySql;
     }
 }

@@ -24,6 +24,8 @@ namespace GSTUtility
         Central_Level = 19,
         LOCALPARTY = 20,
         GSTADDMASTERDATA = 21,
-        ADDNEWCOMPANYHEADOFFICE = 22
+        ADDNEWCOMPANYHEADOFFICE = 22,
+        SEZGST = 23,
+        SEZIMPG = 24
     }
 }

@@ -11,7 +11,7 @@ namespace WebtelException
     /// out/ref parameters (it crosses .NET remoting). It is not thrown: callers read its
     /// status message, codes and log after the call.
     /// LogInfo records a text as the status message (the one getExceptionMessage returns) and keeps
-    /// any other value (an inserted id, a count) as ReturnValue. The many log and error writers
+    /// a number (an inserted id, a count) as ReturnValue. The many log and error writers
     /// the files call all add a line to one log; the error writers also set IsError.
     /// </summary>
     [Serializable]
@@ -52,6 +52,16 @@ namespace WebtelException
                     AddDetailException(Convert.ToString(detail));
         }
 
+        /// <summary>A carrier with a code and the name of the method that made it, and further details.</summary>
+        public WebtelException(int errorCode, string methodName, params object[] details)
+            : this(errorCode)
+        {
+            AddDetailException(methodName);
+            if (details != null)
+                foreach (object detail in details)
+                    AddDetailException(Convert.ToString(detail));
+        }
+
         protected WebtelException(SerializationInfo info, StreamingContext context)
             : base(info, context)
         {
@@ -60,7 +70,7 @@ namespace WebtelException
             log = (List<string>)info.GetValue("log", typeof(List<string>));
             errList = (List<string>)info.GetValue("errList", typeof(List<string>));
             innerExceptions = (List<KeyValuePair<string, object>>)info.GetValue("innerExceptions", typeof(List<KeyValuePair<string, object>>));
-            ReturnValue = info.GetValue("ReturnValue", typeof(object));
+            ReturnValue = info.GetDouble("ReturnValue");
             ErrorCode = info.GetString("ErrorCode");
             ErrCode = info.GetString("ErrCode");
             IsError = info.GetBoolean("IsError");
@@ -107,8 +117,8 @@ namespace WebtelException
             set { message = value; }
         }
 
-        /// <summary>The last non-text value handed to LogInfo (an id or a count).</summary>
-        public object ReturnValue { get; set; }
+        /// <summary>The last number handed to LogInfo (an inserted id or a count).</summary>
+        public double ReturnValue { get; set; }
 
         /// <summary>The outcome code ("Success", "Failure", a status constant).</summary>
         public string ErrorCode { get; set; }
@@ -162,13 +172,13 @@ namespace WebtelException
         /// <summary>The last line logged ("" when none).</summary>
         public string LastLogMessage { get { return log.Count == 0 ? "" : log[log.Count - 1]; } }
 
-        /// <summary>A text becomes the status message; any other value is kept as ReturnValue.</summary>
+        /// <summary>A text becomes the status message; a number is kept as ReturnValue.</summary>
         public void LogInfo(object value)
         {
             if (value is string)
                 exceptionMessage = (string)value;
-            else
-                ReturnValue = value;
+            else if (value is long || value is int || value is short || value is byte || value is decimal || value is double || value is float)
+                ReturnValue = Convert.ToDouble(value, System.Globalization.CultureInfo.InvariantCulture);
             log.Add(Convert.ToString(value));
         }
 

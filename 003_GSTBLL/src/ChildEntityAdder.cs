@@ -9,5 +9,6 @@ namespace GSTBLL
         public static void AddObjToChild(EntityPChild row, object child) { row.ChildEntityList.Add(child); }
         public static void AddMsgNode(EntityPChild row, object child) { row.ChildEntityList.Add(child); }
         public static void gds(EntityPChild row, object child) { row.ChildEntityList.Add(child); }
+        public static void gds(System.Collections.Generic.List<EntityBaseNew> children, EntityBaseNew child) { children.Add(child); }
     }
 }

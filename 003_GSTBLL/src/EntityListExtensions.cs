@@ -10,5 +10,13 @@ namespace GSTBLL
         {
             return bll_Util.ObjectToByteArray(rows);
         }
+        public static byte[] Serialize(this List<EntityPChild> rows)
+        {
+            return bll_Util.ObjectToByteArray(rows);
+        }
+        public static void AddOnlyParent(this List<EntityPChild> rows, EntityPChild row)
+        {
+            rows.Add(row);
+        }
     }
 }

@@ -7,5 +7,6 @@ namespace GSTBLL
     public static class Entityprocess
     {
         public static EntityPChild GetNewEnityPchild() { return new EntityPChild(); }
+        public static List<object> Getlstchildentity(EntityPChild row) { return row.ChildEntityList; }
     }
 }

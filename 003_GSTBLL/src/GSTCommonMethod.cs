@@ -39,5 +39,9 @@ namespace GSTBLL
         {
             return bll_Util.ObjectToByteArray(rows);
         }
+        public static bool StringCompare(string first, string second)
+        {
+            return string.Equals(first, second, System.StringComparison.Ordinal);
+        }
     }
 }

@@ -26,28 +26,36 @@ namespace GSTBLL
             public bool GSTR1A_InsertDebitCreditRegisterMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GSTR1A_DebitCreditNoteRegister_DALC_Insert(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR1A_DebitCreditNoteRegister_DALC_Insert", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public bool GSTR1A_DeleteCreditDebitNoteRegisterRecord(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GSTR1A_DebitCreditNoteRegister_DALC_Delete(ref e);
+                object[] args = new object[] { e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR1A_DebitCreditNoteRegister_DALC_Delete", args);
+                e = (WebtelException.WebtelException)args[0];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public DataSet GSTR1A_GetDrCrData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GSTR1A_DebitCreditNoteRegister_DALC_GetDrCrData(InvoiceId, ref e);
+                object[] args = new object[] { InvoiceId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR1A_DebitCreditNoteRegister_DALC_GetDrCrData", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public bool GSTR1A_CheckIfDebitCreditNoteNoExist(GetRemotClassObject remoteClient, long NoteId, string NoteNo, double PartyId, double AssesseeId, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_CreditDebitRegisterMaster_DALC_IfNoteExist1A(NoteId, NoteNo, PartyId, AssesseeId, PremiseId, ref e);
+                object[] args = new object[] { NoteId, NoteNo, PartyId, AssesseeId, PremiseId, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CreditDebitRegisterMaster_DALC_IfNoteExist1A", args);
+                e = (WebtelException.WebtelException)args[5];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

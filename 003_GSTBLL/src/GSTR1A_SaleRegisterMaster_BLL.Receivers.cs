@@ -26,35 +26,45 @@ namespace GSTBLL
             public bool GSTR1A_InsertSaleRegisterMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GSTR1A_SaleRegisterMaster_DALC_InsertSaleRegisterMaster1A(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR1A_SaleRegisterMaster_DALC_InsertSaleRegisterMaster1A", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public bool GSTR1A_UpdateSaleRegisterMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GSTR1A_SaleRegisterMaster_DALC_UpdateSaleRegisterMaster1A(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR1A_SaleRegisterMaster_DALC_UpdateSaleRegisterMaster1A", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public DataSet GSTR1A_GetInvoiceData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GSTR1A_SaleRegisterMaster_DALC_GetInvoiceData1A(InvoiceId, ref e);
+                object[] args = new object[] { InvoiceId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR1A_SaleRegisterMaster_DALC_GetInvoiceData1A", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public bool GSTR1A_CheckIfInvoiceNoExist(GetRemotClassObject remoteClient, long InvoiceId, string InvoiceNo, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.DALC_IfInvoiceExist1A(InvoiceId, InvoiceNo, ref e);
+                object[] args = new object[] { InvoiceId, InvoiceNo, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_IfInvoiceExist1A", args);
+                e = (WebtelException.WebtelException)args[2];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public DataSet GST1A_GetInvoiceListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GSTR1A_SaleRegisterMaster_DALC_GST1A_GetInvoiceDataForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR1A_SaleRegisterMaster_DALC_GST1A_GetInvoiceDataForCompare", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

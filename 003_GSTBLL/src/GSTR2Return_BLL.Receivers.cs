@@ -26,7 +26,10 @@ namespace GSTBLL
             public DataSet GetGSTR2ReturnData(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GetDataGSTR2Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
+                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDataGSTR2Return", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
         }
     }

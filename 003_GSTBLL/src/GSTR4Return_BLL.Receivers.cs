@@ -15,7 +15,10 @@ namespace GSTBLL
         {
             public static DataSet GetDataGSTR4Return(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.GetDataGSTR4Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
+                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDataGSTR4Return", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
         }
         static class SingletonHolder186
@@ -23,7 +26,9 @@ namespace GSTBLL
             public static DataSet GSTReport_BLL_Get_GSTR4Json(GetRemotClassObject remoteClient, string ProcName, double AssesseeId, double PremiseId, int Fyear, int Month, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GSTReport_DALC_GetGSTR4Json(ProcName, AssesseeId, PremiseId, Fyear, Month, ref e);
+                object[] args = new object[] { ProcName, AssesseeId, PremiseId, Fyear, Month, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTReport_DALC_GetGSTR4Json", args);
+                e = (WebtelException.WebtelException)args[5];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

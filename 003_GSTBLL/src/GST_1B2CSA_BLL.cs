@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects entered section rows into a list and sends them as one serialized batch to the
     /// remote data layer. It also reads the current month's rows back.
     /// </summary>
-    public class GST_1B2CSA_BLL : bll_UtilFunction
+    public partial class GST_1B2CSA_BLL : bll_UtilFunction
     {
         #region Exception
         // WebtelException 

@@ -13,7 +13,7 @@ namespace GSTBLL
   /// Holds HSN summary rows for outward supplies. It inserts or updates them as one batch and reads
   /// monthly, quarterly and annual sets.
   /// </summary>
-  public class GST_1RHSNSummary_OutSup_BLL:bll_UtilFunction
+  public partial class GST_1RHSNSummary_OutSup_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException _WException;
         /// <summary>

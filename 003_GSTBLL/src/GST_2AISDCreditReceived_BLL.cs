@@ -14,7 +14,7 @@ namespace GSTBLL
     /// <summary>
     /// Collects ISD credit-received rows for insert or update, and reads a set for comparison.
     /// </summary>
-    public class GST_2AISDCreditReceived_BLL : bll_UtilFunction
+    public partial class GST_2AISDCreditReceived_BLL : bll_UtilFunction
     {
         #region Exception
         // WebtelException 

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Collects TCS credit-received rows for insert or update, and reads them for display or
     /// comparison.
     /// </summary>
-    public class GST_2ATCSCreditReceived_BLL : bll_UtilFunction
+    public partial class GST_2ATCSCreditReceived_BLL : bll_UtilFunction
     {
         #region Exception
 

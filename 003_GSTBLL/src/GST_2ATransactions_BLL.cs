@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects 2A transaction rows and inserts them as a batch. It also reads current-month 2A and
     /// 2B transaction sets.
     /// </summary>
-    public class GST_2ATransactions_BLL : bll_UtilFunction
+    public partial class GST_2ATransactions_BLL : bll_UtilFunction
     {
         #region Exception
         // WebtelException 

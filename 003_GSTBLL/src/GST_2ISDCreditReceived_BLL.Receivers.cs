@@ -19,7 +19,10 @@ namespace GSTBLL
         {
             public static bool Add(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.GST_ISDCreditReceived_DALC_Insert(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ISDCreditReceived_DALC_Insert", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
         }
         static class Holder315
@@ -27,7 +30,9 @@ namespace GSTBLL
             public static bool Update(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_2ISDCreditReceived_DALC_Update(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_2ISDCreditReceived_DALC_Update", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -37,7 +42,9 @@ namespace GSTBLL
             public static DataSet GetGST2ISDList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GST_2ISDCreditReceived_DALC_GetISDList(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_2ISDCreditReceived_DALC_GetISDList", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -47,7 +54,9 @@ namespace GSTBLL
             public static DataSet GetGST2ISDListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GST_2ISDCreditReceived_DALC_GetISDListForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_2ISDCreditReceived_DALC_GetISDListForCompare", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

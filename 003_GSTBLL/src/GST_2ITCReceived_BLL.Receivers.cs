@@ -20,7 +20,9 @@ namespace GSTBLL
             public static bool InsertGST2ITCReceivedRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GST2ITCReceived_DALC_ITCReceivedRegister(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST2ITCReceived_DALC_ITCReceivedRegister", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -30,7 +32,9 @@ namespace GSTBLL
             public static DataSet GetGST2ITCReceivedRegisterByMonthId(GetRemotClassObject remoteClient, int MonthId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.DALC_GetITCReceivedData(MonthId, Fyear, ref e);
+                object[] args = new object[] { MonthId, Fyear, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetITCReceivedData", args);
+                e = (WebtelException.WebtelException)args[2];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

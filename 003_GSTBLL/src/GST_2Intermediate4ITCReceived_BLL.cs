@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects intermediate ITC-received rows for a batch insert and reads a set by month and
     /// year.
     /// </summary>
-    public class GST_2Intermediate4ITCReceived_BLL : bll_UtilFunction
+    public partial class GST_2Intermediate4ITCReceived_BLL : bll_UtilFunction
     {
         #region Exception
         // WebtelException 

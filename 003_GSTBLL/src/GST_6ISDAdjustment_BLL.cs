@@ -18,7 +18,7 @@ namespace GSTBLL
     /// Collects input-service-distributor adjustment rows into one batch and sends them in a single
     /// serialised call.
     /// </summary>
-    public class GST_6ISDAdjustment_BLL : bll_UtilFunction
+    public partial class GST_6ISDAdjustment_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException exception_Class;
         private DialogResult DR;

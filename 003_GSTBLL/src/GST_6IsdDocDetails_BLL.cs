@@ -17,7 +17,7 @@ namespace GSTBLL
     /// <summary>
     /// Collects document-detail rows into one batch and sends them in a single serialised call.
     /// </summary>
-    public class GST_6IsdDocDetails_BLL : bll_UtilFunction
+    public partial class GST_6IsdDocDetails_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException exception_Class;
         private DialogResult DR;

@@ -12,7 +12,7 @@ namespace GSTBLL
 	/// Collects annual-return invoice and credit-note records as parent and child entries, then
 	/// sends the gathered list to the data layer in one insert.
 	/// </summary>
-	public class GST_AnnualB2BSep_BLL : bll_UtilFunction
+	public partial class GST_AnnualB2BSep_BLL : bll_UtilFunction
 	{
 		private BrasatiaException.BrasatiaException ObjMe;
 

@@ -17,22 +17,34 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_AssignEwaybillUnit_DALC_Insert(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AssignEwaybillUnit_DALC_Insert", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public static DataSet GetUnitList(GetRemotClassObject remoteClient, long UserId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_AssignEwaybillUnit_DALC_GetUnitList(UserId, ref webexception);
+                object[] args = new object[] { UserId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AssignEwaybillUnit_DALC_GetUnitList", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public static DataSet GetUnitList(GetRemotClassObject remoteClient, long UserId, long assesseeId, long bussinessVerticalId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_AssignEwaybillUnit_DALC_GetUnitList(UserId, assesseeId, bussinessVerticalId, ref webexception);
+                object[] args = new object[] { UserId, assesseeId, bussinessVerticalId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AssignEwaybillUnit_DALC_GetUnitList", args);
+                webexception = (BrasatiaException.BrasatiaException)args[3];
+                return result;
             }
             public static DataSet GetAssignedDataByUserId(GetRemotClassObject remoteClient, long UserId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_AssignEwaybillUnit_DALC_AssignedUnit(UserId, ref webexception);
+                object[] args = new object[] { UserId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AssignEwaybillUnit_DALC_AssignedUnit", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
         }
     }

@@ -18,17 +18,26 @@ namespace GSTBLL
             public bool InsertGST_AuthRepresentative(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_AuthRepresentative_DALC_InsertGST_AuthRepresentative(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuthRepresentative_DALC_InsertGST_AuthRepresentative", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public DataSet GetDataGST_AuthRepresntative(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_AuthRepresentative_DALC_GetDataGST_AuthRepresentativeList(Assesseeid, PremiseId, ref webexception);
+                object[] args = new object[] { Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AuthRepresentative_DALC_GetDataGST_AuthRepresentativeList", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
             }
             public bool DeleteGST_AuthRepresentative(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_AuthRepresentative_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref webexception);
+                object[] args = new object[] { Assesseeid, PremiseId, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuthRepresentative_DALC_DeleteByAsseseeIdPremiseId", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
             }
         }
     }

@@ -17,29 +17,44 @@ namespace GSTBLL
         {
             public string FindSum(GetRemotClassObject remoteClient, int AssesseeId, int PremiseID, DataSet ds)
             {
-                return remoteClient.GST_BackupRestoreDALC_GetPremiseBackup(AssesseeId, PremiseID, ds);
+                object[] args = new object[] { AssesseeId, PremiseID, ds };
+                string result = RemoteByName.Call<string>(remoteClient, "GST_BackupRestoreDALC_GetPremiseBackup", args);
+                return result;
             }
             public DataSet GetQuery(GetRemotClassObject remoteClient, int AssesseeId, int PremiseID, string TableName)
             {
-                return remoteClient.GetQuery(AssesseeId, PremiseID, TableName);
+                object[] args = new object[] { AssesseeId, PremiseID, TableName };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetQuery", args);
+                return result;
             }
             public DataSet GetSchemaData(GetRemotClassObject remoteClient)
             {
-                return remoteClient.GetDatabseSchemaGetDs();
+                object[] args = new object[] {  };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDatabseSchemaGetDs", args);
+                return result;
             }
             public long InsertQuery(GetRemotClassObject remoteClient, string Query, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_BackupRestoreDALC_InsertQuery(Query, ref webexception);
+                object[] args = new object[] { Query, webexception };
+                long result = RemoteByName.Call<long>(remoteClient, "GST_BackupRestoreDALC_InsertQuery", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public bool InsertQueryBulk(GetRemotClassObject remoteClient, string tagName, DataSet xdoc, Hashtable AssesseeList, ref Hashtable PartyList, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_BackupRestoreDALC_InsertQueryBulk(tagName, System.Text.Encoding.UTF8.GetBytes(xdoc.GetXml()), AssesseeList, ref PartyList, ref webexception);
+                object[] args = new object[] { tagName, System.Text.Encoding.UTF8.GetBytes(xdoc.GetXml()), AssesseeList, PartyList, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_BackupRestoreDALC_InsertQueryBulk", args);
+                PartyList = (Hashtable)args[3];
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
             public DataSet GetDynamicQuery(GetRemotClassObject remoteClient, string BackupTable, string Query)
             {
-                return remoteClient.GetDynamicQuery(BackupTable, Query);
+                object[] args = new object[] { BackupTable, Query };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDynamicQuery", args);
+                return result;
             }
         }
     }

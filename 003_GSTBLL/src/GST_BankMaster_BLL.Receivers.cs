@@ -14,17 +14,26 @@ namespace GSTBLL
             public bool InsertBankMasterRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_BankMaster_DALC_BankMasterRegister(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_BankMaster_DALC_BankMasterRegister", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public DataSet GetBankMasterData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_BankMaster_DALC_GetDataBankMaster(Assesseeid, PremiseId, ref webexception);
+                object[] args = new object[] { Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_BankMaster_DALC_GetDataBankMaster", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
             }
             public bool UpdateDelFlag(GetRemotClassObject remoteClient, long BankId, int DelFlag, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_BankMaster_DALC_UpdateDelFlag(BankId, DelFlag, ref webexception);
+                object[] args = new object[] { BankId, DelFlag, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_BankMaster_DALC_UpdateDelFlag", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
             }
         }
     }

@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business layer for CMP-08 statements; entries go into a parent-child list and are inserted
     /// as one serialized array.
     /// </summary>
-    public class GST_CMP08_BLL:bll_UtilFunction
+    public partial class GST_CMP08_BLL:bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult dr;

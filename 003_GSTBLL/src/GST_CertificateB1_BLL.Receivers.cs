@@ -16,22 +16,34 @@ namespace GSTBLL
             public DataSet GST_CertificateB1_GetAddress(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_CertificateB1Master_DALC_GetAddress(Assesseeid, PremiseId, ref webexception);
+                object[] args = new object[] { Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_CertificateB1Master_DALC_GetAddress", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
             }
             public DataSet GST_CertificateB1_GetData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int FYear, long AuditorId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_CertificateB1Master_DALC_GetData(Assesseeid, PremiseId, FYear, AuditorId, ref webexception);
+                object[] args = new object[] { Assesseeid, PremiseId, FYear, AuditorId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_CertificateB1Master_DALC_GetData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
             public bool GST_CertificateB1_Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_CertificateB1Master_DALC_Insert(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CertificateB1Master_DALC_Insert", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public bool UpdateDelFlag(GetRemotClassObject remoteClient, long CertificateId, int DelFlag, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_CertificateB1Master_DALC_UpdateDelFlag(CertificateId, DelFlag, ref webexception);
+                object[] args = new object[] { CertificateId, DelFlag, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CertificateB1Master_DALC_UpdateDelFlag", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
             }
         }
     }

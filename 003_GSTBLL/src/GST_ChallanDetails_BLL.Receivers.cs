@@ -16,17 +16,26 @@ namespace GSTBLL
             public bool InsertChallan(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public bool DeleteChallan(GetRemotClassObject remoteClient, string Id, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid(Id, ref webexception);
+                object[] args = new object[] { Id, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public DataSet GetChallanData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList(ref webexception);
+                object[] args = new object[] { webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList", args);
+                webexception = (BrasatiaException.BrasatiaException)args[0];
+                return result;
             }
         }
     }

@@ -18,14 +18,18 @@ namespace GSTBLL
             public static bool AddUpdateChallanTaxPaid(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid", args);
+                e = (BrasatiaException.BrasatiaException)args[1];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool GST_ChallanTaxPaidDelete(GetRemotClassObject remoteClient, string Id, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid(Id, ref e);
+                object[] args = new object[] { Id, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid", args);
+                e = (BrasatiaException.BrasatiaException)args[1];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -35,7 +39,9 @@ namespace GSTBLL
             public static DataSet GetChallanData(GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList(ref e);
+                object[] args = new object[] { e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList", args);
+                e = (BrasatiaException.BrasatiaException)args[0];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

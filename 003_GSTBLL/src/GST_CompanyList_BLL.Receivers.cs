@@ -24,35 +24,47 @@ namespace GSTBLL
             public static bool AddUpdateCompany(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CompanyMaster_DALC_Insert(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_Insert", args);
+                e = (BrasatiaException.BrasatiaException)args[1];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool GetPanExist(GetRemotClassObject remoteClient, string PanNo, ref int asseesseeid, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CompanyMaster_DALC_IsPanExistBackup(PanNo, ref asseesseeid, ref e);
+                object[] args = new object[] { PanNo, asseesseeid, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_IsPanExistBackup", args);
+                asseesseeid = (int)args[1];
+                e = (BrasatiaException.BrasatiaException)args[2];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool IsPanExist(GetRemotClassObject remoteClient, string PanNo, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CompanyMaster_DALC_IsPanExist(PanNo, ref e);
+                object[] args = new object[] { PanNo, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_IsPanExist", args);
+                e = (BrasatiaException.BrasatiaException)args[1];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool IsAssesseeUsed(GetRemotClassObject remoteClient, long AssesseeId, out WebtelException.WebtelException webexception, ref string res)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CompanyMaster_DALC_IsAssesseeUsed(AssesseeId, ref e, ref res);
+                object[] args = new object[] { AssesseeId, e, res };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_IsAssesseeUsed", args);
+                e = (BrasatiaException.BrasatiaException)args[1];
+                res = (string)args[2];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool UpdateDelFlag(GetRemotClassObject remoteClient, long AssesseeId, int DelFlag, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CompanyMaster_DALC_UpdateDelFlag(AssesseeId, DelFlag, ref e);
+                object[] args = new object[] { AssesseeId, DelFlag, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_UpdateDelFlag", args);
+                e = (BrasatiaException.BrasatiaException)args[2];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -63,28 +75,36 @@ namespace GSTBLL
             public static DataTable GetAssesseeList(GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataTable result = remoteClient.GST_CompanyMaster_DALC_GetAssesseeList(ref e);
+                object[] args = new object[] { e };
+                DataTable result = RemoteByName.Call<DataTable>(remoteClient, "GST_CompanyMaster_DALC_GetAssesseeList", args);
+                e = (BrasatiaException.BrasatiaException)args[0];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataTable GetAssesseeList(GetRemotClassObject remoteClient, long userID, int userType, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataTable result = remoteClient.GST_CompanyMaster_DALC_GetAssesseeList(userID, userType, ref e);
+                object[] args = new object[] { userID, userType, e };
+                DataTable result = RemoteByName.Call<DataTable>(remoteClient, "GST_CompanyMaster_DALC_GetAssesseeList", args);
+                e = (BrasatiaException.BrasatiaException)args[2];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataTable GetAssesseList(GetRemotClassObject remoteClient, double AssesseeId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataTable result = remoteClient.GST_CompanyMaster_DALC_GetAssesseeList(AssesseeId, ref e);
+                object[] args = new object[] { AssesseeId, e };
+                DataTable result = RemoteByName.Call<DataTable>(remoteClient, "GST_CompanyMaster_DALC_GetAssesseeList", args);
+                e = (BrasatiaException.BrasatiaException)args[1];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetPremiseDetail(GetRemotClassObject remoteClient, double AsseesseID, double PremiseID, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_CompanyMaster_DALC_GetPremiseData(AsseesseID, PremiseID, ref e);
+                object[] args = new object[] { AsseesseID, PremiseID, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_CompanyMaster_DALC_GetPremiseData", args);
+                e = (BrasatiaException.BrasatiaException)args[2];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

@@ -18,7 +18,9 @@ namespace GSTBLL
             public static bool AddUpdateComputationListData(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ComputationListData_DALC_ComputationListDataRegister(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ComputationListData_DALC_ComputationListDataRegister", args);
+                e = (BrasatiaException.BrasatiaException)args[1];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -29,7 +31,9 @@ namespace GSTBLL
             public static DataSet GetDetailsFromComputationListData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, DealerType _DealerType, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.DALC_GetComputationListData(AssesseeId, PremiseId, Fyear, MonthId, _DealerType, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, _DealerType, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetComputationListData", args);
+                e = (BrasatiaException.BrasatiaException)args[5];
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

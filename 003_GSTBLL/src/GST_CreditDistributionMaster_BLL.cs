@@ -15,7 +15,7 @@ namespace GSTBLL
     /// or deletes them. It uses the same connect, call, close and retry-on-dialog loop as the note
     /// register.
     /// </summary>
-    public class GST_CreditDistributionMaster_BLL : bll_UtilFunction
+    public partial class GST_CreditDistributionMaster_BLL : bll_UtilFunction
     {        
         private BrasatiaException.BrasatiaException webexception = null;
         /// <summary>

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Same workflow as the 2B class, but built on GST_DbCrPurchaseMaster and
     /// GST_DbCrPurchaseDetails and the cls_GST_DbCrPurchaseRegister data layer.
     /// </summary>
-    public class GST_DbCrPurchaseRegister_BLL : bll_UtilFunction
+    public partial class GST_DbCrPurchaseRegister_BLL : bll_UtilFunction
     {
         private BrasatiaException exc;
         /// <summary>

@@ -16,7 +16,7 @@ namespace GSTBLL
     /// Builds a list of debit/credit note records for e-invoicing, one master with its detail rows
     /// per record, and sends the whole list to the data service in one save.
     /// </summary>
-    public class GST_DebitCreditNoteRegisterEinv_BLL : bll_UtilFunction
+    public partial class GST_DebitCreditNoteRegisterEinv_BLL : bll_UtilFunction
     {
 
 

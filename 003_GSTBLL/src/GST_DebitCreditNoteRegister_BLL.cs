@@ -14,7 +14,7 @@ namespace GSTBLL
     /// through the data layer. Every database call opens the client connection first and closes it
     /// after, and repeats while the user picks Retry.
     /// </summary>
-    public class GST_DebitCreditNoteRegister_BLL : bll_UtilFunction
+    public partial class GST_DebitCreditNoteRegister_BLL : bll_UtilFunction
     {       
         private BrasatiaException.BrasatiaException webexception = null;
         /// <summary>

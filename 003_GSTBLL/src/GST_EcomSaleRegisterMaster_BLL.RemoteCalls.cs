@@ -14,14 +14,18 @@ namespace GSTBLL
         public static bool InsertEcomSaleRegister(this GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            bool result = remoteClient.EcomSaleRegisterMaster_DALC_InsertEcomSaleRegisterMaster(bData, ref e);
+            object[] args = new object[] { bData, e };
+            bool result = RemoteByName.Call<bool>(remoteClient, "EcomSaleRegisterMaster_DALC_InsertEcomSaleRegisterMaster", args);
+            e = (BrasatiaException.BrasatiaException)args[1];
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public static DataSet GetEcomSaleData(this GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            DataSet result = remoteClient.DALC_GetEcomSaleData(ref e);
+            object[] args = new object[] { e };
+            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetEcomSaleData", args);
+            e = (BrasatiaException.BrasatiaException)args[0];
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }

@@ -12,7 +12,7 @@ namespace GSTBLL
     /// Class "GST_EwayOutwardSupply_BLL" 
     /// This class handles all the business logic for "GST_EwayOutwardSupply"
     /// </summary>
-    public class GST_EwayOutwardSupply_BLL : bll_UtilFunction
+    public partial class GST_EwayOutwardSupply_BLL : bll_UtilFunction
     {
         #region "Class Level Declarations"
 

@@ -12,7 +12,7 @@ namespace GSTBLL
     /// Class "GST_EwayStagingErrorList_BLL" 
     /// This class handles all the business logic for "GST_EwayStagingErrorList"
     /// </summary>
-    public class GST_EwayStagingErrorList_BLL : bll_UtilFunction
+    public partial class GST_EwayStagingErrorList_BLL : bll_UtilFunction
     {
       
         #region "Class Level Declarations"

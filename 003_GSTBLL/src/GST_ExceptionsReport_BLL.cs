@@ -12,7 +12,7 @@ namespace GSTBLL
     /// Class "GST_ExceptionsReport_BLL" 
     /// This class handles all the business logic for "GST_ExceptionsReport"
     /// </summary>
-    public class GST_ExceptionsReport_BLL : bll_UtilFunction
+    public partial class GST_ExceptionsReport_BLL : bll_UtilFunction
     {
         #region "Class Level Declarations"
 

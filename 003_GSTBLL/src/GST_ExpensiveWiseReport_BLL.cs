@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Class "GST_ExpensiveWiseReport_BLL" 
     /// This class handles all the business logic for "GST_ExpensiveWiseReport"
     /// </summary>
-    public class GST_ExpensiveWiseReport_BLL : bll_UtilFunction
+    public partial class GST_ExpensiveWiseReport_BLL : bll_UtilFunction
     {
         #region "Class Level Declarations"
 

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Collects file-token records and sends them to the remote data service. It also loads
     /// monthly, annual and token data sets for a given assessee, premise and financial year.
     /// </summary>
-    public class GST_FileToken_BLL : bll_UtilFunction
+    public partial class GST_FileToken_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException exception;
         System.Windows.Forms.DialogResult msgRes;
@@ -85,12 +85,12 @@ namespace GSTBLL
                     // The whole batch is serialized before the connection is set up. A
                     // serialization error therefore reaches the general handler without a
                     // connection having been opened.
-                    byte[] arrBytes = GSTUtility.bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    retValue = GSTDALC.GST_FileToken_DALC.Insert(remoteClient, arrBytes, out webexception);
+                    byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    retValue = GST_FileToken_DALC.Insert(remoteClient, arrBytes, out webexception);
                     // Releases the web reference after each call, so every attempt prepares the
                     // connection again.
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -128,10 +128,10 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] arrBytes = GSTUtility.bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    retValue = GSTDALC.GST_FileToken_DALC.Update(remoteClient, arrBytes, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    retValue = GST_FileToken_DALC.Update(remoteClient, arrBytes, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -170,9 +170,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_FileToken_DALC.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_FileToken_DALC.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -210,9 +210,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_FileToken_DALC.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, FormType, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_FileToken_DALC.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, FormType, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -251,9 +251,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_FileToken_DALC.GetToken(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, obj_ReturnType, obj_ReturnModule, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_FileToken_DALC.GetToken(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, obj_ReturnType, obj_ReturnModule, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -291,9 +291,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_FileToken_DALC.GetToken1(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, obj_ReturnType, obj_ReturnModule, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_FileToken_DALC.GetToken1(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, obj_ReturnType, obj_ReturnModule, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -332,9 +332,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_FileToken_DALC.GetTokenAnnual(remoteClient, AssesseeId, PremiseId, Fyear, obj_ReturnType, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_FileToken_DALC.GetTokenAnnual(remoteClient, AssesseeId, PremiseId, Fyear, obj_ReturnType, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {

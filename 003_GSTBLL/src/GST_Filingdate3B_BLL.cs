@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Queues filing-date records and sends them to the service in one batch. It also loads yearly
     /// and monthly filing-date data.
     /// </summary>
-    public class GST_Filingdate3B_BLL : bll_UtilFunction
+    public partial class GST_Filingdate3B_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException exception;
         System.Windows.Forms.DialogResult msgRes;
@@ -54,10 +54,10 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] arrBytes = GSTUtility.bll_UtilFunction.SerializeObjectToBytes(Lst);
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    retValue = GSTDALC.GST_FilingDate3B_DALC.Insert_Data(remoteClient, arrBytes, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(Lst);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    retValue = GST_FilingDate3B_DALC.Insert_Data(remoteClient, arrBytes, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -95,9 +95,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_FilingDate3B_DALC.GetCurrentYearData(remoteClient, AssesseeId, PremiseId, Fyear, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_FilingDate3B_DALC.GetCurrentYearData(remoteClient, AssesseeId, PremiseId, Fyear, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -136,9 +136,9 @@ namespace GSTBLL
                 try
                 {
 
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_FilingDate3B_DALC.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_FilingDate3B_DALC.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {

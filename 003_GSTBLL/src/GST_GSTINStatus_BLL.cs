@@ -11,7 +11,7 @@ namespace GSTBLL
     /// <summary>
     /// Queues taxpayer status records, sends them, and loads status, filing status and search data.
     /// </summary>
-    public class GST_GSTINStatus_BLL : bll_UtilFunction
+    public partial class GST_GSTINStatus_BLL : bll_UtilFunction
     {
         DialogResult msgRes;
 
@@ -54,10 +54,10 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] arrBytes = GSTUtility.bll_UtilFunction.SerializeObjectToBytes(lstEPC);
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    retValue = GSTDALC.GST_GSTINStatus_DALC.Insert_GST_GSTINStatus(remoteClient, arrBytes, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(lstEPC);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    retValue = GST_GSTINStatus_DALC.Insert_GST_GSTINStatus(remoteClient, arrBytes, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -96,9 +96,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_GSTINStatus_DALC.GetGST_GSTINStatus(remoteClient, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_GSTINStatus_DALC.GetGST_GSTINStatus(remoteClient, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -133,9 +133,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_GSTINStatus_DALC.GetGST_FilingStatus(remoteClient, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_GSTINStatus_DALC.GetGST_FilingStatus(remoteClient, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -174,9 +174,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_GSTINStatus_DALC.GetGST_FilingStatusDeatils(remoteClient, GSTUtility.bll_UtilFunction.RemoveDuplicatesAndConvertToString(Gstin), out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_GSTINStatus_DALC.GetGST_FilingStatusDeatils(remoteClient, bll_UtilFunction.RemoveDuplicatesAndConvertToString(Gstin), out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -211,9 +211,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_GSTINStatus_DALC.GetGST_GSTINStatusByGSTIN(remoteClient, SearchGSTIN, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_GSTINStatus_DALC.GetGST_GSTINStatusByGSTIN(remoteClient, SearchGSTIN, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -252,9 +252,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTUtility.bll_UtilFunction.ConvertDatatableToDataSet(GSTDALC.GST_GSTINStatus_DALC.GstBLL_GetDataSearchBulk(remoteClient, out webexception));
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = bll_UtilFunction.ConvertDatatableToDataSet(GST_GSTINStatus_DALC.GstBLL_GetDataSearchBulk(remoteClient, out webexception));
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -292,9 +292,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    retValue = GSTDALC.GST_GSTINStatus_DALC.DeleteSearchData(remoteClient, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    retValue = GST_GSTINStatus_DALC.DeleteSearchData(remoteClient, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {

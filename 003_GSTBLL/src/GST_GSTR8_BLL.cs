@@ -19,7 +19,7 @@ namespace GSTBLL
     /// <summary>
     /// Same batching and retry pattern as the GSTR7 class, for GSTR8 records.
     /// </summary>
-    public class Gst_GSTR8_BLL : bll_UtilFunction
+    public partial class Gst_GSTR8_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         List<EntityPChild> lstEPC;

@@ -19,7 +19,7 @@ namespace GSTBLL
     /// Builds filing-error records, each a master parent with error-list children, and inserts them
     /// as one batch. It can also read the error list for a filing status id.
     /// </summary>
-    public class GST_GSTRFilingErrorMaster_BLL : bll_UtilFunction
+    public partial class GST_GSTRFilingErrorMaster_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult result;

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// <summary>
     /// Loads the premises assigned for 2A retrieval, and queues and inserts cash payable records.
     /// </summary>
-    public class GST_GetAll2ASingleClick_BLL : bll_UtilFunction
+    public partial class GST_GetAll2ASingleClick_BLL : bll_UtilFunction
     {
         System.Windows.Forms.DialogResult msgRes;
 
@@ -37,9 +37,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_GetAll2ASingleClick_DALC.GetAssigned2APremiseMaster(remoteClient, userID, out webexception,formType,Fyear,MonthId);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_GetAll2ASingleClick_DALC.GetAssigned2APremiseMaster(remoteClient, userID, out webexception,formType,Fyear,MonthId);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -77,9 +77,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GST_GetAll2ASingleClick_DALC.GetAll2APremiseMaster(remoteClient, out webexception,formType,Fyear,MonthId);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GST_GetAll2ASingleClick_DALC.GetAll2APremiseMaster(remoteClient, out webexception,formType,Fyear,MonthId);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -130,10 +130,10 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] arrBytes = GSTUtility.bll_UtilFunction.SerializeObjectToBytes(LstCashPayable);
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    retValue = GSTDALC.GST_CashPayable_DALC.InsertData(remoteClient, arrBytes, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(LstCashPayable);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    retValue = GST_CashPayable_DALC.InsertData(remoteClient, arrBytes, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {

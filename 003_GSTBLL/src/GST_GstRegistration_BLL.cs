@@ -19,7 +19,7 @@ namespace GSTBLL
     /// Builds registration records, each a registration parent with existing-registration children,
     /// and inserts them as one serialized batch.
     /// </summary>
-    public class GST_GstRegistration_BLL : bll_UtilFunction
+    public partial class GST_GstRegistration_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult result;

@@ -19,7 +19,7 @@ namespace GSTBLL
     /// one serialized batch, and reads GSTR7 data back. Data-layer calls retry after a socket
     /// failure only if the user asks to.
     /// </summary>
-    public class Gst_GSTR7_BLL : bll_UtilFunction
+    public partial class Gst_GSTR7_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         List<EntityPChild> lstEPC;

@@ -16,14 +16,18 @@ namespace GSTBLL
             public static bool InsertHSNITCMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_HSNITCMaster_DALC_Insert(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_HSNITCMaster_DALC_Insert", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetHSNITCDetails(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GST_HSNITCMaster_DALC_GetReturnDetails(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_HSNITCMaster_DALC_GetReturnDetails", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -16,7 +16,10 @@ namespace GSTBLL
             public static bool InsertISD_MDistribution(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ISDManualDistribution_DALC_Insert(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ISDManualDistribution_DALC_Insert", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
         }
         static class objISD
@@ -24,7 +27,10 @@ namespace GSTBLL
             public static DataSet GetISD_CurrentData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsEligible, int DocType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ISDManualDistribution_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, IsEligible, DocType, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, IsEligible, DocType, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ISDManualDistribution_DALC_GetCurrentMonthData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[6];
+                return result;
             }
         }
     }

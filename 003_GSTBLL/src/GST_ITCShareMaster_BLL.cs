@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business layer for input-credit sharing records. Each record is gathered into ObjEPC, queued
     /// in lstEPC, and the whole list is sent to the client database in one serialized call.
     /// </summary>
-    public class GST_ITCShareMaster_BLL : bll_UtilFunction
+    public partial class GST_ITCShareMaster_BLL : bll_UtilFunction
     {
         #region VariableDeclaration
         BrasatiaException.BrasatiaException webexcepMcount;

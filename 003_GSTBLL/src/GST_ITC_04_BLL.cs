@@ -15,7 +15,7 @@ namespace GSTBLL
     /// rows are attached as its children, and each finished ObjEPC is queued in lstEPC for one
     /// serialized save.
     /// </summary>
-    public class gst_ITC_04_BLL : bll_UtilFunction
+    public partial class gst_ITC_04_BLL : bll_UtilFunction
     {
         #region VariableDeclaration
         BrasatiaException.BrasatiaException webexcep;

@@ -11,11 +11,15 @@ namespace GSTBLL
         {
             public static int Open(GetRemotClassObject remoteClient, string conString, AcctPkgDatabaseType acctPkgDatabaseType)
             {
-                return remoteClient.OpenConnectionForAccPkg(conString, acctPkgDatabaseType);
+                object[] args = new object[] { conString, acctPkgDatabaseType };
+                int result = RemoteByName.Call<int>(remoteClient, "OpenConnectionForAccPkg", args);
+                return result;
             }
             public static DataSet GetDataFromAccPkg(GetRemotClassObject remoteClient, string conString, AcctPkgDatabaseType acctPkgDatabaseType, string query)
             {
-                return remoteClient.GetDataFromAccPkg(conString, acctPkgDatabaseType, query);
+                object[] args = new object[] { conString, acctPkgDatabaseType, query };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDataFromAccPkg", args);
+                return result;
             }
         }
     }

@@ -24,21 +24,27 @@ namespace GSTBLL
             public static bool InsertImportFromTallyRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GSTImportFromTally_DALC_ImportFromTallyRegister(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTImportFromTally_DALC_ImportFromTallyRegister", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetImportFromTallyData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.DALC_GetImportFromTallyData(AssesseeId, PremiseId, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetImportFromTallyData", args);
+                e = (WebtelException.WebtelException)args[2];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool DeleteImportdata(GetRemotClassObject remoteClient, long AssesseeId, long Premiseid, int Fyear, int Monthid, ArrayList DelQuery, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GSTImportFromTally_DALC_DeleteImportdata(AssesseeId, Premiseid, Fyear, Monthid, DelQuery, ref e);
+                object[] args = new object[] { AssesseeId, Premiseid, Fyear, Monthid, DelQuery, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTImportFromTally_DALC_DeleteImportdata", args);
+                e = (WebtelException.WebtelException)args[5];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Business layer for input-credit distribution. Master and detail entities are gathered into
     /// parents in ObjEPC, and the parents are queued in lstEPC for InsertDistributionRegister.
     /// </summary>
-    public class GST_InputDistribution_BLL : bll_UtilFunction
+    public partial class GST_InputDistribution_BLL : bll_UtilFunction
     {
         #region Define Variable 
 

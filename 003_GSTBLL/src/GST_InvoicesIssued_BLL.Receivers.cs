@@ -24,56 +24,72 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_InvoicesIssued_DALC_InsertGST_InvoicesIssued(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_InvoicesIssued_DALC_InsertGST_InvoicesIssued", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool UpdateInvoiceIssued(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.InvoicesIssued_DALC_updateInvoicesIssued(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "InvoicesIssued_DALC_updateInvoicesIssued", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool DeleteInvoiceIssued(GetRemotClassObject remoteClient, double ID, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.InvoicesIssued_DALC_DeleteInvoicesIssued(ID, ref e);
+                object[] args = new object[] { ID, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "InvoicesIssued_DALC_DeleteInvoicesIssued", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetInvoiceIssuedData(GetRemotClassObject remoteClient, double AssesseeID, double PremiseID, double FYear, double MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GST_InvoicesIssued_DALC_GetDataGST_InvoicesIssuedListByAssesseeIDPremiseIDFYear(AssesseeID, PremiseID, FYear, MonthId, ref e);
+                object[] args = new object[] { AssesseeID, PremiseID, FYear, MonthId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_InvoicesIssued_DALC_GetDataGST_InvoicesIssuedListByAssesseeIDPremiseIDFYear", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetInvoicedDataForPrint(GetRemotClassObject remoteClient, double AssesseeID, double PremiseID, double FYear, double MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GST_InvoicesIssued_DALC_GetInvoicedDataForPrint(AssesseeID, PremiseID, FYear, MonthId, ref e);
+                object[] args = new object[] { AssesseeID, PremiseID, FYear, MonthId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_InvoicesIssued_DALC_GetInvoicedDataForPrint", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool IsSavedQtrly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.InvoicesIssued_DALC_IsSavedQtrly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "InvoicesIssued_DALC_IsSavedQtrly", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetDataQtrly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, string MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.InvoicesIssued_DALC_GetDataQtrly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "InvoicesIssued_DALC_GetDataQtrly", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetGSTR1Data(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.InvoicesIssued_DALC_GetGSTR1Data(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "InvoicesIssued_DALC_GetGSTR1Data", args);
+                e = (WebtelException.WebtelException)args[4];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Business layer for key managerial personnel. Each personnel entity is the parent in ObjEPC,
     /// with signatory and partner rows attached as children, before ObjEPC is queued in lstEPC.
     /// </summary>
-    public class GST_KMP_BLL : bll_UtilFunction
+    public partial class GST_KMP_BLL : bll_UtilFunction
     {
         #region VariableDeclaration
         BrasatiaException.BrasatiaException webexcep;

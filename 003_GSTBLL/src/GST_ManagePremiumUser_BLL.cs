@@ -12,7 +12,7 @@ namespace GSTBLL
     /// Business layer for premium-user permissions: it reads a user's permission rows and saves new
     /// flag values.
     /// </summary>
-    public class GST_ManagePremiumUser_BLL : bll_UtilFunction
+    public partial class GST_ManagePremiumUser_BLL : bll_UtilFunction
     {
         DialogResult dResult = new DialogResult();
         #region Function

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business layer for return profiles. Each profile entity goes into ObjEPC, which is queued in
     /// lstEPC for one serialized save.
     /// </summary>
-    public class GST_ManageReturnProfile_BLL : bll_UtilFunction
+    public partial class GST_ManageReturnProfile_BLL : bll_UtilFunction
     {
         #region VariableDeclaration
         BrasatiaException.BrasatiaException webexcep;

@@ -15,11 +15,17 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.Insert_MappedState(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "Insert_MappedState", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public static DataSet get_Mapped_States(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.GST_MappedStates(ref webexception);
+                object[] args = new object[] { webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_MappedStates", args);
+                webexception = (BrasatiaException.BrasatiaException)args[0];
+                return result;
             }
         }
     }

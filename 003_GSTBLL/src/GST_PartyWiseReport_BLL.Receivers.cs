@@ -15,11 +15,17 @@ namespace GSTBLL
         {
             public static bool InsertPartyWiseReport(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.GST_PartyWiseReport_DALC(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PartyWiseReport_DALC", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public static DataSet get_Current_Month_Data(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.GST_PartyWiseReport_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PartyWiseReport_DALC_GetCurrentMonthData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[3];
+                return result;
             }
         }
     }

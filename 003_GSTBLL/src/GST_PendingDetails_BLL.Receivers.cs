@@ -15,25 +15,36 @@ namespace GSTBLL
         {
             public static bool InsertPendingMaster(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.GST_PendingMaster_DALC_InsertPending(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PendingMaster_DALC_InsertPending", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
         }
         static class GST_PendingDetails_DALC
         {
             public static DataSet get_PendingDetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.DALC_GetPendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPendingDetailsData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
             public static void delete_DetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                remoteClient.DALC_DeletePendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, fyear, MonthId, webexception };
+                RemoteByName.Call<object>(remoteClient, "DALC_DeletePendingDetailsData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
             }
         }
         static class GST_PendingDetailsFile_DALC
         {
             public static DataSet check_PendingDetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                return remoteClient.DALC_ChkPendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_ChkPendingDetailsData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
         }
     }

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Collects purchase invoice masters with their line items in memory, then saves them to the
     /// client database in one operation.
     /// </summary>
-    public class GST_PurchaseMonthlyComparisonDumpNew_BLL : bll_UtilFunction
+    public partial class GST_PurchaseMonthlyComparisonDumpNew_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException _webexception;
         DialogResult diagResult;

@@ -16,7 +16,10 @@ namespace GSTBLL
             public static DataSet R2R2A_Data_Bind(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.Get_ds_R2R2A_Data_FromDb_ro(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Get_ds_R2R2A_Data_FromDb_ro", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
         }
     }

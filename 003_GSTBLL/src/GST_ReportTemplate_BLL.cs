@@ -10,7 +10,7 @@ using GSTUtility;
 
 namespace GSTBLL
 {
-    public class GST_ReportTemplate_BLL : bll_UtilFunction
+    public partial class GST_ReportTemplate_BLL : bll_UtilFunction
     {
         DialogResult dr;
         List<EntityPChild> lstEntityChildAnx;

@@ -15,7 +15,7 @@ using System.Runtime.Serialization.Formatters.Binary;
 
 namespace GSTBLL
 {
-	public class GST_SaleRegisterMaster_ELDABEX_BLL : bll_UtilFunction
+	public partial class GST_SaleRegisterMaster_ELDABEX_BLL : bll_UtilFunction
 	{
 		#region private_members
 

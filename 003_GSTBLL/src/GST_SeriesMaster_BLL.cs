@@ -12,7 +12,7 @@ using System.Net.Sockets;
 
 namespace GSTBLL
 {
-	public class GST_SeriesMaster_BLL : bll_UtilFunction
+	public partial class GST_SeriesMaster_BLL : bll_UtilFunction
 	{
 		#region private_members
 

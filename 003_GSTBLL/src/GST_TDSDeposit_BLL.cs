@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Builds deposit records, each with one master as parent and detail rows under it, and sends
     /// them as a single batch.
     /// </summary>
-    public class GST_TDSDeposit_BLL : bll_UtilFunction
+    public partial class GST_TDSDeposit_BLL : bll_UtilFunction
     {
         private WebtelException.WebtelException objWebtelException;
         private DialogResult DR;

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Business object for ledger master rows. Callers fill DataGST_TallyLedgerMaster, attach it to
     /// LedgerMaster, then move LedgerMaster into the pending batch that Insert sends.
     /// </summary>
-    public class GST_TallyLedgerMaster_BLL : bll_UtilFunction
+    public partial class GST_TallyLedgerMaster_BLL : bll_UtilFunction
     {
         private WebtelException.WebtelException objWebtelException;
         /// <summary>

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects TDS detail records, each holding one GST_TdsDetails as its parent, for batch insert
     /// or update, and runs detail queries.
     /// </summary>
-    public class GST_TdsDetails_BLL : bll_UtilFunction
+    public partial class GST_TdsDetails_BLL : bll_UtilFunction
     {
         private WebtelException.WebtelException objWebtelException;
         private DialogResult DR;

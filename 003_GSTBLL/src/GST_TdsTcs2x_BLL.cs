@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects GST_TdsTcs2x rows, one per record, for a batch insert, and reads the current
     /// month's data.
     /// </summary>
-    public class GST_TdsTcs2x_BLL : bll_UtilFunction
+    public partial class GST_TdsTcs2x_BLL : bll_UtilFunction
     {
         private WebtelException.WebtelException objWebtelException;
         private DialogResult DR;

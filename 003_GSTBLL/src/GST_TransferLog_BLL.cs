@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Builds transfer-log batches. A record can hold a transfer log parent, or a purchase master
     /// parent with item rows under it.
     /// </summary>
-    public class GST_TransferLog_BLL : bll_UtilFunction
+    public partial class GST_TransferLog_BLL : bll_UtilFunction
     {
         private WebtelException.WebtelException objWebtelException;
         private DialogResult DR;

@@ -17,7 +17,7 @@ namespace GSTBLL
     /// Business layer for transporter and vehicle masters. Rows are built up in ObjEPC and LstEPC
     /// and then sent to the data layer in one serialized batch.
     /// </summary>
-    public class gst_TransporterMaster_BLL : bll_UtilFunction
+    public partial class gst_TransporterMaster_BLL : bll_UtilFunction
     {
         #region ErrorHandeling
 

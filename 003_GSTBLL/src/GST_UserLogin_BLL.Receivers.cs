@@ -17,12 +17,18 @@ namespace GSTBLL
             public static DataSet GetData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_UserLogin_DALC_GetData(ref webexception);
+                object[] args = new object[] { webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_UserLogin_DALC_GetData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[0];
+                return result;
             }
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_UserLogin_DALC_Insert(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_UserLogin_DALC_Insert", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
         }
     }

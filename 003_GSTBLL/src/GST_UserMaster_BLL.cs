@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business-layer wrapper for users, their assigned tax registrations and forms; every database
     /// call selects ClientDBName on remoteClient first and closes the connection after.
     /// </summary>
-    public class GST_UserMaster_BLL :bll_UtilFunction
+    public partial class GST_UserMaster_BLL :bll_UtilFunction
     {
         #region Variables
         BrasatiaException.BrasatiaException webex;

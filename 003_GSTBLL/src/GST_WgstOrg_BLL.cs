@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Organization list, organization insert, and database backup and restore; organization calls
     /// use a fixed database name instead of ClientDBName.
     /// </summary>
-    public class GST_WgstOrg_BLL : bll_UtilFunction
+    public partial class GST_WgstOrg_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException webex;
         System.Windows.Forms.DialogResult Response;        

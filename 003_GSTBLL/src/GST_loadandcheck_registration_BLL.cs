@@ -13,7 +13,7 @@ namespace GSTBLL
     /// <summary>
     /// Business layer that loads registration details for one assessee and premise.
     /// </summary>
-    public class GST_loadandcheck_registration_BLL : bll_UtilFunction
+    public partial class GST_loadandcheck_registration_BLL : bll_UtilFunction
     {
         #region Variable Of All Dataset
         BrasatiaException.BrasatiaException webexcep;

@@ -16,27 +16,42 @@ namespace GSTBLL
             public static bool InsertRateWiseData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_RatewiseData_DALC(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_RatewiseData_DALC", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ratewise_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ratewise_DAL", args);
+                webexception = (BrasatiaException.BrasatiaException)args[3];
+                return result;
             }
             public static bool DeleteDataRateWise(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.DeleteDataRateWise_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "DeleteDataRateWise_DAL", args);
+                webexception = (BrasatiaException.BrasatiaException)args[3];
+                return result;
             }
             public static DataSet GetRateWiseData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ratewiseReport_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ratewiseReport_DAL", args);
+                webexception = (BrasatiaException.BrasatiaException)args[3];
+                return result;
             }
             public static DataSet GetInvoiceWiseData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Formtype, ReturnModule section, string POS, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ratewise_DAL_GetInvoiceWiseData(AssesseeId, PremiseId, Fyear, Formtype, section, POS, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Formtype, section, POS, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ratewise_DAL_GetInvoiceWiseData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[6];
+                return result;
             }
         }
     }

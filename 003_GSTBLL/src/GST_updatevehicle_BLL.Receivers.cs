@@ -22,7 +22,10 @@ namespace GSTBLL
             public bool Insertupdatevehicle(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.InsertupdatevehicleList_DALC_InsertupdatevehicleList(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "InsertupdatevehicleList_DALC_InsertupdatevehicleList", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
         }
     }

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// Queues amendment records and sends them to the service, and loads one month of amendment
     /// data.
     /// </summary>
-    public class Gst_GSTR7AMD_BLL : bll_UtilFunction
+    public partial class Gst_GSTR7AMD_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException exception;
         System.Windows.Forms.DialogResult msgRes;
@@ -55,10 +55,10 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] arrBytes = GSTUtility.bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    retValue = GSTDALC.GSTR7AMD_DALC.GSTR7AMD_Insert(remoteClient, arrBytes, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    retValue = GSTR7AMD_DALC.GSTR7AMD_Insert(remoteClient, arrBytes, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
@@ -95,9 +95,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    GSTUtility.bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
-                    ds = GSTDALC.GSTR7AMD_DALC.GSTR7AMD_GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-                    GSTDALC.WebRefManager.DisposeWebRef(remoteClient);
+                    bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
+                    ds = GSTR7AMD_DALC.GSTR7AMD_GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+                    WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {

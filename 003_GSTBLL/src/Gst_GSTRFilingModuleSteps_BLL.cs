@@ -18,7 +18,7 @@ namespace GSTBLL
     /// Records filing-module steps and queries submit and filing status per assessee, premise,
     /// month and financial year. Every data-layer call goes through the same socket-retry loop.
     /// </summary>
-    public class GST_GSTRFilingModuleSteps_BLL : bll_UtilFunction
+    public partial class GST_GSTRFilingModuleSteps_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult result;

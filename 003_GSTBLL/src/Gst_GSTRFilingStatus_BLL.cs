@@ -18,7 +18,7 @@ namespace GSTBLL
     /// Records GSTR filing status entries, which are inserted or updated as one serialized batch,
     /// and queries filing and save status.
     /// </summary>
-    public class GST_GSTRFilingStatus_BLL : bll_UtilFunction
+    public partial class GST_GSTRFilingStatus_BLL : bll_UtilFunction
     {
         WebtelException.WebtelException webexception;
         DialogResult result;

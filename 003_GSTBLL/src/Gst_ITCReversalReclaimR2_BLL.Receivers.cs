@@ -16,12 +16,18 @@ namespace GSTBLL
             public static bool InsertGSTR_ITCReverseReclaimR2(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ITCReversalReclaimR2_DALC_ITCReversalReclaimR2(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ITCReversalReclaimR2_DALC_ITCReversalReclaimR2", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public static DataSet GetITCReverseReclaimR2(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ITCReversalReclaimR2_DALC_GetITCReverseReclaimR2(AssesseeId, PremiseId, MonthId, Fyear, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, MonthId, Fyear, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ITCReversalReclaimR2_DALC_GetITCReverseReclaimR2", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
         }
     }

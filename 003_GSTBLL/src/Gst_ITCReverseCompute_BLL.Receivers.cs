@@ -16,12 +16,18 @@ namespace GSTBLL
             public static bool InsertGST_ITCReverseCompute(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ITCReverseCompute_DALC_Insert(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ITCReverseCompute_DALC_Insert", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public static bool UpdateGST_ITCReverseCompute(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ITCReverseCompute_DALC_Update(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ITCReverseCompute_DALC_Update", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
         }
         static class objITCReverseCompute
@@ -29,7 +35,10 @@ namespace GSTBLL
             public static DataSet GetGST_ITCReverseCompute(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.GST_ITCReverseCompute_DALC_GetITCReverseCompute(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ITCReverseCompute_DALC_GetITCReverseCompute", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
             }
         }
     }

@@ -13,5 +13,6 @@ namespace GSTBLL
         public static GSTEntity.gst_isdcredit GetGST_ISDCredit() { return new GSTEntity.gst_isdcredit(); }
         public static GSTEntity.GSTR_ITC_ReversalReclaimR2 GetGSTR_ITC_ReversalReclaimR2() { return new GSTEntity.GSTR_ITC_ReversalReclaimR2(); }
         public static GSTEntity.GST_ITCReverseCompute GetGST_ITCReverseCompute() { return new GSTEntity.GST_ITCReverseCompute(); }
+        public static GSTEntity.GST_InwsupfromISD EntiyBagClass() { return new GSTEntity.GST_InwsupfromISD(); }
     }
 }

@@ -16,7 +16,9 @@ namespace GSTBLL
             public static DataSet kbs(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.ImportTallyData_DALC_GetMasterData(Assesseeid, PremiseId, ref e);
+                object[] args = new object[] { Assesseeid, PremiseId, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "ImportTallyData_DALC_GetMasterData", args);
+                e = (WebtelException.WebtelException)args[2];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -12,7 +12,7 @@ namespace GSTBLL
     /// <summary>
     /// Business Logic Layer for GST_InwsupfromISD table
     /// </summary>
-    public class InwsupfromISD_BLL : bll_UtilFunction
+    public partial class InwsupfromISD_BLL : bll_UtilFunction
     {
         #region PrivateMembers and InitializeInstances
         /// <summary>

@@ -7,5 +7,6 @@ namespace GSTBLL
     public static class List_Uitech
     {
         public static void addEntityPChildInList(List<EntityPChild> rows, EntityPChild row) { rows.Add(row); }
+        public static void addSubObjToParentEntityObjList(List<object> children, object child) { children.Add(child); }
     }
 }

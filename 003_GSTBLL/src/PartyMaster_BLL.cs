@@ -332,10 +332,10 @@ namespace GSTBLL
                     }
                     else
                     {
-                        // InsertPartyVendorMaster reassigns the out parameter, so the exception
+                        // InsertVendorMaster reassigns the out parameter, so the exception
                         // object created above is replaced. Its own failures are handled inside
                         // it, not by the handlers below.
-                        retValue = InsertPartyVendorMaster(out webexception);
+                        retValue = InsertVendorMaster(out webexception);
                     }
 
                 }

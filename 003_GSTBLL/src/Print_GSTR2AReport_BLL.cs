@@ -9,7 +9,7 @@ namespace GSTBLL
     /// Loads GSTR report datasets through the remote proxy. On a dropped connection the user is
     /// asked whether to retry.
     /// </summary>
-    public class Print_GSTR2AReport_BLL : bll_UtilFunction
+    public partial class Print_GSTR2AReport_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException webex;
         private DialogResult retval;

@@ -9,7 +9,7 @@ namespace GSTBLL
     /// Report loader for GSTR2. Its calls also pass assessee, premise and master-type filters to
     /// the server.
     /// </summary>
-    public class Print_GSTR2Report_BLL : bll_UtilFunction
+    public partial class Print_GSTR2Report_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException webex;
         private DialogResult retval;
@@ -42,7 +42,7 @@ namespace GSTBLL
                 try
                 {
                     bool isOpen = GetDatabaseConnection(remoteClient, ClientDBName);
-                    dsRecord = remoteClient.GetDataSet_ByUSPName(Fyear, Month, ProcName, StateCode, AssesseeId, PremiseId, args_MasterType, ref webexception);
+                    dsRecord = remoteClient.Print_GSTR2Report_DALC_GetDataPrint_GSTReportR2_GetDataSet_ByUSPName(Fyear, Month, ProcName, StateCode, AssesseeId, PremiseId, args_MasterType, ref webexception);
                     DALClosecnn(remoteClient);
                     break;
                 }
@@ -80,7 +80,7 @@ namespace GSTBLL
                 try
                 {
                     bool isOpen = GetDatabaseConnection(remoteClient, ClientDBName);
-                    dsRecord = remoteClient.GetDataSet_ByUSPName(Fyear, Month, "sproc_GetJsonData_GSTR2", StateCode, AssesseeId, PremiseId, args_MasterType, ref webexception);
+                    dsRecord = remoteClient.Print_GSTR2Report_DALC_GetDataPrint_GSTReportR2_GetDataSet_ByUSPName(Fyear, Month, "sproc_GetJsonData_GSTR2", StateCode, AssesseeId, PremiseId, args_MasterType, ref webexception);
                     DALClosecnn(remoteClient);
                     break;
                 }

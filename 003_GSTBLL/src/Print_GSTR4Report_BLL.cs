@@ -8,7 +8,7 @@ namespace GSTBLL
     /// <summary>
     /// Report loader for GSTR4 data.
     /// </summary>
-    public class Print_GSTR4Report_BLL : bll_UtilFunction
+    public partial class Print_GSTR4Report_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException webex;
         private DialogResult retval;
@@ -40,7 +40,7 @@ namespace GSTBLL
                 try
                 {
                     bool isOpen = GetDatabaseConnection(remoteClient, ClientDBName);
-                    dsRecord = remoteClient.GetDataSet_ByUSPName(Fyear, Month, "sproc_GetJsonData_GSTR1", StateCode, AssesseeId, PremiseId, args_MasterType, ref webexception);
+                    dsRecord = remoteClient.Print_GSTR4Report_DALC_GetDataPrint_GSTReportR4_GetDataSet_ByUSPName(Fyear, Month, "sproc_GetJsonData_GSTR1", StateCode, AssesseeId, PremiseId, args_MasterType, ref webexception);
                     DALClosecnn(remoteClient);
                     break;
                 }

@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Business wrapper for GSTR-6 report queries. It opens the client database connection, calls
     /// the data layer, and asks the user whether to retry when the network drops.
     /// </summary>
-    public class Print_GSTR6Report_BLL:bll_UtilFunction 
+    public partial class Print_GSTR6Report_BLL:bll_UtilFunction 
     {
         #region Data Members
         BrasatiaException _VatBrasatiaException;

@@ -17,7 +17,7 @@ namespace GSTBLL
     /// calls the matching data layer method, closes the connection, and asks the user about
     /// retrying when a socket error occurs.
     /// </summary>
-    public class Print_GSTReport_BLL : bll_UtilFunction
+    public partial class Print_GSTReport_BLL : bll_UtilFunction
     {
         #region Data Members
         BrasatiaException _VatBrasatiaException;

@@ -54,5 +54,27 @@ namespace GSTBLL
 		{
 			client.CloseConnection();
 		}
+			public static bool SetClientConnectionState(GetRemotClassObject client, string dbName)
+		{
+			return client.SelectDatabase(dbName);
+		}
+			public bool setProperties(GetRemotClassObject client, string dbName)
+		{
+			return client.SelectDatabase(dbName);
+		}
+
+		public void DisposeData(GetRemotClassObject client)
+		{
+			client.CloseConnection();
+		}
+			public bool open_Connection(GetRemotClassObject client, string dbName)
+		{
+			return client.SelectDatabase(dbName);
+		}
+
+		public void close_Connection(GetRemotClassObject client)
+		{
+			client.CloseConnection();
+		}
 	}
 }

@@ -107,5 +107,19 @@ namespace GSTBLL
 		{
 			row.ChildEntityList.Add(child);
 		}
+			public static byte[] SerializeObjectToBytes(object rows)
+		{
+			return bll_Util.ObjectToByteArray(rows);
+		}
+			/// <summary>Makes the entity the row's parent record.</summary>
+		public void routine_AddEntity(GSTEntity.EntityPChild row, object entity)
+		{
+			row.AddParent(entity);
+		}
+
+		public void routine_AddEntity(System.Collections.Generic.List<GSTEntity.EntityPChild> rows, GSTEntity.EntityPChild row)
+		{
+			rows.Add(row);
+		}
 	}
 }

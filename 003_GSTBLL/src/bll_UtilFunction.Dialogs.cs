@@ -127,5 +127,40 @@ namespace GSTBLL
 		{
 			return ShowMessageError(ex, caption);
 		}
+			/// <summary>The server could not be reached: Retry tries again, Cancel gives up the call.</summary>
+		public DialogResult ShowSocketError()
+		{
+			return ShowMessageSrvConn();
+		}
+
+		public void HandleNetworkError()
+		{
+			ExitApplication();
+		}
+
+		public DialogResult ShowException(Exception ex, string caption)
+		{
+			return ShowMessageError(ex, caption);
+		}
+			/// <summary>The caption of this business object's error messages: its class name.</summary>
+		public string consException
+		{
+			get { return GetType().Name; }
+		}
+			/// <summary>The server could not be reached: Abort gives up, Retry tries again, Ignore returns at once.</summary>
+		public DialogResult routine_Ask(bll_UtilFunction owner)
+		{
+			return owner.ConnectionErrFound();
+		}
+
+		public void routine_Log(bll_UtilFunction owner)
+		{
+			Diagnostics.Write(owner.GetType().Name + ": the server could not be reached.");
+		}
+
+		public DialogResult routine_AddException(bll_UtilFunction owner, Exception ex, string caption)
+		{
+			return owner.ShowMessageError(ex, caption);
+		}
 	}
 }

@@ -19,5 +19,15 @@ namespace GSTBLL
         public static string InwardSupplyISDCreditInsertISDCreditReceived { get { return Hidden(); } }
         public static string InwardSupplyGSTITCReverseCompute { get { return Hidden(); } }
         public static string InwardSupplyGSTITCReverseComputeGetGST_ITCReverseCompute { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationCHECKDATACDNB2B { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationDeleteInwsupfromISD { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationGSTR3BAmmendment { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationGSTR3BAmmendmentQuarterly { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationGet3bVs1 { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationGet3bjsondata { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationGetDataISD { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationGetDataParty_ById { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationGetYearlyJson { get { return Hidden(); } }
+        public static string InwardSuppliesISDUpdationInwsupfromISD { get { return Hidden(); } }
     }
 }

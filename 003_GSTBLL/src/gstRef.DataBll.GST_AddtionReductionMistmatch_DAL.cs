@@ -22,12 +22,18 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    return remoteClient.GST_AddtionReduction_DALC_Insert(bData, ref webexception);
+                    object[] args = new object[] { bData, webexception };
+                    bool result = RemoteByName.Call<bool>(remoteClient, "GST_AddtionReduction_DALC_Insert", args);
+                    webexception = (BrasatiaException.BrasatiaException)args[1];
+                    return result;
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    return remoteClient.GST_AddtionReduction_DALC_GetData(AssesseeId, PremiseId, MonthId, Fyear, ref webexception);
+                    object[] args = new object[] { AssesseeId, PremiseId, MonthId, Fyear, webexception };
+                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AddtionReduction_DALC_GetData", args);
+                    webexception = (BrasatiaException.BrasatiaException)args[4];
+                    return result;
                 }
             }
         }

@@ -22,17 +22,25 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    return remoteClient.GST_AdjustmentOfITC_DALC_AdjustmentOfITCRegister(bData, ref webexception);
+                    object[] args = new object[] { bData, webexception };
+                    bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdjustmentOfITC_DALC_AdjustmentOfITCRegister", args);
+                    webexception = (BrasatiaException.BrasatiaException)args[1];
+                    return result;
                 }
                 public static DataSet GetAdjustmentITCData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    return remoteClient.DALC_GetAdjustmentOfITCData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                    object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetAdjustmentOfITCData", args);
+                    webexception = (BrasatiaException.BrasatiaException)args[4];
+                    return result;
                 }
                 public static DataSet GetAdjustmentITCDataQuarterly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, string MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     WebtelException.WebtelException e = new WebtelException.WebtelException();
-                    DataSet result = remoteClient.DALC_GetAdjustmentOfITCDataQuarterly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                    object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
+                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetAdjustmentOfITCDataQuarterly", args);
+                    e = (WebtelException.WebtelException)args[4];
                     webexception = ExceptionCarrier.AsBrasatia(e);
                     return result;
                 }

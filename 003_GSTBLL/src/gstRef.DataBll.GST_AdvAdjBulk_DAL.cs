@@ -26,12 +26,18 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    return remoteClient.insertAdvadjBulk(bData, ref webexception);
+                    object[] args = new object[] { bData, webexception };
+                    bool result = RemoteByName.Call<bool>(remoteClient, "insertAdvadjBulk", args);
+                    webexception = (BrasatiaException.BrasatiaException)args[1];
+                    return result;
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    return remoteClient.GST_AdvadjBulk_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                    object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdvadjBulk_DALC_GetCurrentMonthData", args);
+                    webexception = (BrasatiaException.BrasatiaException)args[4];
+                    return result;
                 }
             }
         }

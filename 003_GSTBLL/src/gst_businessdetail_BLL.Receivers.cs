@@ -18,17 +18,26 @@ namespace GSTBLL
             public bool InsertBussiness_details(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.BusinessDetails_DALC_InsertBusinessDetails(bData, ref webexception);
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "BusinessDetails_DALC_InsertBusinessDetails", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
             }
             public DataSet GetBussiness_details(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.BusinessDetails_DALC_GetBusinessDetails(Assesseeid, PremiseId, ref webexception);
+                object[] args = new object[] { Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "BusinessDetails_DALC_GetBusinessDetails", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
             }
             public bool DeleteBusinessDetails(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                return remoteClient.BusinessDetails_DALC_DeleteBusinessDetails(Assesseeid, PremiseId, ref webexception);
+                object[] args = new object[] { Assesseeid, PremiseId, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "BusinessDetails_DALC_DeleteBusinessDetails", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
             }
         }
     }

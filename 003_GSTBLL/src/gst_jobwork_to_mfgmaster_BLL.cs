@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Business layer for job-work-to-manufacturer records. Each master entity goes into ObjEPC,
     /// which is queued in lstEPC and saved in one serialized call.
     /// </summary>
-    public class gst_jobwork_to_mfgmaster_BLL : bll_UtilFunction
+    public partial class gst_jobwork_to_mfgmaster_BLL : bll_UtilFunction
     {
         #region VariableDeclaration
         BrasatiaException.BrasatiaException webexcep;

@@ -20,7 +20,9 @@ namespace GSTBLL
             public static bool Insertgstr2_tdscredit(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.gstr2_tdscredit_DALC_Insertgstr2_tdscredit(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "gstr2_tdscredit_DALC_Insertgstr2_tdscredit", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -30,7 +32,9 @@ namespace GSTBLL
             public static bool Updategstr2_tdscredit(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                bool result = remoteClient.gstr2_tdscredit_DALC_Update(bData, ref e);
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "gstr2_tdscredit_DALC_Update", args);
+                e = (WebtelException.WebtelException)args[1];
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -198,5 +198,62 @@ namespace GSTDALC
             /// <summary>True when the text, read as a number, equals the given value.</summary>
             public bool StringToBool(string text, int trueValue) { int result; return int.TryParse(text, out result) && result == trueValue; }
         }
+
+        /// <summary>Deletes the rows of the table that meet the condition (Delete(string)).</summary>
+        public bool Delete<T>(string table, string condition, ref T webexception) where T : WebtelException.WebtelException, new()
+        {
+            if (webexception == null) webexception = new T();
+            WebtelException.WebtelException carrier = webexception;
+            return Delete("delete from " + table + " where " + condition, ref carrier);
+        }
+
+        /// <summary>Runs the statements in one transaction (Update(List)).</summary>
+        public bool UpdateData<T>(List<string> queries, ref T webexception) where T : WebtelException.WebtelException, new()
+        {
+            if (webexception == null) webexception = new T();
+            WebtelException.WebtelException carrier = webexception;
+            return Update(queries, ref carrier);
+        }
+
+        /// <summary>The number of gstro_proassesseemaster rows of the assessee (0 when there is none or the table is missing).</summary>
+        public int GetDataCountInProAssesee<T>(GSTApplicatationClass app, long assesseeId, ref T webexception) where T : WebtelException.WebtelException, new()
+        {
+            if (webexception == null) webexception = new T();
+            int count = 0;
+            if (!clscustomValidation.CompDetails(app.ToString()))
+                return count;
+            clsMySQLDatabaseUtil db = new clsMySQLDatabaseUtil(app.ToString());
+            if (db.OpenConnection())
+            {
+                MySqlCommand cmd = new MySqlCommand("select count(*) from gstro_proassesseemaster where AsseseeId = @assessee");
+                cmd.Parameters.AddWithValue("@assessee", assesseeId);
+                object value = db.ExecuteScalar(cmd);
+                db.CloseConnection();
+                if (value != null && value != DBNull.Value)
+                    count = Convert.ToInt32(value);
+            }
+            return count;
+        }
+
+        public DataSet GetDataByStoreProcedure<T>(BaseDALC dalc, string procedureName, List<MySqlParameter> parameters, ref T webexception) where T : WebtelException.WebtelException, new()
+        {
+            if (webexception == null) webexception = new T();
+            WebtelException.WebtelException carrier = webexception;
+            return dalc.ExecuteProcedure(procedureName, parameters, ref carrier);
+        }
+
+        /// <summary>Runs a stored procedure on the given DALC (ExecuteProcedure).</summary>
+        public DataSet GetDataSet<T>(BaseDALC dalc, string procedureName, List<MySqlParameter> parameters, ref T webexception) where T : WebtelException.WebtelException
+        {
+            WebtelException.WebtelException carrier = webexception ?? new WebtelException.WebtelException();
+            return dalc.ExecuteProcedure(procedureName, parameters, ref carrier);
+        }
+
+        /// <summary>Runs each query of the collection (key = table name, value = SQL) on the given DALC.</summary>
+        public DataSet GetDataSet<T>(BaseDALC dalc, Dictionary<string, string> queries, ref T webexception) where T : WebtelException.WebtelException
+        {
+            WebtelException.WebtelException carrier = webexception ?? new WebtelException.WebtelException();
+            return dalc.GetDataSet(queries, ref carrier);
+        }
     }
 }

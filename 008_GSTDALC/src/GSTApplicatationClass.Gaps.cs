@@ -43,6 +43,64 @@ namespace GSTDALC
             _DBOrganisation = parent.DBComp + companyId.ToString();
         }
 
+        /// <summary>True when the text is set and not blank.</summary>
+        public static bool isValidString(string text)
+        {
+            return !string.IsNullOrWhiteSpace(text);
+        }
+
+        /// <summary>The organisation database's name.</summary>
+        public string DBName
+        {
+            get { return ToString(); }
+        }
+
+        /// <summary>Nothing is held open on the application object; each BaseDALC closes its own connection.</summary>
+        public void CloseConnection()
+        {
+        }
+
+        /// <summary>Runs single statements on the organisation database (the same runner as dbManager).</summary>
+        public StatementRunner objDBHelper
+        {
+            get { return dbManager; }
+        }
+
+        /// <summary>Runs single statements on the organisation database for the DALC classes.</summary>
+        public StatementRunner dbManager
+        {
+            get { return new StatementRunner(this); }
+        }
+
+        /// <summary>The organisation database's MySQL helper (registered, not yet opened).</summary>
+        public object GetConnectionObject()
+        {
+            clscustomValidation.CompDetails(DBOrganisation);
+            return new clsMySQLDatabaseUtil(DBOrganisation);
+        }
+
+        /// <summary>Runs one statement on the organisation database (BaseDALC.Update(string)).</summary>
+        public sealed class StatementRunner
+        {
+            private readonly GSTApplicatationClass app;
+
+            public StatementRunner(GSTApplicatationClass app)
+            {
+                this.app = app;
+            }
+
+            public bool ExecuteQuery<T>(string sql, ref T webexception) where T : WebtelException.WebtelException
+            {
+                WebtelException.WebtelException error = webexception ?? new WebtelException.WebtelException();
+                return new BaseDALC(app).Update(sql, ref error);
+            }
+
+            public bool ExecuteNonQuery<T>(string sql, ref T webexception) where T : WebtelException.WebtelException
+            {
+                return ExecuteQuery(sql, ref webexception);
+            }
+        }
+
         /// <summary>The application object the DALC classes are built with (their constructors take it in place of a connection string).</summary>
         public GSTApplicatationClass GetDBConStr()
         {

@@ -334,7 +334,7 @@ namespace GSTDALC
             {
                 try
                 {
-                    foreach (var faultygrp in objEntity.GroupBy(mq => new
+                    foreach (var faultygrp in objEntity.Cast<GST_PushDataSale>().GroupBy(mq => new
                     {
                         Entitytype = mq.Entitytype,
                         xmlincomplete = mq.xmlincomplete,

@@ -116,7 +116,7 @@ namespace GSTDALC
                     string Database_Used = providerName.ToLower().Contains("_mysql_") ? DBConnParameterCache.Instance.ConnectionAbbreviation : AppConstants.EMPTY_STRING;
 
                     // Group invoices sharing the same company & distributor details and write one row per group.
-                    foreach (var Linq_Invoice_Data in (from Invoice in objEntity group Invoice by new { CompanyTinNumber = Invoice.CompanyTinNumber, CatalogueNumber = Invoice.CatatalogueNumber, DistributorId = Invoice.DistributorId, NoOfDays = Invoice.NumberOfDays, DistributorTin = Invoice.DealerTinNumber }).ToList())
+                    foreach (var Linq_Invoice_Data in (from GST_PushDataPurchase Invoice in objEntity group Invoice by new { CompanyTinNumber = Invoice.CompanyTinNumber, CatalogueNumber = Invoice.CatatalogueNumber, DistributorId = Invoice.DistributorId, NoOfDays = Invoice.NumberOfDays, DistributorTin = Invoice.DealerTinNumber }).ToList())
                     {
                         strSql = string.Format(@"INSERT INTO {0}GST_SMBPassData (CreationDt,CompanyTinNo,DistributorId,NumberOfDays,DistributorTinNo) VALUES(now(),'{1}',{2},{3},'{4}')",
                                     Database_Used, ToSqlLiteral(Linq_Invoice_Data.Key.CompanyTinNumber), Linq_Invoice_Data.Key.DistributorId, Linq_Invoice_Data.Key.NoOfDays, ToSqlLiteral(Linq_Invoice_Data.Key.DistributorTin));

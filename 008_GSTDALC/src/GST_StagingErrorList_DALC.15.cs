@@ -106,7 +106,7 @@ namespace GSTDALC
                     else
                     {
                         ErrFlag = 1;
-                        webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod().Name, "ERROR", "");
+                        webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod(), "ERROR", "");
                     }
                 }
                 catch (Exception ex)
@@ -114,7 +114,7 @@ namespace GSTDALC
                     // A failure on one entry does not stop the loop. The remaining entries are
                     // still attempted, and the rollback after the loop decides their fate.
                     ErrFlag = 1;
-                    webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod().Name, "ERROR", "");
+                    webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod(), "ERROR", "");
                     base.LogException(webex, ex.ToString());
                 }
             }
@@ -166,7 +166,7 @@ namespace GSTDALC
                 // so an invoice split across several entries gets one update, not one per entry.
                 // The organisation id is part of the key but not of the WHERE clause, so two
                 // groups differing only by organisation update the same rows.
-                var objEntityGroup = objEntity.GroupBy(p => new {
+                var objEntityGroup = objEntity.Cast<GST_PushAdvanceTaxRegister>().GroupBy(p => new {
                     p.invno,
                     p.erp_gstin,
                     p.autobill,
@@ -188,7 +188,7 @@ namespace GSTDALC
                     else
                     {
                         ErrFlag = 1;
-                        webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod().Name, "ERROR", "");
+                        webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod(), "ERROR", "");
                         // The group loop stops at the first failed update. The finally block then
                         // rolls back, because webex no longer holds 1100.
                         break;
@@ -198,7 +198,7 @@ namespace GSTDALC
             catch (Exception ex)
             {
                 ErrFlag = 1;
-                webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod().Name, "ERROR", "");
+                webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod(), "ERROR", "");
                 base.LogException(webex, ex.ToString());
             }
             finally
@@ -330,13 +330,13 @@ namespace GSTDALC
                     else
                     {
                         ErrFlag = 1;
-                        webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod().Name, "ERROR", "");
+                        webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod(), "ERROR", "");
                     }
                 }
                 catch (Exception ex)
                 {
                     ErrFlag = 1;
-                    webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod().Name, "ERROR", "");
+                    webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod(), "ERROR", "");
                     base.LogException(webex, ex.ToString());
                 }
                 finally
@@ -385,7 +385,7 @@ namespace GSTDALC
                 string mulErrCode = "";
                 // Grouping by invoice, GSTIN, bill, dispatch and organisation means one rule
                 // lookup per invoice group, however many entries it has.
-                var objEntityGroup = objEntity.GroupBy(p => new { p.invno, p.erp_gstin, p.autobill, p.autodispatch, p.autoorganisationId }).ToList();
+                var objEntityGroup = objEntity.Cast<GST_PushAdvanceTaxRegisterPurchase>().GroupBy(p => new { p.invno, p.erp_gstin, p.autobill, p.autodispatch, p.autoorganisationId }).ToList();
 
                 foreach (var objgrp in objEntityGroup)
                 {
@@ -420,7 +420,7 @@ namespace GSTDALC
                             else
                             {
                                 ErrFlag = 1;
-                                webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod().Name, "ERROR", "");
+                                webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod(), "ERROR", "");
                             }
                         }
                     }
@@ -429,7 +429,7 @@ namespace GSTDALC
             catch (Exception ex)
             {
                 ErrFlag = 1;
-                webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod().Name, "ERROR", "");
+                webex = new WebtelException.WebtelException(1009, System.Reflection.MethodBase.GetCurrentMethod(), "ERROR", "");
                 base.LogException(webex, ex.ToString());
             }
             finally

@@ -130,7 +130,7 @@ namespace GSTDALC
             {
                 try
                 {
-                    var ListNew = objEntity.GroupBy(po => new { po.FILE_NO, po.NARRATION, po.FROMDATE, po.TODATE, po.PUSHCODE }).ToList();
+                    var ListNew = objEntity.Cast<GST_PushCreditDebitNoteRegister>().GroupBy(po => new { po.FILE_NO, po.NARRATION, po.FROMDATE, po.TODATE, po.PUSHCODE }).ToList();
                     foreach (var group in ListNew)
                     {
                         DataSet dsoutput = new DataSet();

@@ -99,7 +99,7 @@ namespace GSTDALC
             {
                 try
                 {
-                    foreach (var srcGroup in objEntity.GroupBy(x => new { x.CMPNO, x.JVCMPNO, x.YEAR, x.PERIOD, x.RDOCNO }).ToList())
+                    foreach (var srcGroup in objEntity.Cast<GST_PushCreditDebitNoteRegisterPurchase>().GroupBy(x => new { x.CMPNO, x.JVCMPNO, x.YEAR, x.PERIOD, x.RDOCNO }).ToList())
                     {
                         DataSet dsChild = new DataSet();
                         string Querychield = string.Format("Select ID from {0} where CMPNO = '{1}' and YEAR = {2} and PERIOD = {3} and RDOCNO = '{4}'", strTablenameHdr, EscapeSqlLiteral(srcGroup.Key.CMPNO), srcGroup.Key.YEAR, srcGroup.Key.PERIOD, EscapeSqlLiteral(srcGroup.Key.RDOCNO));

@@ -119,7 +119,7 @@ namespace GSTDALC
             {
                 String _TableName = StringUtilities.getInstance().IsEqual(rConnect.getInstance().getconnection(providerName), ORACLE_MOD) ? TABLE_GSTR1_STAGINGERRORLST : TABLE_GSTR1_STAGINGERRORLST;
                 #region foreach
-                foreach (var m in objEntity.GroupBy(t => new
+                foreach (var m in objEntity.Cast<GST_PushHSNSummaryMaster>().GroupBy(t => new
                 {
                     GSTIN = t.GST_STAGING_INWARD.GSTR1_SUPPLIER_GSTIN,
                     VERSION = t.VERSION,
@@ -328,7 +328,7 @@ namespace GSTDALC
                 String _TableName = StringUtilities.getInstance().IsEqual(rConnect.getInstance().getconnection(providerName), ORACLE_MOD) ? TABLE_GSTR3B_STAGINGERRORLST : TABLE_GSTR3B_STAGINGERRORLST;
 
                 #region foreach
-                foreach (var m in objEntity.GroupBy(t => new
+                foreach (var m in objEntity.Cast<GST_PushHSNSummaryPurchaseMaster>().GroupBy(t => new
                 {
                     GSTIN = t.GST_STAGING_INWARD.GSTR1_SUPPLIER_GSTIN,
                     VERSION = t.VERSION,

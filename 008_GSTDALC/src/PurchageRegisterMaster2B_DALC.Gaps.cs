@@ -383,6 +383,12 @@ namespace GSTDALC
 
         private static class GSTConstants
         {
+            public static class GSTPartyLevel
+            {
+                public const PartyMasterLavel SEZGST = PartyMasterLavel.SEZGST;
+                public const PartyMasterLavel SEZIMPG = PartyMasterLavel.SEZIMPG;
+            }
+
             public enum PerfomanceType
             {
                 GET_DALC_END,

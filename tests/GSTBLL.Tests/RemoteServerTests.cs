@@ -1,8 +1,8 @@
 using System;
-using System.Data;
 using System.Runtime.Remoting;
 using System.Threading.Tasks;
 using GSTDALC;
+using MySql.Data.MySqlClient;
 using Xunit;
 
 namespace GSTBLL.Tests
@@ -40,12 +40,27 @@ namespace GSTBLL.Tests
             this.client = client;
         }
 
-        /// <summary>A business call runs off the test thread, so a dialog it might show cannot stop the run.</summary>
+        /// <summary>A business call runs off the test thread, so a dialog it might show cannot hold the run.</summary>
         static T Within<T>(Func<T> call)
         {
             Task<T> task = Task.Run(call);
             Assert.True(task.Wait(TimeSpan.FromMinutes(3)), "the business call did not return");
             return task.Result;
+        }
+
+        /// <summary>Runs one statement on the test's organisation database, beside the server.</summary>
+        static void OnTestDatabase(string sql, string name = null)
+        {
+            using (MySqlConnection connection = new MySqlConnection("Server=127.0.0.1;Port=3306;Uid=wgst;Pwd=wgst;Database=" + ServerHost.TestDatabase))
+            {
+                connection.Open();
+                using (MySqlCommand command = new MySqlCommand(sql, connection))
+                {
+                    if (name != null)
+                        command.Parameters.AddWithValue("@name", name);
+                    command.ExecuteNonQuery();
+                }
+            }
         }
 
         [Fact]
@@ -70,19 +85,21 @@ namespace GSTBLL.Tests
         }
 
         [Fact]
-        public void BankMaster_read_returns_the_servers_table()
+        public void AssesseeMaster_read_returns_what_the_servers_table_holds()
         {
-            DataSet banks = Within(() =>
+            Func<bool> read = () =>
             {
-                using (GST_BankMaster_BLL bankMaster = new GST_BankMaster_BLL())
+                using (GSTApplicatationClass application = new GSTApplicatationClass())
                 {
-                    BrasatiaException.BrasatiaException error = null;
-                    return bankMaster.GetBankMasterData(1, 1, ref error);
+                    return application.CheckAssesseeExist();
                 }
-            });
+            };
 
-            Assert.NotNull(banks);
-            Assert.True(banks.Tables.Count > 0);
+            OnTestDatabase("DELETE FROM AssesseeMaster");
+            Assert.False(Within(read));
+
+            OnTestDatabase("INSERT INTO AssesseeMaster (AssesseeName) VALUES (@name)", "test assessee");
+            Assert.True(Within(read));
         }
     }
 }

@@ -54,8 +54,11 @@ namespace GSTDALC.Tests
         [Fact]
         public void StartUpCreatesTheOrganisationDatabases()
         {
+            // tbl_WGSTORG already stands with a table, as after an earlier start: the missing
+            // organisation database must still be created.
+            Run("CREATE DATABASE IF NOT EXISTS tbl_WGSTORG");
+            Run("CREATE TABLE IF NOT EXISTS tbl_WGSTORG.gstdalc_t_marker (Id INT)");
             Run("DROP DATABASE IF EXISTS gstdalc_t_remote_org");
-            Run("DROP DATABASE IF EXISTS tbl_WGSTORG");
             GetRemotClassObject remote = new GetRemotClassObject();
             remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
             remote.GSTApplicatationClass_Setdbname("gstdalc_t_remote_org");
@@ -88,6 +91,25 @@ namespace GSTDALC.Tests
 
             Assert.Equal(2, ds.Tables[0].Rows.Count);
             Assert.Equal("GSTIN2", ds.Tables[0].Rows[1]["RegNo"]);
+            // A statement that fails gives no DataSet, which the callers test for.
+            Assert.Null(remote.GetDataset("call prc_missing", ref error));
+        }
+
+        [Fact]
+        public void ApiLoginDataIsReadAndUpdatedThroughTheShippedProcedures()
+        {
+            Run("CREATE DATABASE IF NOT EXISTS wgstorganisation");
+            GetRemotClassObject remote = new GetRemotClassObject();
+            remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
+            Assert.True(remote.GSTApplicatationClass_RepairDatabase("wgstorganisation"));
+            Run("DELETE FROM wgstorganisation.Gst_ApiLoginMaster");
+            Run("INSERT INTO wgstorganisation.Gst_ApiLoginMaster (ID, Userid, FlagC1) VALUES (5, 'user1', 'OLD')");
+
+            System.Data.DataSet ds = remote.GetAPILoginData();
+            Assert.Equal("user1", ds.Tables["getCDKey"].Rows[0]["Userid"]);
+
+            Assert.Equal(1, remote.UpdateApiLogingDetails("NEWKEY", 5));
+            Assert.Equal(1, Count("select count(*) from wgstorganisation.Gst_ApiLoginMaster where FlagC1 = 'NEWKEY' and @d = @d", "x"));
         }
     }
 }

@@ -27,13 +27,17 @@ Public Class ProgramFolder
         Dim repo As String = Path.GetFullPath(Path.Combine(here, "..", "..", "..", ".."))
         Dim program As String = Path.Combine(repo, "010_WGSTSRV", "src", "bin", "Debug")
         Root = Path.Combine(Path.GetTempPath(), "wgstsrv-tests-" & Guid.NewGuid.ToString("N"))
-        ' The built program without what earlier runs left in its folder: the files beside the
-        ' .exe, less logs and the installed database version, and the shipped settings.
+        ' The built program without what earlier runs left in its folder (logs, the installed
+        ' database version, the folders the start creates), with the shipped Config.
         Directory.CreateDirectory(Root)
         For Each file As String In Directory.GetFiles(program)
             If Not file.EndsWith(".txt") AndAlso Path.GetFileName(file) <> "Winzdbver.dll" Then
                 IO.File.Copy(file, Path.Combine(Root, Path.GetFileName(file)))
             End If
+        Next
+        Dim created() As String = {"Config", "Setting", "Settings", "Temp", "Temp1", "UploadedDocs", "WGSTTemp", "APItemp"}
+        For Each folder As String In Directory.GetDirectories(program)
+            If Array.IndexOf(created, Path.GetFileName(folder)) < 0 Then CopyFolder(folder, Path.Combine(Root, Path.GetFileName(folder)))
         Next
         CopyFolder(Path.Combine(repo, "010_WGSTSRV", "src", "Config"), Path.Combine(Root, "Config"))
         For Each file As String In Directory.GetFiles(here, "xunit*.dll")

@@ -65,6 +65,16 @@ Public Module StartupHarness
         Dim watcher As New Timer With {.Interval = 300}
         AddHandler watcher.Tick, AddressOf Watch
         watcher.Start()
+        ' tmr_start_Tick's steps after CheckRegistration, in its order.
+        CallProgram("WGSTSRV.ApplicationModule", "DeleteShortCut")
+        Try
+            CallProgram("WGSTSRV.ApplicationModule", "CreateConfigFile")
+        Catch ex As Exception
+        End Try
+        Try
+            CallProgram("WGSTSRV.ApplicationModule", "MoveFiles")
+        Catch ex As Exception
+        End Try
         ' The database type, read from Config\DatabaseConfig.xml as tmr_start_Tick reads it.
         Dim config As New XmlDocument
         config.Load(Application.StartupPath & "\Config\DatabaseConfig.xml")

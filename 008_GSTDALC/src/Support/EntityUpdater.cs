@@ -15,6 +15,10 @@ namespace Support
             return dalc.UpdateNew(entities, ref error);
         }
 
+        /// <summary>Saves entities marked for insert or delete (UpdateNew saves each by its ScriptType).</summary>
+        public static bool InsertOrDeleteData<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Update(dalc, entities, ref webexception); }
+        public static bool InsertOrDeleteData<T>(BaseDALC dalc, ref T webexception, List<EntityPChild> entities) where T : WebtelException.WebtelException { return Update(dalc, entities, ref webexception); }
+
         public static bool dvt<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Update(dalc, entities, ref webexception); }
     }
 }

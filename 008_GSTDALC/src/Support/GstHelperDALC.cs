@@ -7,7 +7,7 @@ namespace Support
     /// An empty helper that only holds the shared BaseDALC context. The parameter dictionary is
     /// declared here but never filled.
     /// </summary>
-    internal sealed class GstHelperDALC : BaseDALC
+    internal sealed partial class GstHelperDALC : BaseDALC
     {
         Dictionary<string, string> dctParameters;
 

@@ -8,7 +8,7 @@ namespace Support
     /// Sealed and internal; declares no methods of its own, only passing the application context to
     /// BaseDALC.
     /// </summary>
-    internal sealed class SharedDalc : BaseDALC
+    internal sealed partial class SharedDalc : BaseDALC
     {
 
         #region DECLARATION

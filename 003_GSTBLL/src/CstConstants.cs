@@ -1,0 +1,18 @@
+using System;
+
+namespace GSTBLL
+{
+    /// <summary>
+    /// The encoded table is not part of this source; this loader exists only so that its callers compile.
+    /// (The insert modes and the procedure name of the report-template business class.)
+    /// </summary>
+    public static class CstConstants
+    {
+        static string Hidden() { throw new NotSupportedException("CstConstants: the encoded table is not part of this source."); }
+
+        public static string DataInsertMode { get { return Hidden(); } }
+        public static string SingleRecordInsert { get { return Hidden(); } }
+        public static string RegionInsert { get { return Hidden(); } }
+        public static string GstReportTemplateGenerator { get { return Hidden(); } }
+    }
+}

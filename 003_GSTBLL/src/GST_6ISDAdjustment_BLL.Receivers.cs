@@ -1,0 +1,34 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using GSTDALC;
+using GSTEntity;
+using GSTUtility;
+
+namespace GSTBLL
+{
+    /// <summary>The server receivers of GST_6ISDAdjustment_BLL, joined to the server object's members.</summary>
+    public partial class GST_6ISDAdjustment_BLL
+    {
+        static class GSTdalc_6IsdAdjustment
+        {
+            public static bool Insert6ISdADJ(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
+            {
+                webexception = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_6ISDAdjustment_DALC_Insert", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
+            }
+            public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Int32 Fyear, System.Int32 MonthId, out BrasatiaException.BrasatiaException webexception)
+            {
+                webexception = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_6ISDAdjustment_DALC_GetCurrentMonthData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
+            }
+        }
+    }
+}

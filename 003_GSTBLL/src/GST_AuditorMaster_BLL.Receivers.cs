@@ -1,0 +1,48 @@
+using System;
+using System.Data;
+using GSTBLL;
+using GSTEntity;
+using GSTUtility;
+
+namespace GSTDALC
+{
+    // GST_AuditorMaster_BLL names its receivers GSTDALC.Data_GST_AuditorMaster and
+    // GSTDALC.Data_GST_PremiseAuditorMapping (its own fields carry the same names, so they can't
+    // be nested in the class); they stand here, inside this assembly, joined to the server object's members.
+
+    /// <summary>The auditor receiver of GST_AuditorMaster_BLL.</summary>
+    internal static class Data_GST_AuditorMaster
+    {
+        public static GST_AuditorMaster IntializeCurrentRecord() { return new GST_AuditorMaster(); }
+        public static bool InsertData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
+        {
+            webexception = new BrasatiaException.BrasatiaException();
+            object[] args = new object[] { bData, webexception };
+            bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuditorMaster_DALC_Insert", args);
+            webexception = (BrasatiaException.BrasatiaException)args[1];
+            return result;
+        }
+        public static DataSet GetData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
+        {
+            webexception = new BrasatiaException.BrasatiaException();
+            object[] args = new object[] { webexception };
+            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AuditorMaster_DALC_GetData", args);
+            webexception = (BrasatiaException.BrasatiaException)args[0];
+            return result;
+        }
+    }
+
+    /// <summary>The premise-auditor mapping receiver of GST_AuditorMaster_BLL.</summary>
+    internal static class Data_GST_PremiseAuditorMapping
+    {
+        public static GST_PremiseAuditorMapping IntializeCurrentRecord() { return new GST_PremiseAuditorMapping(); }
+        public static DataSet GetPremiseAuditorData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, out BrasatiaException.BrasatiaException webexception)
+        {
+            webexception = new BrasatiaException.BrasatiaException();
+            object[] args = new object[] { AssesseeId, PremiseId, Fyear, objFormType, webexception };
+            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AuditorMaster_DALC_GetPremiseAuditorData", args);
+            webexception = (BrasatiaException.BrasatiaException)args[4];
+            return result;
+        }
+    }
+}

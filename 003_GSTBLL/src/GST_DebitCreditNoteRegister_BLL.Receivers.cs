@@ -1,0 +1,188 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using GSTDALC;
+using GSTEntity;
+
+namespace GSTBLL
+{
+    /// <summary>The server receivers of GST_DebitCreditNoteRegister_BLL, joined to the server object's members, and the helpers it calls.</summary>
+    public partial class GST_DebitCreditNoteRegister_BLL
+    {
+        /// <summary>How the register is sent (ApplicationConstant.REQUEST_TYPE_*); nothing sets it, so the serialized-bytes path is taken.</summary>
+        string RequestSourceType;
+
+        static class ApplicationConstant
+        {
+            public const string REQUEST_TYPE_ASYNC = "ASYNC";
+            public const string REQUEST_TYPE_SYNC = "SYNC";
+        }
+        static class StringUtil
+        {
+            public static bool EqulsIgnoreType(string a, string b) { return string.Equals(a, b, StringComparison.OrdinalIgnoreCase); }
+        }
+        static class SerializationUtil
+        {
+            public static List<EntityPChild> GetList(List<EntityPChild> rows, int index, int count) { return rows.GetRange(index, count); }
+        }
+        static class DataSetConversion
+        {
+            public static DataSet GetDataSet(byte[] payload) { return Multiplicites.GetDataSetFromByte(payload); }
+        }
+        static class GST_DebitCreditNoteRegister_DALC
+        {
+            public static bool InsertDebitCreditRegister(GetRemotClassObject remoteClient, List<EntityPChild> rows, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { rows, w };
+                bool result = RemoteByName.Call<bool>(remoteClient, "DebitcreditnoteInsert", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                return result;
+            }
+            public static bool InsertDebitCreditRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { bData, w };
+                bool result = RemoteByName.Call<bool>(remoteClient, "CreditDebitMaster_DALC_InsertCreditDebitNote", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                return result;
+            }
+            public static bool DeleteCreditDebitNoteRegister(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { w };
+                bool result = RemoteByName.Call<bool>(remoteClient, "CreditDebitRegisterMaster_DALC_DeleteCreditDebitRegisterMaster", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[0]);
+                return result;
+            }
+            public static DataSet GetDrCrData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { InvoiceId, w };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetDrCrData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                return result;
+            }
+            public static bool IfNoteExist(GetRemotClassObject remoteClient, long NoteId, string NoteNo, double PartyId, double AssesseeId, double PremiseId, string NoteType, int Fyear, int noteFyear, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, noteFyear, w };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CreditDebitRegisterMaster_DALC_IfNoteExist", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[8]);
+                return result;
+            }
+            public static bool DeleteNoteById(GetRemotClassObject remoteClient, long NoteId, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { NoteId, w };
+                bool result = RemoteByName.Call<bool>(remoteClient, "DbCrNoteMaster_DALC_DeleteNoteByNoteId", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                return result;
+            }
+            public static DataSet GetDrCrList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DbCr_DALC_GetDbCrList", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+            public static DataSet GetDrCrListByNoteNum(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, string NoteNum, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, NoteNum, w };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DbCr_DALC_GetDbCrListByNoteNum", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                return result;
+            }
+            public static DataSet GetDrCrListYearly(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, w };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DbCr_DALC_GetDbCrListYearly", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                return result;
+            }
+            public static DataSet GetDbCrList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, w };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDbCrList", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                return result;
+            }
+            public static bool UpdateDebitCreditRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { bData, w };
+                bool result = RemoteByName.Call<bool>(remoteClient, "CreditDebitMaster_DALC_UpdateCreditDebitNote", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                return result;
+            }
+            public static DataSet GetDrCrData_dup(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "CreditDebitMaster_DALC_GetDrCrData_dup", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+            public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DbCr_DALC_GetCurrentMonthData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+            public static byte[] GetInvoiceListConsolidate(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
+                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_GetInvoiceListConsolidate_DALC_GetDbCrList", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+            public static DataSet GetDataByNoteNum(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, int InvFyear, int InvMonth, out BrasatiaException.BrasatiaException webexception, long noteid = 0)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, InvFyear, InvMonth, w, noteid };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DebitCreditNoteMaster_DALC_GetDrCrDataByNoteNum", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                return result;
+            }
+            public static bool IsNoteNumExistAmmended(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, string NtType, long noteId, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, NtType, noteId, w };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_DebitCreditNoteMaster_DALC_IsNoteNumExistAmended", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                return result;
+            }
+            public static byte[] GetInvoiceListConsolidateAmended(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
+                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_GetInvoiceListConsolidate_DALC_GetDbCrListAmended", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+            public static DataSet GetDataByNoteNumAmended(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, int InvFyear, int InvMonth, out BrasatiaException.BrasatiaException webexception, long noteid = 0, long Org_noteid = 0)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, InvFyear, InvMonth, w, noteid, Org_noteid };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DebitCreditNoteMaster_DALC_GetDrCrDataByNoteNumAmended", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                return result;
+            }
+            public static DataSet GetDataAmmendedListYearly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
+            {
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, w };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DebitCreditNoteMaster_DALC_GetAmmendedListYearly", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                return result;
+            }
+        }
+    }
+}

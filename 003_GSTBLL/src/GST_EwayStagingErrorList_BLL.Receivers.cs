@@ -1,0 +1,135 @@
+using System;
+using System.Data;
+using System.IO;
+using System.Runtime.Serialization.Formatters.Binary;
+using GSTDALC;
+using GSTEntity;
+
+namespace GSTBLL
+{
+    /// <summary>The server receivers of GST_EwayStagingErrorList_BLL, joined to the server object's members.</summary>
+    public partial class GST_EwayStagingErrorList_BLL
+    {
+        /// <summary>Reads the detail payloads, which the server sends as a binary-serialized DataSet.</summary>
+        static readonly BinaryFormatter fetchConvert = new BinaryFormatter();
+
+        static class GSTEW_serializableObj
+        {
+            public static object Deserialize(BinaryFormatter formatter, Stream stream) { return formatter.Deserialize(stream); }
+        }
+        static class obj_GST_TransactionDAL
+        {
+            public static DataSet Getgstin(GetRemotClassObject remoteClient, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Remote_GetGSTIN", args);
+                e = (BrasatiaException.BrasatiaException)args[0];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+        static class objGBLL_ewaystagingerrorobj
+        {
+            public static DataSet GetErrorData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayError_DALC_GetStagingErrorData", args);
+                e = (BrasatiaException.BrasatiaException)args[4];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+        static class objGBLLsuccessobj
+        {
+            public static DataSet GetSuccessData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayError_DALC_GetStagingSuccessData", args);
+                e = (BrasatiaException.BrasatiaException)args[4];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+        static class objgblLewaystpend
+        {
+            public static DataSet GetPendingData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayError_DALC_GetStagingPendingData", args);
+                e = (BrasatiaException.BrasatiaException)args[4];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+        static class obj_ewayTranseobj
+        {
+            public static byte[] GetErrorDetailsData(GetRemotClassObject remoteClient, string ErrorMessage, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { ErrorMessage, Fyear, MonthId, gstin, unitCode, e };
+                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_EwayError_DALC_GetStagingErrorDetailsData", args);
+                e = (BrasatiaException.BrasatiaException)args[5];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+            public static byte[] GetSuccessDetailsData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
+                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_EwayError_DALC_GetStagingSuccessDetailsData", args);
+                e = (BrasatiaException.BrasatiaException)args[4];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+            public static byte[] GetPendingDetailsData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
+                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_EwayError_DALC_GetStagingPendingDetailsData", args);
+                e = (BrasatiaException.BrasatiaException)args[4];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+        static class delerrord_bllobj
+        {
+            public static bool del_errordata(GetRemotClassObject remoteClient, string gstin, string unitCode, int Fyear, int Month, int IsCompleted, int IsSuccess, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { gstin, unitCode, Fyear, Month, IsCompleted, IsSuccess, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_EwayError_DALC_DeleteStagingData", args);
+                e = (BrasatiaException.BrasatiaException)args[6];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+        static class upd_ewaystgtempobj
+        {
+            public static bool ExecuteMethod(GetRemotClassObject remoteClient, ref WebtelException.WebtelException webexception, byte[] bData)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { e, bData };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_EwayError_DALC_UpdateEwayBill", args);
+                e = (BrasatiaException.BrasatiaException)args[0];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+        static class GSTERROrdBLL_DelBILLobj
+        {
+            public static bool DelBIllData(GetRemotClassObject remoteClient, string id, int Fyear, int Month, LogTransaction objtransaction, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { id, Fyear, Month, objtransaction, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_EwayError_DALC_DeleteEwayBillById", args);
+                e = (BrasatiaException.BrasatiaException)args[4];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+    }
+}

@@ -1,0 +1,32 @@
+using System;
+using System.Data;
+using GSTDALC;
+
+namespace GSTBLL
+{
+    /// <summary>The server receivers of GST_ExpensiveWiseReport_BLL, joined to the server object's members.</summary>
+    public partial class GST_ExpensiveWiseReport_BLL
+    {
+        static class expensereportdallc
+        {
+            public static bool UpdateStoreProc(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { bData, e };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ExpensiveWiseReport_DALC", args);
+                e = (BrasatiaException.BrasatiaException)args[1];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+            public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
+            {
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, e };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ExpensiveWiseReport_DALC_GetCurrentMonthData", args);
+                e = (BrasatiaException.BrasatiaException)args[3];
+                webexception = ExceptionCarrier.AsWebtel(e);
+                return result;
+            }
+        }
+    }
+}

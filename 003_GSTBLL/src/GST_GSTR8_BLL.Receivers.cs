@@ -1,0 +1,35 @@
+using System;
+using System.Data;
+using GSTDALC;
+using GSTEntity;
+
+namespace GSTBLL
+{
+    /// <summary>The server receiver and entity maker of Gst_GSTR8_BLL, joined to the server object's members.</summary>
+    public partial class Gst_GSTR8_BLL
+    {
+        static class Gst_GSTR8_Factory
+        {
+            public static GST_Gstr8 CreateGst_GSTR8() { return new GST_Gstr8(); }
+        }
+        static class clsGst_GSTR8
+        {
+            public static bool InsertGST_GSTR8(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_GSTR8_DALC", args);
+                webexception = (WebtelException.WebtelException)args[1];
+                return result;
+            }
+            public static DataSet GetSectionWiseDetailsForCurrentMonth(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTR8_DALC_GetCurrentMonthData", args);
+                webexception = (WebtelException.WebtelException)args[4];
+                return result;
+            }
+        }
+    }
+}

@@ -1,0 +1,34 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using GSTDALC;
+using GSTEntity;
+using GSTUtility;
+
+namespace GSTBLL
+{
+    /// <summary>The server receivers of Gst_GSTR7AMD_BLL, joined to the server object's members.</summary>
+    public partial class Gst_GSTR7AMD_BLL
+    {
+        static class GSTR7AMD_DALC
+        {
+            public static bool GSTR7AMD_Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
+            {
+                webexception = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_GSTR7AMD_DALC", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
+            }
+            public static DataSet GSTR7AMD_GetCurrentMonthData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
+            {
+                webexception = new BrasatiaException.BrasatiaException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTR7AMD_DALC_GetCurrentMonthData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
+            }
+        }
+    }
+}

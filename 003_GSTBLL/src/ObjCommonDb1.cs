@@ -1,0 +1,11 @@
+using GSTDALC;
+
+namespace GSTBLL
+{
+    /// <summary>The connection idioms of the master business classes: select the client database on the server object, and end the call.</summary>
+    public static class ObjCommonDb1
+    {
+        public static bool ConnectingClientDatabase(GetRemotClassObject remoteClient, string dbName) { return remoteClient.SelectDatabase(dbName); }
+        public static void CloseConnection(GetRemotClassObject remoteClient) { remoteClient.CloseConnection(); }
+    }
+}

@@ -1,0 +1,25 @@
+using System.Collections.Generic;
+using System.Data;
+using GSTEntity;
+using GSTUtility;
+
+namespace GSTDALC
+{
+    /// <summary>The method names GetRemotClassObject.7.cs calls on GST_API_Authentication_DALC, joined to its own methods.</summary>
+    public partial class GST_API_Authentication_DALC
+    {
+        public bool GST_API_Authentication_DALC_API_AuthenticationRegister(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
+        {
+            WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
+            bool result = InsertNew(entities, ref e);
+            return result;
+        }
+
+        public DataSet DALC_GetData_API_Authentication(long AssesseeID, long PremiseID, string GSTIN, string UserID, ref BrasatiaException.BrasatiaException webexception)
+        {
+            WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
+            DataSet result = GetData(AssesseeID, PremiseID, GSTIN, UserID, ref e);
+            return result;
+        }
+    }
+}
