@@ -58,10 +58,10 @@ namespace GSTEntity
         public string UQC { get; set; }
         public string VEHICLENO { get; set; }
         public string billport { get; set; }
-        public decimal cessamt { get; set; }
-        public decimal cgstamt { get; set; }
+        public string cessamt { get; set; }
+        public string cgstamt { get; set; }
         public string changeflag { get; set; }
-        public decimal currencyvalue { get; set; }
+        public string currencyvalue { get; set; }
         public string docissuedate { get; set; }
         public string ecomgstn { get; set; }
         public string eldabex { get; set; }
@@ -70,7 +70,7 @@ namespace GSTEntity
         public string filename { get; set; }
         public string grossamt { get; set; }
         public string hsn { get; set; }
-        public decimal igstamt { get; set; }
+        public string igstamt { get; set; }
         public string invoicedate { get; set; }
         public string invoiceno { get; set; }
         public string invoicetype { get; set; }
@@ -89,12 +89,12 @@ namespace GSTEntity
         public string sbdocdate { get; set; }
         public string sbdocnum { get; set; }
         public string sez { get; set; }
-        public decimal sgstamt { get; set; }
+        public string sgstamt { get; set; }
         public string shippingbilldate { get; set; }
         public string shippingbillno { get; set; }
         public string shippingportcode { get; set; }
         public string statecode { get; set; }
-        public decimal taxableamount { get; set; }
+        public string taxableamount { get; set; }
         public string taxbefdisc { get; set; }
         public string termsofdelivery { get; set; }
         public decimal totalquantity { get; set; }

@@ -45,6 +45,10 @@ namespace GSTUtility
         public const string MESSAGE_PORT_BLANK = "Please enter the port.";
         public const string MESSAGE_LOGIN_USER_EXIST = "This login user already exists.";
         public const string MESSAGE_SUCCESS = "Saved successfully.";
+        /// <summary>Shown when Delete is pressed with no login configuration selected.</summary>
+        public const string M_0008 = "Please select a login configuration to delete.";
+        /// <summary>Shown once the selected login configuration is deleted.</summary>
+        public const string M_0009 = "The login configuration has been deleted.";
 
         /// <summary>The user roles; ids above Administrator's are ordinary users.</summary>
         public enum Role

@@ -15,7 +15,7 @@ namespace GSTBLL
     /// methods, then send them with Insert or one of the Update methods. The read methods each open
     /// the remote connection, make one query and close it again.
     /// </summary>
-    public class GSTR2_DebitCreditNoteRegister_BLL : bll_UtilFunction
+    public partial class GSTR2_DebitCreditNoteRegister_BLL : bll_UtilFunction
     {      
         /// <summary>
         /// These public fields act as editing buffers. A caller fills one, then calls the matching

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Builds report batches. Unlike the dump class, the master and the itemwise rows attach to
     /// ObjEPC separately, and ObjEPC is pushed onto lstEPC only by AddPurchaseRegisterRecord.
     /// </summary>
-    public class GST_2PurchaseRegister_Rep_BLL : bll_UtilFunction
+    public partial class GST_2PurchaseRegister_Rep_BLL : bll_UtilFunction
     {
 
         private BrasatiaException.BrasatiaException webexception;

@@ -13,7 +13,7 @@ namespace GSTBLL
     /// Business object for outward supplies. Each supply is bound into a pending record and queued,
     /// and the whole queue is then sent in one insert.
     /// </summary>
-    public class GST_4OutwardSupplies_BLL : bll_UtilFunction
+    public partial class GST_4OutwardSupplies_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException brasatiaException;
 

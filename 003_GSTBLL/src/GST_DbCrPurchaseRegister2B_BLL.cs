@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Collects debit and credit note headers with their lines and sends them to the data layer,
     /// repeating a server call for as long as the user chooses Retry after a connection failure.
     /// </summary>
-    public class GST_DbCrPurchaseRegister2B_BLL : bll_UtilFunction
+    public partial class GST_DbCrPurchaseRegister2B_BLL : bll_UtilFunction
     {
         private BrasatiaException exc;
         /// <summary>

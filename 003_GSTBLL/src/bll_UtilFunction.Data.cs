@@ -121,5 +121,10 @@ namespace GSTBLL
 		{
 			rows.Add(row);
 		}
+			/// <summary>Makes the entity the row's parent record.</summary>
+		public static void BindEntityClass(GSTEntity.EntityPChild row, object entity)
+		{
+			row.AddParent(entity);
+		}
 	}
 }

@@ -7,7 +7,7 @@ using System.Windows.Forms;
 namespace GSTBLL
 {
 	/// <summary>
-	/// The payload helpers the GSTIN-status business class calls (and the socket-failure trace of the e-invoice note register, the connection and dialog idioms of the purchase note registers) on bll_UtilFunction: the GSTIN list
+	/// The payload helpers the GSTIN-status business class calls (and the socket-failure trace of the e-invoice note register, the connection and dialog idioms of the purchase note registers and the e-way bill classes) on bll_UtilFunction: the GSTIN list
 	/// goes to the server as the byte[] of its distinct entries, and the bulk search comes back as a
 	/// binary-serialized DataSet.
 	/// </summary>
@@ -55,6 +55,18 @@ namespace GSTBLL
 		public DialogResult ExceptionOccoured(bll_UtilFunction owner, Exception ex, string caption)
 		{
 			return owner.ShowMessageError(ex, caption);
+		}
+
+		/// <summary>Selects the client database on the server object before an e-way bill call.</summary>
+		public bool ResetPool(GSTDALC.GetRemotClassObject client, string dbName)
+		{
+			return client.SelectDatabase(dbName);
+		}
+
+		/// <summary>Ends an e-way bill call on the server object.</summary>
+		public void ToggleConnections(GSTDALC.GetRemotClassObject client)
+		{
+			client.CloseConnection();
 		}
 	}
 }

@@ -66,7 +66,15 @@ Public Class ServerStartTests
         Assert.False(DatabaseExists(dbname))
         Using server As Process = Folder.Start(Folder.Harness, "server")
             Try
-                Dim line As String = server.StandardOutput.ReadLine()
+                ' Up to "serving PORT"; a message the start-up shows comes first and ends it.
+                Dim seen As String = ""
+                Dim line As String = ""
+                Do
+                    Dim reading = server.StandardOutput.ReadLineAsync()
+                    Assert.True(reading.Wait(180000), "the start-up did not finish: " & seen)
+                    line = reading.Result
+                    seen &= line & " / "
+                Loop Until line Is Nothing OrElse line.StartsWith("serving")
                 Assert.Equal("serving " & port, line)
                 Dim remote As GSTDALC.GetRemotClassObject = CType(Activator.GetObject(GetType(GSTDALC.GetRemotClassObject), "http://127.0.0.1:" & port & "/WGSTServer"), GSTDALC.GetRemotClassObject)
                 Dim names = remote.ApplicationRegistration_DALC_GetClientName()

@@ -1,0 +1,204 @@
+using System;
+using System.Data;
+using GSTDALC;
+using GSTEntity;
+
+namespace GSTBLL
+{
+    /// <summary>The server receivers and entity makers of GSTR2_DebitCreditNoteRegister_BLL, joined to the server object's members.</summary>
+    public partial class GSTR2_DebitCreditNoteRegister_BLL
+    {
+        static class RegisterFactory
+        {
+            public static GST2_DbCrPurchaseRegister GetDataMaster() { return new GST2_DbCrPurchaseRegister(); }
+        }
+        static class DetailsFactory
+        {
+            public static GST2_DbCrPurchaseDetails GetDataDetails() { return new GST2_DbCrPurchaseDetails(); }
+        }
+        static class RegisterDupFactory
+        {
+            public static GST2_DbCrPurchaseRegister_dup GetDataMaster_DUP() { return new GST2_DbCrPurchaseRegister_dup(); }
+        }
+        static class DetailsDupFactory
+        {
+            public static GST2_DbCrPurchaseDetails_dup GetDataDetails_DUP() { return new GST2_DbCrPurchaseDetails_dup(); }
+        }
+        static class GstDetailsFactory
+        {
+            public static GST_DbCrPurchaseDetails GetDataR2ADetails() { return new GST_DbCrPurchaseDetails(); }
+        }
+        static class GstMasterFactory
+        {
+            public static GST_DbCrPurchaseMaster GetDataR2AMaster() { return new GST_DbCrPurchaseMaster(); }
+        }
+        static class GstDetailsDumpFactory
+        {
+            public static GST_2DbCrPurchaseDetails_Dump GetDataR2ADetailsDump() { return new GST_2DbCrPurchaseDetails_Dump(); }
+        }
+        static class GstRegisterDumpFactory
+        {
+            public static GST_2DbCrPurchaseRegister_Dump GetDataR2AMasterDump() { return new GST_2DbCrPurchaseRegister_Dump(); }
+        }
+        static class RegisterSaver
+        {
+            public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_Insert", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
+            }
+        }
+        static class InvoiceDataQuery
+        {
+            public static DataSet GetData(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_GetData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[0];
+                return result;
+            }
+        }
+        static class Marker051
+        {
+            public static DataSet GetDebitCreditInvoiceDataById(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { InvoiceId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetDebitCreditData", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
+            }
+        }
+        static class Marker113
+        {
+            public static DataSet GetPurchaseDebitCreditNoteDataById(GetRemotClassObject remoteClient, long InvoiceId, string Type, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { InvoiceId, Type, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchaseDebitCreditDataByID", args);
+                webexception = (BrasatiaException.BrasatiaException)args[2];
+                return result;
+            }
+        }
+        static class Marker175
+        {
+            public static bool UpdateGST2PurchaseDrCrRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "CreditDebit2_DALC_Update", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
+            }
+        }
+        static class Marker237
+        {
+            public static DataSet GetDebitCreditListData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetDbCrList", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
+            }
+        }
+        static class Marker299
+        {
+            public static DataSet GetDebitCreditListDataYearly(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, new WebtelException.WebtelException() };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetDbCrListYearly", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                return result;
+            }
+        }
+        static class Marker361
+        {
+            public static DataSet GetDebitCreditListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetDbCrListForCompare", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
+            }
+        }
+        static class Marker423
+        {
+            public static DataSet GetDebitCreditInvoiceData_dup(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_CreditDebitMaster_DALC_GetDrCrData_dup", args);
+                webexception = (BrasatiaException.BrasatiaException)args[4];
+                return result;
+            }
+        }
+        static class Holder039
+        {
+            public static bool DeleteDebitCreditInvoiceDataById(GetRemotClassObject remoteClient, long NoteId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { NoteId, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_DeleteGSTR2DrCrNoteByNoteId", args);
+                webexception = (BrasatiaException.BrasatiaException)args[1];
+                return result;
+            }
+        }
+        static class Holder153
+        {
+            public static bool IfNoteExist(GetRemotClassObject remoteClient, long NoteId, string NoteNo, double PartyId, double AssesseeId, double PremiseId, string NoteType, int Fyear, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, new WebtelException.WebtelException() };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_IfNoteExist", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                return result;
+            }
+        }
+        static class CurrentMonthQuery
+        {
+            public static DataSet BLL_GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetCurrentMonthData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class SettledNotesQuery
+        {
+            public static DataSet BLL_GSTR2_GetSattlementNotes(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetGSTR2SettledNotes", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class CdnEligibilityQuery
+        {
+            public static DataSet GetCDN_EligibilityITC(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetCDN_EligibilityITC", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class CdnSummaryQuery
+        {
+            public static DataSet BLL_GSTR2_DebitCreditNoteSummary(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { (double)AssesseeId, (double)PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DebitCredit_Note_Summary", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class CdnRatewiseQuery
+        {
+            public static DataSet BLL_GSTR2_DebitCreditNoteSummaryRatewise(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { (double)AssesseeId, (double)PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DebitCredit_Note_SummaryRatewise", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+    }
+}

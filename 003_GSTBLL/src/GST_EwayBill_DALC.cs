@@ -1,0 +1,20 @@
+using System;
+using System.Data;
+using GSTBLL;
+
+namespace GSTDALC
+{
+    /// <summary>The generation-list receiver of GST_EwayBillCons_BLL and GST_EwayBillNBulk_BLL, joined to the server object's members. The business classes construct it
+    /// by this name (as GSTDALC.GST_EwayBill_DALC or through their using GSTDALC), so it stands in that namespace, inside this assembly.</summary>
+    internal sealed class GST_EwayBill_DALC
+    {
+        public DataSet GetDataToGenerate(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception, string startDate = "", string endDate = "")
+        {
+            BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e, startDate, endDate };
+            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayBillBulkMaster_DALC_GetDataToGenerate", args);
+            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+            return result;
+        }
+    }
+}
