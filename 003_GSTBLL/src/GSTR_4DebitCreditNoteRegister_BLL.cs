@@ -14,7 +14,7 @@ namespace GSTBLL
     /// one pending record, queue it, then send the whole queue to the remote data service in one
     /// call.
     /// </summary>
-    public class GSTR_4DebitCreditNoteRegister_BLL : bll_UtilFunction
+    public partial class GSTR_4DebitCreditNoteRegister_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException brasatiaException;
         private DialogResult dialogResult;

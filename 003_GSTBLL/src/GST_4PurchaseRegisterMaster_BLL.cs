@@ -14,7 +14,7 @@ namespace GSTBLL
    /// Every call follows the same pattern: open the client connection, make one DALC call, close
    /// the connection, and offer a retry on socket errors.
    /// </summary>
-   public class GST_4PurchaseRegisterMaster_BLL : bll_UtilFunction
+   public partial class GST_4PurchaseRegisterMaster_BLL : bll_UtilFunction
     {
         #region System defined attributes
 
@@ -101,7 +101,7 @@ namespace GSTBLL
 
             // The out parameter is given a fresh instance before any work, so callers always
             // receive a non-null object. The DALC call may fill it in through the ref argument.
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
 
             // The loop only repeats when resultDialog is Retry. A successful call leaves through
             // the break, so only a socket failure answered with OK runs the body again.
@@ -156,7 +156,7 @@ namespace GSTBLL
             // If every attempt fails with a non-socket exception, this empty DataSet is returned
             // rather than null.
             DataSet ds = new DataSet();
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -192,7 +192,7 @@ namespace GSTBLL
               // The ids here are double, while GetInvoiceListData and GetInvoiceListQuarterly take
               // Int64 for the same kind of values.
               DataSet ds = new DataSet();
-              webexception = new WebTelException();
+              webexception = new WebtelException.WebtelException();
               do
               {
                   try
@@ -226,7 +226,7 @@ namespace GSTBLL
         public bool GetInvoicelistCheck(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             bool booret = false;
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -264,7 +264,7 @@ namespace GSTBLL
         {
 
             bool booret = false;
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -301,7 +301,7 @@ namespace GSTBLL
         {
            
             DataSet ds = new DataSet();
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -338,7 +338,7 @@ namespace GSTBLL
         public bool UpdateGST4purchaseRegister(out WebtelException.WebtelException webexception)
         {
             bool booret = false;
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -376,7 +376,7 @@ namespace GSTBLL
         public DataSet GetInvoiceListQuarterly(Int64 AssesseeId, Int64 PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             DataSet ds = new DataSet();
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -422,7 +422,7 @@ namespace GSTBLL
         public DataSet GetReport(Int64 AssesseeId, Int64 PremiseId, int Fyear, int MonthId, int status, ref WebtelException.WebtelException webexception)
         {
             DataSet ds = new DataSet();
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -457,7 +457,7 @@ namespace GSTBLL
         public DataSet GetDataInvoiceslist_CompositionDealer(Int64 Assesseeid, Int64 PremiseId, int Fyear, int MonthId, TransactionType obj_TransactionType, out WebtelException.WebtelException webexception)
         {
             DataSet ds = new DataSet();
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -493,7 +493,7 @@ namespace GSTBLL
         public DataSet GetSettledInvoices_CompositionDealer(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             DataSet ds = new DataSet();
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
@@ -528,7 +528,7 @@ namespace GSTBLL
         public DataSet GetInvoiceListForCompositonDealer(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             DataSet ds = new DataSet();
-            webexception = new WebTelException();
+            webexception = new WebtelException.WebtelException();
             do
             {
                 try
