@@ -69,6 +69,7 @@ namespace GSTEntity
         public List<object> GSTDebitCreditNoteRegisterMaster { get { return children; } }
         public List<object> Datacompanylogin { get { return children; } }
         public List<object> TransporterDetailsCount { get { return children; } }
+        public List<object> ProdId { get { return children; } }
 
         public List<object> GetChild() { return children; }
         public List<object> GetFunction() { return children; }

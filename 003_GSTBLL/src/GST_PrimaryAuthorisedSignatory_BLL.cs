@@ -11,7 +11,7 @@ namespace GSTBLL
  /// Stages signatory records for saving: fill DataEntGST_PrimaryAuthorisedSignatory, move it into
  /// ObjEPC as parent, then push ObjEPC onto lstEPC; Insert sends the whole list.
  /// </summary>
- public class GST_PrimaryAuthorisedSignatory_BLL : bll_UtilFunction   
+ public partial class GST_PrimaryAuthorisedSignatory_BLL : bll_UtilFunction   
     {
         #region Data Members
 

@@ -12,7 +12,7 @@ namespace GSTBLL
     /// package versions are compared with Webtelbin, and newer packages are downloaded. Packages
     /// from LocalUpdate are uploaded the other way.
     /// </summary>
-    public class LocalUpdate_BLL : bll_UtilFunction
+    public partial class LocalUpdate_BLL : bll_UtilFunction
     {
         public BrasatiaException.BrasatiaException webex = new BrasatiaException.BrasatiaException();
         DialogResult dialogresult;

@@ -33,6 +33,14 @@ namespace GSTDALC.Model
             return result;
         }
 
+        public DataSet GetUnitCode(long PremiseId, long userCode, ref WebtelException.WebtelException webexception)
+        {
+            BrasatiaException.BrasatiaException b = webexception as BrasatiaException.BrasatiaException ?? new BrasatiaException.BrasatiaException();
+            DataSet result = GetUnitCode(PremiseId, userCode, ref b);
+            webexception = b;
+            return result;
+        }
+
         public DataSet GetUnitCode_SingleUser(long PremiseId, long userCode, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException b = webexception as BrasatiaException.BrasatiaException ?? new BrasatiaException.BrasatiaException();

@@ -10,7 +10,7 @@ namespace Support
     /// <summary>
     /// Only passes the application object to BaseDALC; the role dictionary stays null.
     /// </summary>
-    internal sealed class CacheMapDalc : BaseDALC
+    internal sealed partial class CacheMapDalc : BaseDALC
     {
         Dictionary<String, String> lstRoleMaster;
 

@@ -3,7 +3,7 @@ using System.Collections.Generic;
 
 namespace Support
 {
-    internal sealed class LookupDataAccess : BaseDALC
+    internal sealed partial class LookupDataAccess : BaseDALC
     {
         private Dictionary<string, string> crd;
 

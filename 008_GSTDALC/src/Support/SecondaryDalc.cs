@@ -7,7 +7,7 @@ namespace Support
     /// Holds a request dictionary but has no methods yet; construction only passes the application
     /// object to BaseDALC.
     /// </summary>
-    internal sealed class SecondaryDalc : BaseDALC
+    internal sealed partial class SecondaryDalc : BaseDALC
     {
         private Dictionary<string, string> dctparemeter;
 

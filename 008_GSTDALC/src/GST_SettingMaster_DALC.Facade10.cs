@@ -1,0 +1,31 @@
+using BrasatiaException;
+using GSTEntity;
+using GSTUtility;
+using System.Collections.Generic;
+using System.Collections;
+using System.Data;
+using System;
+
+namespace GSTDALC
+{
+    /// <summary>The calls GetRemotClassObject.10.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
+    public partial class GST_SettingMaster_DALC
+    {
+        public Boolean ExecuteQuery(GSTApplicatationClass connection, ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
+        {
+            Boolean result = ExecuteQuery(AL, ref webexception);
+            return result;
+        }
+
+        public Boolean ExecuteDuplicateQuery(GSTApplicatationClass connection, ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
+        {
+            Boolean result = ExecuteDuplicateQuery(AL, ref webexception);
+            return result;
+        }
+
+        public DataSet GetDataSet(GSTApplicatationClass connection, ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
+        {
+            return GetDataSet(AL, ref webexception);
+        }
+    }
+}

@@ -1,0 +1,10 @@
+using System.Data;
+
+namespace Support
+{
+    /// <summary>The empty data set a facade member returns when it runs no query.</summary>
+    public static class DataSetFactory
+    {
+        public static DataSet ejn() { return new DataSet(); }
+    }
+}
