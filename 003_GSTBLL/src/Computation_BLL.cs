@@ -15,7 +15,7 @@ namespace GSTBLL
     /// and route socket failures to a retry prompt and any other failure to the shared error
     /// handler.
     /// </summary>
-    public class Computation_BLL : bll_UtilFunction
+    public partial class Computation_BLL : bll_UtilFunction
     {
         #region :: Constructor ::
         /// <summary>

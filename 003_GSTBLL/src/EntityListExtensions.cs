@@ -18,5 +18,13 @@ namespace GSTBLL
         {
             rows.Add(row);
         }
+        public static byte[] GetXML(this List<EntityPChild> rows)
+        {
+            return bll_Util.ObjectToByteArray(rows);
+        }
+        public static void addListdata(this List<EntityPChild> rows, EntityPChild row)
+        {
+            rows.Add(row);
+        }
     }
 }

@@ -15,7 +15,7 @@ namespace GSTBLL
   /// into a list, and the whole list is sent in one call. Every remote method here uses the same
   /// retry loop.
   /// </summary>
-  public class Gst_Returns_BLL : bll_UtilFunction
+  public partial class Gst_Returns_BLL : bll_UtilFunction
   {
     private BrasatiaException.BrasatiaException funBrasatiaException;
     private DialogResult funMessageResult;
@@ -427,7 +427,7 @@ namespace GSTBLL
   /// <summary>
   /// Business object that imports data from the accounting package through the remote client.
   /// </summary>
-  public class GST_SAGE_Bll : bll_UtilFunction
+  public partial class GST_SAGE_Bll : bll_UtilFunction
   {
     private BrasatiaException.BrasatiaException funBrasatiaException;
     private DialogResult funMessageResult;
@@ -524,7 +524,7 @@ namespace GSTBLL
   /// Business object for e-invoice sales registers. The master and item rows go into a pending
   /// child, and children are gathered into a list for InsertSaleEinv.
   /// </summary>
-  public class GST_SaleRegisterMasterEinv_BLL : bll_UtilFunction
+  public partial class GST_SaleRegisterMasterEinv_BLL : bll_UtilFunction
   {
     #region Local variables
     

@@ -10,7 +10,7 @@ using GSTUtility;
 
 namespace GSTBLL
 {
-    public class GST_2PurchageRegisterMaster_BLL : bll_UtilFunction
+    public partial class GST_2PurchageRegisterMaster_BLL : bll_UtilFunction
     {
         #region Variable Declaration
 

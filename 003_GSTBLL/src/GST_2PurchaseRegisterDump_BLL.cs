@@ -12,7 +12,7 @@ namespace GSTBLL
     /// Collects purchase register records into a batch of EntityPChild entries in lstEPC and sends
     /// that batch to the remote data service, either whole, in chunks or compressed.
     /// </summary>
-    public class GST_2PurchaseRegisterDump_BLL : bll_UtilFunction
+    public partial class GST_2PurchaseRegisterDump_BLL : bll_UtilFunction
     {
 
         private BrasatiaException.BrasatiaException webexception;

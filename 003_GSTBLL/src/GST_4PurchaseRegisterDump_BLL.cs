@@ -20,7 +20,7 @@ namespace GSTBLL
     /// batch to the data layer. Every data call below shares one pattern. It opens the connection,
     /// calls, and closes. On a socket error it asks the user whether to retry or ignore.
     /// </summary>
-    public class GST_4PurchaseRegisterDump_BLL : bll_UtilFunction
+    public partial class GST_4PurchaseRegisterDump_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException exception_Class;
         private DialogResult DR;

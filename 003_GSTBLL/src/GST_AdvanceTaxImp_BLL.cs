@@ -15,7 +15,7 @@ namespace GSTBLL
     /// details, record) and then send the whole staged list in one serialised call, or call the
     /// read and delete methods that go straight to the data layer.
     /// </summary>
-    public class GST_AdvanceTaxImp_BLL : bll_UtilFunction
+    public partial class GST_AdvanceTaxImp_BLL : bll_UtilFunction
     {
         private WebtelException.WebtelException ex;
         DialogResult intRetVal;

@@ -15,7 +15,7 @@ namespace GSTBLL
     /// Entries to save are built up in LstAnnexure through the Add* methods and sent as one
     /// serialized block.
     /// </summary>
-    public class GST_Annexure_BLL : bll_UtilFunction
+    public partial class GST_Annexure_BLL : bll_UtilFunction
     {
 
         BrasatiaException.BrasatiaException webexception;

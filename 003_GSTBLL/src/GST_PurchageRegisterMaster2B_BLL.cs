@@ -17,7 +17,7 @@ namespace GSTBLL
     /// updates or deletes them on the server. It also fetches 2A/2B reconciliation and report data.
     /// Every call opens the client connection with chkcon and closes it with CloseCon.
     /// </summary>
-    public class GST_PurchageRegisterMaster2B_BLL : bll_UtilFunction
+    public partial class GST_PurchageRegisterMaster2B_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException BrasatiaException;
         /// <summary>

@@ -19,7 +19,7 @@ namespace GSTBLL
     /// <summary>
     /// Description: This class is used to handle Purchase Register Master transactions
     /// </summary>
-    public class GST_PurchageRegisterMaster_BLL : bll_UtilFunction
+    public partial class GST_PurchageRegisterMaster_BLL : bll_UtilFunction
     {
         #region Private Memebers
 

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// Gathers purchase invoices, with their line items, into one shared list of EntityPChild
     /// wrappers, then saves or reads them through remoteClient.
     /// </summary>
-    public class GST_PurchaseMonthlyComparisonDump_BLL : bll_UtilFunction
+    public partial class GST_PurchaseMonthlyComparisonDump_BLL : bll_UtilFunction
     {
         private BrasatiaException.BrasatiaException objBrasatiaException;
 

@@ -18,7 +18,7 @@ namespace GSTBLL
     /// inside the same retry loop, which repeats only while the user answers Retry to a network
     /// check.
     /// </summary>
-    public class GST_StagingErrorList_BLL : bll_UtilFunction
+    public partial class GST_StagingErrorList_BLL : bll_UtilFunction
     {
         BrasatiaException.BrasatiaException webexception;
         /// <summary>

@@ -7,5 +7,6 @@ namespace GSTBLL
     public static class clsObjSeriLZW
     {
         public static byte[] Compress(List<EntityPChild> rows) { return bll_Util.ObjectToByteArray(rows); }
+        public static byte[] Compress(List<GST_GenericInsertQuery> statements) { return bll_Util.ObjectToByteArray(statements); }
     }
 }

@@ -1,0 +1,282 @@
+using System;
+using System.Data;
+using System.Windows.Forms;
+using GSTDALC;
+using GSTEntity;
+
+namespace GSTBLL
+{
+    /// <summary>
+    /// The server receivers of Computation_BLL, joined to the server object's Computation_DALC_*
+    /// members (GetRemotClassObject.2.cs and .3.cs, reached by name). Members declared with
+    /// WebtelException hand their carrier back as a BrasatiaException.
+    /// </summary>
+    public partial class Computation_BLL
+    {
+        static class objComputationDALC
+        {
+            public static DataSet GetDataComputation(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, int ComputationType, int argtype, int Carry2AData, int Carry2ADate, int IsFrom2A2B, bool RefreshPartyType, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, ComputationType, argtype, Carry2AData, Carry2ADate, IsFrom2A2B, RefreshPartyType, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputation1", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[10]);
+                return result;
+            }
+        }
+        static class objComputationV2DALC
+        {
+            public static DataSet v2GetDataComputation(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputationV2", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class objComposition_GetData_DALC
+        {
+            public static DataSet Computation_GetData_Composition(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputation_Composition", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class objGet_InvoiceInfoDALC
+        {
+            public static DataSet GetInvoiceData(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { InvoiceId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetInvoiceData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                return result;
+            }
+        }
+        static class objComputation_GetDebitCreditDataDALC
+        {
+            public static DataSet GetDbCrData(GetRemotClassObject remoteClient, double NoteId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { NoteId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetDbCrData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                return result;
+            }
+        }
+        static class objCheck_Record_Computation_DALC
+        {
+            public static GST_CheckRecord IfRecordExist(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int MonthId, int Fyear, ref BrasatiaException.BrasatiaException webexception, int FormType)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, MonthId, Fyear, webexception, FormType };
+                GST_CheckRecord result = RemoteByName.Call<GST_CheckRecord>(remoteClient, "Computation_DALC_IfRecordExist", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class objComputationDashboardDALC
+        {
+            public static DataSet GetGSTR1DataForDashboard(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALCGetGSTR1DataForDashboard", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+            public static DataSet GetGSTR2DataForDashboard(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALCGetGSTR2DataForDashboard", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class objComputation_GetInvalidData_DALC
+        {
+            public static DataSet GetInvalidData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, GSTUtility.DealerType _DealerType, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, _DealerType, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                return result;
+            }
+        }
+        static class objComputation_BusinessUnits_DALC
+        {
+            public static DataSet GetBusinessUnits(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_BusinessUnits", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[2]);
+                return result;
+            }
+        }
+        static class Check_InvalidData_DALC
+        {
+            public static bool CheckInvalidData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "Computation_DALC_GetCheckInvalidData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+            public static DataSet Computation_GetInvalidSalesData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidSalesData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+            public static byte[] Computation_GetInvalidPurchaseData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "Computation_DALC_GetInvalidPurchaseData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class Computation_CheckInvalidDataQrtlyDALC
+        {
+            public static bool CheckInvalidDataQrtly(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, string MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "Computation_DALC_GetCheckInvalidDataQrtly", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class checkinvaliddatacompositionDALC
+        {
+            public static bool checkinvaliddatacomposition(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "Computation_DALC_GetCheckInvalidDataComposition", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class Computation_GetInvalidDrCrDataDALC
+        {
+            public static byte[] Computation_GetInvalidDrCrData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "Computation_DALC_GetInvalidDrCrNoteData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class Fetch_Validate_Advances_DALC
+        {
+            public static DataSet GetInvalidAdvanceData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidAdvanceData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class Computation_ValidateGSTR2DrCrDataDALC
+        {
+            public static DataSet GetInvalidGSTR2DrCrData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidGSTR2DrCrData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class Computation_ValidateGSTR2AdvancesDALC
+        {
+            public static DataSet GetInvalidGSTR2AdvanceData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidGSTR2AdvanceData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class Computation_ValidateGSTR4DALC
+        {
+            public static DataSet GetGSTR4InvalidDataPurchase(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetGSTR4InvalidPurchaseData", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class GetDataComputationQtrlyDALC
+        {
+            public static DataSet GetDataComputationQtrly(GetRemotClassObject remoteClient, int Fyear, string MonthId, double Assesseeid, double PremiseId, int ComputationType, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, ComputationType, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputationQtrly", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                return result;
+            }
+        }
+        static class ISDCreditDistribution_DALC
+        {
+            public static DataSet GetDataComputationISD(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputationISD", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                return result;
+            }
+        }
+        static class Computation_AnnualValuesDALC
+        {
+            public static DataSet GetComputationAnnualValue(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, long args_fyear, string args_statecode, string ProcedureName, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Assesseeid, PremiseId, args_fyear, args_statecode, ProcedureName, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetComputationAnnual", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                return result;
+            }
+        }
+        static class SEZ_ELDABEX_Refresh_DALC
+        {
+            public static DataSet Computation_GetPendingStatusRegSez(GetRemotClassObject remoteClient, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
+            {
+                object[] args = new object[] { Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_GetPendingStatusRegSez", args);
+                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[2]);
+                return result;
+            }
+        }
+
+        /// <summary>The invalid-data lists come as a binary-written DataSet; this reads it back.</summary>
+        static class cnvrt_columns_DALC
+        {
+            public static DataSet cnvrt_pvals(byte[] data) { return bll_UtilFunction.ConvertDatatableToDataSet(data); }
+        }
+
+        static class databaseLayer
+        {
+            /// <summary>Selects the client database on the server object before a call.</summary>
+            public static bool Createdatabase(GetRemotClassObject remoteClient, string dbName) { return remoteClient.SelectDatabase(dbName); }
+        }
+
+        static class objDalCommFun
+        {
+            public static void ClseConn(GetRemotClassObject remoteClient) { remoteClient.CloseConnection(); }
+        }
+
+        static class objClsLoginInfo
+        {
+            /// <summary>The user signed in to this machine.</summary>
+            public static string UserName { get { return Environment.UserName; } }
+        }
+
+        static class objErrorHandling
+        {
+            /// <summary>The server could not be reached: Retry or Cancel.</summary>
+            public static DialogResult ShowNetworkError(bll_UtilFunction owner) { return owner.ShowSocketError(); }
+            public static void CloseWindow(bll_UtilFunction owner) { owner.CloseWindow(owner); }
+            public static DialogResult CatchBlock(bll_UtilFunction owner, Exception ex, string userName, string className, string methodName)
+            {
+                return owner.ShowMessageError(ex, className + "." + methodName + " (" + userName + ")");
+            }
+        }
+    }
+}

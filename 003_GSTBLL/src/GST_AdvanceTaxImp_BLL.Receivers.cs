@@ -1,0 +1,131 @@
+using System.Data;
+using GSTDALC;
+
+namespace GSTBLL
+{
+    /// <summary>The server receivers of GST_AdvanceTaxImp_BLL, joined to the server object's members (GetRemotClassObject.3.cs, reached by name).</summary>
+    public partial class GST_AdvanceTaxImp_BLL
+    {
+        static class GST_AdvanceTaxImp_DALC
+        {
+            public static bool InsertAdvanceTaxImport(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxImp_DALC_InsertRegMaster", args);
+                webexception = (WebtelException.WebtelException)args[1];
+                return result;
+            }
+            public static bool DeleteAdvanceTaxImport(GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxImp_DALC_DeleteAdvanceTaxRegister", args);
+                webexception = (WebtelException.WebtelException)args[0];
+                return result;
+            }
+            /// <summary>The rows marked for deletion go to the server's advance-tax import delete.</summary>
+            public static bool DeleteAdvanceTaxByIdImport(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "AdvanceTaxImp_DALC_DeleteRegMaster", args);
+                webexception = (WebtelException.WebtelException)args[1];
+                return result;
+            }
+            public static bool IfDocExistImport(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, long InvoiceId, string InvoiceNo, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, InvoiceId, InvoiceNo, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_IfDocExist", args);
+                webexception = (WebtelException.WebtelException)args[5];
+                return result;
+            }
+            public static DataSet GetInvoiceDataImport(GetRemotClassObject remoteClient, long InvoiceId, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { InvoiceId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetAdvanceTaxImpInvoiceData", args);
+                webexception = (WebtelException.WebtelException)args[1];
+                return result;
+            }
+            public static bool DeleteAdvanceTaxById(GetRemotClassObject remoteClient, long AdvanceId, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { AdvanceId, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "AdvanceTaxImp_DALC_DeleteRecordById", args);
+                webexception = (WebtelException.WebtelException)args[1];
+                return result;
+            }
+            public static DataSet GetAdvancelistImport(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetAdvanceTaxList", args);
+                webexception = (WebtelException.WebtelException)args[4];
+                return result;
+            }
+            public static bool UpdateAdvanceTaxImport(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { bData, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "AdvanceTaxImp_DALC_UpdateAdvanceTax", args);
+                webexception = (WebtelException.WebtelException)args[1];
+                return result;
+            }
+        }
+        static class Holder214
+        {
+            public static DataSet GetAdvanceListById(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, double Id, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, Id, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetAdvanceById", args);
+                webexception = (WebtelException.WebtelException)args[5];
+                return result;
+            }
+        }
+        static class GST_ISD_DALC
+        {
+            /// <summary>The month's advance-tax import rows (the server's only member of this shape).</summary>
+            public static DataSet GetISDCurrentData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetCurrentMonthData", args);
+                webexception = (WebtelException.WebtelException)args[4];
+                return result;
+            }
+            /// <summary>The year's advance-tax import rows (the server's only member of this shape).</summary>
+            public static DataSet GetISDCurrentYearData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
+                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetCurrentYearData", args);
+                webexception = (WebtelException.WebtelException)args[3];
+                return result;
+            }
+        }
+        static class SingletonHolder412
+        {
+            /// <summary>Whether the advance is already used in a debit or credit note.</summary>
+            public static bool CheckImportDocInDebitOrCreditNote(GetRemotClassObject remoteClient, long Id, out WebtelException.WebtelException webexception)
+            {
+                webexception = new WebtelException.WebtelException();
+                object[] args = new object[] { Id, webexception };
+                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_IsDocUtilized", args);
+                webexception = (WebtelException.WebtelException)args[1];
+                return result;
+            }
+        }
+
+        /// <summary>
+        /// The delete-by-Id staging, in the order DeleteAdvanceTaxRegister(long) calls them: the master
+        /// (already marked with its Id and DeleteRow) goes into the open record, then the detail row,
+        /// then the record into the list that is serialised, as the Add... methods stage an insert.
+        /// </summary>
+        void SetAdvanceTaxMasterCommand() { AddAdvanceTaxMaster(); }
+        void SetAdvanceTaxDetailCommand() { AddAdvanceTaxDetails(); }
+        void SetAdvanceTaxReferenceCommand() { AddAdvancetaxRecord(); }
+    }
+}
