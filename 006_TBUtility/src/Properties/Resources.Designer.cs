@@ -35,16 +35,6 @@ namespace TBUtility.Properties
             set { resourceCulture = value; }
         }
 
-        internal static Bitmap Add
-        {
-            get { return (Bitmap)ResourceManager.GetObject("Add", resourceCulture); }
-        }
-
-        internal static Bitmap Busy_logo
-        {
-            get { return (Bitmap)ResourceManager.GetObject("Busy_logo", resourceCulture); }
-        }
-
         internal static Bitmap Close
         {
             get { return (Bitmap)ResourceManager.GetObject("Close", resourceCulture); }
@@ -55,49 +45,9 @@ namespace TBUtility.Properties
             get { return (Bitmap)ResourceManager.GetObject("Delete", resourceCulture); }
         }
 
-        internal static Bitmap Excel
-        {
-            get { return (Bitmap)ResourceManager.GetObject("Excel", resourceCulture); }
-        }
-
-        internal static Bitmap excel_logo
-        {
-            get { return (Bitmap)ResourceManager.GetObject("excel_logo", resourceCulture); }
-        }
-
-        internal static Bitmap excel1
-        {
-            get { return (Bitmap)ResourceManager.GetObject("excel1", resourceCulture); }
-        }
-
-        internal static Bitmap Forward
-        {
-            get { return (Bitmap)ResourceManager.GetObject("Forward", resourceCulture); }
-        }
-
-        internal static Bitmap GSTLOGO
-        {
-            get { return (Bitmap)ResourceManager.GetObject("GSTLOGO", resourceCulture); }
-        }
-
-        internal static Bitmap New_document
-        {
-            get { return (Bitmap)ResourceManager.GetObject("New_document", resourceCulture); }
-        }
-
-        internal static Bitmap Next
-        {
-            get { return (Bitmap)ResourceManager.GetObject("Next", resourceCulture); }
-        }
-
         internal static Bitmap Save
         {
             get { return (Bitmap)ResourceManager.GetObject("Save", resourceCulture); }
-        }
-
-        internal static Bitmap Tally___Logo
-        {
-            get { return (Bitmap)ResourceManager.GetObject("Tally___Logo", resourceCulture); }
         }
 
         internal static Bitmap New
