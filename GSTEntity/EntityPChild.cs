@@ -16,6 +16,7 @@ namespace GSTEntity
     {
         private readonly List<object> children = new List<object>();
         private readonly List<AssesseeStateList> assesseeStateList = new List<AssesseeStateList>();
+        private GST_FileTokenDetail fileTokenDetails;
 
         public EntityPChild()
         {
@@ -74,6 +75,20 @@ namespace GSTEntity
         public List<object> GetChild() { return children; }
         public List<object> GetFunction() { return children; }
         public List<object> Ref() { return children; }
+
+        /// <summary>A file token's detail, made on first use and kept among the children.</summary>
+        public GST_FileTokenDetail GST_FileMain_FileTokenDetails
+        {
+            get
+            {
+                if (fileTokenDetails == null)
+                {
+                    fileTokenDetails = new GST_FileTokenDetail();
+                    children.Add(fileTokenDetails);
+                }
+                return fileTokenDetails;
+            }
+        }
 
         /// <summary>The assessee's state rows, kept beside the other children.</summary>
         public List<AssesseeStateList> getAssesseeStateList()

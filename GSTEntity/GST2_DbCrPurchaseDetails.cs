@@ -8,18 +8,18 @@ namespace GSTEntity
     {
         public string CGStinNo { get; set; }
         public decimal CessS_Amt { get; set; }
-        public string CessS_rt { get; set; }
+        public decimal CessS_rt { get; set; }
         public long CompanyBranchid { get; set; }
         public int DbrNoteCreditDt { get; set; }
         public string DbrNoteCreditNo { get; set; }
         public int FinYear { get; set; }
         public string GStinNo { get; set; }
         public decimal GstC_Amt { get; set; }
-        public string GstC_rt { get; set; }
+        public decimal GstC_rt { get; set; }
         public decimal GstI_Amt { get; set; }
-        public string GstI_rt { get; set; }
+        public decimal GstI_rt { get; set; }
         public decimal GstS_Amt { get; set; }
-        public string GstS_rt { get; set; }
+        public decimal GstS_rt { get; set; }
         public decimal ItcC_Amt { get; set; }
         public decimal ItcCess_Amt { get; set; }
         public decimal ItcI_Amt { get; set; }
@@ -32,7 +32,7 @@ namespace GSTEntity
         public string Reason { get; set; }
         public string State { get; set; }
         public long Supplierid { get; set; }
-        public string Tax_rt { get; set; }
-        public string Taxable_Val { get; set; }
+        public decimal Tax_rt { get; set; }
+        public decimal Taxable_Val { get; set; }
     }
 }

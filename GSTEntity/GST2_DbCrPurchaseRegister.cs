@@ -13,7 +13,7 @@ namespace GSTEntity
         public long ClientId_FK { get; set; }
         public string DocType { get; set; }
         public string DocumentSeries { get; set; }
-        public string EntryType { get; set; }
+        public short EntryType { get; set; }
         public int FinYear { get; set; }
         public long FinalInvDate { get; set; }
         public long FirmId_FK { get; set; }

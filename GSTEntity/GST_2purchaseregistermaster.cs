@@ -36,5 +36,9 @@ namespace GSTEntity
         public string SupplierGSTIN { get; set; }
         public int TaxPayerTypeId { get; set; }
         public decimal TotalTaxAmount { get; set; }
+        public decimal InvoiceValue { get; set; }
+        public decimal TaxableValue { get; set; }
+        public decimal TaxAmount { get; set; }
+        public int MasterId { get; set; }
     }
 }

@@ -22,7 +22,7 @@ namespace GSTEntity
         public string RefundType { get; set; }
         public string RowData { get; set; }
         public decimal SGSTAmt { get; set; }
-        public string TotalTax { get; set; }
+        public decimal TotalTax { get; set; }
         public int Yearname { get; set; }
     }
 }

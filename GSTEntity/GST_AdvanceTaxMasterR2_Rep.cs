@@ -6,11 +6,11 @@ namespace GSTEntity
     [Serializable]
     public class GST_AdvanceTaxMasterR2_Rep : EntityBaseNew
     {
-        public string BillDate { get; set; }
+        public int BillDate { get; set; }
         public long CompanyId { get; set; }
         public string DocumentPrefix { get; set; }
         public string DocumentSeries { get; set; }
-        public string EmailId { get; set; }
+        public long EmailId { get; set; }
         public long EndPeriod { get; set; }
         public short EntryType { get; set; }
         public int FinYear { get; set; }
@@ -24,9 +24,9 @@ namespace GSTEntity
         public string PartyName { get; set; }
         public string Pending { get; set; }
         public string Period { get; set; }
-        public string PhoneNo { get; set; }
+        public long PhoneNo { get; set; }
         public string PlaceOfSupply { get; set; }
-        public string SourceId { get; set; }
+        public long SourceId { get; set; }
         public string StateCode { get; set; }
         public string SupplyType { get; set; }
         public string VoucherCode { get; set; }

@@ -14,7 +14,7 @@ namespace GSTEntity
         public string custgstin { get; set; }
         public int dataEntryFlag { get; set; }
         public string debitcreditno { get; set; }
-        public string debitcreditnodate { get; set; }
+        public int debitcreditnodate { get; set; }
         public string docseriescode { get; set; }
         public string documentseries { get; set; }
         public string ecomgstin { get; set; }
@@ -24,6 +24,7 @@ namespace GSTEntity
         public long fkcompanydetails { get; set; }
         public long fkpartymaster { get; set; }
         public int fyear { get; set; }
+        public int invoicedate { get; set; }
         public string itemcategory { get; set; }
         public byte monthid { get; set; }
         public string notetype { get; set; }
@@ -31,7 +32,7 @@ namespace GSTEntity
         public string placeofsupply { get; set; }
         public long promotorContactId { get; set; }
         public string provisionalassessmentorder { get; set; }
-        public string refDocumentDate { get; set; }
+        public int refDocumentDate { get; set; }
         public string refdocno { get; set; }
         public string remarks { get; set; }
         public string reversecharge { get; set; }

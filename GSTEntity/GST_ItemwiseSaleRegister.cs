@@ -28,7 +28,7 @@ namespace GSTEntity
         public decimal Quantity { get; set; }
         public decimal SGSTAmount { get; set; }
         public decimal SGSTRate { get; set; }
-        public string SupplyType { get; set; }
+        public int SupplyType { get; set; }
         public string TaxCategory { get; set; }
         public decimal Taxableamt { get; set; }
         public string UQC { get; set; }

@@ -7,5 +7,25 @@ namespace GSTEntity
     public class GST_ItemwiseSaleRegister_Rep : EntityBaseNew
     {
         public int PfSlno { get; set; }
+        public string HSNCode { get; set; }
+        public decimal CGSTRate { get; set; }
+        public decimal CGSTAmount { get; set; }
+        public decimal SGSTRate { get; set; }
+        public decimal SGSTAmount { get; set; }
+        public decimal IGSTRate { get; set; }
+        public decimal IGSTAmount { get; set; }
+        public decimal CESSRate { get; set; }
+        public decimal CessAmount { get; set; }
+        public long CompanyId { get; set; }
+        public long FinancialPeriod { get; set; }
+        public int MonthId { get; set; }
+        public int FinancialYear { get; set; }
+        public short NoOfInvoices { get; set; }
+        public string GoodsorService { get; set; }
+        public string Description { get; set; }
+        public decimal Quantity { get; set; }
+        public string ItemName { get; set; }
+        public int SupplyType { get; set; }
+        public string TaxCategory { get; set; }
     }
 }

@@ -64,5 +64,19 @@ namespace GSTEntity
         public string CatatalogueNumber { get; set; }
         public string DistributorId { get; set; }
         public string NumberOfDays { get; set; }
+        public string HSNCode { get; set; }
+        public string GoodsOrService { get; set; }
+        public string UQC { get; set; }
+        public string ItemCode { get; set; }
+        public string ItemName { get; set; }
+        public string Description { get; set; }
+        public decimal Quantity { get; set; }
+        public string ITCEligibility { get; set; }
+        public string VendorCode { get; set; }
+        public string PANNo { get; set; }
+        public string IECNo { get; set; }
+        public string StateCode { get; set; }
+        public string PinCode { get; set; }
+        public string PartyType { get; set; }
     }
 }

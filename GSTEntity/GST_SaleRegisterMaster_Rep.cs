@@ -7,23 +7,23 @@ namespace GSTEntity
     public class GST_SaleRegisterMaster_Rep : EntityBaseNew
     {
         public long CompanyId { get; set; }
-        public string DocType { get; set; }
+        public int DocType { get; set; }
         public int FinancialYear { get; set; }
         public long Financial_Period { get; set; }
         public string GST_Registration_Number { get; set; }
         public string InvoiceType { get; set; }
         public decimal InvoiceValue { get; set; }
-        public string Invoice_Date { get; set; }
+        public int Invoice_Date { get; set; }
         public string Invoice_Number { get; set; }
         public int MonthId { get; set; }
         public short NoOfInvoices { get; set; }
         public string OriginalTransactionType { get; set; }
         public string PartyCategory { get; set; }
         public string PartyDocumentSeries { get; set; }
-        public string PartyEmailId { get; set; }
+        public long PartyEmailId { get; set; }
         public long PartyId { get; set; }
         public string PartyPending { get; set; }
-        public string PartyPhoneId { get; set; }
+        public long PartyPhoneId { get; set; }
         public string PartySeries { get; set; }
         public string PartyStateCode { get; set; }
         public string Party_Name { get; set; }
@@ -33,7 +33,7 @@ namespace GSTEntity
         public string Reverse_Charge { get; set; }
         public long StateCode { get; set; }
         public decimal Total_Invoice_Value { get; set; }
-        public string TransactionType { get; set; }
+        public int TransactionType { get; set; }
         public long UploadGroupId { get; set; }
         public int VoucherRowId { get; set; }
         public string eCommerceGSTIN { get; set; }

@@ -84,6 +84,7 @@ namespace WebtelException
             Ret = (ReturnType?)info.GetValue("Ret", typeof(ReturnType?));
             CustomException = (CUSTOMEXCEPTION)info.GetValue("CustomException", typeof(CUSTOMEXCEPTION));
             Status = info.GetValue("Status", typeof(object));
+            RowCount = info.GetInt32("RowCount");
         }
 
         public override void GetObjectData(SerializationInfo info, StreamingContext context)
@@ -108,6 +109,7 @@ namespace WebtelException
             info.AddValue("Ret", Ret, typeof(ReturnType?));
             info.AddValue("CustomException", CustomException);
             info.AddValue("Status", Status);
+            info.AddValue("RowCount", RowCount);
         }
 
         /// <summary>The caller-facing message; settable, unlike Exception.Message.</summary>
@@ -133,6 +135,11 @@ namespace WebtelException
         public string ErrorNo { get { return ErrorCode; } set { ErrorCode = value; } }
         public string WebtelCode { get { return ErrorCode; } set { ErrorCode = value; } }
         public string webexerrcode { get { return ErrorCode; } set { ErrorCode = value; } }
+        public string Code { get { return ErrorCode; } set { ErrorCode = value; } }
+        public string ErrorNumber { get { return ErrorCode; } set { ErrorCode = value; } }
+
+        /// <summary>The number of rows a read handed back (set by the data layer that read them).</summary>
+        public int RowCount { get; set; }
 
         /// <summary>True once an error was logged or set.</summary>
         public bool IsError { get; set; }

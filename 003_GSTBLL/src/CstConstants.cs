@@ -14,5 +14,10 @@ namespace GSTBLL
         public static string SingleRecordInsert { get { return Hidden(); } }
         public static string RegionInsert { get { return Hidden(); } }
         public static string GstReportTemplateGenerator { get { return Hidden(); } }
+        // (The state codes the advance-tax push compares a location's state with.)
+        public static string KeralaStateTinPrefix { get { return Hidden(); } }
+        public static string UPStateTinPrefix { get { return Hidden(); } }
+        public static string KarnatakStateTinPrefix { get { return Hidden(); } }
+        public static string TamilNaduStateTinPrefix { get { return Hidden(); } }
     }
 }

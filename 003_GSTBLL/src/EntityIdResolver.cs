@@ -8,5 +8,6 @@ namespace GSTBLL
         public static EntityPChild GetChild(EntityPChild row) { return row; }
         public static EntityPChild GetEC(EntityPChild row) { return row; }
         public static EntityPChild Resolve(EntityPChild row) { return row; }
+        public static EntityPChild gil(EntityPChild row) { return row; }
     }
 }

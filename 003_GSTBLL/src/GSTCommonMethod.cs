@@ -43,5 +43,20 @@ namespace GSTBLL
         {
             return string.Equals(first, second, System.StringComparison.Ordinal);
         }
+
+        /// <summary>
+        /// True when the text is all digits and, when a second text is given, differs from it (the
+        /// advance-tax push checks a location's state code against several state codes this way).
+        /// </summary>
+        public static bool IsStringNumeric(string value, string other)
+        {
+            string text = (value ?? string.Empty).Trim();
+            if (text.Length == 0)
+                return false;
+            foreach (char c in text)
+                if (!char.IsDigit(c))
+                    return false;
+            return string.IsNullOrEmpty(other) || text != other.Trim();
+        }
     }
 }

@@ -16,58 +16,37 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_FileToken_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
-                return result;
+                return remoteClient.GST_FileToken_DALC_Insert(bData, ref webexception);
             }
             public static bool Update(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_FileToken_DALC_Update", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
-                return result;
+                return remoteClient.GST_FileToken_DALC_Update(bData, ref webexception);
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_FileToken_DALC_GetCurrentMonthData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
-                return result;
+                return remoteClient.GST_FileToken_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, int FormType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, FormType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_FileToken_DALC_GetCurrentMonthDataByFormType", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
-                return result;
+                return remoteClient.GST_FileToken_DALC_GetCurrentMonthDataByFormType(AssesseeId, PremiseId, Fyear, Monthid, FormType, ref webexception);
             }
             public static DataSet GetToken(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, GSTUtility.ReturnType obj_ReturnType, GSTUtility.ReturnModule obj_ReturnModule, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, obj_ReturnType, obj_ReturnModule, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_FileToken_DALC_GetToken", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
-                return result;
+                return remoteClient.GST_FileToken_DALC_GetToken(AssesseeId, PremiseId, Fyear, Monthid, obj_ReturnType, obj_ReturnModule, ref webexception);
             }
             public static DataSet GetToken1(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, GSTUtility.ReturnType obj_ReturnType, GSTUtility.ReturnModule obj_ReturnModule, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, obj_ReturnType, obj_ReturnModule, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_FileToken_DALC_GetToken1", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
-                return result;
+                return remoteClient.GST_FileToken_DALC_GetToken1(AssesseeId, PremiseId, Fyear, Monthid, obj_ReturnType, obj_ReturnModule, ref webexception);
             }
             public static DataSet GetTokenAnnual(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, GSTUtility.ReturnType obj_ReturnType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, obj_ReturnType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_FileToken_DALC_GetTokenAnnual", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
-                return result;
+                return remoteClient.GST_FileToken_DALC_GetTokenAnnual(AssesseeId, PremiseId, Fyear, obj_ReturnType, ref webexception);
             }
         }
     }

@@ -14,7 +14,7 @@ namespace GSTBLL
     /// updates, deletes or queries them in the client database. Every database method attaches the
     /// client database first and detaches it afterwards.
     /// </summary>
-    public class GST_PurchageMonthlyComparisonNew_BLL : bll_UtilFunction
+    public partial class GST_PurchageMonthlyComparisonNew_BLL : bll_UtilFunction
     {
         DialogResult result;
               

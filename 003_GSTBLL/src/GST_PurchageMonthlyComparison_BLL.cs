@@ -19,7 +19,7 @@ namespace GSTBLL
     /// call is wrapped in the same retry loop, driven by the user's answer to a network-failure
     /// prompt.
     /// </summary>
-    public class GST_PurchageMonthlyComparison_BLL :bll_UtilFunction
+    public partial class GST_PurchageMonthlyComparison_BLL :bll_UtilFunction
     {
         /// <summary>
         /// Holds the user's answer to the last "server not found" prompt. It is shared by every

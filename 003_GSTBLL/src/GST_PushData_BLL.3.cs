@@ -32,7 +32,7 @@ namespace GSTBLL
 			decimal IGSTRate = Utility.ConvertDecimal(SeleRc.IGSTRate);
 			decimal CESSRate = Utility.ConvertDecimal(SeleRc.CESSRate);
 
-			if ((Utility.ConvertInt(Utility.ConvertString(SeleRc.StateCode).Trim()) == 0 || Utility.ConvertInt(SeleRc.StateCode.Trim()) == ConfigValues.Get(11904) ? ConfigValues.Get(11908) : ConfigValues.Get(11912)) == 0)
+			if ((Utility.ConvertInt(Utility.ConvertString(SeleRc.StateCode).Trim()) == 0 || Utility.ConvertInt(Utility.ConvertString(SeleRc.StateCode).Trim()) == ConfigValues.Get(11904) ? ConfigValues.Get(11908) : ConfigValues.Get(11912)) == 0)
 				return ConfigValues.Get(11916);
 
 			if ((Utility.ConvertInt(SeleRc.HSNCode.Trim()) <= ConfigValues.Get(11920) || Utility.ConvertInt(SeleRc.HSNCode) <= ConfigValues.Get(11924) && Utility.ConvertLong(SeleRc.HSNCode) != 0L ? ConfigValues.Get(11928) : ConfigValues.Get(11932)) == 0)

@@ -406,7 +406,7 @@ namespace GSTBLL
             DebitCreditNoteDupRecord.cust_tin = c.tinNo;
             DebitCreditNoteDupRecord.cust_cst_tin = c.cstNo;
             DebitCreditNoteDupRecord.fk_dr_cr_sys_doc_type = c.docType;
-            DebitCreditNoteRecord.invoicedate = c.invDate.ToInt32();
+            DebitCreditNoteDupRecord.invoicedate = c.invDate.ToInt32();
 
             DocKeyCheck_Rep(c);
         }

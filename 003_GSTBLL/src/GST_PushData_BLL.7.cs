@@ -351,7 +351,7 @@ namespace GSTBLL
             keyParts[1] = PushCommonPurSalVouValiables.KeySeparator;
             keyParts[2] = rec.TchName.ToLower();
             keyParts[3] = PushCommonPurSalVouValiables.KeySeparator;
-            keyParts[4] = rec.PartyCode.ToLower();
+            keyParts[4] = Convert.ToString(rec.PartyCode).ToLower();
             string strKey = string.Concat(keyParts);
             if (processedKeys.Contains(strKey))
             {
@@ -448,7 +448,7 @@ namespace GSTBLL
             keyParts[1] = PushCommonPurSalVouValiables.KeySeparator;
             keyParts[2] = rec.TchName.ToLower();
             keyParts[3] = PushCommonPurSalVouValiables.KeySeparator;
-            keyParts[4] = rec.PartyCode.ToLower();
+            keyParts[4] = Convert.ToString(rec.PartyCode).ToLower();
             string strKey = string.Concat(keyParts);
             if (processedKeys.Contains(strKey))
             {

@@ -451,24 +451,24 @@ namespace GSTBLL
             if (AdvanceTaxChild.ChildEntities.Count > 0)
             {
                 AddGST_AdvanceTaxImpMaster();
-                AddAdvanceTaxImpRecord();
+                AddGSTAdvanceTaxImpRecord();
             }
 
             //Duplicate
             if (AdvanceTaxImportChild.ChildEntities.Count > 0)
             {
                 AddGST_AdvanceTaxImpMaster_Rep();
-                AddAdvanceTaxImpRecord_Rep();
+                AddGSTAdvanceTaxImpRecord_Rep();
             }
 
             // Each insert's success is tracked separately. A failure is only logged, so one
             // register can be saved even when the other is not.
-            if (InsertDebitCreaditNotePurchaseRegister(out dns))
+            if (InsertAdvanceTaxRegister(out dns))
                 FirstPushDone = true;
             else
                 GetProcessingLog(dns.ErrorMessage);
 
-            if (InsertDebitCreaditNotePurchaseRegister_Rep(out dns))
+            if (InsertAdvanceTaxRegister_Rep(out dns))
                 IsSaveRequired = true;
             else
                 GetProcessingLog(dns.ErrorMessage);
@@ -538,7 +538,7 @@ namespace GSTBLL
             if (MasterCount != 0)
             {
                 AddGST_AdvanceTaxImpMaster();
-                AddAdvanceTaxImpRecord();
+                AddGSTAdvanceTaxImpRecord();
             }
             MasterCount += 1;
             // MasterId is reset so that the first detail line of the new invoice sets it again
@@ -596,7 +596,7 @@ namespace GSTBLL
             if (LevelCode != 0)
             {
                 AddGST_AdvanceTaxImpMaster_Rep();
-                AddAdvanceTaxImpRecord_Rep();
+                AddGSTAdvanceTaxImpRecord_Rep();
             }
             LevelCode += 1;
             MasterId = 0;
@@ -640,7 +640,7 @@ namespace GSTBLL
             GSTEntity.Push_ErrorList ErrorListMasterObj;
             if (CheckString(PushAdvanceTaxRegister.Client_GSTIN_Number).ToUpper() != string.Empty)
             {
-                DataSet DSRegistration = new ApplicationRegistration_DALC().GetRegistrationDetails(PushAdvanceTaxRegister.Client_GSTIN_Number, out dns);
+                DataSet DSRegistration = RegistrationLookup.GetRegistrationDetails(PushAdvanceTaxRegister.Client_GSTIN_Number, out dns);
                 if (DSRegistration.Tables["Registration"] != null)
                 {
                     if (DSRegistration.Tables["Registration"].Rows.Count > 0)

@@ -189,11 +189,11 @@ namespace GSTBLL
 
         #region   ----------- Insert Advance Tax Register -----------
 
-        public bool InsertAdvanceTaxRegister(out WebtelException.WebtelException webexception)
+        public bool InsertAdvanceTaxRegister(out BrasatiaException.BrasatiaException webexception)
         {
             bool flag = false;
 
-            webexception = new WebtelException.WebtelException();
+            webexception = new BrasatiaException.BrasatiaException();
 
             // The loop repeats only while retryResult is Retry. A socket error asks the user, and
             // OK turns into another attempt; any other answer aborts.
@@ -243,11 +243,11 @@ namespace GSTBLL
 
         #region   ----------- Insert Advance Tax Register Reversal -----------
 
-        public bool InsertAdvanceTaxRegister_Rep(out WebtelException.WebtelException webexception)
+        public bool InsertAdvanceTaxRegister_Rep(out BrasatiaException.BrasatiaException webexception)
         {
             bool flag = false;
 
-            webexception = new WebtelException.WebtelException();
+            webexception = new BrasatiaException.BrasatiaException();
 
             do
             {
@@ -461,20 +461,20 @@ namespace GSTBLL
             // later key arrives to trigger it.
             if (AdvanceTaxChild.ChildList.Count > 0)
             {
-                AddGSTAdvanceTaxImpRecord();
-                AddGST_AdvanceTaxImpMaster();
+                AddGST_AdvanceTaxImpMasterPurchase();
+                AddGSTAdvanceTaxImpPurchaseRecord();
 
             }
 
             // Same flush for the final reversal group.
             if (AdvanceTaxImportChild.ChildList.Count > 0)
             {
-                AddGSTAdvanceTaxImpRecord_Rep();
-                AddGST_AdvanceTaxImpMaster_Rep();
+                AddGST_AdvanceTaxImpMasterPurchase_Rep();
+                AddGSTAdvanceTaxImpPurchaseRecord_Rep();
             }
 
             // Call to save In Advance Tax Register            
-            if (InsertAdvanceTaxRegister(out dns))
+            if (InsertAdvanceTaxRegisterPurchase(out dns))
                 FirstPushDone = true;
             else
             {
@@ -482,7 +482,7 @@ namespace GSTBLL
             }
 
             // Save in Advance Register Reversal
-            if (InsertAdvanceTaxRegister_Rep(out dns))
+            if (InsertAdvanceTaxRegisterPurchase_Rep(out dns))
                 IsSaveRequired = true;
             else
             {
@@ -555,8 +555,8 @@ namespace GSTBLL
             // still pending from the previous key, and the last group is pushed after the loop.
             if (MasterCount != 0)
             {
-                AddGSTAdvanceTaxImpRecord();
-                AddGST_AdvanceTaxImpMaster();
+                AddGST_AdvanceTaxImpMasterPurchase();
+                AddGSTAdvanceTaxImpPurchaseRecord();
             }
 
             MasterCount += 1;
@@ -626,8 +626,8 @@ namespace GSTBLL
             // The first one is not pushed until a second key arrives.
             if (LevelCode != 0)
             {
-                AddGSTAdvanceTaxImpRecord_Rep();
-                AddGST_AdvanceTaxImpMaster_Rep();
+                AddGST_AdvanceTaxImpMasterPurchase_Rep();
+                AddGSTAdvanceTaxImpPurchaseRecord_Rep();
             }
 
             LevelCode += 1;
@@ -776,7 +776,7 @@ namespace GSTBLL
                 MasterId = ValidateAdvanceTaxRegisterPurchase(I);
             }
 
-            AddGST_AdvanceTaxImpDetails();
+            AddGST_AdvanceTaxImpDetailsPurchase();
         }
 
         private void SaveRepDetail(GST_PushAdvanceTaxRegisterPurchase I, ref decimal total)
@@ -807,7 +807,7 @@ namespace GSTBLL
                 MasterId = ValidateAdvanceTaxRegisterPurchase(I);
             }
 
-            AddGST_AdvanceTaxImpDetails_Rep();
+            AddGST_AdvanceTaxImpDetailsPurchase_Rep();
         }
 
         #endregion

@@ -50,5 +50,14 @@ namespace GSTDALC
                 DalcLog.Error(error, text);
             }
         }
+
+        /// <summary>Starts the e-mail sending program for the premises (StartMailProcess, the same six arguments in order).</summary>
+        public bool Call_GST_EmailMessageExe_DLL(long assesseeId, long premiseId, int startDate, int sendType, string retryIds, string dbName, ref BrasatiaException.BrasatiaException webexception)
+        {
+            WebtelException.WebtelException error = webexception ?? new BrasatiaException.BrasatiaException();
+            bool result = StartMailProcess(assesseeId, premiseId, startDate, sendType, retryIds, dbName, ref error);
+            webexception = error as BrasatiaException.BrasatiaException ?? webexception;
+            return result;
+        }
     }
 }

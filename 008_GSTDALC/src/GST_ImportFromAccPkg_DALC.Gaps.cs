@@ -57,5 +57,17 @@ namespace GSTDALC
             public static void CreateCommand(System.Data.Odbc.OdbcCommand command, CommandType type) { command.CommandType = type; }
             public static void AddStatement(System.Data.Odbc.OdbcCommand command, string sql) { command.CommandText = sql; }
         }
+
+        /// <summary>Opens and closes a connection to the accounting package's database (TestConnection): 0 when it opened.</summary>
+        public int OpenConnectionForAccPkg(string conString, GSTUtility.AcctPkgDatabaseType acctPkgDatabaseType)
+        {
+            return TestConnection(conString, acctPkgDatabaseType);
+        }
+
+        /// <summary>Runs the query on the accounting package's database (FillAccountData).</summary>
+        public DataSet OpenConnectionForAccPkg(string conString, GSTUtility.AcctPkgDatabaseType acctPkgDatabaseType, string qry)
+        {
+            return FillAccountData(conString, acctPkgDatabaseType, qry);
+        }
     }
 }

@@ -7,7 +7,7 @@ namespace GSTDALC
     /// Builds the GST R2/R2A ledger queries for one taxpayer, premises and period, and runs them as
     /// one batch through the data service.
     /// </summary>
-    public class GST_R2R2A_Report_DALC : BaseDALC
+    public partial class GST_R2R2A_Report_DALC : BaseDALC
     {
       private Dictionary<string, string> dictSql;
         public GST_R2R2A_Report_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

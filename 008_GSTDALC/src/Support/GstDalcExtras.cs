@@ -6,7 +6,7 @@ using MySql.Data.MySqlClient;
 namespace Support
 {
     /// <summary>The GSTR-4 calls of GetRemotClassObject.5.cs and .9.cs: the named procedure run with the period keys (BaseDALC.ExecuteProcedure).</summary>
-    internal sealed class GstDalcExtras : BaseDALC
+    internal sealed partial class GstDalcExtras : BaseDALC
     {
         public GstDalcExtras(GSTApplicatationClass obj_GSTApplicatationClass)
             : base(obj_GSTApplicatationClass)

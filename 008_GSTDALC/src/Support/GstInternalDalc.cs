@@ -6,7 +6,7 @@ namespace Support
     /// <summary>
     /// This is an internal base-derived data access class with no members of its own yet.
     /// </summary>
-    internal sealed class GstInternalDalc : BaseDALC
+    internal sealed partial class GstInternalDalc : BaseDALC
     {
         Dictionary<string, string> param;
 

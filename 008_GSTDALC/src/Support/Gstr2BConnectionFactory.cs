@@ -7,5 +7,6 @@ namespace Support
     {
         public static PurchageRegisterMaster2B_DALC hjl(GSTApplicatationClass app) { return new PurchageRegisterMaster2B_DALC(app); }
         public static PurchageRegisterMaster2B_DALC GetDALClass(GSTApplicatationClass app) { return new PurchageRegisterMaster2B_DALC(app); }
+        public static PurchageRegisterMaster2B_DALC GetGSTApplication(GSTApplicatationClass app) { return new PurchageRegisterMaster2B_DALC(app); }
     }
 }

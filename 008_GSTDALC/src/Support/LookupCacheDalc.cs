@@ -5,7 +5,7 @@ namespace Support
     /// <summary>
     /// Holds only a base connection for lookup use and adds no queries of its own.
     /// </summary>
-    internal sealed class LookupCacheDalc : BaseDALC
+    internal sealed partial class LookupCacheDalc : BaseDALC
     {
         public LookupCacheDalc(GSTApplicatationClass obj_GSTApplicatationClass)
             : base(obj_GSTApplicatationClass)

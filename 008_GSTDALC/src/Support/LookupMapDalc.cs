@@ -8,7 +8,7 @@ namespace Support
     /// <summary>
     /// Only forwards the application object to BaseDALC; the location dictionary is never assigned.
     /// </summary>
-    internal sealed class LookupMapDalc : BaseDALC
+    internal sealed partial class LookupMapDalc : BaseDALC
     {
         Dictionary<String, String> LcLocationMaster;
 

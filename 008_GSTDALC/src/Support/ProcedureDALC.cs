@@ -5,7 +5,7 @@ namespace Support
     /// <summary>
     /// Bare data-access object that only carries the application context into BaseDALC.
     /// </summary>
-    internal sealed class ProcedureDALC : BaseDALC
+    internal sealed partial class ProcedureDALC : BaseDALC
     {
         public ProcedureDALC(GSTApplicatationClass obj_GSTApplicatationClass)
             : base(obj_GSTApplicatationClass)

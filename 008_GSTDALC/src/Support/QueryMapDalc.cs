@@ -9,7 +9,7 @@ namespace Support
     /// <summary>
     /// Adds nothing to BaseDALC beyond an unassigned query map field.
     /// </summary>
-    internal sealed class QueryMapDalc : BaseDALC
+    internal sealed partial class QueryMapDalc : BaseDALC
     {
         Dictionary<String, String> lstQueryMap;
 

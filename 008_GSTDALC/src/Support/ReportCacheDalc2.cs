@@ -11,7 +11,7 @@ namespace Support
     /// Adds no members of its own. It only carries a query dictionary and the base connection
     /// setup.
     /// </summary>
-    internal sealed class ReportCacheDalc2 : GSTDALC.BaseDALC
+    internal sealed partial class ReportCacheDalc2 : GSTDALC.BaseDALC
     {
         #region "Variables"
         private Dictionary<string, string> LstQuery;

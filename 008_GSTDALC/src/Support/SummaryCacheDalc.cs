@@ -6,7 +6,7 @@ namespace Support
     /// <summary>
     /// A data-access class with only a constructor passing the application object to the base.
     /// </summary>
-    internal sealed class SummaryCacheDalc : BaseDALC
+    internal sealed partial class SummaryCacheDalc : BaseDALC
     {
         Dictionary<string, string> dictSql;
         public SummaryCacheDalc(GSTApplicatationClass s)

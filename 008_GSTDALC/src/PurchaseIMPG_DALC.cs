@@ -1,0 +1,158 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using GSTEntity;
+using MySql.Data.MySqlClient;
+
+namespace GSTDALC
+{
+    /// <summary>
+    /// The imported-goods (IMPG) and SEZ purchase data access that GetRemotClassObject.12.cs and
+    /// GetRemotClassObject.Part13.cs reach as PurchaseIMPG_DALC. Its entries are written by BaseDALC.InsertNew
+    /// and UpdateNew (GST_PurchaseIMPG rows) and one entry is read back by its key; the queries that list,
+    /// compare and settle them are not part of this source, like those of GST_PurchaseIMPG2B_DALC, so those
+    /// reads stop with NotSupportedException.
+    /// </summary>
+    public partial class PurchaseIMPG_DALC : BaseDALC
+    {
+        public PurchaseIMPG_DALC(GSTApplicatationClass obj_GSTApplicatationClass)
+            : base(obj_GSTApplicatationClass)
+        {
+        }
+
+        /// <summary>
+        /// The IMPG purchase entry of one id: the GST_PurchaseIMPG row (the table the entity rows of
+        /// PurchaseIMPG_DALC_InsertPurchageIMPGData are written to) whose key is Id.
+        /// </summary>
+        public DataSet GetPurchaseImpgByID<T>(long Id, ref T webexception) where T : WebtelException.WebtelException
+        {
+            DataSet ds = new DataSet();
+            try
+            {
+                if (clscustomValidation.CompDetails(mdl_dbname))
+                {
+                    clsMySQLDatabaseUtil db = new clsMySQLDatabaseUtil(mdl_dbname);
+                    if (db.OpenConnection())
+                    {
+                        MySqlCommand cmd = new MySqlCommand();
+                        cmd.Parameters.AddWithValue("@Id", Id);
+                        ds = db.GetDataSet(cmd, new List<string> { "select * from " + new GST_PurchaseIMPG().getTableName() + " where " + EntityBaseNew.KeyName + " = @Id" }, new List<string> { "SELECT_PURCHAGEREGISTERIMPG" });
+                        db.CloseConnection();
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                DalcLog.Error(webexception, DalcLog.Format(ex));
+            }
+            return ds;
+        }
+
+        /// <summary>The month's IMPG purchase entries.</summary>
+        public DataSet GetPurchageIMPG<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's IMPG purchase entries");
+        }
+
+        /// <summary>The month's IMPG SEZ purchase entries.</summary>
+        public DataSet GetPurchageIMPGSEZ<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's IMPG SEZ purchase entries");
+        }
+
+        /// <summary>The month's IMPG purchase list.</summary>
+        public DataSet GetPurchageIMPGList<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's IMPG purchase list");
+        }
+
+        /// <summary>The month's settled IMPG entries.</summary>
+        public DataSet GetSatteledPurchaseIMPG<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's settled IMPG entries");
+        }
+
+        /// <summary>The month's settled IMPG SEZ entries.</summary>
+        public DataSet GetSatteledPurchaseIMPGSEZ<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's settled IMPG SEZ entries");
+        }
+
+        /// <summary>The month's IMPG comparison with the purchase register.</summary>
+        public DataSet Get2PurchageDataComp<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's IMPG comparison with the purchase register");
+        }
+
+        /// <summary>The month's IMPG SEZ comparison with the purchase register.</summary>
+        public DataSet Get2PurchageDataCompSEZ<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's IMPG SEZ comparison with the purchase register");
+        }
+
+        /// <summary>The IMPG purchase entries of a month range.</summary>
+        public DataSet GetPurchageIMPGAnnually<T>(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the IMPG purchase entries of a month range");
+        }
+
+        /// <summary>The year's IMPG annual actions.</summary>
+        public DataSet Get2PurchageDataAnnualActions<T>(long AssesseeId, long PremiseId, int Fyear, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the year's IMPG annual actions");
+        }
+
+        /// <summary>The IMPG comparison of a month range.</summary>
+        public DataSet Get2PurchageDataCompAnnually<T>(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the IMPG comparison of a month range");
+        }
+
+        /// <summary>The month's bill-of-entry numbers against the purchase register.</summary>
+        public DataSet GetBenum2Purchase<T>(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's bill-of-entry numbers against the purchase register");
+        }
+
+        /// <summary>The month's SEZ bill-of-entry numbers against the purchase register.</summary>
+        public DataSet GetBenum2PurchaseSEZ<T>(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's SEZ bill-of-entry numbers against the purchase register");
+        }
+
+        /// <summary>The month's bill-of-entry numbers against the purchase dump.</summary>
+        public DataSet DumpGetbenum2Purchase<T>(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's bill-of-entry numbers against the purchase dump");
+        }
+
+        /// <summary>The month's SEZ bill-of-entry numbers against the purchase dump.</summary>
+        public DataSet DumpGetbenum2PurchaseSEZ<T>(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the month's SEZ bill-of-entry numbers against the purchase dump");
+        }
+
+        /// <summary>The IMPG SEZ purchase entries of a month range.</summary>
+        public DataSet GetPurchageIMPGSEZAnnually<T>(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the IMPG SEZ purchase entries of a month range");
+        }
+
+        /// <summary>The year's IMPG SEZ annual actions.</summary>
+        public DataSet Get2PurchageDataAnnualActionsIMPGSEZ<T>(long AssesseeId, long PremiseId, int Fyear, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the year's IMPG SEZ annual actions");
+        }
+
+        /// <summary>The IMPG SEZ comparison of a month range.</summary>
+        public DataSet Get2PurchageDataCompAnnuallyIMPGSEZ<T>(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref T webexception) where T : WebtelException.WebtelException
+        {
+            throw NotPartOfSource("the IMPG SEZ comparison of a month range");
+        }
+
+        private static NotSupportedException NotPartOfSource(string job)
+        {
+            return new NotSupportedException("The query for " + job + " is not part of this source.");
+        }
+    }
+}

@@ -1,0 +1,14 @@
+using System.Data;
+using GSTDALC;
+
+namespace Support
+{
+    /// <summary>GST_AdvanceTaxR2_DALC.DeleteSaleRegister, the call the facade reaches under this name.</summary>
+    public static class InstanceHolder178
+    {
+        public static bool DeleteAdvanceTaxRegister(GST_AdvanceTaxR2_DALC dalc, ref BrasatiaException.BrasatiaException webexception)
+        {
+            return dalc.DeleteSaleRegister(ref webexception);
+        }
+    }
+}

@@ -1,0 +1,111 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using GSTDALC;
+using MySql.Data.MySqlClient;
+
+namespace Support
+{
+    /// <summary>
+    /// Runs the SQL the DALC methods written for the facade pieces send, on the company database
+    /// (clsMySQLDatabaseUtil), with every value as a MySQL parameter: the arguments after the SQL
+    /// are name/value pairs ("@name", value, ...). Failures are written to the caller's error object.
+    /// </summary>
+    internal static class ParameterisedQuery
+    {
+        /// <summary>The rows of one query, as the DataSet table tableName (an empty DataSet when the database can't be reached).</summary>
+        public static DataSet Select<T>(string database, string tableName, string sql, ref T webexception, params object[] parameters) where T : WebtelException.WebtelException
+        {
+            return Select(database, new List<string> { tableName }, new List<string> { sql }, ref webexception, parameters);
+        }
+
+        /// <summary>The rows of each query (same parameters for all), each as the DataSet table of the same index.</summary>
+        public static DataSet Select<T>(string database, List<string> tableNames, List<string> queries, ref T webexception, params object[] parameters) where T : WebtelException.WebtelException
+        {
+            DataSet ds = new DataSet();
+            if (!clscustomValidation.CompDetails(database))
+            {
+                DalcLog.Error(webexception, "The database " + database + " could not be reached");
+                return ds;
+            }
+            clsMySQLDatabaseUtil db = new clsMySQLDatabaseUtil(database);
+            try
+            {
+                if (db.OpenConnection())
+                    ds = db.GetDataSet(Command(parameters), queries, tableNames);
+                else
+                    DalcLog.Error(webexception, "The database " + database + " could not be opened");
+            }
+            catch (Exception ex)
+            {
+                DalcLog.Error(webexception, DalcLog.Format(ex));
+            }
+            finally
+            {
+                db.CloseConnection();
+            }
+            return ds;
+        }
+
+        /// <summary>Runs the statements in one transaction; true when all of them ran.</summary>
+        public static bool Execute<T>(string database, List<string> statements, ref T webexception, params object[] parameters) where T : WebtelException.WebtelException
+        {
+            if (!clscustomValidation.CompDetails(database))
+            {
+                DalcLog.Error(webexception, "The database " + database + " could not be reached");
+                return false;
+            }
+            clsMySQLDatabaseUtil db = new clsMySQLDatabaseUtil(database);
+            bool done = false;
+            try
+            {
+                if (db.OpenConnection() && db.StartTransaction())
+                {
+                    done = true;
+                    foreach (string statement in statements)
+                    {
+                        MySqlCommand cmd = Command(parameters);
+                        cmd.CommandText = statement;
+                        if (db.ExecuteNonQuery(cmd) == -9)
+                        {
+                            done = false;
+                            break;
+                        }
+                    }
+                    if (done)
+                        db.CommitTransaction();
+                    else
+                    {
+                        db.RollBackTransaction();
+                        DalcLog.Error(webexception, "The statement failed: " + statements[0]);
+                    }
+                }
+                else
+                    DalcLog.Error(webexception, "The database " + database + " could not be opened");
+            }
+            catch (Exception ex)
+            {
+                done = false;
+                DalcLog.Error(webexception, DalcLog.Format(ex));
+            }
+            finally
+            {
+                db.CloseConnection();
+            }
+            return done;
+        }
+
+        public static bool Execute<T>(string database, string statement, ref T webexception, params object[] parameters) where T : WebtelException.WebtelException
+        {
+            return Execute(database, new List<string> { statement }, ref webexception, parameters);
+        }
+
+        private static MySqlCommand Command(object[] parameters)
+        {
+            MySqlCommand cmd = new MySqlCommand();
+            for (int i = 0; i + 1 < parameters.Length; i += 2)
+                cmd.Parameters.AddWithValue(Convert.ToString(parameters[i]), parameters[i + 1] ?? DBNull.Value);
+            return cmd;
+        }
+    }
+}
