@@ -31,8 +31,8 @@ namespace Support
 
         /// <summary>
         /// The assessee and premise ids of the premise registered under the GSTIN (premise master, read
-        /// by GST_PremiseMaster_DALC.GetPremiseDataByGSTIN). The ids stay as they were when no premise
-        /// has that GSTIN.
+        /// by GST_PremiseMaster_DALC.GetPremiseDataByGSTIN: its AssesseeId, and its PremiseId or else its
+        /// key Id). The ids stay as they were when no premise has that GSTIN.
         /// </summary>
         public void GetAssesseeAndPremiseId(string gstin, ref long assesseeId, ref long premiseId)
         {
@@ -44,8 +44,9 @@ namespace Support
             DataRow row = table.Rows[0];
             if (table.Columns.Contains("AssesseeId") && row["AssesseeId"] != DBNull.Value)
                 assesseeId = Convert.ToInt64(row["AssesseeId"]);
-            if (table.Columns.Contains("PremiseId") && row["PremiseId"] != DBNull.Value)
-                premiseId = Convert.ToInt64(row["PremiseId"]);
+            string premiseKey = table.Columns.Contains("PremiseId") ? "PremiseId" : GSTEntity.EntityBaseNew.KeyName;
+            if (table.Columns.Contains(premiseKey) && row[premiseKey] != DBNull.Value)
+                premiseId = Convert.ToInt64(row[premiseKey]);
         }
     }
 }
