@@ -17,9 +17,8 @@ namespace GSTBLL
         {
             public static DataSet GetDataComputation(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, int ComputationType, int argtype, int Carry2AData, int Carry2ADate, int IsFrom2A2B, bool RefreshPartyType, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, ComputationType, argtype, Carry2AData, Carry2ADate, IsFrom2A2B, RefreshPartyType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputation1", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[10]);
+                DataSet result = remoteClient.Computation_DALC_GetDataComputation1(Fyear, MonthId, Assesseeid, PremiseId, ComputationType, argtype, Carry2AData, Carry2ADate, IsFrom2A2B, RefreshPartyType, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
         }
@@ -27,9 +26,8 @@ namespace GSTBLL
         {
             public static DataSet v2GetDataComputation(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputationV2", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                DataSet result = remoteClient.Computation_DALC_GetDataComputationV2(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
         }
@@ -37,9 +35,8 @@ namespace GSTBLL
         {
             public static DataSet Computation_GetData_Composition(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputation_Composition", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                DataSet result = remoteClient.Computation_DALC_GetDataComputation_Composition(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
         }
@@ -47,9 +44,8 @@ namespace GSTBLL
         {
             public static DataSet GetInvoiceData(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { InvoiceId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetInvoiceData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                DataSet result = remoteClient.DALC_GetInvoiceData(InvoiceId, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
         }
@@ -57,9 +53,8 @@ namespace GSTBLL
         {
             public static DataSet GetDbCrData(GetRemotClassObject remoteClient, double NoteId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { NoteId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetDbCrData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                DataSet result = remoteClient.DALC_GetDbCrData(NoteId, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
         }
@@ -77,16 +72,14 @@ namespace GSTBLL
         {
             public static DataSet GetGSTR1DataForDashboard(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALCGetGSTR1DataForDashboard", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                DataSet result = remoteClient.Computation_DALCGetGSTR1DataForDashboard(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
             public static DataSet GetGSTR2DataForDashboard(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALCGetGSTR2DataForDashboard", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                DataSet result = remoteClient.Computation_DALCGetGSTR2DataForDashboard(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
         }
@@ -94,9 +87,8 @@ namespace GSTBLL
         {
             public static DataSet GetInvalidData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, GSTUtility.DealerType _DealerType, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, _DealerType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                DataSet result = remoteClient.Computation_DALC_GetInvalidData(AssesseeId, PremiseId, Fyear, MonthId, _DealerType, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
         }
@@ -104,9 +96,8 @@ namespace GSTBLL
         {
             public static DataSet GetBusinessUnits(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_BusinessUnits", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[2]);
+                DataSet result = remoteClient.Computation_DALC_BusinessUnits(AssesseeId, PremiseId, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
         }
@@ -114,9 +105,8 @@ namespace GSTBLL
         {
             public static bool CheckInvalidData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Computation_DALC_GetCheckInvalidData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                bool result = remoteClient.Computation_DALC_GetCheckInvalidData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                webexception = ExceptionCarrier.AsBrasatia(webexception);
                 return result;
             }
             public static DataSet Computation_GetInvalidSalesData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)

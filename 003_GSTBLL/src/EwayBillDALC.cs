@@ -11,9 +11,8 @@ namespace GSTDALC
         public DataSet CheckUseridAndPasswordOFEwayBill(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "CheckUseridAndPasswordOFEwayBill", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[2]);
+            DataSet result = remoteClient.CheckUseridAndPasswordOFEwayBill(AssesseeId, PremiseId, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
     }

@@ -53,9 +53,7 @@ namespace GSTBLL
             public bool GSTR1A_CheckIfDebitCreditNoteNoExist(GetRemotClassObject remoteClient, long NoteId, string NoteNo, double PartyId, double AssesseeId, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { NoteId, NoteNo, PartyId, AssesseeId, PremiseId, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CreditDebitRegisterMaster_DALC_IfNoteExist1A", args);
-                e = (WebtelException.WebtelException)args[5];
+                bool result = remoteClient.GST_CreditDebitRegisterMaster_DALC_IfNoteExist1A(NoteId, NoteNo, PartyId, AssesseeId, PremiseId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

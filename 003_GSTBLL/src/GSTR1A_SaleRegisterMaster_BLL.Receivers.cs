@@ -35,9 +35,7 @@ namespace GSTBLL
             public bool GSTR1A_UpdateSaleRegisterMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR1A_SaleRegisterMaster_DALC_UpdateSaleRegisterMaster1A", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GSTR1A_SaleRegisterMaster_DALC_UpdateSaleRegisterMaster1A(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -53,18 +51,14 @@ namespace GSTBLL
             public bool GSTR1A_CheckIfInvoiceNoExist(GetRemotClassObject remoteClient, long InvoiceId, string InvoiceNo, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { InvoiceId, InvoiceNo, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_IfInvoiceExist1A", args);
-                e = (WebtelException.WebtelException)args[2];
+                bool result = remoteClient.DALC_IfInvoiceExist1A(InvoiceId, InvoiceNo, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public DataSet GST1A_GetInvoiceListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR1A_SaleRegisterMaster_DALC_GST1A_GetInvoiceDataForCompare", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GSTR1A_SaleRegisterMaster_DALC_GST1A_GetInvoiceDataForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

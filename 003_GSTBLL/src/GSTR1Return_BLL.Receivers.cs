@@ -15,9 +15,7 @@ namespace GSTBLL
         {
             public static DataSet GetDataGSTR1Return(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR1Return_DALC_GetDataGSTR1Return", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GSTR1Return_DALC_GetDataGSTR1Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
                 return result;
             }
         }

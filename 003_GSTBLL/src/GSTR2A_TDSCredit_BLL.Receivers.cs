@@ -26,36 +26,28 @@ namespace GSTBLL
             public bool InsertGSTR2A_TDSCredit(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2A_TDSCredit_DALC_Insert", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GSTR2A_TDSCredit_DALC_Insert(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public bool UpdateGSTR2A_TDSCredit(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2A_TDSCredit_DALC_Update", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GSTR2A_TDSCredit_DALC_Update(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public DataSet GetGSTR2A_TDSCreditData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2A_TDSCredit_DALC_GetDataGSTR2A_TDSCredit", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GSTR2A_TDSCredit_DALC_GetDataGSTR2A_TDSCredit(AssesseeId, PremiseId, Fyear, Monthid, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public DataSet GetGSTR2A_TDSCreditDataForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2A_TDSCredit_DALC_GetDataGSTR2A_TDSCreditForCompare", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GSTR2A_TDSCredit_DALC_GetDataGSTR2A_TDSCreditForCompare(AssesseeId, PremiseId, Fyear, Monthid, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -26,9 +26,7 @@ namespace GSTBLL
             public DataSet GetGSTR2ReturnData(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDataGSTR2Return", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GetDataGSTR2Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
                 return result;
             }
         }

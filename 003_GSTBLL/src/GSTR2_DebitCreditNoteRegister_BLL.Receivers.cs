@@ -44,9 +44,7 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GSTR2_DebitCreditNoteRegister_DALC_Insert(bData, ref webexception);
                 return result;
             }
         }
@@ -54,9 +52,7 @@ namespace GSTBLL
         {
             public static DataSet GetData(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_GetData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GSTR2_DebitCreditNoteRegister_DALC_GetData(ref webexception);
                 return result;
             }
         }
@@ -64,9 +60,7 @@ namespace GSTBLL
         {
             public static DataSet GetDebitCreditInvoiceDataById(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { InvoiceId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetDebitCreditData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.DALC_GetDebitCreditData(InvoiceId, ref webexception);
                 return result;
             }
         }
@@ -74,9 +68,7 @@ namespace GSTBLL
         {
             public static DataSet GetPurchaseDebitCreditNoteDataById(GetRemotClassObject remoteClient, long InvoiceId, string Type, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { InvoiceId, Type, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchaseDebitCreditDataByID", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.DALC_GetPurchaseDebitCreditDataByID(InvoiceId, Type, ref webexception);
                 return result;
             }
         }
@@ -84,9 +76,7 @@ namespace GSTBLL
         {
             public static bool UpdateGST2PurchaseDrCrRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CreditDebit2_DALC_Update", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.CreditDebit2_DALC_Update(bData, ref webexception);
                 return result;
             }
         }
@@ -94,9 +84,7 @@ namespace GSTBLL
         {
             public static DataSet GetDebitCreditListData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetDbCrList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GSTR2_DbCr_DALC_GetDbCrList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }
@@ -114,9 +102,7 @@ namespace GSTBLL
         {
             public static DataSet GetDebitCreditListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetDbCrListForCompare", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GSTR2_DbCr_DALC_GetDbCrListForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }
@@ -124,9 +110,7 @@ namespace GSTBLL
         {
             public static DataSet GetDebitCreditInvoiceData_dup(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_CreditDebitMaster_DALC_GetDrCrData_dup", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GSTR2_CreditDebitMaster_DALC_GetDrCrData_dup(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }
@@ -134,9 +118,7 @@ namespace GSTBLL
         {
             public static bool DeleteDebitCreditInvoiceDataById(GetRemotClassObject remoteClient, long NoteId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { NoteId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_DeleteGSTR2DrCrNoteByNoteId", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GSTR2_DebitCreditNoteRegister_DALC_DeleteGSTR2DrCrNoteByNoteId(NoteId, ref webexception);
                 return result;
             }
         }

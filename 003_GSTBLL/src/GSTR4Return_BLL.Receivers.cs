@@ -15,9 +15,7 @@ namespace GSTBLL
         {
             public static DataSet GetDataGSTR4Return(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDataGSTR4Return", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GetDataGSTR4Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
                 return result;
             }
         }
@@ -26,9 +24,7 @@ namespace GSTBLL
             public static DataSet GSTReport_BLL_Get_GSTR4Json(GetRemotClassObject remoteClient, string ProcName, double AssesseeId, double PremiseId, int Fyear, int Month, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { ProcName, AssesseeId, PremiseId, Fyear, Month, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTReport_DALC_GetGSTR4Json", args);
-                e = (WebtelException.WebtelException)args[5];
+                DataSet result = remoteClient.GSTReport_DALC_GetGSTR4Json(ProcName, AssesseeId, PremiseId, Fyear, Month, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

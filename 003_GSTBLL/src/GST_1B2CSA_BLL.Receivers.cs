@@ -16,17 +16,13 @@ namespace GSTBLL
             public static bool DA_InsertGST_1B2CSARegister(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_1B2CSA_DALC_GST_B2CSARegister", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_1B2CSA_DALC_GST_B2CSARegister(bData, ref webexception);
                 return result;
             }
             public static DataSet DA_GetB2CSAData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_1B2CSA_DALC_GetCurrentMonthData", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_1B2CSA_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

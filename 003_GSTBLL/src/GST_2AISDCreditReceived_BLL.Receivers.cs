@@ -16,25 +16,19 @@ namespace GSTBLL
             public static bool DA_InsertISDCreditReceived(GetRemotClassObject remoteClient, Byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_2AISDCreditReceived_DALC_Insert", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_2AISDCreditReceived_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static bool DA_UpdateISDCreditReceived(GetRemotClassObject remoteClient, Byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_2AISDCreditReceived_DALC_Update", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_2AISDCreditReceived_DALC_Update(bData, ref webexception);
                 return result;
             }
             public static DataSet DA_GetGSTR_2AISDListForCompare(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_2AISDCreditReceived_DALC_GetISDListForCompare", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GST_2AISDCreditReceived_DALC_GetISDListForCompare(Assesseeid, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }

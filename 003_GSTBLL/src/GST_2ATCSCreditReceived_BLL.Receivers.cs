@@ -16,33 +16,25 @@ namespace GSTBLL
             public static bool DA_InsertGST2A_TCSCREDITRECEIVED(GetRemotClassObject remoteClient, Byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_2ATCSCreditReceived_DALC_InsertTCSCredit", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_2ATCSCreditReceived_DALC_InsertTCSCredit(bData, ref webexception);
                 return result;
             }
             public static bool DA_UpdateGST2ATCSCreditReceived(GetRemotClassObject remoteClient, Byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_2ATCSCreditReceived_DALC_UpdateTCSCredit", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_2ATCSCreditReceived_DALC_UpdateTCSCredit(bData, ref webexception);
                 return result;
             }
             public static DataSet DA_GetGST2ATCSCreditData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GSTR2AGetTCSCreditData", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.DALC_GSTR2AGetTCSCreditData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static DataSet DA_GetGST2ATCSCreditForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GSTR2AGetTCSCreditDataForCompare", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.DALC_GSTR2AGetTCSCreditDataForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }

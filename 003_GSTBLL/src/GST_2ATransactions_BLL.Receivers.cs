@@ -16,27 +16,21 @@ namespace GSTBLL
             public static bool DA_InsertGST_2ATransactions(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_2ATRANSACTIONS_DALC_Insert", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_2ATRANSACTIONS_DALC_Insert(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet DA_GetCurrentMonthData2ATrans(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, GSTUtility.ReturnType obj_ReturnType, GSTUtility.ReturnModule obj_ReturnModule, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, obj_ReturnType, obj_ReturnModule, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_2ATRANSACTIONS_DALC_Get2ATransData", args);
-                e = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.GST_2ATRANSACTIONS_DALC_Get2ATransData(AssesseeId, PremiseId, Fyear, Monthid, obj_ReturnType, obj_ReturnModule, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet DA_GetCurrentMonthData2BTrans(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, GSTUtility.ReturnType obj_ReturnType, GSTUtility.ReturnModule obj_ReturnModule, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, obj_ReturnType, obj_ReturnModule, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_2BTRANSACTIONS_DALC_Get2BTransData", args);
-                e = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.GST_2BTRANSACTIONS_DALC_Get2BTransData(AssesseeId, PremiseId, Fyear, Monthid, obj_ReturnType, obj_ReturnModule, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

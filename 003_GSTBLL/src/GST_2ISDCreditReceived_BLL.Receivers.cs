@@ -19,9 +19,7 @@ namespace GSTBLL
         {
             public static bool Add(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ISDCreditReceived_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ISDCreditReceived_DALC_Insert(bData, ref webexception);
                 return result;
             }
         }
@@ -30,9 +28,7 @@ namespace GSTBLL
             public static bool Update(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_2ISDCreditReceived_DALC_Update", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_2ISDCreditReceived_DALC_Update(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -42,9 +38,7 @@ namespace GSTBLL
             public static DataSet GetGST2ISDList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_2ISDCreditReceived_DALC_GetISDList", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GST_2ISDCreditReceived_DALC_GetISDList(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -54,9 +48,7 @@ namespace GSTBLL
             public static DataSet GetGST2ISDListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_2ISDCreditReceived_DALC_GetISDListForCompare", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GST_2ISDCreditReceived_DALC_GetISDListForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

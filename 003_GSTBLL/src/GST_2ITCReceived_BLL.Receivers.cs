@@ -20,9 +20,7 @@ namespace GSTBLL
             public static bool InsertGST2ITCReceivedRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST2ITCReceived_DALC_ITCReceivedRegister", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST2ITCReceived_DALC_ITCReceivedRegister(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -32,9 +30,7 @@ namespace GSTBLL
             public static DataSet GetGST2ITCReceivedRegisterByMonthId(GetRemotClassObject remoteClient, int MonthId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { MonthId, Fyear, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetITCReceivedData", args);
-                e = (WebtelException.WebtelException)args[2];
+                DataSet result = remoteClient.DALC_GetITCReceivedData(MonthId, Fyear, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

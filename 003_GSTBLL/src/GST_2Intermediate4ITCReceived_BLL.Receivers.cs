@@ -16,17 +16,13 @@ namespace GSTBLL
             public static bool DA_InsertGST2IntermediateRegister(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_2IntermediateData_DALC_IntermediateData4ITCReceivedRegister", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_2IntermediateData_DALC_IntermediateData4ITCReceivedRegister(bData, ref webexception);
                 return result;
             }
             public static DataSet DA_GetData(GetRemotClassObject remoteClient, int MonthId, int Fyear, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { MonthId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetIntermediateData4ITCReceived", args);
-                webexception = (WebtelException.WebtelException)args[2];
+                DataSet result = remoteClient.DALC_GetIntermediateData4ITCReceived(MonthId, Fyear, ref webexception);
                 return result;
             }
         }

@@ -25,9 +25,7 @@ namespace GSTBLL
         public static bool UpdatePChild(this GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, webexception };
-            bool result = RemoteByName.Call<bool>(remoteClient, "PurchageRegisterMaster_DALC_UpdatePurchaseRegister", args);
-            webexception = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.PurchageRegisterMaster_DALC_UpdatePurchaseRegister(bData, ref webexception);
             return result;
         }
         /// <summary>The month's GSTR-2 dump invoices.</summary>
@@ -40,9 +38,7 @@ namespace GSTBLL
         public static bool InsertGenericList(this GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, webexception };
-            bool result = RemoteByName.Call<bool>(remoteClient, "PurchaseRegisterMaster_DALC_InsertGeneric", args);
-            webexception = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.PurchaseRegisterMaster_DALC_InsertGeneric(bData, ref webexception);
             return result;
         }
     }

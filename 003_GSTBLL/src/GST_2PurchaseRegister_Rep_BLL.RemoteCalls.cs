@@ -11,26 +11,20 @@ namespace GSTBLL
         public static bool InsertPurchaseRegister(this GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, webexception };
-            bool result = RemoteByName.Call<bool>(remoteClient, "GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster", args);
-            webexception = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
             return result;
         }
         public static DataSet GetInvoiceList(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_2PurchaseRegister_Rep_DALC_GetInvoicelist", args);
-            webexception = (BrasatiaException.BrasatiaException)args[4];
+            DataSet result = remoteClient.GST_2PurchaseRegister_Rep_DALC_GetInvoicelist(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             return result;
         }
         /// <summary>The month's purchase-register report (the server's GST_Purchaseregister_REMOTE).</summary>
         public static DataSet GetPurchaseSummary_DALC(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_Purchaseregister_REMOTE", args);
-            webexception = (BrasatiaException.BrasatiaException)args[4];
+            DataSet result = remoteClient.GST_Purchaseregister_REMOTE(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             return result;
         }
     }

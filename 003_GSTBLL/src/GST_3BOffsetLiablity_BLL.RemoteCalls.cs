@@ -14,17 +14,13 @@ namespace GSTBLL
         public static bool Insert3BOffSet(this GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, webexception };
-            bool result = RemoteByName.Call<bool>(remoteClient, "GST_3BOffsetLiablity_DALC_InsertGST_3BOffsetLiablity", args);
-            webexception = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.GST_3BOffsetLiablity_DALC_InsertGST_3BOffsetLiablity(bData, ref webexception);
             return result;
         }
         public static DataSet Get3BOfSetData(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_3BOffsetLiablity_DALC_GetDataGST_3BOffsetLiablityById", args);
-            webexception = (BrasatiaException.BrasatiaException)args[4];
+            DataSet result = remoteClient.GST_3BOffsetLiablity_DALC_GetDataGST_3BOffsetLiablityById(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             return result;
         }
     }

@@ -14,18 +14,14 @@ namespace GSTBLL
         public static bool BLInsertGST4OutwardSuppliesRegister(this GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = new WebtelException.WebtelException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "GST4OutwardSupplies_DALC_OutwardSuppliesRegister", args);
-            e = (WebtelException.WebtelException)args[1];
+            bool result = remoteClient.GST4OutwardSupplies_DALC_OutwardSuppliesRegister(bData, ref e);
             webexception = ExceptionCarrier.AsBrasatia(e);
             return result;
         }
         public static DataSet BLGetInvoiceData(this GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, short MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = new WebtelException.WebtelException();
-            object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "OutSupplies_DALC_GetDataOutwardSupplies", args);
-            e = (WebtelException.WebtelException)args[4];
+            DataSet result = remoteClient.OutSupplies_DALC_GetDataOutwardSupplies(Assesseeid, PremiseId, Fyear, MonthId, ref e);
             webexception = ExceptionCarrier.AsBrasatia(e);
             return result;
         }

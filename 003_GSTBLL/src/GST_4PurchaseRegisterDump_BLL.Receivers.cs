@@ -57,42 +57,32 @@ namespace GSTBLL
             public static DataSet GetInvoiceListData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsError, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, IsError, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR4_GetInvoiceListData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.GSTR4_GetInvoiceListData(AssesseeId, PremiseId, Fyear, MonthId, IsError, ref webexception);
                 return result;
             }
             /// <summary>The composition dealer's purchase-register update.</summary>
             public static bool UpdateGST4purchaseRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PurchaseRegisterMaster_DALC_UpdatePurchaseRegisterMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.PurchaseRegisterMaster_DALC_UpdatePurchaseRegisterMaster(bData, ref webexception);
                 return result;
             }
             public static DataSet GetInvoiceListQuarterly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST4PurchageRegisterMaster_DALC_GetInvoiceListQuarterly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST4PurchageRegisterMaster_DALC_GetInvoiceListQuarterly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static DataSet GetReportData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int status, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, status, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST4PurchageRegisterMaster_DALC_GetReportQuarterly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.GST4PurchageRegisterMaster_DALC_GetReportQuarterly(AssesseeId, PremiseId, Fyear, MonthId, status, ref webexception);
                 return result;
             }
             public static DataSet GetDumpInvoiceList_CompositionDealer(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2DumpGetInvoiceList_CompositionDealer", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GSTR2DumpGetInvoiceList_CompositionDealer(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static DataSet GetDumpInvoiceListR2(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)

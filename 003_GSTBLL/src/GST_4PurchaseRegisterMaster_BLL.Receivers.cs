@@ -18,37 +18,27 @@ namespace GSTBLL
             public static GST_4PurchaseRegisterMaster GetPurchMasterdata() { return new GST_4PurchaseRegisterMaster(); }
             public static bool InsertPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_4PurchaseRegisterMaster_DALC_InsertPurchaseRegisterMaster", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_4PurchaseRegisterMaster_DALC_InsertPurchaseRegisterMaster(bData, ref webexception);
                 return result;
             }
             public static DataSet GetInvoicedata(GetRemotClassObject remoteClient, long InvoiceId, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { InvoiceId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetGSTR4PurchaseInvoiceData", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                DataSet result = remoteClient.DALC_GetGSTR4PurchaseInvoiceData(InvoiceId, ref webexception);
                 return result;
             }
             public static DataSet GetInvoiceslist(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR4GetInvoiceList", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GSTR4GetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static bool Invoicelist_PortalCheck(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GetInvoicelistCheck", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                bool result = remoteClient.GetInvoicelistCheck(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static bool checkInvoice_isExist(GetRemotClassObject remoteClient, long PartyID, long InvId, string InvoiceNo, double AssesseeId, double PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { PartyID, InvId, InvoiceNo, AssesseeId, PremiseId, Fyear, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_IfPurR4InvoiceExist", args);
-                webexception = (WebtelException.WebtelException)args[6];
+                bool result = remoteClient.DALC_IfPurR4InvoiceExist(PartyID, InvId, InvoiceNo, AssesseeId, PremiseId, Fyear, ref webexception);
                 return result;
             }
             public static DataSet GetInvoicelistData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsError, ref WebtelException.WebtelException webexception)

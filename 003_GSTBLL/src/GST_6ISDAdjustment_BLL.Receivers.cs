@@ -24,9 +24,7 @@ namespace GSTBLL
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Int32 Fyear, System.Int32 MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_6ISDAdjustment_DALC_GetCurrentMonthData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_6ISDAdjustment_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }

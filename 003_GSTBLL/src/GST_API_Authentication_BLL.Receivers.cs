@@ -17,17 +17,13 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_API_Authentication_DALC_API_AuthenticationRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_API_Authentication_DALC_API_AuthenticationRegister(bData, ref webexception);
                 return result;
             }
             public static DataSet GetData_API_Authentication(GetRemotClassObject remoteClient, long AssesseeID, long PremiseID, string GSTIN, string UserID, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeID, PremiseID, GSTIN, UserID, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetData_API_Authentication", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.DALC_GetData_API_Authentication(AssesseeID, PremiseID, GSTIN, UserID, ref webexception);
                 return result;
             }
         }

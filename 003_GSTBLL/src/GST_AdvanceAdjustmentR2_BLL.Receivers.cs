@@ -21,57 +21,43 @@ namespace GSTBLL
             public static DataSet GetDataAdvance(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdvanceAdjustmentR2_DALC_GetDataGST_AdvanceAdjustmentList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataGST_AdvanceAdjustmentList(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
                 return result;
             }
             public static DataSet GetDataSaleRegisterR2(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, double PartyMasterId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdvanceAdjustmentR2_DALC_GetDataSaleRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataSaleRegister(Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, ref webexception);
                 return result;
             }
             public static bool InsertAdvanceTaxAdjustmentR2(GetRemotClassObject remoteClient, Byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "gst_advanceadjustmentR2_DALC_Insertgst_advanceadjustment", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.gst_advanceadjustmentR2_DALC_Insertgst_advanceadjustment(bData, ref webexception);
                 return result;
             }
             public static DataSet GetDataAdvanceTaxAdjustmentR2(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, double PartyMasterId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdvanceAdjustmentR2_DALC_GetDataAdvanceTaxAdjustment", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataAdvanceTaxAdjustment(Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, ref webexception);
                 return result;
             }
             public static DataSet GetDataAdvanceTaxAdjustmentbyIdR2(GetRemotClassObject remoteClient, double prmgst_advanceadjustmentId, int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { prmgst_advanceadjustmentId, Fyear, MonthId, Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "gst_advanceadjustmentR2_DALC_GetDatagst_advanceadjustmentById", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.gst_advanceadjustmentR2_DALC_GetDatagst_advanceadjustmentById(prmgst_advanceadjustmentId, Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
                 return result;
             }
             public static bool UpdateAdvanceTaxAdjustmentR2(GetRemotClassObject remoteClient, Byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceAdjustmentR2_DALC_UpdateAdjustment", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_AdvanceAdjustmentR2_DALC_UpdateAdjustment(bData, ref webexception);
                 return result;
             }
             public static DataSet GetDataPurchaseRegisterByPartyListR2(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, string PartyIdList, int FormType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, PartyIdList, FormType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdvanceAdjustmentR2_DALC_GetDataPurchaseRegisterByPartyList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataPurchaseRegisterByPartyList(Fyear, MonthId, Assesseeid, PremiseId, PartyIdList, FormType, ref webexception);
                 return result;
             }
         }

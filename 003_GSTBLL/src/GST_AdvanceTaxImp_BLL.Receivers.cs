@@ -11,66 +11,50 @@ namespace GSTBLL
             public static bool InsertAdvanceTaxImport(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxImp_DALC_InsertRegMaster", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_AdvanceTaxImp_DALC_InsertRegMaster(bData, ref webexception);
                 return result;
             }
             public static bool DeleteAdvanceTaxImport(GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxImp_DALC_DeleteAdvanceTaxRegister", args);
-                webexception = (WebtelException.WebtelException)args[0];
+                bool result = remoteClient.GST_AdvanceTaxImp_DALC_DeleteAdvanceTaxRegister(ref webexception);
                 return result;
             }
             /// <summary>The rows marked for deletion go to the server's advance-tax import delete.</summary>
             public static bool DeleteAdvanceTaxByIdImport(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "AdvanceTaxImp_DALC_DeleteRegMaster", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.AdvanceTaxImp_DALC_DeleteRegMaster(bData, ref webexception);
                 return result;
             }
             public static bool IfDocExistImport(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, long InvoiceId, string InvoiceNo, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, InvoiceId, InvoiceNo, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_IfDocExist", args);
-                webexception = (WebtelException.WebtelException)args[5];
+                bool result = remoteClient.DALC_IfDocExist(AssesseeId, PremiseId, Fyear, InvoiceId, InvoiceNo, ref webexception);
                 return result;
             }
             public static DataSet GetInvoiceDataImport(GetRemotClassObject remoteClient, long InvoiceId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { InvoiceId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetAdvanceTaxImpInvoiceData", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                DataSet result = remoteClient.DALC_GetAdvanceTaxImpInvoiceData(InvoiceId, ref webexception);
                 return result;
             }
             public static bool DeleteAdvanceTaxById(GetRemotClassObject remoteClient, long AdvanceId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AdvanceId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "AdvanceTaxImp_DALC_DeleteRecordById", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.AdvanceTaxImp_DALC_DeleteRecordById(AdvanceId, ref webexception);
                 return result;
             }
             public static DataSet GetAdvancelistImport(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetAdvanceTaxList", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.AdvanceTaxImp_DALC_GetAdvanceTaxList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static bool UpdateAdvanceTaxImport(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "AdvanceTaxImp_DALC_UpdateAdvanceTax", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.AdvanceTaxImp_DALC_UpdateAdvanceTax(bData, ref webexception);
                 return result;
             }
         }
@@ -79,9 +63,7 @@ namespace GSTBLL
             public static DataSet GetAdvanceListById(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, double Id, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, Id, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetAdvanceById", args);
-                webexception = (WebtelException.WebtelException)args[5];
+                DataSet result = remoteClient.AdvanceTaxImp_DALC_GetAdvanceById(AssesseeId, PremiseId, Fyear, MonthId, Id, ref webexception);
                 return result;
             }
         }
@@ -91,18 +73,14 @@ namespace GSTBLL
             public static DataSet GetISDCurrentData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetCurrentMonthData", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.AdvanceTaxImp_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             /// <summary>The year's advance-tax import rows (the server's only member of this shape).</summary>
             public static DataSet GetISDCurrentYearData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetCurrentYearData", args);
-                webexception = (WebtelException.WebtelException)args[3];
+                DataSet result = remoteClient.AdvanceTaxImp_DALC_GetCurrentYearData(AssesseeId, PremiseId, Fyear, ref webexception);
                 return result;
             }
         }
@@ -112,9 +90,7 @@ namespace GSTBLL
             public static bool CheckImportDocInDebitOrCreditNote(GetRemotClassObject remoteClient, long Id, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { Id, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_IsDocUtilized", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.DALC_IsDocUtilized(Id, ref webexception);
                 return result;
             }
         }

@@ -16,63 +16,49 @@ namespace GSTBLL
             public static bool InsertAdvanceTaxImportR2(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxR2_DALC_InsertRegMaster", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_AdvanceTaxR2_DALC_InsertRegMaster(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool DeleteAdvanceTaxR2Import(GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxR2_DALC_DeleteAdvanceTaxRegister", args);
-                e = (BrasatiaException.BrasatiaException)args[0];
+                bool result = remoteClient.GST_AdvanceTaxR2_DALC_DeleteAdvanceTaxRegister(ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetInvoiceDataImportR2(GetRemotClassObject remoteClient, long InvoiceId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { InvoiceId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetAdvanceTaxR2InvoiceData", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.DALC_GetAdvanceTaxR2InvoiceData(InvoiceId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetAdvancelistImportR2(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetAdvanceTaxR2List", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.DALC_GetAdvanceTaxR2List(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool DeleteAdvanceTaxR2ById(GetRemotClassObject remoteClient, long Id, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Id, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxR2_DALC_DeleteAdvanceTaxR2ById", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_AdvanceTaxR2_DALC_DeleteAdvanceTaxR2ById(Id, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetAdvanceTaxR2CurrentData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdvanceTaxR2_DALC_GetCurrentMonthData", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_AdvanceTaxR2_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetAdvanceTaxR2CurrentYearData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdvanceTaxR2_DALC_GetCurrentYearData", args);
-                e = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_AdvanceTaxR2_DALC_GetCurrentYearData(AssesseeId, PremiseId, Fyear, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -82,9 +68,7 @@ namespace GSTBLL
             public static bool UpdateAdvanceTaxImportR2(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxR2_DALC_UpdateAdvanceTaxRegister", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_AdvanceTaxR2_DALC_UpdateAdvanceTaxRegister(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

@@ -17,17 +17,13 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AssesseeLoginData_DALC_InsertGST_AssesseeLoginData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_AssesseeLoginData_DALC_InsertGST_AssesseeLoginData(bData, ref webexception);
                 return result;
             }
             public static DataSet GetAssessLoginData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AssesseeLoginData_DALC_GetDataGST_AssesseeLoginDataList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_AssesseeLoginData_DALC_GetDataGST_AssesseeLoginDataList(ref webexception);
                 return result;
             }
         }

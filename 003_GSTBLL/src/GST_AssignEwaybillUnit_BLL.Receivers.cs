@@ -17,33 +17,25 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AssignEwaybillUnit_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_AssignEwaybillUnit_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static DataSet GetUnitList(GetRemotClassObject remoteClient, long UserId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { UserId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AssignEwaybillUnit_DALC_GetUnitList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_AssignEwaybillUnit_DALC_GetUnitList(UserId, ref webexception);
                 return result;
             }
             public static DataSet GetUnitList(GetRemotClassObject remoteClient, long UserId, long assesseeId, long bussinessVerticalId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { UserId, assesseeId, bussinessVerticalId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AssignEwaybillUnit_DALC_GetUnitList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_AssignEwaybillUnit_DALC_GetUnitList(UserId, assesseeId, bussinessVerticalId, ref webexception);
                 return result;
             }
             public static DataSet GetAssignedDataByUserId(GetRemotClassObject remoteClient, long UserId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { UserId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AssignEwaybillUnit_DALC_AssignedUnit", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_AssignEwaybillUnit_DALC_AssignedUnit(UserId, ref webexception);
                 return result;
             }
         }

@@ -17,17 +17,13 @@ namespace GSTDALC
         public static bool InsertData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, webexception };
-            bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuditorMaster_DALC_Insert", args);
-            webexception = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.GST_AuditorMaster_DALC_Insert(bData, ref webexception);
             return result;
         }
         public static DataSet GetData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AuditorMaster_DALC_GetData", args);
-            webexception = (BrasatiaException.BrasatiaException)args[0];
+            DataSet result = remoteClient.GST_AuditorMaster_DALC_GetData(ref webexception);
             return result;
         }
     }
@@ -39,9 +35,7 @@ namespace GSTDALC
         public static DataSet GetPremiseAuditorData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, objFormType, webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AuditorMaster_DALC_GetPremiseAuditorData", args);
-            webexception = (BrasatiaException.BrasatiaException)args[4];
+            DataSet result = remoteClient.GST_AuditorMaster_DALC_GetPremiseAuditorData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
             return result;
         }
     }

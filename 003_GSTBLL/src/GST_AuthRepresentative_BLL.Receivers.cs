@@ -18,17 +18,13 @@ namespace GSTBLL
             public bool InsertGST_AuthRepresentative(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuthRepresentative_DALC_InsertGST_AuthRepresentative", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_AuthRepresentative_DALC_InsertGST_AuthRepresentative(bData, ref webexception);
                 return result;
             }
             public DataSet GetDataGST_AuthRepresntative(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AuthRepresentative_DALC_GetDataGST_AuthRepresentativeList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_AuthRepresentative_DALC_GetDataGST_AuthRepresentativeList(Assesseeid, PremiseId, ref webexception);
                 return result;
             }
             public bool DeleteGST_AuthRepresentative(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)

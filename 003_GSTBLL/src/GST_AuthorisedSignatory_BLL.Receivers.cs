@@ -18,33 +18,25 @@ namespace GSTBLL
             public bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuthorisedSignatory_DALC_InsertGST_AuthorisedSignatory", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_AuthorisedSignatory_DALC_InsertGST_AuthorisedSignatory(bData, ref webexception);
                 return result;
             }
             public bool Delete(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuthorisedSignatory_DALC_DeleteByAsseseeIdPremiseId", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.GST_AuthorisedSignatory_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref webexception);
                 return result;
             }
             public bool DeleteByKMPId(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, double KMPId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, KMPId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuthorisedSignatory_DALC_DeleteByAsseseeIdPremiseIdKMPId", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                bool result = remoteClient.GST_AuthorisedSignatory_DALC_DeleteByAsseseeIdPremiseIdKMPId(Assesseeid, PremiseId, KMPId, ref webexception);
                 return result;
             }
             public DataSet GetDataGST_AuthorisedSignatoryList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AuthorisedSignatory_DALC_GetDataGST_AuthorisedSignatoryList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_AuthorisedSignatory_DALC_GetDataGST_AuthorisedSignatoryList(AssesseeId, PremiseId, ref webexception);
                 return result;
             }
         }

@@ -17,28 +17,23 @@ namespace GSTBLL
         {
             public string FindSum(GetRemotClassObject remoteClient, int AssesseeId, int PremiseID, DataSet ds)
             {
-                object[] args = new object[] { AssesseeId, PremiseID, ds };
-                string result = RemoteByName.Call<string>(remoteClient, "GST_BackupRestoreDALC_GetPremiseBackup", args);
+                string result = remoteClient.GST_BackupRestoreDALC_GetPremiseBackup(AssesseeId, PremiseID, ds);
                 return result;
             }
             public DataSet GetQuery(GetRemotClassObject remoteClient, int AssesseeId, int PremiseID, string TableName)
             {
-                object[] args = new object[] { AssesseeId, PremiseID, TableName };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetQuery", args);
+                DataSet result = remoteClient.GetQuery(AssesseeId, PremiseID, TableName);
                 return result;
             }
             public DataSet GetSchemaData(GetRemotClassObject remoteClient)
             {
-                object[] args = new object[] {  };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDatabseSchemaGetDs", args);
+                DataSet result = remoteClient.GetDatabseSchemaGetDs();
                 return result;
             }
             public long InsertQuery(GetRemotClassObject remoteClient, string Query, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Query, webexception };
-                long result = RemoteByName.Call<long>(remoteClient, "GST_BackupRestoreDALC_InsertQuery", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                long result = remoteClient.GST_BackupRestoreDALC_InsertQuery(Query, ref webexception);
                 return result;
             }
             public bool InsertQueryBulk(GetRemotClassObject remoteClient, string tagName, DataSet xdoc, Hashtable AssesseeList, ref Hashtable PartyList, out BrasatiaException.BrasatiaException webexception)
@@ -52,8 +47,7 @@ namespace GSTBLL
             }
             public DataSet GetDynamicQuery(GetRemotClassObject remoteClient, string BackupTable, string Query)
             {
-                object[] args = new object[] { BackupTable, Query };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDynamicQuery", args);
+                DataSet result = remoteClient.GetDynamicQuery(BackupTable, Query);
                 return result;
             }
         }

@@ -14,25 +14,19 @@ namespace GSTBLL
             public bool InsertBankMasterRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_BankMaster_DALC_BankMasterRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_BankMaster_DALC_BankMasterRegister(bData, ref webexception);
                 return result;
             }
             public DataSet GetBankMasterData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_BankMaster_DALC_GetDataBankMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_BankMaster_DALC_GetDataBankMaster(Assesseeid, PremiseId, ref webexception);
                 return result;
             }
             public bool UpdateDelFlag(GetRemotClassObject remoteClient, long BankId, int DelFlag, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { BankId, DelFlag, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_BankMaster_DALC_UpdateDelFlag", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.GST_BankMaster_DALC_UpdateDelFlag(BankId, DelFlag, ref webexception);
                 return result;
             }
         }

@@ -16,17 +16,13 @@ namespace GSTBLL
             public DataSet GetBusinessVerticalDetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetBusinessVerticalDetailsData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.DALC_GetBusinessVerticalDetailsData(AssesseeId, PremiseId, fyear, ref webexception);
                 return result;
             }
             public bool InsertBusinessVerticalDetails(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_BusinessVerticalDetail_DALC_InserBusinessVertical", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_BusinessVerticalDetail_DALC_InserBusinessVertical(bData, ref webexception);
                 return result;
             }
         }

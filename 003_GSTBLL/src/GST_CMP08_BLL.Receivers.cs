@@ -17,9 +17,7 @@ namespace GSTBLL
             public static bool InsertGST_CMP08(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "InsertGST_Cmp08_DALC", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.InsertGST_Cmp08_DALC(bData, ref webexception);
                 return result;
             }
         }
@@ -28,9 +26,7 @@ namespace GSTBLL
             public static byte[] GetPreviousMonthInformationDataTable(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int monthId, int fyear, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { Assesseeid, PremiseId, monthId, fyear, webexception };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GetGST_Cmp08_DALC", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                byte[] result = remoteClient.GetGST_Cmp08_DALC(Assesseeid, PremiseId, monthId, fyear, ref webexception);
                 return result;
             }
         }

@@ -16,17 +16,13 @@ namespace GSTBLL
             public DataSet GetPremiseDetails(GetRemotClassObject remoteClient, long Assesseeid, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_CashPayable_DALC_GetPremiseMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_CashPayable_DALC_GetPremiseMaster(Assesseeid, Fyear, MonthId, ref webexception);
                 return result;
             }
             public bool InsertData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CashPayable_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_CashPayable_DALC_Insert(bData, ref webexception);
                 return result;
             }
         }

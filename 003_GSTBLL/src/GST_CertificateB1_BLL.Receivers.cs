@@ -16,25 +16,19 @@ namespace GSTBLL
             public DataSet GST_CertificateB1_GetAddress(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_CertificateB1Master_DALC_GetAddress", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_CertificateB1Master_DALC_GetAddress(Assesseeid, PremiseId, ref webexception);
                 return result;
             }
             public DataSet GST_CertificateB1_GetData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int FYear, long AuditorId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, FYear, AuditorId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_CertificateB1Master_DALC_GetData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_CertificateB1Master_DALC_GetData(Assesseeid, PremiseId, FYear, AuditorId, ref webexception);
                 return result;
             }
             public bool GST_CertificateB1_Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CertificateB1Master_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_CertificateB1Master_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public bool UpdateDelFlag(GetRemotClassObject remoteClient, long CertificateId, int DelFlag, out BrasatiaException.BrasatiaException webexception)

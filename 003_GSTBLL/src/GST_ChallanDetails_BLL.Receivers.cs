@@ -16,25 +16,19 @@ namespace GSTBLL
             public bool InsertChallan(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid(bData, ref webexception);
                 return result;
             }
             public bool DeleteChallan(GetRemotClassObject remoteClient, string Id, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Id, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid(Id, ref webexception);
                 return result;
             }
             public DataSet GetChallanData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList(ref webexception);
                 return result;
             }
         }

@@ -18,18 +18,14 @@ namespace GSTBLL
             public static bool AddUpdateChallanTaxPaid(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool GST_ChallanTaxPaidDelete(GetRemotClassObject remoteClient, string Id, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Id, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid(Id, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -39,9 +35,7 @@ namespace GSTBLL
             public static DataSet GetChallanData(GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList", args);
-                e = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList(ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

@@ -20,27 +20,21 @@ namespace GSTBLL
             public static bool AddChallan(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Challan_DALC_InsertChallanMaster", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.Challan_DALC_InsertChallanMaster(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool UpdateChallan(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Challan_DALC_UpdateChallan", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.Challan_DALC_UpdateChallan(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool DeleteChallan(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Challan_DALC_DeletChallan", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.Challan_DALC_DeletChallan(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -50,27 +44,21 @@ namespace GSTBLL
             public static DataSet GetChallanList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2GetChallanList", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GSTR2GetChallanList(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetChallanList1(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2GetChallanList1", args);
-                e = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GSTR2GetChallanList1(AssesseeId, PremiseId, Fyear, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetLastChallanDetail(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetLastChallanDetail", args);
-                e = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GetLastChallanDetail(AssesseeId, PremiseId, Fyear, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

@@ -24,9 +24,7 @@ namespace GSTBLL
             public static bool AddUpdateCompany(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_Insert", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_CompanyMaster_DALC_Insert(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -43,9 +41,7 @@ namespace GSTBLL
             public static bool IsPanExist(GetRemotClassObject remoteClient, string PanNo, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { PanNo, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_IsPanExist", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_CompanyMaster_DALC_IsPanExist(PanNo, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -62,9 +58,7 @@ namespace GSTBLL
             public static bool UpdateDelFlag(GetRemotClassObject remoteClient, long AssesseeId, int DelFlag, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, DelFlag, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_UpdateDelFlag", args);
-                e = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.GST_CompanyMaster_DALC_UpdateDelFlag(AssesseeId, DelFlag, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -75,36 +69,28 @@ namespace GSTBLL
             public static DataTable GetAssesseeList(GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { e };
-                DataTable result = RemoteByName.Call<DataTable>(remoteClient, "GST_CompanyMaster_DALC_GetAssesseeList", args);
-                e = (BrasatiaException.BrasatiaException)args[0];
+                DataTable result = remoteClient.GST_CompanyMaster_DALC_GetAssesseeList(ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataTable GetAssesseeList(GetRemotClassObject remoteClient, long userID, int userType, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { userID, userType, e };
-                DataTable result = RemoteByName.Call<DataTable>(remoteClient, "GST_CompanyMaster_DALC_GetAssesseeList", args);
-                e = (BrasatiaException.BrasatiaException)args[2];
+                DataTable result = remoteClient.GST_CompanyMaster_DALC_GetAssesseeList(userID, userType, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataTable GetAssesseList(GetRemotClassObject remoteClient, double AssesseeId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, e };
-                DataTable result = RemoteByName.Call<DataTable>(remoteClient, "GST_CompanyMaster_DALC_GetAssesseeList", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                DataTable result = remoteClient.GST_CompanyMaster_DALC_GetAssesseeList(AssesseeId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetPremiseDetail(GetRemotClassObject remoteClient, double AsseesseID, double PremiseID, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AsseesseID, PremiseID, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_CompanyMaster_DALC_GetPremiseData", args);
-                e = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_CompanyMaster_DALC_GetPremiseData(AsseesseID, PremiseID, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

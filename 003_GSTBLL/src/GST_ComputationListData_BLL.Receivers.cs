@@ -18,9 +18,7 @@ namespace GSTBLL
             public static bool AddUpdateComputationListData(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ComputationListData_DALC_ComputationListDataRegister", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ComputationListData_DALC_ComputationListDataRegister(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -31,9 +29,7 @@ namespace GSTBLL
             public static DataSet GetDetailsFromComputationListData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, DealerType _DealerType, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, _DealerType, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetComputationListData", args);
-                e = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.DALC_GetComputationListData(AssesseeId, PremiseId, Fyear, MonthId, _DealerType, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

@@ -16,33 +16,25 @@ namespace GSTBLL
             public static bool InsertCreditDistributionRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CreditDistributionMaster_DALC_InsertCreditDistributionMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_CreditDistributionMaster_DALC_InsertCreditDistributionMaster(bData, ref webexception);
                 return result;
             }
             public static DataSet GetCreditDistributionData(GetRemotClassObject remoteClient, double CrDistributionMasterId, double AssesseeId, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { CrDistributionMasterId, AssesseeId, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetCreditDistributionData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.DALC_GetCreditDistributionData(CrDistributionMasterId, AssesseeId, PremiseId, ref webexception);
                 return result;
             }
             public static DataSet DeleteCreditDistributionChildData(GetRemotClassObject remoteClient, double CrDistributionMasterId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { CrDistributionMasterId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_CreditDistributionMaster_DALC_DeleteCreditDistributionChildData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_CreditDistributionMaster_DALC_DeleteCreditDistributionChildData(CrDistributionMasterId, ref webexception);
                 return result;
             }
             public static bool IsISDMasterUsed(GetRemotClassObject remoteClient, long MasterId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { MasterId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CreditDistributionMaster_DALC_IsISDMasterUsed", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_CreditDistributionMaster_DALC_IsISDMasterUsed(MasterId, ref webexception);
                 return result;
             }
         }

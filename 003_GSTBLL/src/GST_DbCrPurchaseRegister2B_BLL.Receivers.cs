@@ -52,9 +52,8 @@ namespace GSTBLL
             public static DataSet GetPurchageDrCrData(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { InvoiceId, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchaseDrCrData2B", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                DataSet result = remoteClient.DALC_GetPurchaseDrCrData2B(InvoiceId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool InsertDbCrPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)

@@ -12,65 +12,57 @@ namespace GSTBLL
             public static bool DeleteCreditDebitNoteRegister(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CrDbPurchase_DALC_DeleteCrDbNote", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[0]);
+                bool result = remoteClient.CrDbPurchase_DALC_DeleteCrDbNote(ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool GetCFSData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_DbCrPurchase_DALC_GetCFSData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                bool result = remoteClient.GST_DbCrPurchase_DALC_GetCFSData(AssesseeId, PremiseId, Fyear, Monthid, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetGSTR2ADbCrList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetGSTR2ADrCrList", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[6]);
+                DataSet result = remoteClient.DALC_GetGSTR2ADrCrList(AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetGSTR2ADbCrListForApproval(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, IsISD, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetGSTR2ADrCrListForApproval", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                DataSet result = remoteClient.DALC_GetGSTR2ADrCrListForApproval(AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetGSTR2ASettledNotes(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetGSTR2ASettledNotes", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[6]);
+                DataSet result = remoteClient.DALC_GetGSTR2ASettledNotes(AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetPurchageDrCrData(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { InvoiceId, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchaseDrCrData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                DataSet result = remoteClient.DALC_GetPurchaseDrCrData(InvoiceId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool InsertDbCrPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CrDbPurchase_DALC_InsertCrDbNote", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                bool result = remoteClient.CrDbPurchase_DALC_InsertCrDbNote(bData, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool UpdateDbCrPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CrDbPurchase_DALC_UpdateCrDbNote", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                bool result = remoteClient.CrDbPurchase_DALC_UpdateCrDbNote(bData, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
         }

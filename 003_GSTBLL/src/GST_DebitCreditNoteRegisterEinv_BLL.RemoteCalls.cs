@@ -12,33 +12,25 @@ namespace GSTBLL
         public static bool InsertDrCrEinv(this GetRemotClassObject remoteClient, List<EntityPChild> rows, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            object[] args = new object[] { rows, webexception };
-            bool result = RemoteByName.Call<bool>(remoteClient, "GST_DebitCreditNoteMasterEinv_DALC_InsertCrDr2", args);
-            webexception = (WebtelException.WebtelException)args[1];
+            bool result = remoteClient.GST_DebitCreditNoteMasterEinv_DALC_InsertCrDr2(rows, ref webexception);
             return result;
         }
         public static bool InsertDrCrEinv(this GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            object[] args = new object[] { bData, webexception };
-            bool result = RemoteByName.Call<bool>(remoteClient, "GST_DebitCreditNoteMasterEinv_DALC_InsertCrDr", args);
-            webexception = (WebtelException.WebtelException)args[1];
+            bool result = remoteClient.GST_DebitCreditNoteMasterEinv_DALC_InsertCrDr(bData, ref webexception);
             return result;
         }
         public static DataSet GetInvoiceList(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DebitCreditNoteMasterEinv_DALC_GetDbCrList", args);
-            webexception = (WebtelException.WebtelException)args[4];
+            DataSet result = remoteClient.GST_DebitCreditNoteMasterEinv_DALC_GetDbCrList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             return result;
         }
         public static DataSet GetDebitCreditNoteMaster(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DebitCreditNoteMasterEinv_DALC_GetDrCrNoteMaster", args);
-            webexception = (WebtelException.WebtelException)args[4];
+            DataSet result = remoteClient.GST_DebitCreditNoteMasterEinv_DALC_GetDrCrNoteMaster(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             return result;
         }
     }

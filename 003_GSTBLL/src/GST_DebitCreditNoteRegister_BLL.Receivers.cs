@@ -34,81 +34,71 @@ namespace GSTBLL
             public static bool InsertDebitCreditRegister(GetRemotClassObject remoteClient, List<EntityPChild> rows, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { rows, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DebitcreditnoteInsert", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                bool result = remoteClient.DebitcreditnoteInsert(rows, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool InsertDebitCreditRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CreditDebitMaster_DALC_InsertCreditDebitNote", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                bool result = remoteClient.CreditDebitMaster_DALC_InsertCreditDebitNote(bData, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool DeleteCreditDebitNoteRegister(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CreditDebitRegisterMaster_DALC_DeleteCreditDebitRegisterMaster", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[0]);
+                bool result = remoteClient.CreditDebitRegisterMaster_DALC_DeleteCreditDebitRegisterMaster(ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetDrCrData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { InvoiceId, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetDrCrData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                DataSet result = remoteClient.DALC_GetDrCrData(InvoiceId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool IfNoteExist(GetRemotClassObject remoteClient, long NoteId, string NoteNo, double PartyId, double AssesseeId, double PremiseId, string NoteType, int Fyear, int noteFyear, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, noteFyear, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CreditDebitRegisterMaster_DALC_IfNoteExist", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[8]);
+                bool result = remoteClient.GST_CreditDebitRegisterMaster_DALC_IfNoteExist(NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, noteFyear, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool DeleteNoteById(GetRemotClassObject remoteClient, long NoteId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { NoteId, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DbCrNoteMaster_DALC_DeleteNoteByNoteId", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                bool result = remoteClient.DbCrNoteMaster_DALC_DeleteNoteByNoteId(NoteId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetDrCrList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DbCr_DALC_GetDbCrList", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                DataSet result = remoteClient.GST_DbCr_DALC_GetDbCrList(AssesseeId, PremiseId, Fyear, MonthId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetDrCrListByNoteNum(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, string NoteNum, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, NoteNum, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DbCr_DALC_GetDbCrListByNoteNum", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                DataSet result = remoteClient.GST_DbCr_DALC_GetDbCrListByNoteNum(AssesseeId, PremiseId, Fyear, MonthId, NoteNum, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetDrCrListYearly(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DbCr_DALC_GetDbCrListYearly", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                DataSet result = remoteClient.GST_DbCr_DALC_GetDbCrListYearly(AssesseeId, PremiseId, Fyear, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetDbCrList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDbCrList", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                DataSet result = remoteClient.GetDbCrList(AssesseeId, PremiseId, Fyear, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static bool UpdateDebitCreditRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
@@ -122,25 +112,22 @@ namespace GSTBLL
             public static DataSet GetDrCrData_dup(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "CreditDebitMaster_DALC_GetDrCrData_dup", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                DataSet result = remoteClient.CreditDebitMaster_DALC_GetDrCrData_dup(AssesseeId, PremiseId, Fyear, MonthId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DbCr_DALC_GetCurrentMonthData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                DataSet result = remoteClient.GST_DbCr_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static byte[] GetInvoiceListConsolidate(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_GetInvoiceListConsolidate_DALC_GetDbCrList", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                byte[] result = remoteClient.GST_GetInvoiceListConsolidate_DALC_GetDbCrList(AssesseeId, PremiseId, Fyear, MonthId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetDataByNoteNum(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, int InvFyear, int InvMonth, out BrasatiaException.BrasatiaException webexception, long noteid = 0)
@@ -154,17 +141,15 @@ namespace GSTBLL
             public static bool IsNoteNumExistAmmended(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, string NtType, long noteId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, NtType, noteId, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_DebitCreditNoteMaster_DALC_IsNoteNumExistAmended", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                bool result = remoteClient.GST_DebitCreditNoteMaster_DALC_IsNoteNumExistAmended(AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, NtType, noteId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static byte[] GetInvoiceListConsolidateAmended(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, w };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_GetInvoiceListConsolidate_DALC_GetDbCrListAmended", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                byte[] result = remoteClient.GST_GetInvoiceListConsolidate_DALC_GetDbCrListAmended(AssesseeId, PremiseId, Fyear, MonthId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
             public static DataSet GetDataByNoteNumAmended(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, int InvFyear, int InvMonth, out BrasatiaException.BrasatiaException webexception, long noteid = 0, long Org_noteid = 0)
@@ -178,9 +163,8 @@ namespace GSTBLL
             public static DataSet GetDataAmmendedListYearly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DebitCreditNoteMaster_DALC_GetAmmendedListYearly", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                DataSet result = remoteClient.GST_DebitCreditNoteMaster_DALC_GetAmmendedListYearly(AssesseeId, PremiseId, Fyear, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
                 return result;
             }
         }

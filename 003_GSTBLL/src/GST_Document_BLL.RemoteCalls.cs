@@ -14,36 +14,28 @@ namespace GSTBLL
         public static bool InsertDocument(this GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Document_DALC_InsertDocument", args);
-            e = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.Document_DALC_InsertDocument(bData, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public static DataSet GetDocumentByDocId(this GetRemotClassObject remoteClient, double DocId, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { DocId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Dodument_GetDataDocumentById", args);
-            e = (BrasatiaException.BrasatiaException)args[1];
+            DataSet result = remoteClient.Dodument_GetDataDocumentById(DocId, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public static DataSet GetDocumentByAssesseeIdPremiseId(this GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Dodument_GetDataDocumentlist", args);
-            e = (BrasatiaException.BrasatiaException)args[2];
+            DataSet result = remoteClient.Dodument_GetDataDocumentlist(AssesseeId, PremiseId, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public static bool Document_DeleteDocumentById(this GetRemotClassObject remoteClient, double DocId, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { DocId, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Document_DeleteDocumentById", args);
-            e = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.Document_DeleteDocumentById(DocId, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }

@@ -14,18 +14,14 @@ namespace GSTBLL
         public static bool InsertEcomSaleRegister(this GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "EcomSaleRegisterMaster_DALC_InsertEcomSaleRegisterMaster", args);
-            e = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.EcomSaleRegisterMaster_DALC_InsertEcomSaleRegisterMaster(bData, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public static DataSet GetEcomSaleData(this GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetEcomSaleData", args);
-            e = (BrasatiaException.BrasatiaException)args[0];
+            DataSet result = remoteClient.DALC_GetEcomSaleData(ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }

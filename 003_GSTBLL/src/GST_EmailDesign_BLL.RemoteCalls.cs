@@ -14,18 +14,14 @@ namespace GSTBLL
         public static bool Insert_EmailDesign_DAL(this GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Insert_EmailDesign_DALC", args);
-            e = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.Insert_EmailDesign_DALC(bData, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public static byte[] Get_EmailDoc_Byte(this GetRemotClassObject remoteClient, int templateId, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { templateId, e };
-            byte[] result = RemoteByName.Call<byte[]>(remoteClient, "Get_EmailDesign_DALC", args);
-            e = (BrasatiaException.BrasatiaException)args[1];
+            byte[] result = remoteClient.Get_EmailDesign_DALC(templateId, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }

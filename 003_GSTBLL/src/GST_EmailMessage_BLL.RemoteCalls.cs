@@ -14,18 +14,14 @@ namespace GSTBLL
         public static bool Insert_EmailMessage_DAL(this GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Insert_EmailMessage_DLL", args);
-            e = (BrasatiaException.BrasatiaException)args[1];
+            bool result = remoteClient.Insert_EmailMessage_DLL(bData, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public static bool Call_GST_EmailMessageExe(this GetRemotClassObject remoteClient, long assesseeId, long premiseId, int startDate, int sendType, string retryIds, string dbName, out WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { assesseeId, premiseId, startDate, sendType, retryIds, dbName, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Call_GST_EmailMessageExe_DLL", args);
-            e = (BrasatiaException.BrasatiaException)args[6];
+            bool result = remoteClient.Call_GST_EmailMessageExe_DLL(assesseeId, premiseId, startDate, sendType, retryIds, dbName, ref e);
             webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }

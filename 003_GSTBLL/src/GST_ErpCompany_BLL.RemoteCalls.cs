@@ -14,25 +14,19 @@ namespace GSTBLL
         public static bool Insert_ErpComapny(this GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            object[] args = new object[] { bData, webexception };
-            bool result = RemoteByName.Call<bool>(remoteClient, "GST_ErpCompany_DALC_Insert", args);
-            webexception = (WebtelException.WebtelException)args[1];
+            bool result = remoteClient.GST_ErpCompany_DALC_Insert(bData, ref webexception);
             return result;
         }
         public static DataSet GetAllErpCompanyList(this GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            object[] args = new object[] { webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ErpCompany_DALC_GetAllErpCompanyList", args);
-            webexception = (WebtelException.WebtelException)args[0];
+            DataSet result = remoteClient.GST_ErpCompany_DALC_GetAllErpCompanyList(ref webexception);
             return result;
         }
         public static DataSet GetAllErpCompanyListByPremiseID(this GetRemotClassObject remoteClient, double PremiseID, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            object[] args = new object[] { PremiseID, webexception };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ErpCompany_DALC_GetAllErpCompanyListByPremiseID", args);
-            webexception = (WebtelException.WebtelException)args[1];
+            DataSet result = remoteClient.GST_ErpCompany_DALC_GetAllErpCompanyListByPremiseID(PremiseID, ref webexception);
             return result;
         }
     }

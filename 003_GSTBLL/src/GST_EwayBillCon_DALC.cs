@@ -11,81 +11,71 @@ namespace GSTDALC
         public bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Gst_EwayBillbulkmaster_DALC_Insertgst", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[1]);
+            bool result = remoteClient.Gst_EwayBillbulkmaster_DALC_Insertgst(bData, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public bool Update(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Gst_EwayBillbulkmaster_DALC_Update", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[1]);
+            bool result = remoteClient.Gst_EwayBillbulkmaster_DALC_Update(bData, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public DataSet GetInvNoEWayBilltMaster(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayBillBulkMaster_DALC_GetInvNo_EWayBillMaster", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+            DataSet result = remoteClient.GST_EwayBillBulkMaster_DALC_GetInvNo_EWayBillMaster(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public bool DeleteewaybillByInvoiceId(GetRemotClassObject remoteClient, string InvoiceId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { InvoiceId, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "ewaybill_DALC_DeleteewaybillByInvoiceId", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[1]);
+            bool result = remoteClient.ewaybill_DALC_DeleteewaybillByInvoiceId(InvoiceId, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public bool UpdateEwayBiilNoAndDate(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string EwayBillNo, string EwayBillDate, long id, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, EwayBillNo, EwayBillDate, id, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "UpdateEwayBiilNoAndDate", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[7]);
+            bool result = remoteClient.UpdateEwayBiilNoAndDate(AssesseeId, PremiseId, Fyear, MonthId, EwayBillNo, EwayBillDate, id, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public bool UpdateEwayuserNameAndPassword(GetRemotClassObject remoteClient, string UserName, string UserPassword, long AssesseeId, long PremiseId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { UserName, UserPassword, AssesseeId, PremiseId, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "UpdateEwayuserNameAndPassword", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+            bool result = remoteClient.UpdateEwayuserNameAndPassword(UserName, UserPassword, AssesseeId, PremiseId, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public DataSet Getgst_ewaybillconsmaster(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_gst_ewaybillconsmaster_DALC_Getgst_ewaybillconsmaster", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+            DataSet result = remoteClient.GST_gst_ewaybillconsmaster_DALC_Getgst_ewaybillconsmaster(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public DataSet GetTransporterNameAndID(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetTransporterNameAndID", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[2]);
+            DataSet result = remoteClient.GetTransporterNameAndID(AssesseeId, PremiseId, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public DataSet GetTransporterVehicleNo(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, string transporterID, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, transporterID, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetTransporterVehicleNo", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[3]);
+            DataSet result = remoteClient.GetTransporterVehicleNo(AssesseeId, PremiseId, transporterID, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public DataSet CheckUseridAndPasswordOFEwayAPI(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int ApiCode, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, ApiCode, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "CheckUseridAndPasswordOFEwayAPI", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[3]);
+            DataSet result = remoteClient.CheckUseridAndPasswordOFEwayAPI(AssesseeId, PremiseId, ApiCode, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
     }

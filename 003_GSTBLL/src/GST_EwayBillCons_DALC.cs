@@ -11,25 +11,22 @@ namespace GSTDALC
         public bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Gst_EwayBillbulkmaster_DALC_Insertgst", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[1]);
+            bool result = remoteClient.Gst_EwayBillbulkmaster_DALC_Insertgst(bData, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public bool Update(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { bData, e };
-            bool result = RemoteByName.Call<bool>(remoteClient, "Gst_EwayBillbulkmaster_DALC_Update", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[1]);
+            bool result = remoteClient.Gst_EwayBillbulkmaster_DALC_Update(bData, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayBillBulkMaster_DALC_GetCurrentMonthData", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+            DataSet result = remoteClient.GST_EwayBillBulkMaster_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
     }

@@ -11,25 +11,22 @@ namespace GSTDALC
         public DataSet GetBusinessPlace(GetRemotClassObject remoteClient, long PremiseId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { PremiseId, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayBillBulkMaster_DALC_GetBusinessPlace", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[1]);
+            DataSet result = remoteClient.GST_EwayBillBulkMaster_DALC_GetBusinessPlace(PremiseId, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public DataSet GetDataEWayBill(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, long PartyId, string PremiseStCode, string RecordType, int FromDate, int ToDate, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, PartyId, PremiseStCode, RecordType, FromDate, ToDate, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetDataEWayBill_DALC_GetDataEWayBill", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[9]);
+            DataSet result = remoteClient.DALC_GetDataEWayBill_DALC_GetDataEWayBill(AssesseeId, PremiseId, Fyear, MonthId, PartyId, PremiseStCode, RecordType, FromDate, ToDate, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
         public DataSet GST_EwayBillGetDataByID(GetRemotClassObject remoteClient, long id, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { id, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayBillGetDataByID", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[1]);
+            DataSet result = remoteClient.GST_EwayBillGetDataByID(id, ref e);
+            webexception = ExceptionCarrier.AsWebtel(e);
             return result;
         }
     }

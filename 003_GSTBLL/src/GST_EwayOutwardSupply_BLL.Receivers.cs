@@ -11,9 +11,7 @@ namespace GSTBLL
         {
             public static bool ExecuteMethod(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_EwayOutwardSupply_DALC_InsertEwayOutwardSupply", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_EwayOutwardSupply_DALC_InsertEwayOutwardSupply(bData, ref webexception);
                 return result;
             }
         }
@@ -21,9 +19,7 @@ namespace GSTBLL
         {
             public static bool ExecuteMethod(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_EwayOutwardSupply_UpdateEwayOutwardSupply", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_EwayOutwardSupply_UpdateEwayOutwardSupply(bData, ref webexception);
                 return result;
             }
         }
@@ -32,9 +28,7 @@ namespace GSTBLL
         {
             public static DataSet ExecuteMethod(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayOutwardSupply_UpdateEwayOutwardSupply", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GST_EwayOutwardSupply_UpdateEwayOutwardSupply(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }
@@ -42,9 +36,7 @@ namespace GSTBLL
         {
             public static DataSet ExecuteMethod(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayOutwardSupply_GetDataEwayMonthly", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GST_EwayOutwardSupply_GetDataEwayMonthly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }

@@ -22,9 +22,7 @@ namespace GSTBLL
             public static DataSet Getgstin(GetRemotClassObject remoteClient, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Remote_GetGSTIN", args);
-                e = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.Remote_GetGSTIN(ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -34,9 +32,7 @@ namespace GSTBLL
             public static DataSet GetErrorData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayError_DALC_GetStagingErrorData", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_EwayError_DALC_GetStagingErrorData(Fyear, MonthId, gstin, unitCode, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -46,9 +42,7 @@ namespace GSTBLL
             public static DataSet GetSuccessData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayError_DALC_GetStagingSuccessData", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_EwayError_DALC_GetStagingSuccessData(Fyear, MonthId, gstin, unitCode, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -58,9 +52,7 @@ namespace GSTBLL
             public static DataSet GetPendingData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayError_DALC_GetStagingPendingData", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_EwayError_DALC_GetStagingPendingData(Fyear, MonthId, gstin, unitCode, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -70,27 +62,21 @@ namespace GSTBLL
             public static byte[] GetErrorDetailsData(GetRemotClassObject remoteClient, string ErrorMessage, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { ErrorMessage, Fyear, MonthId, gstin, unitCode, e };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_EwayError_DALC_GetStagingErrorDetailsData", args);
-                e = (BrasatiaException.BrasatiaException)args[5];
+                byte[] result = remoteClient.GST_EwayError_DALC_GetStagingErrorDetailsData(ErrorMessage, Fyear, MonthId, gstin, unitCode, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static byte[] GetSuccessDetailsData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_EwayError_DALC_GetStagingSuccessDetailsData", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                byte[] result = remoteClient.GST_EwayError_DALC_GetStagingSuccessDetailsData(Fyear, MonthId, gstin, unitCode, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static byte[] GetPendingDetailsData(GetRemotClassObject remoteClient, int Fyear, int MonthId, string gstin, string unitCode, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Fyear, MonthId, gstin, unitCode, e };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_EwayError_DALC_GetStagingPendingDetailsData", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                byte[] result = remoteClient.GST_EwayError_DALC_GetStagingPendingDetailsData(Fyear, MonthId, gstin, unitCode, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -100,9 +86,7 @@ namespace GSTBLL
             public static bool del_errordata(GetRemotClassObject remoteClient, string gstin, string unitCode, int Fyear, int Month, int IsCompleted, int IsSuccess, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { gstin, unitCode, Fyear, Month, IsCompleted, IsSuccess, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_EwayError_DALC_DeleteStagingData", args);
-                e = (BrasatiaException.BrasatiaException)args[6];
+                bool result = remoteClient.GST_EwayError_DALC_DeleteStagingData(gstin, unitCode, Fyear, Month, IsCompleted, IsSuccess, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -124,9 +108,7 @@ namespace GSTBLL
             public static bool DelBIllData(GetRemotClassObject remoteClient, string id, int Fyear, int Month, LogTransaction objtransaction, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { id, Fyear, Month, objtransaction, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_EwayError_DALC_DeleteEwayBillById", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                bool result = remoteClient.GST_EwayError_DALC_DeleteEwayBillById(id, Fyear, Month, objtransaction, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

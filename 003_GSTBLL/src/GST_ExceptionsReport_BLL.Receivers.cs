@@ -12,9 +12,7 @@ namespace GSTBLL
             public static bool SaveData(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ExceptionsReport_DALC", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ExceptionsReport_DALC(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -24,9 +22,7 @@ namespace GSTBLL
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ExceptionsReport_DALC_GetCurrentMonthData", args);
-                e = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_ExceptionsReport_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

@@ -16,25 +16,19 @@ namespace GSTBLL
             public static bool Insert_Data(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_FilingDate3B_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_FilingDate3B_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static DataSet GetCurrentYearData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_FilingDate3B_DALC_GetCurrentYearData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_FilingDate3B_DALC_GetCurrentYearData(Assesseeid, PremiseId, Fyear, ref webexception);
                 return result;
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, Monthid, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_FilingDate3B_DALC_GetCurrentMonthData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_FilingDate3B_DALC_GetCurrentMonthData(Assesseeid, PremiseId, Fyear, Monthid, ref webexception);
                 return result;
             }
         }

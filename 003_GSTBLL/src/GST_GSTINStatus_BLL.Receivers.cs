@@ -12,57 +12,43 @@ namespace GSTBLL
             public static bool Insert_GST_GSTINStatus(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_GSTINStatus_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_GSTINStatus_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static DataSet GetGST_GSTINStatus(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTINStatus_DALC_GetGST_GSTINStatus", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_GSTINStatus_DALC_GetGST_GSTINStatus(ref webexception);
                 return result;
             }
             public static DataSet GetGST_FilingStatus(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTINStatus_DALC_GetGST_FilingStatus", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_GSTINStatus_DALC_GetGST_FilingStatus(ref webexception);
                 return result;
             }
             public static DataSet GetGST_FilingStatusDeatils(GetRemotClassObject remoteClient, byte[] gstin, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { gstin, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTINStatus_DALCFilingStatusDeatils", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_GSTINStatus_DALCFilingStatusDeatils(gstin, ref webexception);
                 return result;
             }
             public static DataSet GetGST_GSTINStatusByGSTIN(GetRemotClassObject remoteClient, string SearchGSTIN, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { SearchGSTIN, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTINStatus_DALC_GetGST_GSTINStatusByGSTIN", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_GSTINStatus_DALC_GetGST_GSTINStatusByGSTIN(SearchGSTIN, ref webexception);
                 return result;
             }
             public static byte[] GstBLL_GetDataSearchBulk(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GstRemote_GetDataSearchBulk", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                byte[] result = remoteClient.GstRemote_GetDataSearchBulk(ref webexception);
                 return result;
             }
             public static bool DeleteSearchData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_GSTINStatus_DeleteSearchData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                bool result = remoteClient.GST_GSTINStatus_DeleteSearchData(ref webexception);
                 return result;
             }
         }

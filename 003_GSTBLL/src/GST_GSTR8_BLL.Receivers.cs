@@ -17,17 +17,13 @@ namespace GSTBLL
             public static bool InsertGST_GSTR8(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_GSTR8_DALC", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_GSTR8_DALC(bData, ref webexception);
                 return result;
             }
             public static DataSet GetSectionWiseDetailsForCurrentMonth(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTR8_DALC_GetCurrentMonthData", args);
-                webexception = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GST_GSTR8_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
         }

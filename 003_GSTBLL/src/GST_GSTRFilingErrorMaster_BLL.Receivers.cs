@@ -21,18 +21,14 @@ namespace GSTBLL
             public static bool InsertGST_GSTRFilingErrorMaster(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_GSTRFilingErrorMaster_DALC_InsertGST_GSTRFilingErrorMaster", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_GSTRFilingErrorMaster_DALC_InsertGST_GSTRFilingErrorMaster(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetGSTRFilingErrorList(GetRemotClassObject remoteClient, double GSTRFillingStatusID, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { GSTRFillingStatusID, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTRFilingErrorMaster_DALC_GetGSTRFilingErrorList", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_GSTRFilingErrorMaster_DALC_GetGSTRFilingErrorList(GSTRFillingStatusID, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

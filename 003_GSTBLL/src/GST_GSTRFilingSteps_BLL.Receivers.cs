@@ -16,49 +16,37 @@ namespace GSTBLL
             public static bool InsertGST_GSTRFilingSteps(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_GSTRFilingSteps_DALC_InsertGST_GSTRFilingSteps", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_GSTRFilingSteps_DALC_InsertGST_GSTRFilingSteps(bData, ref webexception);
                 return result;
             }
             public static DataSet GetGST_GSTFillingStep(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, int MonthId, int Fyear, string ReturnType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AsseesseID, PremiseID, MonthId, Fyear, ReturnType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStep", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStep(AsseesseID, PremiseID, MonthId, Fyear, ReturnType, ref webexception);
                 return result;
             }
             public static DataSet GetGST_GSTFillingStepall(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AsseesseID, PremiseID, MonthId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepall", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepall(AsseesseID, PremiseID, MonthId, Fyear, ref webexception);
                 return result;
             }
             public static DataSet GST_GSTFillingStepallQtrly(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, int MonthId, int Fyear, int monthidQuterly, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AsseesseID, PremiseID, MonthId, Fyear, monthidQuterly, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepallQtrly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepallQtrly(AsseesseID, PremiseID, MonthId, Fyear, monthidQuterly, ref webexception);
                 return result;
             }
             public static DataSet GST_GSTFillingStepYearly(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AsseesseID, PremiseID, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepYearly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepYearly(AsseesseID, PremiseID, Fyear, ref webexception);
                 return result;
             }
             public static DataSet GetGST_GSTFillingLastFive(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, string Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AsseesseID, PremiseID, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTRFilingSteps_DALC_GetGST_GSTFillingLastFive", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingLastFive(AsseesseID, PremiseID, Fyear, ref webexception);
                 return result;
             }
             public static DataSet GetGST_GSTFillingStepALL(GetRemotClassObject remoteClient, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)

@@ -21,18 +21,14 @@ namespace GSTBLL
             public static bool InsertGST_GstRegistration(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GstRegistration_InsertGST_GstRegistration", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GstRegistration_InsertGST_GstRegistration(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetGstRegistration(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GstRegistration_GetDataRegistrationlist", args);
-                e = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GstRegistration_GetDataRegistrationlist(Assesseeid, PremiseId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

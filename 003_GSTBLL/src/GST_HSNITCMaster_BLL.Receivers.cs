@@ -25,9 +25,7 @@ namespace GSTBLL
             public static DataSet GetHSNITCDetails(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_HSNITCMaster_DALC_GetReturnDetails", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GST_HSNITCMaster_DALC_GetReturnDetails(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

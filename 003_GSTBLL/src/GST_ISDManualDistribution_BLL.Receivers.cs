@@ -16,9 +16,7 @@ namespace GSTBLL
             public static bool InsertISD_MDistribution(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ISDManualDistribution_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ISDManualDistribution_DALC_Insert(bData, ref webexception);
                 return result;
             }
         }
@@ -27,9 +25,7 @@ namespace GSTBLL
             public static DataSet GetISD_CurrentData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsEligible, int DocType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, IsEligible, DocType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ISDManualDistribution_DALC_GetCurrentMonthData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.GST_ISDManualDistribution_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, IsEligible, DocType, ref webexception);
                 return result;
             }
         }

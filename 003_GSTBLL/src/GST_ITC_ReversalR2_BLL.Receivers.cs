@@ -24,9 +24,7 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ITC_ReversalR2_DALC_Insert", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_ITC_ReversalR2_DALC_Insert(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -11,14 +11,12 @@ namespace GSTBLL
         {
             public static int Open(GetRemotClassObject remoteClient, string conString, AcctPkgDatabaseType acctPkgDatabaseType)
             {
-                object[] args = new object[] { conString, acctPkgDatabaseType };
-                int result = RemoteByName.Call<int>(remoteClient, "OpenConnectionForAccPkg", args);
+                int result = remoteClient.OpenConnectionForAccPkg(conString, acctPkgDatabaseType);
                 return result;
             }
             public static DataSet GetDataFromAccPkg(GetRemotClassObject remoteClient, string conString, AcctPkgDatabaseType acctPkgDatabaseType, string query)
             {
-                object[] args = new object[] { conString, acctPkgDatabaseType, query };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDataFromAccPkg", args);
+                DataSet result = remoteClient.GetDataFromAccPkg(conString, acctPkgDatabaseType, query);
                 return result;
             }
         }

@@ -24,18 +24,14 @@ namespace GSTBLL
             public static bool InsertImportFromTallyRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTImportFromTally_DALC_ImportFromTallyRegister", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GSTImportFromTally_DALC_ImportFromTallyRegister(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetImportFromTallyData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetImportFromTallyData", args);
-                e = (WebtelException.WebtelException)args[2];
+                DataSet result = remoteClient.DALC_GetImportFromTallyData(AssesseeId, PremiseId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

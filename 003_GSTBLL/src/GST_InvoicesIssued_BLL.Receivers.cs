@@ -24,36 +24,28 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_InvoicesIssued_DALC_InsertGST_InvoicesIssued", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_InvoicesIssued_DALC_InsertGST_InvoicesIssued(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool UpdateInvoiceIssued(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "InvoicesIssued_DALC_updateInvoicesIssued", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.InvoicesIssued_DALC_updateInvoicesIssued(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool DeleteInvoiceIssued(GetRemotClassObject remoteClient, double ID, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { ID, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "InvoicesIssued_DALC_DeleteInvoicesIssued", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.InvoicesIssued_DALC_DeleteInvoicesIssued(ID, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetInvoiceIssuedData(GetRemotClassObject remoteClient, double AssesseeID, double PremiseID, double FYear, double MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeID, PremiseID, FYear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_InvoicesIssued_DALC_GetDataGST_InvoicesIssuedListByAssesseeIDPremiseIDFYear", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.GST_InvoicesIssued_DALC_GetDataGST_InvoicesIssuedListByAssesseeIDPremiseIDFYear(AssesseeID, PremiseID, FYear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -69,27 +61,21 @@ namespace GSTBLL
             public static bool IsSavedQtrly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "InvoicesIssued_DALC_IsSavedQtrly", args);
-                e = (WebtelException.WebtelException)args[4];
+                bool result = remoteClient.InvoicesIssued_DALC_IsSavedQtrly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetDataQtrly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, string MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "InvoicesIssued_DALC_GetDataQtrly", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.InvoicesIssued_DALC_GetDataQtrly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetGSTR1Data(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "InvoicesIssued_DALC_GetGSTR1Data", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.InvoicesIssued_DALC_GetGSTR1Data(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -15,16 +15,12 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Insert_MappedState", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.Insert_MappedState(bData, ref webexception);
                 return result;
             }
             public static DataSet get_Mapped_States(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_MappedStates", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_MappedStates(ref webexception);
                 return result;
             }
         }

@@ -15,23 +15,17 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_NilData_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_NilData_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static DataSet get_Nil_Data_ByAssesseePremiseFinYear(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_NilData_DALC_GetCurrentMonthData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_NilData_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static DataSet get_Nil_Data_GSTR1Report(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int MonthIdL, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, MonthIdL, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_NilData_DALC_GetNilDataForGSTR1Report", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.GST_NilData_DALC_GetNilDataForGSTR1Report(AssesseeId, PremiseId, Fyear, MonthId, MonthIdL, ref webexception);
                 return result;
             }
         }

@@ -15,23 +15,17 @@ namespace GSTBLL
         {
             public static bool InsertGST_OpeningBalance(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_OPENINGBAL_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_OPENINGBAL_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static bool UpdateGST_OpeningBalance(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_OPENINGBAL_DALC_Update", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_OPENINGBAL_DALC_Update(bData, ref webexception);
                 return result;
             }
             public static DataSet get_GST_OpBa_By_AsseseeId_PremisesId_FinYearId_MonthId(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_OPENINGBAL_DALC_GetOpeningBal", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_OPENINGBAL_DALC_GetOpeningBal(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
                 return result;
             }
         }

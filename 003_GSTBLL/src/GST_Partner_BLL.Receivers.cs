@@ -15,30 +15,22 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_Partner_DALC_InsertGST_Partner", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_Partner_DALC_InsertGST_Partner(bData, ref webexception);
                 return result;
             }
             public static bool DeleteByAsseseeIdPremiseId(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_Partner_DALC_DeleteByAsseseeIdPremiseId", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.GST_Partner_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref webexception);
                 return result;
             }
             public static bool DeleteByAsseseeIdPremiseIdKMPId(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, double KMPId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, KMPId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_Partner_DALC_DeleteByAsseseeIdPremiseIdKMPId", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                bool result = remoteClient.GST_Partner_DALC_DeleteByAsseseeIdPremiseIdKMPId(Assesseeid, PremiseId, KMPId, ref webexception);
                 return result;
             }
             public static DataSet GetGSTPartnerList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_Partner_DALC_GetDataGST_PartnerList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_Partner_DALC_GetDataGST_PartnerList(AssesseeId, PremiseId, ref webexception);
                 return result;
             }
         }

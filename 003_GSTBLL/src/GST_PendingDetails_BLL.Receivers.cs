@@ -15,9 +15,7 @@ namespace GSTBLL
         {
             public static bool InsertPendingMaster(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PendingMaster_DALC_InsertPending", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_PendingMaster_DALC_InsertPending(bData, ref webexception);
                 return result;
             }
         }
@@ -25,9 +23,7 @@ namespace GSTBLL
         {
             public static DataSet get_PendingDetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPendingDetailsData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.DALC_GetPendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
                 return result;
             }
             public static void delete_DetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
@@ -41,9 +37,7 @@ namespace GSTBLL
         {
             public static DataSet check_PendingDetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_ChkPendingDetailsData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.DALC_ChkPendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
                 return result;
             }
         }

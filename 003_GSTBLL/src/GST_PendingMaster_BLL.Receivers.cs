@@ -15,23 +15,17 @@ namespace GSTBLL
         {
             public static bool InsertPendingMaster(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PendingMaster_DALC_InsertPending", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_PendingMaster_DALC_InsertPending(bData, ref webexception);
                 return result;
             }
             public static DataSet get_PendingMaster_Data(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPendingMasterData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.DALC_GetPendingMasterData(AssesseeId, PremiseId, fyear, ref webexception);
                 return result;
             }
             public static void delete_PendingMasterData(GetRemotClassObject remoteClient, double MasterId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { MasterId, webexception };
-                RemoteByName.Call<object>(remoteClient, "DALC_DeletePendingMasterData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                remoteClient.DALC_DeletePendingMasterData(MasterId, ref webexception);
             }
         }
     }

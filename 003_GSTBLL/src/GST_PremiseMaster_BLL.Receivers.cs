@@ -16,156 +16,118 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_PremiseMaster_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static bool Update(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_Update", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_PremiseMaster_DALC_Update(bData, ref webexception);
                 return result;
             }
             public static bool SP_GST_ClearMailDetails(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_ClearMailDetails", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                bool result = remoteClient.GST_PremiseMaster_DALC_ClearMailDetails(ref webexception);
                 return result;
             }
             public static bool SP_GST_ClearMailDetailsByGSTIN(GetRemotClassObject remoteClient, string GSTIN, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { GSTIN, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_ClearMailDetailsByGSTIN", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_PremiseMaster_DALC_ClearMailDetailsByGSTIN(GSTIN, ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetAccountPkg(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GetAccountPkg", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_GetAccountPkg(ref webexception);
                 return result;
             }
             public static int SP_GST_GetAllPremiseCount(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                int result = RemoteByName.Call<int>(remoteClient, "GST_CompanyMaster_DALC_GetAllPremiseCount", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                int result = remoteClient.GST_CompanyMaster_DALC_GetAllPremiseCount(ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetAllPremiseList(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetAllPremiseList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetAllPremiseList(ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetAllPremiseList(GetRemotClassObject remoteClient, double AssesseeId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetAllPremiseList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetAllPremiseList(AssesseeId, ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetAllUnitCode(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetAllUnitCode", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetAllUnitCode(ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetAssignedPremises(GetRemotClassObject remoteClient, long UserId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { UserId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetAssigedPremiseList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetAssigedPremiseList(UserId, ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetData_ByPremiseMasterId(GetRemotClassObject remoteClient, double prmId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { prmId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDataGST_ByPremiseMasterId_DALC", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GetDataGST_ByPremiseMasterId_DALC(prmId, ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetMailPremiseByGSTIN(GetRemotClassObject remoteClient, string GSTIN, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { GSTIN, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetMailPremiseByGSTIN", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetMailPremiseByGSTIN(GSTIN, ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetMailPremiseList(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetMailPremiseList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetMailPremiseList(ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetPremiseDataByBusVirticalCode(GetRemotClassObject remoteClient, string BusVirticalCode, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { BusVirticalCode, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetPremiseDataByBusVirticalCode", args);
-                e = (WebtelException.WebtelException)args[1];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetPremiseDataByBusVirticalCode(BusVirticalCode, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet SP_GST_GetPremiseDataByGSTIN(GetRemotClassObject remoteClient, string GSTIN, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { GSTIN, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetPremiseDataByGSTIN", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetPremiseDataByGSTIN(GSTIN, ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetPremiseDataByGSTINForAPI(GetRemotClassObject remoteClient, string GSTIN, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { GSTIN, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetPremiseDataByGSTINForAPI", args);
-                e = (WebtelException.WebtelException)args[1];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetPremiseDataByGSTINForAPI(GSTIN, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet SP_GST_GetPremiseListForDashboard(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetPremiseListForDashboard", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetPremiseListForDashboard(ref webexception);
                 return result;
             }
             public static DataSet SP_GST_GetUnitCode(GetRemotClassObject remoteClient, long PremiseId, long userCode, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { PremiseId, userCode, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetUnitCode", args);
-                e = (WebtelException.WebtelException)args[2];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetUnitCode(PremiseId, userCode, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet SP_GST_GetUnitCode_SingleUser(GetRemotClassObject remoteClient, long PremiseId, long userCode, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { PremiseId, userCode, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetUnitCode_SingleUser", args);
-                e = (WebtelException.WebtelException)args[2];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetUnitCode_SingleUser(PremiseId, userCode, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -192,50 +154,38 @@ namespace GSTBLL
             public static bool SP_GST_IsGstinBlankMoreThenOne(GetRemotClassObject remoteClient, double AssesseeId, string StateCode, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, StateCode, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_IsGstinBlankMoreThenOneSameState", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.GST_CompanyMaster_DALC_IsGstinBlankMoreThenOneSameState(AssesseeId, StateCode, ref webexception);
                 return result;
             }
             public static DataSet SP_GST_PortalGetAllPremiseList(GetRemotClassObject remoteClient, long userID, int userType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { userID, userType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetAllPremiseListforViewreturn", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_PremiseMaster_DALC_GetAllPremiseListforViewreturn(userID, userType, ref webexception);
                 return result;
             }
             public static bool SP_GST_PremiseExists(GetRemotClassObject remoteClient, string gstin, int assessessid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { gstin, assessessid, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PremiseExists", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.PremiseExists(gstin, assessessid, ref webexception);
                 return result;
             }
             public static bool SP_GST_UpdateDelFlag(GetRemotClassObject remoteClient, long BusinessVerticalId, int DelFlag, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { BusinessVerticalId, DelFlag, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_UpdateDelFlag", args);
-                e = (WebtelException.WebtelException)args[2];
+                bool result = remoteClient.GST_PremiseMaster_DALC_UpdateDelFlag(BusinessVerticalId, DelFlag, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool SP_GST_UpdateMailDetails(GetRemotClassObject remoteClient, string GSTNNO, string MailID, string Password, string MailServer, string SSL, string PORT, string ServiceType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { GSTNNO, MailID, Password, MailServer, SSL, PORT, ServiceType, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_UpdateMailDetails", args);
-                webexception = (BrasatiaException.BrasatiaException)args[7];
+                bool result = remoteClient.GST_PremiseMaster_DALC_UpdateMailDetails(GSTNNO, MailID, Password, MailServer, SSL, PORT, ServiceType, ref webexception);
                 return result;
             }
             public static bool SP_UpdateAPIFlag(GetRemotClassObject remoteClient, long BusinessVerticalId, string APIFlag, string APIENABLEDATE, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { BusinessVerticalId, APIFlag, APIENABLEDATE, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_UpdateAPIFlag", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                bool result = remoteClient.GST_PremiseMaster_DALC_UpdateAPIFlag(BusinessVerticalId, APIFlag, APIENABLEDATE, ref webexception);
                 return result;
             }
             public static System.Data.DataSet SP_GST_GetPremiseYearView(GetRemotClassObject remoteClient, long Aseesseeid, long Premiseid, out BrasatiaException.BrasatiaException webexception)

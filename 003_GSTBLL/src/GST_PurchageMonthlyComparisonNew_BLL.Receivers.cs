@@ -8,29 +8,10 @@ namespace GSTBLL
 {
     /// <summary>
     /// The record builders, captions and server receivers of GST_PurchageMonthlyComparisonNew_BLL,
-    /// joined to the server object's members (called by name where the facade piece is not built
-    /// yet).
+    /// joined to the server object's members.
     /// </summary>
     public partial class GST_PurchageMonthlyComparisonNew_BLL
     {
-        /// <summary>A server member that fills a BrasatiaException: a fresh one goes in at exAt and comes back as the WebtelException.</summary>
-        static T CallBrasatia<T>(GetRemotClassObject remoteClient, string member, object[] args, int exAt, ref WebtelException.WebtelException webexception)
-        {
-            args[exAt] = new BrasatiaException.BrasatiaException();
-            T result = RemoteByName.Call<T>(remoteClient, member, args);
-            webexception = (WebtelException.WebtelException)args[exAt];
-            return result;
-        }
-
-        /// <summary>A server member that fills a WebtelException: the carrier goes in at exAt and comes back from there.</summary>
-        static T CallWebtel<T>(GetRemotClassObject remoteClient, string member, object[] args, int exAt, ref WebtelException.WebtelException webexception)
-        {
-            args[exAt] = webexception;
-            T result = RemoteByName.Call<T>(remoteClient, member, args);
-            webexception = (WebtelException.WebtelException)args[exAt];
-            return result;
-        }
-
         /// <summary>
         /// The captions of this class's error dialogs. The encoded table is not part of this source;
         /// this loader exists only so that its callers compile. Its captions answer null (default):
@@ -209,28 +190,40 @@ namespace GSTBLL
         {
             public static bool InsertRecord(GetRemotClassObject remoteClient, List<EntityPChild> records, ref WebtelException.WebtelException webexception)
             {
-                return CallBrasatia<bool>(remoteClient, "GST2APurchageRegisterMaster_DALC_Insert", new object[] { records, null }, 1, ref webexception);
+                BrasatiaException.BrasatiaException b = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST2APurchageRegisterMaster_DALC_Insert(records, ref b);
+                webexception = b;
+                return result;
             }
         }
         static class PurchaseRegisterBytesSaver
         {
             public static bool InsertRecord(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                return CallBrasatia<bool>(remoteClient, "PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster", new object[] { bData, null }, 1, ref webexception);
+                BrasatiaException.BrasatiaException b = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref b);
+                webexception = b;
+                return result;
             }
         }
         static class PurchaseRegisterDeleter
         {
             public static bool DeleteRecords(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                return CallBrasatia<bool>(remoteClient, "PurchaseRegisterMaster_DALC_DeletePurchaseRegister", new object[] { bData, null }, 1, ref webexception);
+                BrasatiaException.BrasatiaException b = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.PurchaseRegisterMaster_DALC_DeletePurchaseRegister(bData, ref b);
+                webexception = b;
+                return result;
             }
         }
         static class Marker155
         {
             public static bool DeleteAll(GetRemotClassObject remoteClient, ref WebtelException.WebtelException webexception)
             {
-                return CallBrasatia<bool>(remoteClient, "PurchageRegisterMaster_DALC_DeletePurchageRegister", new object[] { null }, 0, ref webexception);
+                BrasatiaException.BrasatiaException b = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.PurchageRegisterMaster_DALC_DeletePurchageRegister(ref b);
+                webexception = b;
+                return result;
             }
         }
         static class Marker217
@@ -279,28 +272,28 @@ namespace GSTBLL
         {
             public static bool InsertRecord(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                return CallWebtel<bool>(remoteClient, "CrDbPurchase_DALC_InsertCrDbNote", new object[] { bData, null }, 1, ref webexception);
+                return remoteClient.CrDbPurchase_DALC_InsertCrDbNote(bData, ref webexception);
             }
         }
         static class Marker073
         {
             public static bool DeleteAll(GetRemotClassObject remoteClient, ref WebtelException.WebtelException webexception)
             {
-                return CallWebtel<bool>(remoteClient, "CrDbPurchase_DALC_DeleteCrDbNote", new object[] { null }, 0, ref webexception);
+                return remoteClient.CrDbPurchase_DALC_DeleteCrDbNote(ref webexception);
             }
         }
         static class Holder061
         {
             public static DataSet GetData(GetRemotClassObject remoteClient, long InvoiceId, ref WebtelException.WebtelException webexception)
             {
-                return CallWebtel<DataSet>(remoteClient, "DALC_GetPurchaseDrCrData", new object[] { InvoiceId, null }, 1, ref webexception);
+                return remoteClient.DALC_GetPurchaseDrCrData(InvoiceId, ref webexception);
             }
         }
         static class Marker197
         {
             public static DataSet getListPCmpMDb(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int IsISD, ref WebtelException.WebtelException webexception)
             {
-                return CallWebtel<DataSet>(remoteClient, "DALC_GetGSTR2ADrCrListForApproval", new object[] { AssesseeId, PremiseId, Fyear, Monthid, IsISD, null }, 5, ref webexception);
+                return remoteClient.DALC_GetGSTR2ADrCrListForApproval(AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref webexception);
             }
         }
         static class Holder019
@@ -327,7 +320,7 @@ namespace GSTBLL
         {
             public static bool ModifyRecord(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                return CallWebtel<bool>(remoteClient, "CrDbPurchase_DALC_UpdateCrDbNote", new object[] { bData, null }, 1, ref webexception);
+                return remoteClient.CrDbPurchase_DALC_UpdateCrDbNote(bData, ref webexception);
             }
         }
         static class Holder195
@@ -344,7 +337,7 @@ namespace GSTBLL
         {
             public static bool GetCFSData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, ref WebtelException.WebtelException webexception)
             {
-                return CallWebtel<bool>(remoteClient, "GST_DbCrPurchase_DALC_GetCFSData", new object[] { AssesseeId, PremiseId, Fyear, Monthid, null }, 4, ref webexception);
+                return remoteClient.GST_DbCrPurchase_DALC_GetCFSData(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
             }
         }
 

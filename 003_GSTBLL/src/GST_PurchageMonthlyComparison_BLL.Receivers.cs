@@ -9,29 +9,10 @@ namespace GSTBLL
 {
     /// <summary>
     /// The record builders, dialogs and server receivers of GST_PurchageMonthlyComparison_BLL,
-    /// joined to the business layer's helpers and to the server object's members (called by name
-    /// where the facade piece is not built yet).
+    /// joined to the business layer's helpers and to the server object's members.
     /// </summary>
     public partial class GST_PurchageMonthlyComparison_BLL
     {
-        /// <summary>A server member that fills a BrasatiaException: the carrier goes in at exAt and comes back from there.</summary>
-        static T CallBrasatia<T>(GetRemotClassObject remoteClient, string member, object[] args, int exAt, ref BrasatiaException.BrasatiaException webexception)
-        {
-            args[exAt] = webexception;
-            T result = RemoteByName.Call<T>(remoteClient, member, args);
-            webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[exAt]);
-            return result;
-        }
-
-        /// <summary>A server member that fills a WebtelException: its carrier is handed back as a BrasatiaException.</summary>
-        static T CallWebtel<T>(GetRemotClassObject remoteClient, string member, object[] args, int exAt, ref BrasatiaException.BrasatiaException webexception)
-        {
-            args[exAt] = new WebtelException.WebtelException();
-            T result = RemoteByName.Call<T>(remoteClient, member, args);
-            webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[exAt]);
-            return result;
-        }
-
         /// <summary>The database kinds, counts and dialogs of this class.</summary>
         static class Constant
         {
@@ -152,19 +133,19 @@ namespace GSTBLL
             // ---- purchase register (2A) ----
             public static bool InsertGSTPurchaseRegisteredInvoice(GetRemotClassObject remoteClient, List<EntityPChild> records, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallBrasatia<bool>(remoteClient, "GST2APurchageRegisterMaster_DALC_Insert", new object[] { records, null }, 1, ref webexception);
+                return remoteClient.GST2APurchageRegisterMaster_DALC_Insert(records, ref webexception);
             }
             public static bool InsertGSTPurchaseRegisteredInvoice(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallBrasatia<bool>(remoteClient, "PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster", new object[] { bData, null }, 1, ref webexception);
+                return remoteClient.PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
             }
             public static bool DeleteGST2PurchageRegisteredInvoice(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallBrasatia<bool>(remoteClient, "PurchaseRegisterMaster_DALC_DeletePurchaseRegister", new object[] { bData, null }, 1, ref webexception);
+                return remoteClient.PurchaseRegisterMaster_DALC_DeletePurchaseRegister(bData, ref webexception);
             }
             public static bool DeletePurchageRegister(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallBrasatia<bool>(remoteClient, "PurchageRegisterMaster_DALC_DeletePurchageRegister", new object[] { null }, 0, ref webexception);
+                return remoteClient.PurchageRegisterMaster_DALC_DeletePurchageRegister(ref webexception);
             }
             public static DataSet GetPurchageRegisteredInvoiceForApproval(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, int Carry2AData, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -186,19 +167,31 @@ namespace GSTBLL
             // ---- 2A debit/credit notes ----
             public static bool GetInsertDbCrPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallWebtel<bool>(remoteClient, "CrDbPurchase_DALC_InsertCrDbNote", new object[] { bData, null }, 1, ref webexception);
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                bool result = remoteClient.CrDbPurchase_DALC_InsertCrDbNote(bData, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
+                return result;
             }
             public static bool DeleteDebitCreditNoteRegister(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallWebtel<bool>(remoteClient, "CrDbPurchase_DALC_DeleteCrDbNote", new object[] { null }, 0, ref webexception);
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                bool result = remoteClient.CrDbPurchase_DALC_DeleteCrDbNote(ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
+                return result;
             }
             public static DataSet GetGSTPurchageDrCrData(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallWebtel<DataSet>(remoteClient, "DALC_GetPurchaseDrCrData", new object[] { InvoiceId, null }, 1, ref webexception);
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                DataSet result = remoteClient.DALC_GetPurchaseDrCrData(InvoiceId, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
+                return result;
             }
             public static DataSet GetGSTR2ADbCrList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallWebtel<DataSet>(remoteClient, "DALC_GetGSTR2ADrCrListForApproval", new object[] { AssesseeId, PremiseId, Fyear, Monthid, IsISD, null }, 5, ref webexception);
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                DataSet result = remoteClient.DALC_GetGSTR2ADrCrListForApproval(AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
+                return result;
             }
             public static DataSet GetGSTR2ADbCrListForApproval(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int formType, int IsISD, int Carry2AData, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -214,7 +207,10 @@ namespace GSTBLL
             }
             public static bool UpdateDbCrPurchaseRegisteredInvoice(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallWebtel<bool>(remoteClient, "CrDbPurchase_DALC_UpdateCrDbNote", new object[] { bData, null }, 1, ref webexception);
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                bool result = remoteClient.CrDbPurchase_DALC_UpdateCrDbNote(bData, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
+                return result;
             }
             public static DataSet GetGSTR2ASettledNotes(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -222,7 +218,10 @@ namespace GSTBLL
             }
             public static bool GetCFSData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
             {
-                return CallWebtel<bool>(remoteClient, "GST_DbCrPurchase_DALC_GetCFSData", new object[] { AssesseeId, PremiseId, Fyear, Monthid, null }, 4, ref webexception);
+                WebtelException.WebtelException w = new WebtelException.WebtelException();
+                bool result = remoteClient.GST_DbCrPurchase_DALC_GetCFSData(AssesseeId, PremiseId, Fyear, Monthid, ref w);
+                webexception = ExceptionCarrier.AsBrasatia(w);
+                return result;
             }
 
             // ---- GSTR-2 debit/credit notes ----

@@ -142,107 +142,77 @@ namespace GSTBLL
         {
             public static bool CDPDSave(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
                 return result;
             }
             public static bool FDDClientPDSave(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
                 return result;
             }
             public static bool UpdateTransactions(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PurchageRegisterMaster_DALC_UpdatePurchaseRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.PurchageRegisterMaster_DALC_UpdatePurchaseRegister(bData, ref webexception);
                 return result;
             }
             public static bool DeleteTransactions(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PurchaseRegisterMaster_DALC_DeletePurchaseRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.PurchaseRegisterMaster_DALC_DeletePurchaseRegister(bData, ref webexception);
                 return result;
             }
             public static bool DeleteTransactionsCons(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PurchageRegisterMaster_DALC_DeletePurchageRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                bool result = remoteClient.PurchageRegisterMaster_DALC_DeletePurchageRegister(ref webexception);
                 return result;
             }
             public static DataSet GetPD(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { InvoiceId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchageInvoiceData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.DALC_GetPurchageInvoiceData(InvoiceId, ref webexception);
                 return result;
             }
             public static DataSet GetInvoiceDatPurcahse2A(GetRemotClassObject remoteClient, long _AsseesseID, long _PremiseID, int _MonthId, int _Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { _AsseesseID, _PremiseID, _MonthId, _Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchageInvoiceData2A", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.DALC_GetPurchageInvoiceData2A(_AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
                 return result;
             }
             public static bool Check2AInvoiceexist(GetRemotClassObject remoteClient, double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AsseseeId, Premiseid, Fyear, Monthid, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Check2AInvoiceexist", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                bool result = remoteClient.Check2AInvoiceexist(AsseseeId, Premiseid, Fyear, Monthid, ref webexception);
                 return result;
             }
             public static DataSet GetInvoiceList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2GetInvoiceList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GSTR2GetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static DataSet GetInvoiceListForApproval(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, webexception };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GSTR2GetInvoiceListForApproval", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                byte[] result = remoteClient.GSTR2GetInvoiceListForApproval(AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, ref webexception);
                 return Multiplicites.GetDataSetFromByte(result);
             }
             public static DataSet GetGSTR2ASettledInvoices(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2AGetSettledInvoices", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.GSTR2AGetSettledInvoices(AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, ref webexception);
                 return result;
             }
             public static DataSet GetPartyWithInvoice(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, GSTUtility.TransactionType obj_TransType, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, obj_TransType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetPartyWithInvoice", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetPartyWithInvoice(AssesseeId, PremiseId, Fyear, MonthId, obj_TransType, ref webexception);
                 return result;
             }
             public static DataSet GetUnMappedPartyWithInvoice(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, GSTUtility.TransactionType obj_TransactionType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, obj_TransactionType, IsISD, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetUnMappedPartyWithInvoice", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetUnMappedPartyWithInvoice(AssesseeId, PremiseId, Fyear, MonthId, obj_TransactionType, IsISD, ref webexception);
                 return result;
             }
             public static DataSet GetUnMappedVendors(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetUnMappedParty", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetUnMappedParty(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static DataSet GetDataInvoiceslistCons(GetRemotClassObject remoteClient, int filtertype, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { filtertype, AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "PurchageRegisterMaster_DALC_GetInvoicelistCons", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                byte[] result = remoteClient.PurchageRegisterMaster_DALC_GetInvoicelistCons(filtertype, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return Multiplicites.GetDataSetFromByte(result);
             }
             public static DataSet GetDataInvoiceslistConsRatewise(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
@@ -251,9 +221,7 @@ namespace GSTBLL
             }
             public static DataSet GetVendorStatus(GetRemotClassObject remoteClient, long AssesseeID, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeID, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetVendorStatusData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetVendorStatusData(AssesseeID, PremiseId, Fyear, ref webexception);
                 return result;
             }
         }
@@ -262,16 +230,12 @@ namespace GSTBLL
         {
             public static bool GetCFSData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, GSTUtility.TransactionType obj_TransactionType, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PurchaseRegisterMaster_DALC_GetCFSData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                bool result = remoteClient.GST_PurchaseRegisterMaster_DALC_GetCFSData(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref webexception);
                 return result;
             }
             public static bool GetSNOData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, GSTUtility.TransactionType obj_TransactionType, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PurchaseRegisterMaster_DALC_GetSNOData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                bool result = remoteClient.GST_PurchaseRegisterMaster_DALC_GetSNOData(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref webexception);
                 return result;
             }
         }
@@ -280,30 +244,22 @@ namespace GSTBLL
         {
             public static DataSet GetAnnualData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy(Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
                 return result;
             }
             public static DataSet GetPremiseName(GetRemotClassObject remoteClient, long Assesseeid, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetRemote_PremiseName", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GetRemote_PremiseName(Assesseeid, ref webexception);
                 return result;
             }
             public static DataSet GetAnnualDataNew(GetRemotClassObject remoteClient, int Module, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy2A", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy2A(Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
                 return result;
             }
             public static DataSet GetAnnualIMPGData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualyIMPG", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualyIMPG(Assesseeid, PremiseId, Fyear, ref webexception);
                 return result;
             }
             public static DataSet GetAnnualIMPGSEZData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
@@ -319,9 +275,7 @@ namespace GSTBLL
         {
             public static DataSet GetAnnualData_4(GetRemotClassObject remoteClient, int Module, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR_4ADataAnnualy2A", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR_4ADataAnnualy2A(Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
                 return result;
             }
         }
@@ -330,9 +284,7 @@ namespace GSTBLL
         {
             public static DataSet GetGSTR3BValData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, string StateCode, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, StateCode, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR3BValidationData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR3BValidationData(Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
                 return result;
             }
         }
@@ -352,23 +304,17 @@ namespace GSTBLL
         {
             public static DataSet CheckGSTR2ATrans(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_CheckGSTR2ATrans", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATrans(Assesseeid, PremiseId, Fyear, ref webexception);
                 return result;
             }
             public static DataSet CheckGSTR2ATransMonthly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 return result;
             }
             public static DataSet CheckGSTR2ATransMonthly(GetRemotClassObject remoteClient, int Fyear, int MonthId, int formType, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, formType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly(Fyear, MonthId, formType, ref webexception);
                 return result;
             }
             public static DataSet Check202001Data(GetRemotClassObject remoteClient)
@@ -386,9 +332,7 @@ namespace GSTBLL
         {
             public static DataSet GetDownloadedMonthList(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchaseRegisterMaster_DALC_GetDownloadedCDNRmonthList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.PurchaseRegisterMaster_DALC_GetDownloadedCDNRmonthList(AssesseeId, PremiseId, Fyear, ref webexception);
                 return result;
             }
         }
@@ -397,9 +341,7 @@ namespace GSTBLL
         {
             public static DataSet GetDataByTransType(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, AL, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchaseRegisterMaster_DALC_GetDataSet", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                DataSet result = remoteClient.PurchaseRegisterMaster_DALC_GetDataSet(AssesseeId, PremiseId, Fyear, MonthId, AL, ref webexception);
                 return result;
             }
         }

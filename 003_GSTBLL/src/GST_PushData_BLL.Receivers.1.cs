@@ -244,9 +244,8 @@ namespace GSTBLL
 			public static DataSet DownloadStateMasterTable_GSTR1(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
 			{
 				WebtelException.WebtelException e = new WebtelException.WebtelException();
-				object[] args = new object[] { e };
-				DataSet result = RemoteByName.Call<DataSet>(remoteClient, "TemplateUtility_DALC_GetStateData", args);
-				webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[0]);
+				DataSet result = remoteClient.TemplateUtility_DALC_GetStateData(ref e);
+				webexception = ExceptionCarrier.AsBrasatia(e);
 				return result;
 			}
 		}

@@ -16,25 +16,19 @@ namespace GSTBLL
             public static bool GST_ReclaimITCReverseCompute_Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ReclaimITCReverseCompute_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ReclaimITCReverseCompute_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static bool GST_ReclaimITCReverseCompute_Update(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ReclaimITCReverseCompute_DALC_Update", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ReclaimITCReverseCompute_DALC_Update(bData, ref webexception);
                 return result;
             }
             public static DataSet GST_ReclaimITCReverseCompute_Select(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ReclaimITCReverseCompute_DALC_GetReclaimITCReverseCompute", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_ReclaimITCReverseCompute_DALC_GetReclaimITCReverseCompute(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
                 return result;
             }
         }

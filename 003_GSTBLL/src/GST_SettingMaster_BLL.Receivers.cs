@@ -16,54 +16,42 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_SettingMaster_DALC_InsertGST_SettingMaster", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_SettingMaster_DALC_InsertGST_SettingMaster(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetSingleOrAllSettingMasterList(GetRemotClassObject remoteClient, long pmb_AssessId, long pmb_PremiseId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { pmb_AssessId, pmb_PremiseId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_SettingMaster_DALC_GetDataGST_SettingMasterList", args);
-                e = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_SettingMaster_DALC_GetDataGST_SettingMasterList(pmb_AssessId, pmb_PremiseId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet SelectWhere(GetRemotClassObject remoteClient, long FromDate, long ToDate, int Fyear, int MonthId, long AssesseeId, long PremiseId, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { FromDate, ToDate, Fyear, MonthId, AssesseeId, PremiseId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "SettingMaster_DALC_LoadSettingsLogData", args);
-                e = (BrasatiaException.BrasatiaException)args[6];
+                DataSet result = remoteClient.SettingMaster_DALC_LoadSettingsLogData(FromDate, ToDate, Fyear, MonthId, AssesseeId, PremiseId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool ExecuteQuery(GetRemotClassObject remoteClient, ArrayList AL, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AL, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_SettingMaster_DALC_ExecuteQuery", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_SettingMaster_DALC_ExecuteQuery(AL, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static bool ExecuteDuplicateQuery(GetRemotClassObject remoteClient, ArrayList AL, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AL, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_SettingMaster_DALC_ExecuteDuplicateQuery", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_SettingMaster_DALC_ExecuteDuplicateQuery(AL, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetDataSet(GetRemotClassObject remoteClient, ArrayList AL, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AL, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_SettingMaster_DALC_GetDataSet", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.GST_SettingMaster_DALC_GetDataSet(AL, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -73,18 +61,14 @@ namespace GSTBLL
             public static DataSet Get_PSActionStatus(GetRemotClassObject remoteClient, long pmb_AssessId, long pmb_PremiseId, int RetPrd, int IsForm2A2B, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { pmb_AssessId, pmb_PremiseId, RetPrd, IsForm2A2B, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_SettingMaster_DALC_GetPurchseActionStatus", args);
-                e = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_SettingMaster_DALC_GetPurchseActionStatus(pmb_AssessId, pmb_PremiseId, RetPrd, IsForm2A2B, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet Get_PSActionType(GetRemotClassObject remoteClient, long pmb_AssessId, long pmb_PremiseId, int RetPrd, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { pmb_AssessId, pmb_PremiseId, RetPrd, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_SettingMaster_DALC_GetPurchseActionType", args);
-                e = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_SettingMaster_DALC_GetPurchseActionType(pmb_AssessId, pmb_PremiseId, RetPrd, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

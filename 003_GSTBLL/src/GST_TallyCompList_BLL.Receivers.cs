@@ -24,27 +24,21 @@ namespace GSTBLL
             public static bool InsertGST_TallyCompList(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_TallyCompList_Insert", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_TallyCompList_Insert(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetTallyCompList(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_TallyCompList_DALC_GetCompList", args);
-                e = (WebtelException.WebtelException)args[0];
+                DataSet result = remoteClient.GST_TallyCompList_DALC_GetCompList(ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool RemoveGST_TallyCompList(GetRemotClassObject remoteClient, ArrayList Id, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { Id, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_TallyCompList_Remove", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_TallyCompList_Remove(Id, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

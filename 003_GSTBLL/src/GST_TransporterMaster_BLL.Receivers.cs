@@ -24,57 +24,43 @@ namespace GSTBLL
             public static Boolean Insert(GetRemotClassObject remoteClient, byte[] BillTransporter, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { BillTransporter, webexception };
-                Boolean result = RemoteByName.Call<Boolean>(remoteClient, "gst_TransporterMaster_DALC_Insertgst_TransporterMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                Boolean result = remoteClient.gst_TransporterMaster_DALC_Insertgst_TransporterMaster(BillTransporter, ref webexception);
                 return result;
             }
             public static Boolean IFExists(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Int64 SingleTransporterId, string DisplayName, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, SingleTransporterId, DisplayName, webexception };
-                Boolean result = RemoteByName.Call<Boolean>(remoteClient, "Gst_TransportMasterCheckDisplayNameExists", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                Boolean result = remoteClient.Gst_TransportMasterCheckDisplayNameExists(AssesseeId, PremiseId, SingleTransporterId, DisplayName, ref webexception);
                 return result;
             }
             public static DataSet Get(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "gst_TransporterMaster_DALC_GetDatagst_TransporterMasterList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.gst_TransporterMaster_DALC_GetDatagst_TransporterMasterList(AssesseeId, PremiseId, ref webexception);
                 return result;
             }
             public static DataSet GetInvNo(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "gst_TransporterMaster_DALC_GetInvNo_TransporterMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.gst_TransporterMaster_DALC_GetInvNo_TransporterMaster(AssesseeId, PremiseId, ref webexception);
                 return result;
             }
             public static Boolean DeleteTransporter(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Collections.ArrayList LstInvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, LstInvoiceId, webexception };
-                Boolean result = RemoteByName.Call<Boolean>(remoteClient, "gst_TransporterMaster_DALC_Delete_TransporterMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                Boolean result = remoteClient.gst_TransporterMaster_DALC_Delete_TransporterMaster(AssesseeId, PremiseId, LstInvoiceId, ref webexception);
                 return result;
             }
             public static DataSet GetTransporterAndVehicleMasterBoth(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetDataTransportMasterAndVehicleMasterBoth", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GetDataTransportMasterAndVehicleMasterBoth(AssesseeId, PremiseId, ref webexception);
                 return result;
             }
             public static Boolean DeleteTransporterSingleMaster(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Collections.ArrayList LstInvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, LstInvoiceId, webexception };
-                Boolean result = RemoteByName.Call<Boolean>(remoteClient, "GST_SingleTransportMaster_DALC_DeleteDelFlag", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                Boolean result = remoteClient.GST_SingleTransportMaster_DALC_DeleteDelFlag(AssesseeId, PremiseId, LstInvoiceId, ref webexception);
                 return result;
             }
         }

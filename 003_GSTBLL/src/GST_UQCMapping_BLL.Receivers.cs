@@ -16,25 +16,19 @@ namespace GSTBLL
             public static DataSet GST_GetDataForUQCMapping(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_UQCMapping_DALC_GetDataForUqcMapping", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_UQCMapping_DALC_GetDataForUqcMapping(ref webexception);
                 return result;
             }
             public static DataSet GetGST_UQCMappingList(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_UQCMapping_DALC_GetUqcMappingList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                DataSet result = remoteClient.GST_UQCMapping_DALC_GetUqcMappingList(ref webexception);
                 return result;
             }
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_UQCMapping_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_UQCMapping_DALC_Insert(bData, ref webexception);
                 return result;
             }
         }

@@ -20,15 +20,12 @@ namespace GSTBLL
             public static DataSet GetCurrentYearData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_UploadDocuments_DALC_GetCurrentMonthData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_UploadDocuments_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, ref webexception);
                 return result;
             }
             public static byte[] GetFile(GetRemotClassObject remoteClient, string FileName)
             {
-                object[] args = new object[] { FileName };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST_UploadDocuments_DALC_GetFile", args);
+                byte[] result = remoteClient.GST_UploadDocuments_DALC_GetFile(FileName);
                 return result;
             }
         }
@@ -37,17 +34,13 @@ namespace GSTBLL
             public static bool Insert_Data(GetRemotClassObject remoteClient, byte[] bData, byte[] FileContent, string FileName, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, FileContent, FileName, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_UploadDocuments_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                bool result = remoteClient.GST_UploadDocuments_DALC_Insert(bData, FileContent, FileName, ref webexception);
                 return result;
             }
             public static bool Delete_Data(GetRemotClassObject remoteClient, byte[] bData, string FileName, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, FileName, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_UploadDocuments_DALC_DeleteWithFile", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.GST_UploadDocuments_DALC_DeleteWithFile(bData, FileName, ref webexception);
                 return result;
             }
         }

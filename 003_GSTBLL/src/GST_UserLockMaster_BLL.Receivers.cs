@@ -20,27 +20,21 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_UserLockSettingMaster_DALC_InsertGST_SettingMaster", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.GST_UserLockSettingMaster_DALC_InsertGST_SettingMaster(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetSingleOrAllSettingMasterList(GetRemotClassObject remoteClient, long UserID, long pmb_AssessId, long pmb_PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { UserID, pmb_AssessId, pmb_PremiseId, Fyear, Monthid, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_UserLockSettingMaster_DALC_GetDataGST_SettingMasterList", args);
-                e = (WebtelException.WebtelException)args[5];
+                DataSet result = remoteClient.GST_UserLockSettingMaster_DALC_GetDataGST_SettingMasterList(UserID, pmb_AssessId, pmb_PremiseId, Fyear, Monthid, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetSingleOrAllSettingMasterList(GetRemotClassObject remoteClient, long UserID, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { UserID, Fyear, Monthid, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_UserUnlockSettingMaster_DALC_GetDataGST_SettingMasterList", args);
-                e = (WebtelException.WebtelException)args[3];
+                DataSet result = remoteClient.GST_UserUnlockSettingMaster_DALC_GetDataGST_SettingMasterList(UserID, Fyear, Monthid, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -50,9 +44,7 @@ namespace GSTBLL
             public static DataSet GetUserList(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_UserUnlockSettingMaster_DALC_GetDataGST_getUserList", args);
-                e = (WebtelException.WebtelException)args[0];
+                DataSet result = remoteClient.GST_UserUnlockSettingMaster_DALC_GetDataGST_getUserList(ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

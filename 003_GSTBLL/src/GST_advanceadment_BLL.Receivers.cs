@@ -17,17 +17,13 @@ namespace GSTBLL
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, System.Int32 Fyear, System.Int32 Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_advanceadment_DALC_GetCurrentMonthData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_advanceadment_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
                 return result;
             }
             public static Boolean Insertadvanceadment_DALC(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                Boolean result = RemoteByName.Call<Boolean>(remoteClient, "GST_advanceadment_DALC", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                Boolean result = remoteClient.GST_advanceadment_DALC(bData, ref webexception);
                 return result;
             }
         }

@@ -16,33 +16,25 @@ namespace GSTBLL
             public static bool InsertRateWiseData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_RatewiseData_DALC", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_RatewiseData_DALC(bData, ref webexception);
                 return result;
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ratewise_DAL", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_ratewise_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
                 return result;
             }
             public static bool DeleteDataRateWise(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DeleteDataRateWise_DAL", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                bool result = remoteClient.DeleteDataRateWise_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
                 return result;
             }
             public static DataSet GetRateWiseData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ratewiseReport_DAL", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                DataSet result = remoteClient.GST_ratewiseReport_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
                 return result;
             }
             public static DataSet GetInvoiceWiseData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Formtype, ReturnModule section, string POS, out BrasatiaException.BrasatiaException webexception)

@@ -16,18 +16,14 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_smaster_DALC_Insertsmaster", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_smaster_DALC_Insertsmaster(bData, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
             public static DataSet GetsmasterData(GetRemotClassObject remoteClient, string CDKey_val, string RegID_val, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { CDKey_val, RegID_val, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_smaster_DALC_GetDatasmaster", args);
-                e = (BrasatiaException.BrasatiaException)args[2];
+                DataSet result = remoteClient.GST_smaster_DALC_GetDatasmaster(CDKey_val, RegID_val, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

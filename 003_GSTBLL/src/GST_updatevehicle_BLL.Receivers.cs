@@ -22,9 +22,7 @@ namespace GSTBLL
             public bool Insertupdatevehicle(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "InsertupdatevehicleList_DALC_InsertupdatevehicleList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.InsertupdatevehicleList_DALC_InsertupdatevehicleList(bData, ref webexception);
                 return result;
             }
         }

@@ -16,17 +16,13 @@ namespace GSTBLL
             public static bool InsertGST_ITCReverseCompute(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ITCReverseCompute_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ITCReverseCompute_DALC_Insert(bData, ref webexception);
                 return result;
             }
             public static bool UpdateGST_ITCReverseCompute(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_ITCReverseCompute_DALC_Update", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                bool result = remoteClient.GST_ITCReverseCompute_DALC_Update(bData, ref webexception);
                 return result;
             }
         }
@@ -35,9 +31,7 @@ namespace GSTBLL
             public static DataSet GetGST_ITCReverseCompute(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ITCReverseCompute_DALC_GetITCReverseCompute", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                DataSet result = remoteClient.GST_ITCReverseCompute_DALC_GetITCReverseCompute(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
                 return result;
             }
         }

@@ -16,9 +16,7 @@ namespace GSTBLL
             public static DataSet kbs(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { Assesseeid, PremiseId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "ImportTallyData_DALC_GetMasterData", args);
-                e = (WebtelException.WebtelException)args[2];
+                DataSet result = remoteClient.ImportTallyData_DALC_GetMasterData(Assesseeid, PremiseId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -22,17 +22,13 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { bData, webexception };
-                    bool result = RemoteByName.Call<bool>(remoteClient, "GST_9CHash_DALC_Insert", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[1];
+                    bool result = remoteClient.GST_9CHash_DALC_Insert(bData, ref webexception);
                     return result;
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { AssesseeId, PremiseId, Fyear, webexception };
-                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_9CHash_DALC_GetData", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[3];
+                    DataSet result = remoteClient.GST_9CHash_DALC_GetData(AssesseeId, PremiseId, Fyear, ref webexception);
                     return result;
                 }
             }

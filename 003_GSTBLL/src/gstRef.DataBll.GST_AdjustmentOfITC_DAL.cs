@@ -22,25 +22,19 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { bData, webexception };
-                    bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdjustmentOfITC_DALC_AdjustmentOfITCRegister", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[1];
+                    bool result = remoteClient.GST_AdjustmentOfITC_DALC_AdjustmentOfITCRegister(bData, ref webexception);
                     return result;
                 }
                 public static DataSet GetAdjustmentITCData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetAdjustmentOfITCData", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[4];
+                    DataSet result = remoteClient.DALC_GetAdjustmentOfITCData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                     return result;
                 }
                 public static DataSet GetAdjustmentITCDataQuarterly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, string MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     WebtelException.WebtelException e = new WebtelException.WebtelException();
-                    object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e };
-                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetAdjustmentOfITCDataQuarterly", args);
-                    e = (WebtelException.WebtelException)args[4];
+                    DataSet result = remoteClient.DALC_GetAdjustmentOfITCDataQuarterly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                     webexception = ExceptionCarrier.AsBrasatia(e);
                     return result;
                 }

@@ -22,17 +22,13 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { bData, webexception };
-                    bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdjustmentofOffsetLiability_DALC_InsertGST_AdjustmentofOffsetLiability", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[1];
+                    bool result = remoteClient.GST_AdjustmentofOffsetLiability_DALC_InsertGST_AdjustmentofOffsetLiability(bData, ref webexception);
                     return result;
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, webexception };
-                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdjustmentofOffsetLiability_DALC_GetDataGST_AdjustmentofOffsetLiabilityList", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[4];
+                    DataSet result = remoteClient.GST_AdjustmentofOffsetLiability_DALC_GetDataGST_AdjustmentofOffsetLiabilityList(Assesseeid, PremiseId, Fyear, MonthId, ref webexception);
                     return result;
                 }
             }

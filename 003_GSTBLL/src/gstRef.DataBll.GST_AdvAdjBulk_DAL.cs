@@ -26,9 +26,7 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { bData, webexception };
-                    bool result = RemoteByName.Call<bool>(remoteClient, "insertAdvadjBulk", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[1];
+                    bool result = remoteClient.insertAdvadjBulk(bData, ref webexception);
                     return result;
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)

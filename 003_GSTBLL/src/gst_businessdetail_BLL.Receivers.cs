@@ -34,9 +34,7 @@ namespace GSTBLL
             public bool DeleteBusinessDetails(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "BusinessDetails_DALC_DeleteBusinessDetails", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.BusinessDetails_DALC_DeleteBusinessDetails(Assesseeid, PremiseId, ref webexception);
                 return result;
             }
         }

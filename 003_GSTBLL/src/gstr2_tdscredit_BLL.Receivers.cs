@@ -20,9 +20,7 @@ namespace GSTBLL
             public static bool Insertgstr2_tdscredit(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "gstr2_tdscredit_DALC_Insertgstr2_tdscredit", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.gstr2_tdscredit_DALC_Insertgstr2_tdscredit(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -32,9 +30,7 @@ namespace GSTBLL
             public static bool Updategstr2_tdscredit(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "gstr2_tdscredit_DALC_Update", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.gstr2_tdscredit_DALC_Update(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
