@@ -111,5 +111,24 @@ namespace GSTDALC.Tests
             Assert.Equal(1, remote.UpdateApiLogingDetails("NEWKEY", 5));
             Assert.Equal(1, Count("select count(*) from wgstorganisation.Gst_ApiLoginMaster where FlagC1 = 'NEWKEY' and @d = @d", "x"));
         }
+
+        [Fact]
+        public void PushDataFindsTheOwnPremiseByGstinAndCountsATablesRows()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_push");
+            Run("CREATE DATABASE gstdalc_t_push");
+            Run("CREATE TABLE gstdalc_t_push.GST_PremiseMaster (AssesseeId BIGINT, PremiseId BIGINT, PremiseName VARCHAR(50), PremiseGstinNo VARCHAR(15))");
+            Run("INSERT INTO gstdalc_t_push.GST_PremiseMaster VALUES (3, 9, 'Main', '07AAACW1234A1Z5')");
+            GetRemotClassObject remote = new GetRemotClassObject();
+            remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
+            remote.GSTApplicatationClass_Setdbname("gstdalc_t_push");
+
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+            System.Data.DataSet ds = remote.PushData_DALC_GetCompanyByGSTIN(" 07AAACW1234A1Z5 ", ref error);
+            Assert.Equal(9L, Convert.ToInt64(ds.Tables[0].Rows[0]["PremiseId"]));
+            Assert.Empty(remote.PushData_DALC_GetCompanyByGSTIN("07ZZZZZ0000Z1Z0", ref error).Tables[0].Rows);
+            Assert.Equal(1L, remote.PushData_DALC_TableRowCount("GST_PremiseMaster"));
+            Assert.Equal(-1L, remote.PushData_DALC_TableRowCount("GST_NoSuchTable"));
+        }
     }
 }
