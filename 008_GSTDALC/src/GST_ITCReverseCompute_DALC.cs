@@ -5,7 +5,7 @@ using GSTDAO;
 using GSTUtility;
 namespace GSTDALC
 {
-  public partial class GST_ITCReverseCompute_DALC : BaseDALC
+  public partial class GST_ITCReverseCompute_DALC : ItcProcedureDALC
   {
     private Dictionary<string, string> obj_Dic_DALC;
 

@@ -9,7 +9,7 @@ using System.Data.SqlClient;
 
 namespace GSTDALC
 {
-    public partial class GST_SaleRegister_Rep_DALC : BaseDALC
+    public partial class GST_SaleRegister_Rep_DALC : MasterQueryDALC
     {
         /// <summary>
         /// The SQL_VALUE_PARAM Object

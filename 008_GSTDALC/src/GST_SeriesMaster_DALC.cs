@@ -10,7 +10,7 @@ using System.Data.SqlClient;
 
 namespace GSTDALC
 {
-    public partial class GST_SeriesMaster_DALC : BaseDALC
+    public partial class GST_SeriesMaster_DALC : MasterQueryDALC
     {
         /// <summary>
         /// The SQL_VALUE_PARAM Object

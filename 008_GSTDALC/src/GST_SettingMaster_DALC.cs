@@ -8,7 +8,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    public partial class GST_SettingMaster_DALC : BaseDALC
+    public partial class GST_SettingMaster_DALC : MasterQueryDALC
     {
         /// <summary>
         /// The SQL_VALUE_PARAM Object

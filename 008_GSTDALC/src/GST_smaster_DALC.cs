@@ -11,7 +11,7 @@ namespace GSTDALC
     /// <summary>
     /// smaster Data Access Layer Implementation
     /// </summary>
-    public partial class GST_smaster_DALC : BaseDALC
+    public partial class GST_smaster_DALC : MasterQueryDALC
     {
 
         /// <summary>
