@@ -8,7 +8,7 @@ namespace GSTBLL
 {
     /// <summary>
     /// The server receivers of Computation_BLL, joined to the server object's Computation_DALC_*
-    /// members (GetRemotClassObject.2.cs and .3.cs, reached by name). Members declared with
+    /// members (GetRemotClassObject.2.cs and .3.cs). Members declared with
     /// WebtelException hand their carrier back as a BrasatiaException.
     /// </summary>
     public partial class Computation_BLL
@@ -62,9 +62,7 @@ namespace GSTBLL
         {
             public static GST_CheckRecord IfRecordExist(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int MonthId, int Fyear, ref BrasatiaException.BrasatiaException webexception, int FormType)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, MonthId, Fyear, webexception, FormType };
-                GST_CheckRecord result = RemoteByName.Call<GST_CheckRecord>(remoteClient, "Computation_DALC_IfRecordExist", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                GST_CheckRecord result = remoteClient.Computation_DALC_IfRecordExist(AssesseeId, PremiseId, MonthId, Fyear, ref webexception, FormType);
                 return result;
             }
         }
@@ -111,16 +109,16 @@ namespace GSTBLL
             }
             public static DataSet Computation_GetInvalidSalesData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidSalesData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_DALC_GetInvalidSalesData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static byte[] Computation_GetInvalidPurchaseData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "Computation_DALC_GetInvalidPurchaseData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                byte[] result = remoteClient.Computation_DALC_GetInvalidPurchaseData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -128,9 +126,9 @@ namespace GSTBLL
         {
             public static bool CheckInvalidDataQrtly(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, string MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Computation_DALC_GetCheckInvalidDataQrtly", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                bool result = remoteClient.Computation_DALC_GetCheckInvalidDataQrtly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -138,9 +136,9 @@ namespace GSTBLL
         {
             public static bool checkinvaliddatacomposition(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Computation_DALC_GetCheckInvalidDataComposition", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                bool result = remoteClient.Computation_DALC_GetCheckInvalidDataComposition(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -148,9 +146,9 @@ namespace GSTBLL
         {
             public static byte[] Computation_GetInvalidDrCrData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "Computation_DALC_GetInvalidDrCrNoteData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                byte[] result = remoteClient.Computation_DALC_GetInvalidDrCrNoteData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -158,9 +156,9 @@ namespace GSTBLL
         {
             public static DataSet GetInvalidAdvanceData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidAdvanceData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_DALC_GetInvalidAdvanceData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -168,9 +166,9 @@ namespace GSTBLL
         {
             public static DataSet GetInvalidGSTR2DrCrData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidGSTR2DrCrData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_DALC_GetInvalidGSTR2DrCrData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -178,9 +176,9 @@ namespace GSTBLL
         {
             public static DataSet GetInvalidGSTR2AdvanceData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetInvalidGSTR2AdvanceData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_DALC_GetInvalidGSTR2AdvanceData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -188,9 +186,9 @@ namespace GSTBLL
         {
             public static DataSet GetGSTR4InvalidDataPurchase(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetGSTR4InvalidPurchaseData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_DALC_GetGSTR4InvalidPurchaseData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -198,9 +196,9 @@ namespace GSTBLL
         {
             public static DataSet GetDataComputationQtrly(GetRemotClassObject remoteClient, int Fyear, string MonthId, double Assesseeid, double PremiseId, int ComputationType, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, Assesseeid, PremiseId, ComputationType, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputationQtrly", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_DALC_GetDataComputationQtrly(Fyear, MonthId, Assesseeid, PremiseId, ComputationType, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -208,9 +206,9 @@ namespace GSTBLL
         {
             public static DataSet GetDataComputationISD(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetDataComputationISD", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_DALC_GetDataComputationISD(Assesseeid, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -218,9 +216,9 @@ namespace GSTBLL
         {
             public static DataSet GetComputationAnnualValue(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, long args_fyear, string args_statecode, string ProcedureName, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, args_fyear, args_statecode, ProcedureName, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_DALC_GetComputationAnnual", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_DALC_GetComputationAnnual(Assesseeid, PremiseId, args_fyear, args_statecode, ProcedureName, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -228,9 +226,9 @@ namespace GSTBLL
         {
             public static DataSet Computation_GetPendingStatusRegSez(GetRemotClassObject remoteClient, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Computation_GetPendingStatusRegSez", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[2]);
+                WebtelException.WebtelException e = webexception;
+                DataSet result = remoteClient.Computation_GetPendingStatusRegSez(Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }

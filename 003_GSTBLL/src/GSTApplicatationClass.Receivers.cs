@@ -52,27 +52,13 @@ namespace GSTBLL
             {
                 return remoteClient.OrganisationMaster_DALC_CheckAssesseeExist();
             }
-            // GST_PremiseMaster_DALC_CheckPremiseExist and _CheckPremiseForAuditorVersion stand in
-            // GetRemotClassObject.6.cs, which is not in GSTDALC's build yet: they are called by name,
-            // and a server object without them answers with MissingMethodException.
             public bool CheckPremiseDBTable(GetRemotClassObject remoteClient)
             {
-                return CallByName(remoteClient, "GST_PremiseMaster_DALC_CheckPremiseExist");
+                return remoteClient.GST_PremiseMaster_DALC_CheckPremiseExist();
             }
             public bool ChargetableAuditor(GetRemotClassObject remoteClient)
             {
-                return CallByName(remoteClient, "GST_PremiseMaster_DALC_CheckPremiseForAuditorVersion");
-            }
-            static bool CallByName(GetRemotClassObject remoteClient, string member)
-            {
-                try
-                {
-                    return (bool)typeof(GetRemotClassObject).InvokeMember(member, System.Reflection.BindingFlags.InvokeMethod | System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.Instance, null, remoteClient, null);
-                }
-                catch (System.Reflection.TargetInvocationException ex)
-                {
-                    throw ex.InnerException;
-                }
+                return remoteClient.GST_PremiseMaster_DALC_CheckPremiseForAuditorVersion();
             }
         }
 

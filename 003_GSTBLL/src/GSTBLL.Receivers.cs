@@ -13,13 +13,13 @@ namespace GSTBLL
     {
         static class ReturnRegisterData
         {
-            /// <summary>The server object has no return-register insert yet (requested from 008 under this name); until then the call answers MissingMethodException.</summary>
+            /// <summary>The return-register insert of the server object.</summary>
             public static bool InsertReturnRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_Returns_DALC_InsertReturnRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_Returns_DALC_InsertReturnRegister(bData, ref e);
+                webexception = e;
                 return result;
             }
             public static bool CheckIfReturnFiled(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, GSTUtility.ReturnType objReturnType, GSTUtility.ReturnAction objReturnAction, out BrasatiaException.BrasatiaException webexception)
@@ -77,10 +77,10 @@ namespace GSTBLL
 
         static class GST_SAGE_Data
         {
-            /// <summary>The Sage export as DataSet XML: the server object has no member for it yet (requested from 008 under this name); until then the call answers MissingMethodException.</summary>
+            /// <summary>The Sage export as DataSet XML.</summary>
             public static byte[] ExportFromTally(GetRemotClassObject remoteClient, string company, string PeriodFrom, string PeriodTo, long AssesseeId, string ELDABEX)
             {
-                return RemoteByName.Call<byte[]>(remoteClient, "GST_SAGE_DALC_ExportFromTally", new object[] { company, PeriodFrom, PeriodTo, AssesseeId, ELDABEX });
+                return remoteClient.GST_SAGE_DALC_ExportFromTally(company, PeriodFrom, PeriodTo, AssesseeId, ELDABEX);
             }
             public static List<GST_TallyCompList> GetCompanyList(GetRemotClassObject remoteClient) { return remoteClient.GetCompanyList(); }
         }
@@ -98,7 +98,7 @@ namespace GSTBLL
         }
     }
 
-    /// <summary>The server receivers of GST_SaleRegisterMasterEinv_BLL, joined to the server object's SaleRegisterMasterEinv_DALC_* members (reached by name).</summary>
+    /// <summary>The server receivers of GST_SaleRegisterMasterEinv_BLL, joined to the server object's SaleRegisterMasterEinv_DALC_* members.</summary>
     public partial class GST_SaleRegisterMasterEinv_BLL
     {
         /// <summary>Where the client's database lives: the OnlineDatabase setting of the program's configuration.</summary>
@@ -117,23 +117,23 @@ namespace GSTBLL
         {
             public static bool Gst_SaveSalesRegisterEinv(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, new WebtelException.WebtelException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "SaleRegisterMasterEinv_DALC_InsertSaleEinv", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                bool result = remoteClient.SaleRegisterMasterEinv_DALC_InsertSaleEinv(bData, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetInvoiceList(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "SaleRegisterMasterEinv_DALC_GetInvoiceList", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.SaleRegisterMasterEinv_DALC_GetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetSaleRegisterMaster(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "SaleRegisterMasterEinv_DALC_GetSaleMaster", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.SaleRegisterMasterEinv_DALC_GetSaleMaster(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }

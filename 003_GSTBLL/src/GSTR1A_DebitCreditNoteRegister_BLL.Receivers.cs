@@ -26,27 +26,21 @@ namespace GSTBLL
             public bool GSTR1A_InsertDebitCreditRegisterMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR1A_DebitCreditNoteRegister_DALC_Insert", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.CreditDebitMaster_DALC_InsertCreditDebitNote1A(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public bool GSTR1A_DeleteCreditDebitNoteRegisterRecord(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR1A_DebitCreditNoteRegister_DALC_Delete", args);
-                e = (WebtelException.WebtelException)args[0];
+                bool result = remoteClient.DALC_DeleteCreditDebitRegisterMaster1A(ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public DataSet GSTR1A_GetDrCrData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { InvoiceId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR1A_DebitCreditNoteRegister_DALC_GetDrCrData", args);
-                e = (WebtelException.WebtelException)args[1];
+                DataSet result = remoteClient.DALC_GetDrCrData1A(InvoiceId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

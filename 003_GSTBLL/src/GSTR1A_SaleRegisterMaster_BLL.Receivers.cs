@@ -26,9 +26,7 @@ namespace GSTBLL
             public bool GSTR1A_InsertSaleRegisterMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR1A_SaleRegisterMaster_DALC_InsertSaleRegisterMaster1A", args);
-                e = (WebtelException.WebtelException)args[1];
+                bool result = remoteClient.DALC_InsertSaleRegisterMaster1A(bData, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -42,9 +40,7 @@ namespace GSTBLL
             public DataSet GSTR1A_GetInvoiceData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { InvoiceId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR1A_SaleRegisterMaster_DALC_GetInvoiceData1A", args);
-                e = (WebtelException.WebtelException)args[1];
+                DataSet result = remoteClient.DALC_GetSaleInvoiceData1A(InvoiceId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -92,9 +92,9 @@ namespace GSTBLL
         {
             public static DataSet GetDebitCreditListDataYearly(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetDbCrListYearly", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GSTR2_DbCr_DALC_GetDbCrListYearly(AssesseeId, PremiseId, Fyear, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -126,9 +126,9 @@ namespace GSTBLL
         {
             public static bool IfNoteExist(GetRemotClassObject remoteClient, long NoteId, string NoteNo, double PartyId, double AssesseeId, double PremiseId, string NoteType, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, new WebtelException.WebtelException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_IfNoteExist", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                bool result = remoteClient.GSTR2_DebitCreditNoteRegister_DALC_IfNoteExist(NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -136,9 +136,9 @@ namespace GSTBLL
         {
             public static DataSet BLL_GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetCurrentMonthData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GSTR2_DbCr_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -146,9 +146,9 @@ namespace GSTBLL
         {
             public static DataSet BLL_GSTR2_GetSattlementNotes(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetGSTR2SettledNotes", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GSTR2_DbCr_DALC_GetGSTR2SettledNotes(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -156,9 +156,9 @@ namespace GSTBLL
         {
             public static DataSet GetCDN_EligibilityITC(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetCDN_EligibilityITC", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GSTR2_DbCr_DALC_GetCDN_EligibilityITC(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -166,9 +166,9 @@ namespace GSTBLL
         {
             public static DataSet BLL_GSTR2_DebitCreditNoteSummary(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { (double)AssesseeId, (double)PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DebitCredit_Note_Summary", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GSTR2_DebitCredit_Note_Summary((double)AssesseeId, (double)PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -176,9 +176,9 @@ namespace GSTBLL
         {
             public static DataSet BLL_GSTR2_DebitCreditNoteSummaryRatewise(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { (double)AssesseeId, (double)PremiseId, Fyear, MonthId, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DebitCredit_Note_SummaryRatewise", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GSTR2_DebitCredit_Note_SummaryRatewise((double)AssesseeId, (double)PremiseId, Fyear, MonthId, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// <summary>
     /// The record builders, dialogs and server receivers of GST_2PurchageRegisterMaster_BLL, joined to
     /// the business layer's helpers and to the server object's members (GetRemotClassObject.4.cs and
-    /// .2.cs, called by name while GSTDALC does not build them).
+    /// .2.cs).
     /// </summary>
     public partial class GST_2PurchageRegisterMaster_BLL
     {
@@ -87,163 +87,163 @@ namespace GSTBLL
         {
             public static bool DeletePurchaseRegisterById(GetRemotClassObject remoteClient, long Id, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Id, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST2PurchageRegisterMaster_DALC_DeletePurchageRegisterR2ById", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST2PurchageRegisterMaster_DALC_DeletePurchageRegisterR2ById(Id, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetB2B_EligibilityITC(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetB2B_EligibilityITC", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_GetB2B_EligibilityITC(Assesseeid, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetCheckInvoiceList(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetCheckInvoiceList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_GetCheckInvoiceList(Assesseeid, PremiseId, Fyear, ref e);
+                webexception = e;
                 return result;
             }
             public static byte[] GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GSTR2GetCurrentMonthData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                byte[] result = remoteClient.GSTR2GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetCurrentmonthDatatITCReport(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetCurrentmonthDatatITCReport", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GetCurrentmonthDatatITCReport(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetDRCR2Alist(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetlistDRCR2A", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_GetlistDRCR2A(Assesseeid, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetDataInvoicesHSNDetails(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, int MonthId, ReturnType objReturnType, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, objReturnType, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetDataInvoicesHSNDetails", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_GetDataInvoicesHSNDetails(Assesseeid, PremiseId, Fyear, MonthId, objReturnType, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetDataInvoiceslist(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, TransactionType obj_TransactionType, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2APurchageRegisterMaster_DALC_GetDataInvoiceslist", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2APurchageRegisterMaster_DALC_GetDataInvoiceslist(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetDataInvoiceslistCons(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetInvoicelistCons", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_GetInvoicelistCons(Assesseeid, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static byte[] GetDataInvoiceslistConsAmd(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetInvoicelistCons_Amd", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                byte[] result = remoteClient.GST2PurchageRegisterMaster_DALC_GetInvoicelistCons_Amd(Assesseeid, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetDataModifiedInvoice(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { InvoiceId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetDataModifiedInvoice", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_GetDataModifiedInvoice(InvoiceId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoiceData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, InvoiceId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchaseInvoiceDataR2", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetPurchaseInvoiceDataR2(AssesseeId, PremiseId, Fyear, Monthid, InvoiceId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoiceList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2AGetInvoiceList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GSTR2AGetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static byte[] GetInvoiceListForComp(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GSTR2AGetInvoiceListForComp", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                byte[] result = remoteClient.GSTR2AGetInvoiceListForComp(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoiceListYearly(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetInvoiceListYearly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_GetInvoiceListYearly(AssesseeId, PremiseId, Fyear, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoicelistForTransfer(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_GetInvoicelistForTransfer", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_GetInvoicelistForTransfer(Assesseeid, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetSettledInvoices(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2GetSettledInvoices", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GSTR2GetSettledInvoices(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet Get_B2BalldataforSummary(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2PurchageRegisterMaster_DALC_Get_B2BalldataforSummary", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2PurchageRegisterMaster_DALC_Get_B2BalldataforSummary(Assesseeid, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static bool IfInvoiceExist(GetRemotClassObject remoteClient, long PartyID, long InvId, string InvoiceNo, double AssesseeId, double PremiseId, int Fyear, int InvYr, out BrasatiaException.BrasatiaException webexception, int ActionInvoiceVocher)
             {
-                object[] args = new object[] { PartyID, InvId, InvoiceNo, AssesseeId, PremiseId, Fyear, InvYr, new BrasatiaException.BrasatiaException(), ActionInvoiceVocher };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_IfPurR2InvoiceExist", args);
-                webexception = (BrasatiaException.BrasatiaException)args[7];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_IfPurR2InvoiceExist(PartyID, InvId, InvoiceNo, AssesseeId, PremiseId, Fyear, InvYr, ref e, ActionInvoiceVocher);
+                webexception = e;
                 return result;
             }
             public static bool InsertGST2PurchageRegisterFIREBIRDConf(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref e);
+                webexception = e;
                 return result;
             }
             public static bool InsertGST2PurchageRegisterMSSQLConf(GetRemotClassObject remoteClient, List<EntityPChild> Purchase, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Purchase, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST2PurchageRegisterMaster_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST2PurchageRegisterMaster_DALC_Insert(Purchase, ref e);
+                webexception = e;
                 return result;
             }
             public static bool InsertGST2PurchageRegisterMySQLConf(GetRemotClassObject remoteClient, List<EntityPChild> Purchase, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Purchase, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST2PurchageRegisterMaster_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST2PurchageRegisterMaster_DALC_Insert(Purchase, ref e);
+                webexception = e;
                 return result;
             }
             public static bool updatePurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PurchaseRegisterMaster_DALC_UpdatePurchaseRegisterMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.PurchaseRegisterMaster_DALC_UpdatePurchaseRegisterMaster(bData, ref e);
+                webexception = e;
                 return result;
             }
         }

@@ -15,15 +15,14 @@ namespace GSTBLL
         static class GSTdalc_4PurchaseRegisterDump
         {
             /// <summary>
-            /// The GSTR-4 dump insert: the server object has no member for it yet (requested from
-            /// 008 under this name); until then the call answers MissingMethodException.
+            /// The GSTR-4 dump insert.
             /// </summary>
             public static bool InsertPurchageRegisterDump(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST4PurchageRegisterMaster_DALC_InsertPurchageRegisterMasterDump", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST4PurchageRegisterMaster_DALC_InsertPurchageRegisterMasterDump(bData, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoiceData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)

@@ -43,51 +43,51 @@ namespace GSTBLL
             }
             public static DataSet GetInvoicelistData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsError, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, IsError, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST4PurchageRegisterMaster_DALC_GetDataAll", args);
-                webexception = (WebtelException.WebtelException)args[5];
+                BrasatiaException.BrasatiaException e = ExceptionCarrier.AsBrasatia(webexception);
+                DataSet result = remoteClient.GSTR4_GetInvoiceListData(AssesseeId, PremiseId, Fyear, MonthId, IsError, ref e);
+                webexception = e;
                 return result;
             }
             public static bool UpdatePurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_4PurchaseRegisterMaster_DALC_UpdatePurchaseRegisterMaster", args);
-                webexception = (WebtelException.WebtelException)args[1];
+                BrasatiaException.BrasatiaException e = ExceptionCarrier.AsBrasatia(webexception);
+                bool result = remoteClient.Pruchase4_DALC_Update(bData, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoicelistdataQuarterly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST4PurchageRegisterMaster_DALC_GetInvoiceListQuarterly", args);
-                webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST4PurchageRegisterMaster_DALC_GetInvoiceListQuarterly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetpurchasedetailReports(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int status, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, status, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST4PurchageRegisterMaster_DALC_GetReportQuarterly", args);
-                webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[5]);
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST4PurchageRegisterMaster_DALC_GetReportQuarterly(AssesseeId, PremiseId, Fyear, MonthId, status, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetDataInvoiceslist_CompositionDealer(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, TransactionType obj_TransactionType, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, obj_TransactionType, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST4APurchageRegisterMaster_DALC_GetDataInvoiceslist_CompositionDealer", args);
-                webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[5]);
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST4APurchageRegisterMaster_DALC_GetDataInvoiceslist_CompositionDealer(AssesseeId, PremiseId, Fyear, MonthId, obj_TransactionType, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetSettledInvoices_CompositionDealer(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR4GetSettledInvoices_CompositionDealer", args);
-                webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GSTR4GetSettledInvoices_CompositionDealer(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoiceListForCompositonDealer(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR4AGetInvoiceListForCompositionDealer", args);
-                webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GSTR4AGetInvoiceListForCompositionDealer(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
         }

@@ -16,9 +16,9 @@ namespace GSTBLL
             public static bool Insert6ISdADJ(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_6ISDAdjustment_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_6ISDAdjustment_DALC_Insert(bData, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Int32 Fyear, System.Int32 MonthId, out BrasatiaException.BrasatiaException webexception)

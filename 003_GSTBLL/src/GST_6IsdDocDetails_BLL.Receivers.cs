@@ -16,9 +16,9 @@ namespace GSTBLL
             public static bool Insert6ISdADJ(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_6IsdDocDetails_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_6IsdDocDetails_DALC_Insert(bData, ref e);
+                webexception = e;
                 return result;
             }
         }

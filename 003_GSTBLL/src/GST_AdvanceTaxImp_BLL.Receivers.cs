@@ -3,7 +3,7 @@ using GSTDALC;
 
 namespace GSTBLL
 {
-    /// <summary>The server receivers of GST_AdvanceTaxImp_BLL, joined to the server object's members (GetRemotClassObject.3.cs, reached by name).</summary>
+    /// <summary>The server receivers of GST_AdvanceTaxImp_BLL, joined to the server object's members (GetRemotClassObject.3.cs).</summary>
     public partial class GST_AdvanceTaxImp_BLL
     {
         static class GST_AdvanceTaxImp_DALC

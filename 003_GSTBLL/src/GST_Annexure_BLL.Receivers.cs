@@ -10,7 +10,7 @@ namespace GSTDALC
 {
     /// <summary>
     /// The client-side receiver GST_Annexure_BLL calls the annexure members of the server object
-    /// through (GetRemotClassObject.10.cs; the GSTR-9/8A pieces of .12.cs by name), and the fresh
+    /// through (GetRemotClassObject.10.cs; the GSTR-9/8A pieces of .12.cs), and the fresh
     /// entities its Add methods start again with. It lives in GSTBLL, as only that class uses it.
     /// </summary>
     internal class GST_Annexure_DAL
@@ -127,16 +127,16 @@ namespace GSTDALC
         }
         public DataSet Get_GSTR98ADataCurrYear(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
         {
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, new BrasatiaException.BrasatiaException() };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_Annexure_DALC_GetGSTR98ADataCurrYear", args);
-            webexception = (BrasatiaException.BrasatiaException)args[3];
+            BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+            DataSet result = remoteClient.GST_Annexure_DALC_GetGSTR98ADataCurrYear(AssesseeId, PremiseId, Fyear, ref e);
+            webexception = e;
             return result;
         }
         public DataSet Get_GSTR98ADataNextYear(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
         {
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, new BrasatiaException.BrasatiaException() };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_Annexure_DALC_GetGSTR98ADataNextYear", args);
-            webexception = (BrasatiaException.BrasatiaException)args[3];
+            BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+            DataSet result = remoteClient.GST_Annexure_DALC_GetGSTR98ADataNextYear(AssesseeId, PremiseId, Fyear, ref e);
+            webexception = e;
             return result;
         }
         public DataSet Get_GSTR9CData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, out BrasatiaException.BrasatiaException webexception)

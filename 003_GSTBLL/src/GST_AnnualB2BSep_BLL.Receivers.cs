@@ -16,9 +16,9 @@ namespace GSTBLL
             public static GST_AnnualB2BSepMaster IntializeCurrentRecord() { return new GST_AnnualB2BSepMaster(); }
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AnnualB2BSep_DALC_Insert", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_AnnualB2BSep_DALC_Insert(bData, ref e);
+                webexception = e;
                 return result;
             }
         }

@@ -30,9 +30,9 @@ namespace GSTBLL
             public bool DeleteGST_AuthRepresentative(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_AuthRepresentative_DALC_DeleteByAsseseeIdPremiseId", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_AuthRepresentative_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref e);
+                webexception = e;
                 return result;
             }
         }

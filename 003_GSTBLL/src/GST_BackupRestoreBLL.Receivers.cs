@@ -39,10 +39,9 @@ namespace GSTBLL
             public bool InsertQueryBulk(GetRemotClassObject remoteClient, string tagName, DataSet xdoc, Hashtable AssesseeList, ref Hashtable PartyList, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { tagName, System.Text.Encoding.UTF8.GetBytes(xdoc.GetXml()), AssesseeList, PartyList, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_BackupRestoreDALC_InsertQueryBulk", args);
-                PartyList = (Hashtable)args[3];
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_BackupRestoreDALC_InsertQueryBulk(tagName, System.Text.Encoding.UTF8.GetBytes(xdoc.GetXml()), AssesseeList, ref PartyList, ref e);
+                webexception = e;
                 return result;
             }
             public DataSet GetDynamicQuery(GetRemotClassObject remoteClient, string BackupTable, string Query)

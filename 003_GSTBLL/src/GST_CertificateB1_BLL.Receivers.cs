@@ -34,9 +34,9 @@ namespace GSTBLL
             public bool UpdateDelFlag(GetRemotClassObject remoteClient, long CertificateId, int DelFlag, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { CertificateId, DelFlag, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CertificateB1Master_DALC_UpdateDelFlag", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_CertificateB1Master_DALC_UpdateDelFlag(CertificateId, DelFlag, ref e);
+                webexception = e;
                 return result;
             }
         }

@@ -65,9 +65,7 @@ namespace GSTBLL
             public static DataSet GetChallanDetail(GetRemotClassObject remoteClient, long ChallanId, ref WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { ChallanId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "Challan_DALC_GetChallanDetail", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
+                DataSet result = remoteClient.DALC_GetChallanData(ChallanId, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

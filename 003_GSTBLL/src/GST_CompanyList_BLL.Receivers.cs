@@ -31,10 +31,7 @@ namespace GSTBLL
             public static bool GetPanExist(GetRemotClassObject remoteClient, string PanNo, ref int asseesseeid, out WebtelException.WebtelException webexception)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { PanNo, asseesseeid, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_IsPanExistBackup", args);
-                asseesseeid = (int)args[1];
-                e = (BrasatiaException.BrasatiaException)args[2];
+                bool result = remoteClient.GST_CompanyMaster_DALC_IsPanExistBackup(PanNo, ref asseesseeid, ref e);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }
@@ -48,10 +45,7 @@ namespace GSTBLL
             public static bool IsAssesseeUsed(GetRemotClassObject remoteClient, long AssesseeId, out WebtelException.WebtelException webexception, ref string res)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, e, res };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_CompanyMaster_DALC_IsAssesseeUsed", args);
-                e = (BrasatiaException.BrasatiaException)args[1];
-                res = (string)args[2];
+                bool result = remoteClient.GST_CompanyMaster_DALC_IsAssesseeUsed(AssesseeId, ref e, ref res);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

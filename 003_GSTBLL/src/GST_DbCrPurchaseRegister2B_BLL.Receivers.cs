@@ -12,41 +12,41 @@ namespace GSTBLL
             public static bool DeleteCreditDebitNoteRegister(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CrDbPurchase2B_DALC_DeleteCrDbNote", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[0]);
+                WebtelException.WebtelException e = w;
+                bool result = remoteClient.CrDbPurchase_DALC_DeleteCrDbNote(ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool GetCFSData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_DbCrPurchase2B_DALC_GetCFSData", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+                WebtelException.WebtelException e = w;
+                bool result = remoteClient.GST_DbCrPurchase_DALC_GetCFSData(AssesseeId, PremiseId, Fyear, Monthid, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetGSTR2ADbCrList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetGSTR2BDrCrList", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[6]);
+                WebtelException.WebtelException e = w;
+                DataSet result = remoteClient.DALC_GetGSTR2ADrCrList(AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetGSTR2ADbCrListForApproval(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, IsISD, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetGSTR2BDrCrListForApproval", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                WebtelException.WebtelException e = w;
+                DataSet result = remoteClient.DALC_GetGSTR2ADrCrListForApproval(AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetGSTR2ASettledNotes(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, w };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetGSTR2BSettledNotes", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[6]);
+                WebtelException.WebtelException e = w;
+                DataSet result = remoteClient.DALC_GetGSTR2ASettledNotes(AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetPurchageDrCrData(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
@@ -59,17 +59,17 @@ namespace GSTBLL
             public static bool InsertDbCrPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CrDbPurchase2B_DALC_InsertCrDbNote", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                WebtelException.WebtelException e = w;
+                bool result = remoteClient.CrDbPurchase_DALC_InsertCrDbNote(bData, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool UpdateDbCrPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CrDbPurchase2B_DALC_UpdateCrDbNote", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                WebtelException.WebtelException e = w;
+                bool result = remoteClient.CrDbPurchase_DALC_UpdateCrDbNote(bData, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }

@@ -104,9 +104,9 @@ namespace GSTBLL
             public static bool UpdateDebitCreditRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, w };
-                bool result = RemoteByName.Call<bool>(remoteClient, "CreditDebitMaster_DALC_UpdateCreditDebitNote", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                WebtelException.WebtelException e = w;
+                bool result = remoteClient.CreditDebitMaster_DALC_UpdateCreditDebitNote(bData, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetDrCrData_dup(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
@@ -133,9 +133,9 @@ namespace GSTBLL
             public static DataSet GetDataByNoteNum(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, int InvFyear, int InvMonth, out BrasatiaException.BrasatiaException webexception, long noteid = 0)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, InvFyear, InvMonth, w, noteid };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DebitCreditNoteMaster_DALC_GetDrCrDataByNoteNum", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                WebtelException.WebtelException e = w;
+                DataSet result = remoteClient.GST_DebitCreditNoteMaster_DALC_GetDrCrDataByNoteNum(AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, InvFyear, InvMonth, ref e, noteid);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool IsNoteNumExistAmmended(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, string NtType, long noteId, out BrasatiaException.BrasatiaException webexception)
@@ -155,9 +155,9 @@ namespace GSTBLL
             public static DataSet GetDataByNoteNumAmended(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, string InvoiceNo, int InvFyear, int InvMonth, out BrasatiaException.BrasatiaException webexception, long noteid = 0, long Org_noteid = 0)
             {
                 WebtelException.WebtelException w = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, InvFyear, InvMonth, w, noteid, Org_noteid };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_DebitCreditNoteMaster_DALC_GetDrCrDataByNoteNumAmended", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                WebtelException.WebtelException e = w;
+                DataSet result = remoteClient.GST_DebitCreditNoteMaster_DALC_GetDrCrDataByNoteNumAmended(AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, InvFyear, InvMonth, ref e, noteid, Org_noteid);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetDataAmmendedListYearly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)

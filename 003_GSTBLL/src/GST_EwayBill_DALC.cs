@@ -11,9 +11,9 @@ namespace GSTDALC
         public DataSet GetDataToGenerate(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception, string startDate = "", string endDate = "")
         {
             BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-            object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, e, startDate, endDate };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_EwayBillBulkMaster_DALC_GetDataToGenerate", args);
-            webexception = ExceptionCarrier.AsWebtel((BrasatiaException.BrasatiaException)args[4]);
+            BrasatiaException.BrasatiaException __e = e;
+            DataSet result = remoteClient.GST_EwayBillBulkMaster_DALC_GetDataToGenerate(AssesseeId, PremiseId, Fyear, MonthId, ref __e, startDate, endDate);
+            webexception = __e;
             return result;
         }
     }

@@ -96,9 +96,7 @@ namespace GSTBLL
             public static bool ExecuteMethod(GetRemotClassObject remoteClient, ref WebtelException.WebtelException webexception, byte[] bData)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { e, bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_EwayError_DALC_UpdateEwayBill", args);
-                e = (BrasatiaException.BrasatiaException)args[0];
+                bool result = remoteClient.GST_EwayError_DALC_UpdateEwayBill(ref e, bData);
                 webexception = ExceptionCarrier.AsWebtel(e);
                 return result;
             }

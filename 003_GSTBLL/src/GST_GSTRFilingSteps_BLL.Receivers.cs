@@ -52,17 +52,17 @@ namespace GSTBLL
             public static DataSet GetGST_GSTFillingStepALL(GetRemotClassObject remoteClient, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { MonthId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepALL", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GetGST_GSTFillingStepallALL(MonthId, Fyear, ref e);
+                webexception = e;
                 return result;
             }
             public static bool DeleteWrongReturnFilingstaus(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_GSTRFilingSteps_DALC_DeleteWrongReturnFilingstaus", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DeleteWrongReturnFilingstaus(ref e);
+                webexception = e;
                 return result;
             }
         }

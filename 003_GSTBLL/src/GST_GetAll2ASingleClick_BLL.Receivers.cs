@@ -16,17 +16,17 @@ namespace GSTBLL
             public static DataSet GetAll2APremiseMaster(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception, string formType, int Fyear, int MonthId)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { webexception, formType, Fyear, MonthId };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GetAll2ASingleClick_DALC_GetAll2APremiseMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST_Get2ASingleClick_DALC_GetPremiseMaster(ref e, formType, Fyear, MonthId);
+                webexception = e;
                 return result;
             }
             public static DataSet GetAssigned2APremiseMaster(GetRemotClassObject remoteClient, long userID, out BrasatiaException.BrasatiaException webexception, string formType, int Fyear, int MonthId)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { userID, webexception, formType, Fyear, MonthId };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_GetAll2ASingleClick_DALC_GetAssigned2APremiseMaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST_Get2ASingleClick_DALC_GetAssignedPremiseMaster(userID, ref e, formType, Fyear, MonthId);
+                webexception = e;
                 return result;
             }
         }

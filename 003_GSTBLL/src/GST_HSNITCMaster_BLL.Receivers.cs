@@ -16,9 +16,9 @@ namespace GSTBLL
             public static bool InsertHSNITCMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { bData, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_HSNITCMaster_DALC_Insert", args);
-                e = (WebtelException.WebtelException)args[1];
+                BrasatiaException.BrasatiaException __e = ExceptionCarrier.AsBrasatia(e);
+                bool result = remoteClient.GST_HSNITCMaster_DALC_Insert(bData, ref __e);
+                e = __e;
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -38,9 +38,7 @@ namespace GSTBLL
             public static bool DeleteImportdata(GetRemotClassObject remoteClient, long AssesseeId, long Premiseid, int Fyear, int Monthid, ArrayList DelQuery, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeId, Premiseid, Fyear, Monthid, DelQuery, e };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GSTImportFromTally_DALC_DeleteImportdata", args);
-                e = (WebtelException.WebtelException)args[5];
+                bool result = remoteClient.TallyImportSettingMas_DALC_DeleteImportdata(AssesseeId, Premiseid, Fyear, Monthid, DelQuery, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -52,9 +52,7 @@ namespace GSTBLL
             public static DataSet GetInvoicedDataForPrint(GetRemotClassObject remoteClient, double AssesseeID, double PremiseID, double FYear, double MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { AssesseeID, PremiseID, FYear, MonthId, e };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_InvoicesIssued_DALC_GetInvoicedDataForPrint", args);
-                e = (WebtelException.WebtelException)args[4];
+                DataSet result = remoteClient.Getdatainvoiceforprint(AssesseeID, PremiseID, FYear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

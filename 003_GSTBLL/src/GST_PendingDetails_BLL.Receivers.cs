@@ -28,9 +28,7 @@ namespace GSTBLL
             }
             public static void delete_DetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, fyear, MonthId, webexception };
-                RemoteByName.Call<object>(remoteClient, "DALC_DeletePendingDetailsData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                remoteClient.DALC_DeletePendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
             }
         }
         static class GST_PendingDetailsFile_DALC

@@ -134,20 +134,14 @@ namespace GSTBLL
             public static bool SP_GST_IsBusinessVerticalUsed(GetRemotClassObject remoteClient, string BusinessVerticalId, out BrasatiaException.BrasatiaException webexception, ref string res)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { BusinessVerticalId, e, res };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_IsBusinessVerticalUsed", args);
-                e = (WebtelException.WebtelException)args[1];
-                res = (string)args[2];
+                bool result = remoteClient.GST_PremiseMaster_DALC_IsBusinessVerticalUsed(BusinessVerticalId, ref e, ref res);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool SP_GST_IsBusinessVerticalUsed(GetRemotClassObject remoteClient, long BusinessVerticalId, out BrasatiaException.BrasatiaException webexception, ref string res)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                object[] args = new object[] { BusinessVerticalId, e, res };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_IsBusinessVerticalUsed", args);
-                e = (WebtelException.WebtelException)args[1];
-                res = (string)args[2];
+                bool result = remoteClient.GST_PremiseMaster_DALC_IsBusinessVerticalUsed(BusinessVerticalId, ref e, ref res);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -191,17 +185,17 @@ namespace GSTBLL
             public static System.Data.DataSet SP_GST_GetPremiseYearView(GetRemotClassObject remoteClient, long Aseesseeid, long Premiseid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Aseesseeid, Premiseid, webexception };
-                System.Data.DataSet result = RemoteByName.Call<System.Data.DataSet>(remoteClient, "GST_PremiseMaster_DALC_GetPremiseYearView", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                System.Data.DataSet result = remoteClient.GetDataYearly(Aseesseeid, Premiseid, ref e);
+                webexception = e;
                 return result;
             }
             public static bool SP_GST_IsValidGstin(GetRemotClassObject remoteClient, double AssesseeId, string GSTIN, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, GSTIN, PremiseId, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PremiseMaster_DALC_IsValidGstin", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_CompanyMaster_DALC_IsGstinExist(AssesseeId, GSTIN, PremiseId, ref e);
+                webexception = e;
                 return result;
             }
         }

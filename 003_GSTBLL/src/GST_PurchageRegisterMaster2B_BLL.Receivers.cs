@@ -11,8 +11,7 @@ namespace GSTBLL
 {
     /// <summary>
     /// The dialogs, record serialisation and server receivers of GST_PurchageRegisterMaster2B_BLL,
-    /// joined to the business layer's helpers and to the server object's members (called by name
-    /// while GSTDALC does not build their facade pieces).
+    /// joined to the business layer's helpers and to the server object's members.
     /// </summary>
     public partial class GST_PurchageRegisterMaster2B_BLL
     {
@@ -53,51 +52,51 @@ namespace GSTBLL
         {
             public static bool InsertPurchageRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "PurchageRegisterMaster2B_DALC_InsertPurchageRegisterMaster2B", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.PurchageRegisterMaster2B_DALC_InsertPurchageRegisterMaster2B(bData, ref e);
+                webexception = e;
                 return result;
             }
             public static bool UpdatePurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, new WebtelException.WebtelException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST2BPurchage_DALC_UpdatePurchaseRegister2B", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                bool result = remoteClient.GST2BPurchage_DALC_UpdatePurchaseRegister2B(bData, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet GetInvoiceData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { InvoiceId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchageInvoiceData2B", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetPurchageInvoiceData2B(InvoiceId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoiceData(GetRemotClassObject remoteClient, long _AsseesseID, long _PremiseID, int _MonthId, int _Fyear, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { _AsseesseID, _PremiseID, _MonthId, _Fyear, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetPurchageInvoiceData2A", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetPurchageInvoiceData2A(_AsseesseID, _PremiseID, _MonthId, _Fyear, ref e);
+                webexception = e;
                 return result;
             }
             public static bool Check2AInvoiceexist(GetRemotClassObject remoteClient, double AsseseeId, double Premiseid, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AsseseeId, Premiseid, Fyear, Monthid, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "Check2AInvoiceexist", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.Check2AInvoiceexist(AsseseeId, Premiseid, Fyear, Monthid, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoiceList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2GetInvoiceList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GSTR2GetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetInvoiceListForApproval(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, new BrasatiaException.BrasatiaException() };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "GSTR2GetInvoiceListForApproval", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                byte[] result = remoteClient.GSTR2GetInvoiceListForApproval(AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, ref e);
+                webexception = e;
                 return Multiplicites.GetDataSetFromByte(result);
             }
             /// <summary>The server object holds no member that deletes 2B purchase records; the call is refused.</summary>
@@ -120,51 +119,51 @@ namespace GSTBLL
         {
             public static DataSet GetGSTR2ASettledInvoices(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2AGetSettledInvoices", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GSTR2AGetSettledInvoices(AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetUnMappedPartyWithInvoice(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, TransactionType obj_TransactionType, int IsISD, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, obj_TransactionType, IsISD, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetUnMappedPartyWithInvoice", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetUnMappedPartyWithInvoice(AssesseeId, PremiseId, Fyear, MonthId, obj_TransactionType, IsISD, ref e);
+                webexception = e;
                 return result;
             }
             public static bool GetCFSData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, TransactionType obj_TransactionType, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PurchaseRegisterMaster_DALC_GetCFSData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_PurchaseRegisterMaster_DALC_GetCFSData(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref e);
+                webexception = e;
                 return result;
             }
             public static bool GetSNOData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, TransactionType obj_TransactionType, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST_PurchaseRegisterMaster_DALC_GetSNOData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_PurchaseRegisterMaster_DALC_GetSNOData(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetGSTR3BValidationData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, string StateCode, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, StateCode, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR3BValidationData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR3BValidationData(Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetPartyWithInvoice(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, TransactionType obj_TransType, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, obj_TransType, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetPartyWithInvoice", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetPartyWithInvoice(AssesseeId, PremiseId, Fyear, MonthId, obj_TransType, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetUnMappedParty(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetUnMappedParty", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetUnMappedParty(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
         }
@@ -173,23 +172,23 @@ namespace GSTBLL
         {
             public static DataSet GetBLL_PremiseName(GetRemotClassObject remoteClient, long Assesseeid, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GetRemote_PremiseName", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GetRemote_PremiseName(Assesseeid, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetGSTR2ADataAnnualy(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy(Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetGSTR2ADataAnnualyNew(GetRemotClassObject remoteClient, int Module, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy2A", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy2A(Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref e);
+                webexception = e;
                 return result;
             }
         }
@@ -198,9 +197,9 @@ namespace GSTBLL
         {
             public static DataSet GetDataInvoiceslistCons(GetRemotClassObject remoteClient, int filtertype, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { filtertype, AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                byte[] result = RemoteByName.Call<byte[]>(remoteClient, "PurchageRegisterMaster_DALC_GetInvoicelistCons", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                byte[] result = remoteClient.PurchageRegisterMaster_DALC_GetInvoicelistCons(filtertype, AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return Multiplicites.GetDataSetFromByte(result);
             }
             public static DataSet GetDataInvoiceslistConsRatewise(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
@@ -210,9 +209,9 @@ namespace GSTBLL
             }
             public static DataSet GetDownloadedCDNRmonthList(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchaseRegisterMaster_DALC_GetDownloadedCDNRmonthList", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchaseRegisterMaster_DALC_GetDownloadedCDNRmonthList(AssesseeId, PremiseId, Fyear, ref e);
+                webexception = e;
                 return result;
             }
         }
@@ -221,58 +220,58 @@ namespace GSTBLL
         {
             public static DataSet GetGSTR2BSummaryConsolidated(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int args_fyear, int args_month, int args_eligibilty, int args_ReturnPeriod2B, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, args_fyear, args_month, args_eligibilty, args_ReturnPeriod2B, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster2B_DALC_GetGSTR2BSummaryConsolicated", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster2B_DALC_GetGSTR2BSummaryConsolicated(Assesseeid, PremiseId, args_fyear, args_month, args_eligibilty, args_ReturnPeriod2B, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet Get2BInvoiceListMonthlyComparision(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, int IsISD, int Carry2BData, int Carry2BDate, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, IsISD, Carry2BData, Carry2BDate, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2BPurchage_DALC_Get2BInvoiceListMonthlyComparision", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GST2BPurchage_DALC_Get2BInvoiceListMonthlyComparision(Assesseeid, PremiseId, Fyear, MonthId, IsISD, Carry2BData, Carry2BDate, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet Get2BDrCrListMonthlyComparision(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, int IsISD, int Carry2BData, int Carry2BDate, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, IsISD, Carry2BData, Carry2BDate, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2BPurchage_DALC_Get2BDrCrListMonthlyComparision", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[7]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GST2BPurchage_DALC_Get2BDrCrListMonthlyComparision(Assesseeid, PremiseId, Fyear, MonthId, IsISD, Carry2BData, Carry2BDate, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet Get2B_SettledInvoices(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, IsISD, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2BPurchage_DALC_Get2B_SettledInvoices", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GST2BPurchage_DALC_Get2B_SettledInvoices(AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet Get2B_SettledNotes(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsISD, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, IsISD, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2BPurchage_DALC_Get2B_SettledNotes", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GST2BPurchage_DALC_Get2B_SettledNotes(AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet Get2BInvoiceListForApprovalItem(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, out BrasatiaException.BrasatiaException webexception, int Carry2AData, int Carry2ADate)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, IsISD, new WebtelException.WebtelException(), Carry2AData, Carry2ADate };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2BPurchage_DALC_InvoiceListForMonthlyApprovalItem", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GST2BPurchage_DALC_InvoiceListForMonthlyApprovalItem(AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref e, Carry2AData, Carry2ADate);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static DataSet Get2BDrCrListForApprovalItem(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, out BrasatiaException.BrasatiaException webexception, int Carry2AData, int Carry2ADate)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, IsISD, new WebtelException.WebtelException(), Carry2AData, Carry2ADate };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2BPurchage_DALC_DrCrListForMonthlyApprovalItem", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.GST2BPurchage_DALC_DrCrListForMonthlyApprovalItem(AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref e, Carry2AData, Carry2ADate);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
             public static bool Get2BInsertGenericList(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { bData, new WebtelException.WebtelException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "GST2BPurchage_DALC_InsertGeneric", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                bool result = remoteClient.GST2BPurchage_DALC_InsertGeneric(bData, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -281,9 +280,9 @@ namespace GSTBLL
         {
             public static DataSet CheckGSTR2ATransMonthly(GetRemotClassObject remoteClient, int Fyear, int MonthId, int formType, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Fyear, MonthId, formType, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly(Fyear, MonthId, formType, ref e);
+                webexception = e;
                 return result;
             }
         }
@@ -292,9 +291,9 @@ namespace GSTBLL
         {
             public static DataSet GetGSTR_4ADataAnnualy(GetRemotClassObject remoteClient, int Module, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR_4ADataAnnualy2A", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR_4ADataAnnualy2A(Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref e);
+                webexception = e;
                 return result;
             }
         }
@@ -303,28 +302,28 @@ namespace GSTBLL
         {
             public static DataSet CheckGSTR2ATrans(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_CheckGSTR2ATrans", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATrans(Assesseeid, PremiseId, Fyear, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet CheckGSTR2ATransMonthly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetVendorStatusData(GetRemotClassObject remoteClient, long AssesseeID, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeID, PremiseId, Fyear, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetVendorStatusData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetVendorStatusData(AssesseeID, PremiseId, Fyear, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet CheckPurchase202001Data(GetRemotClassObject remoteClient)
             {
-                return RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetPurchaseJan2020Data", new object[0]);
+                return remoteClient.PurchageRegisterMaster_DALC_GetPurchaseJan2020Data();
             }
             /// <summary>The server object holds no member that takes this upload; the call is refused.</summary>
             public static bool Purchase202001Data(GetRemotClassObject remoteClient, ArrayList preferences, out BrasatiaException.BrasatiaException webexception)
@@ -337,23 +336,23 @@ namespace GSTBLL
         {
             public static DataSet GetDataInvoiceslist(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, TransactionType obj_TransactionType, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2BPurchageRegisterMaster_DALC_GetDataInvoiceslist", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2BPurchageRegisterMaster_DALC_GetDataInvoiceslist(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetDataInvoiceslistYearly(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST2BPurchageRegisterMaster_DALC_GetDataInvoiceslistYearly", args);
-                webexception = (BrasatiaException.BrasatiaException)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST2BPurchageRegisterMaster_DALC_GetDataInvoiceslistYearly(Assesseeid, PremiseId, Fyear, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetDataSet(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ArrayList AL, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, AL, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchaseRegisterMaster_DALC_GetDataSet", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.PurchaseRegisterMaster_DALC_GetDataSet(AssesseeId, PremiseId, Fyear, MonthId, AL, ref e);
+                webexception = e;
                 return result;
             }
         }

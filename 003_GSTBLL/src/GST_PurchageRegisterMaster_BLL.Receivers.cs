@@ -11,8 +11,7 @@ namespace GSTBLL
 {
     /// <summary>
     /// The record builders, dialogs and server receivers of GST_PurchageRegisterMaster_BLL, joined to
-    /// the business layer's helpers and to the server object's members (called by name where the
-    /// facade piece is not built yet).
+    /// the business layer's helpers and to the server object's members.
     /// </summary>
     public partial class GST_PurchageRegisterMaster_BLL
     {
@@ -264,9 +263,9 @@ namespace GSTBLL
             }
             public static DataSet GetAnnualIMPGSEZData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualyIMPGSEZ", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[3]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualyIMPGSEZ(Assesseeid, PremiseId, Fyear, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -293,9 +292,9 @@ namespace GSTBLL
         {
             public static DataSet GetGSTR3BQuarterlyValData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, string MonthId, string StateCode, ref BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { Assesseeid, PremiseId, Fyear, MonthId, StateCode, new WebtelException.WebtelException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetGSTR3BValidationDataQuarterly", args);
-                webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[5]);
+                WebtelException.WebtelException e = new WebtelException.WebtelException();
+                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR3BValidationDataQuarterly(Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref e);
+                webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
         }
@@ -319,7 +318,7 @@ namespace GSTBLL
             }
             public static DataSet Check202001Data(GetRemotClassObject remoteClient)
             {
-                return RemoteByName.Call<DataSet>(remoteClient, "PurchageRegisterMaster_DALC_GetPurchaseJan2020Data", new object[0]);
+                return remoteClient.PurchageRegisterMaster_DALC_GetPurchaseJan2020Data();
             }
             /// <summary>The server object holds no member that takes this upload; the call is refused.</summary>
             public static bool Check20201Upload(GetRemotClassObject remoteClient, ArrayList arlist, ref BrasatiaException.BrasatiaException webexception)

@@ -240,7 +240,7 @@ namespace GSTBLL
 
 		private static class GSTU_BLL
 		{
-			/// <summary>The state master (TemplateUtility_DALC_GetStateData, in a facade piece 008 does not build yet).</summary>
+			/// <summary>The state master (TemplateUtility_DALC_GetStateData).</summary>
 			public static DataSet DownloadStateMasterTable_GSTR1(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
 			{
 				WebtelException.WebtelException e = new WebtelException.WebtelException();

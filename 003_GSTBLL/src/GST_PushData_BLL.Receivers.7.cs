@@ -495,9 +495,9 @@ namespace GSTBLL
 		{
 			public static bool InsertDebitCreaditNotePurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
 			{
-				object[] args = new object[] { bData, new BrasatiaException.BrasatiaException() };
-				bool result = RemoteByName.Call<bool>(remoteClient, "GSTR2_DebitCreditNoteRegister_DALC_Insert", args);
-				webexception = (WebtelException.WebtelException)args[1];
+				BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+				bool result = remoteClient.GSTR2_DebitCreditNoteRegister_DALC_Insert(bData, ref e);
+				webexception = e;
 				return result;
 			}
 
@@ -524,9 +524,9 @@ namespace GSTBLL
 		{
 			public static bool GST_PurchaseAdvanceTax_Save(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
 			{
-				object[] args = new object[] { bData, webexception };
-				bool result = RemoteByName.Call<bool>(remoteClient, "GST_AdvanceTaxImp_DALC_InsertRegMaster", args);
-				webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[1]);
+				WebtelException.WebtelException e = webexception;
+				bool result = remoteClient.GST_AdvanceTaxImp_DALC_InsertRegMaster(bData, ref e);
+				webexception = ExceptionCarrier.AsBrasatia(e);
 				return result;
 			}
 		}
@@ -572,26 +572,25 @@ namespace GSTBLL
 
 	/// <summary>
 	/// Members of the server object the purchase note push and the advance tax push call on it,
-	/// joined to the facade members doing the job (they stand in GetRemotClassObject.3.cs and .4.cs,
-	/// which GSTDALC does not build yet, so they are called by name).
+	/// joined to the facade members doing the job (they stand in GetRemotClassObject.3.cs and .4.cs).
 	/// </summary>
 	internal static class GST_PushData_BLL_RemoteCalls7
 	{
 		// GetRemotClassObject.4.cs: the month's GSTR-2 debit/credit notes of the client and firm.
 		public static DataSet GetDbCrPurchaseRegister(this GetRemotClassObject remoteClient, long assesseeId, long premiseId, int fyear, int monthId, ref WebtelException.WebtelException webexception)
 		{
-			object[] args = new object[] { (double)assesseeId, (double)premiseId, fyear, monthId, ExceptionCarrier.AsBrasatia(webexception) ?? new BrasatiaException.BrasatiaException() };
-			DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GSTR2_DbCr_DALC_GetDbCrList", args);
-			webexception = (WebtelException.WebtelException)args[4];
+			BrasatiaException.BrasatiaException e = ExceptionCarrier.AsBrasatia(webexception) ?? new BrasatiaException.BrasatiaException();
+			DataSet result = remoteClient.GSTR2_DbCr_DALC_GetDbCrList((double)assesseeId, (double)premiseId, fyear, monthId, ref e);
+			webexception = e;
 			return result;
 		}
 
 		// GetRemotClassObject.3.cs: the month's advance tax (import) registers of the client and firm.
 		public static DataSet GetGST_AdvanceTaxImpMaster(this GetRemotClassObject remoteClient, long assesseeId, long premiseId, int fyear, int monthId, ref BrasatiaException.BrasatiaException webexception)
 		{
-			object[] args = new object[] { (double)assesseeId, (double)premiseId, fyear, monthId, webexception ?? new BrasatiaException.BrasatiaException() };
-			DataSet result = RemoteByName.Call<DataSet>(remoteClient, "AdvanceTaxImp_DALC_GetCurrentMonthData", args);
-			webexception = ExceptionCarrier.AsBrasatia((WebtelException.WebtelException)args[4]);
+			WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
+			DataSet result = remoteClient.AdvanceTaxImp_DALC_GetCurrentMonthData((double)assesseeId, (double)premiseId, fyear, monthId, ref e);
+			webexception = ExceptionCarrier.AsBrasatia(e);
 			return result;
 		}
 	}

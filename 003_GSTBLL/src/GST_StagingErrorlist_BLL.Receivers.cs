@@ -10,7 +10,7 @@ namespace GSTBLL
     /// <summary>
     /// The record builders, dialogs and server receivers of GST_StagingErrorList_BLL, joined to the
     /// business layer's helpers and to the staging members of the server object
-    /// (GetRemotClassObject.9.cs, called by name while GSTDALC does not build it).
+    /// (GetRemotClassObject.9.cs).
     /// </summary>
     public partial class GST_StagingErrorList_BLL
     {
@@ -50,156 +50,157 @@ namespace GSTBLL
         {
             public static bool UpdateStagingDataForSaleRegister(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforSaleRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforSaleRegister(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForGSTR7(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforGSTR7", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforGSTR7(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForPurchaseRegister(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforPurchaseRegister", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforPurchaseRegister(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForAdvanceTaxSale(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforAdvanceTaxSale", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforAdvanceTaxSale(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForAdvanceTaxPurchase(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforAdvanceTaxPurchase", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforAdvanceTaxPurchase(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForDebitCreditSale(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforDebitCreditSale", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforDebitCreditSale(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForDebitCreditPurchase(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforDebitCreditPurchase", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforDebitCreditPurchase(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForAdvanceAdjustSale(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforAdvanceAdjustmentSale", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforAdvanceAdjustmentSale(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForAdvanceAdjustPurchase(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforAdvanceAdjustmentPurchase", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforAdvanceAdjustmentPurchase(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForHSNSummarySale(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforHSNSumarySale", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforHSNSumarySale(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForHSNSummaryPurchase(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforHSNSumaryPurchase", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforHSNSumaryPurchase(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForInvoiceIssued(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforInvoiceIssued", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_StagingDataforInvoiceIssued(FormType, ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool UpdateStagingDataForPartyMaster(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData, out string partycode)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), bData, null };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_StagingDataforpartymaster", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
-                partycode = (string)args[3];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                string v3;
+                bool result = remoteClient.DALC_Update_StagingDataforpartymaster(FormType, ref e, bData, out v3);
+                webexception = e;
+                partycode = v3;
                 return result;
             }
             public static bool UpdateOtherTableStagingData(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, string partycode)
             {
-                object[] args = new object[] { FormType, new BrasatiaException.BrasatiaException(), partycode };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Update_OtherTablesStagingData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Update_OtherTablesStagingData(FormType, ref e, partycode);
+                webexception = e;
                 return result;
             }
             public static string BLLC_ReadConfigFile(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { new BrasatiaException.BrasatiaException() };
-                string result = RemoteByName.Call<string>(remoteClient, "DALC_ReadConfigFile", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                string result = remoteClient.DALC_ReadConfigFile(ref e);
+                webexception = e;
                 return result;
             }
             public static bool BLLC_CheckAndCopyConfigFile(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_CheckAndCopyConfigFile", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_CheckAndCopyConfigFile(ref e);
+                webexception = e;
                 return result;
             }
             public static bool InsertWindowServiceLog(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_WindowServiceLog", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_WindowServiceLog(ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool InsertStagingEditingDetails(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception, byte[] bData)
             {
-                object[] args = new object[] { new BrasatiaException.BrasatiaException(), bData };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_StagingEditingLogs", args);
-                webexception = (BrasatiaException.BrasatiaException)args[0];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_StagingEditingLogs(ref e, bData);
+                webexception = e;
                 return result;
             }
             public static bool BLLC_DeleteDatafromStagingonID(GetRemotClassObject remoteClient, string FormType, string id, int Fyear, int Month, LogTransaction objtransaction, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { FormType, id, Fyear, Month, objtransaction, new BrasatiaException.BrasatiaException() };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Delete_DataFromStagingonID", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.DALC_Delete_DataFromStagingonID(FormType, id, Fyear, Month, objtransaction, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetStagingModificationLogData(GetRemotClassObject remoteClient, string FromDate, string ToDate, out BrasatiaException.BrasatiaException webexception, string ModuleName)
             {
-                object[] args = new object[] { FromDate, ToDate, new BrasatiaException.BrasatiaException(), ModuleName };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "StagingEdit_DALC_LoadLogData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.StagingEdit_DALC_LoadLogData(FromDate, ToDate, ref e, ModuleName);
+                webexception = e;
                 return result;
             }
             public static bool BLLC_SaveConfigFile(GetRemotClassObject remoteClient, string xml)
             {
-                return RemoteByName.Call<bool>(remoteClient, "DALC_SaveConfigFile", new object[] { xml });
+                return remoteClient.DALC_SaveConfigFile(xml);
             }
             public static int BLLC_CheckServiceStatus(GetRemotClassObject remoteClient)
             {
-                return RemoteByName.Call<int>(remoteClient, "DALC_CheckWindowService", new object[0]);
+                return remoteClient.DALC_CheckWindowService();
             }
             public static int BLLC_StartStopService(GetRemotClassObject remoteClient, int status)
             {
-                return RemoteByName.Call<int>(remoteClient, "DALC_StartStopService", new object[] { status });
+                return remoteClient.DALC_StartStopService(status);
             }
             /// <summary>The server object holds no member that lists the GSTINs; the call is refused.</summary>
             public static DataSet BLLC_BindGSTINlist(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
@@ -212,51 +213,49 @@ namespace GSTBLL
         {
             public static DataSet GetStagingErrorData(GetRemotClassObject remoteClient, string FormType, int MonthId, int Fyear, string gstin, string unitcode, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { FormType, MonthId, Fyear, gstin, unitcode, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetStagingErrorData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetStagingErrorData(FormType, MonthId, Fyear, gstin, unitcode, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetStagingPendingErrorData(GetRemotClassObject remoteClient, string FormType, int MonthId, int Fyear, string gstin, string unitcode, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { FormType, MonthId, Fyear, gstin, unitcode, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetStagingPendingErrorData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetStagingPendingErrorData(FormType, MonthId, Fyear, gstin, unitcode, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetStagingPendingErrorDetailsData(GetRemotClassObject remoteClient, string FormType, int MonthId, int Fyear, string gstin, string unitcode, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { FormType, MonthId, Fyear, gstin, unitcode, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetStagingPendingErrorDetailsData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetStagingPendingErrorDetailsData(FormType, MonthId, Fyear, gstin, unitcode, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetStagingSuccessData(GetRemotClassObject remoteClient, string FormType, int MonthId, int Fyear, string gstin, string unitcode, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { FormType, MonthId, Fyear, gstin, unitcode, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetStagingSuccessData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetStagingSuccessData(FormType, MonthId, Fyear, gstin, unitcode, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetStagingSuccessDetailsData(GetRemotClassObject remoteClient, string FormType, int MonthId, int Fyear, string gstin, string unitcode, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { FormType, MonthId, Fyear, gstin, unitcode, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetStagingSuccessDetailsData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[5];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetStagingSuccessDetailsData(FormType, MonthId, Fyear, gstin, unitcode, ref e);
+                webexception = e;
                 return result;
             }
             public static DataSet GetStagingErrorDetailsData(GetRemotClassObject remoteClient, string FormType, string ErrorMessage, int MonthId, int Fyear, string gstin, string unitcode, out BrasatiaException.BrasatiaException webexception)
             {
-                object[] args = new object[] { FormType, ErrorMessage, MonthId, Fyear, gstin, unitcode, new BrasatiaException.BrasatiaException() };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "DALC_GetStagingErrorDetailsData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetStagingErrorDetailsData(FormType, ErrorMessage, MonthId, Fyear, gstin, unitcode, ref e);
+                webexception = e;
                 return result;
             }
             public static bool DeleteStagingData(GetRemotClassObject remoteClient, string gstin, string FormType, int Fyear, int Month, int IsCompleted, int IsSuccess, LogTransaction objtransaction, ref BrasatiaException.BrasatiaException webexception, string unit)
             {
-                object[] args = new object[] { gstin, FormType, Fyear, Month, IsCompleted, IsSuccess, objtransaction, webexception, unit };
-                bool result = RemoteByName.Call<bool>(remoteClient, "DALC_Delete_StagingData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[7];
+                bool result = remoteClient.DALC_Delete_StagingData(gstin, FormType, Fyear, Month, IsCompleted, IsSuccess, objtransaction, ref webexception, unit);
                 return result;
             }
         }

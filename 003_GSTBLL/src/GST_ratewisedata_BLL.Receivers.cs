@@ -40,9 +40,9 @@ namespace GSTBLL
             public static DataSet GetInvoiceWiseData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Formtype, ReturnModule section, string POS, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, Fyear, Formtype, section, POS, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ratewise_DAL_GetInvoiceWiseData", args);
-                webexception = (BrasatiaException.BrasatiaException)args[6];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.GST_InvoicewiseReport_DAL(AssesseeId, PremiseId, Fyear, Formtype, section, POS, ref e);
+                webexception = e;
                 return result;
             }
         }

@@ -22,9 +22,9 @@ namespace GSTBLL
             public static DataSet GetITCReverseReclaimR2(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { AssesseeId, PremiseId, MonthId, Fyear, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_ITCReversalReclaimR2_DALC_GetITCReverseReclaimR2", args);
-                webexception = (BrasatiaException.BrasatiaException)args[4];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.DALC_GetITCReversalRclaimR2Data(AssesseeId, PremiseId, MonthId, Fyear, ref e);
+                webexception = e;
                 return result;
             }
         }

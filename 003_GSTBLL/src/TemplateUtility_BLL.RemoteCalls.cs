@@ -35,9 +35,7 @@ namespace GSTBLL
         public static DataSet GetData_ComputationStructure(this GetRemotClassObject remoteClient, DealerType DType, ReturnType SummaryType, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = new WebtelException.WebtelException();
-            object[] args = new object[] { DType, SummaryType, e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "TemplateUtility_DALC_GetComputationStructureSummary", args);
-            e = (WebtelException.WebtelException)args[2];
+            DataSet result = remoteClient.TemplateUtility_DALC_GetComputationStructureSummary(DType, SummaryType, ref e);
             webexception = ExceptionCarrier.AsBrasatia(e);
             return result;
         }
@@ -142,9 +140,7 @@ namespace GSTBLL
         public static DataSet GetData_VideoHelp(this GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = new WebtelException.WebtelException();
-            object[] args = new object[] { e };
-            DataSet result = RemoteByName.Call<DataSet>(remoteClient, "TemplateUtility_DALC_GetVideoHelp", args);
-            e = (WebtelException.WebtelException)args[0];
+            DataSet result = remoteClient.Get_VideoHelp(ref e);
             webexception = ExceptionCarrier.AsBrasatia(e);
             return result;
         }

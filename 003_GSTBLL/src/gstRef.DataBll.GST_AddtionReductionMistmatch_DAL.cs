@@ -22,17 +22,17 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { bData, webexception };
-                    bool result = RemoteByName.Call<bool>(remoteClient, "GST_AddtionReduction_DALC_Insert", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[1];
+                    BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                    bool result = remoteClient.GST_AdditionReduction_DALC(bData, ref e);
+                    webexception = e;
                     return result;
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { AssesseeId, PremiseId, MonthId, Fyear, webexception };
-                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AddtionReduction_DALC_GetData", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[4];
+                    BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                    DataSet result = remoteClient.DALC_GetAdditionReductionMismatchData(AssesseeId, PremiseId, MonthId, Fyear, ref e);
+                    webexception = e;
                     return result;
                 }
             }

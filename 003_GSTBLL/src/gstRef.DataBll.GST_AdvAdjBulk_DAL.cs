@@ -32,9 +32,9 @@ namespace GSTBLL
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    object[] args = new object[] { AssesseeId, PremiseId, Fyear, MonthId, webexception };
-                    DataSet result = RemoteByName.Call<DataSet>(remoteClient, "GST_AdvadjBulk_DALC_GetCurrentMonthData", args);
-                    webexception = (BrasatiaException.BrasatiaException)args[4];
+                    BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                    DataSet result = remoteClient.GST_AdvadjBulk_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
+                    webexception = e;
                     return result;
                 }
             }

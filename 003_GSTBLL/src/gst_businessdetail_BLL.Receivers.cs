@@ -18,17 +18,17 @@ namespace GSTBLL
             public bool InsertBussiness_details(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { bData, webexception };
-                bool result = RemoteByName.Call<bool>(remoteClient, "BusinessDetails_DALC_InsertBusinessDetails", args);
-                webexception = (BrasatiaException.BrasatiaException)args[1];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                bool result = remoteClient.GST_bussinessdetail_DALC_InsertHSNdatalist(bData, ref e);
+                webexception = e;
                 return result;
             }
             public DataSet GetBussiness_details(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                object[] args = new object[] { Assesseeid, PremiseId, webexception };
-                DataSet result = RemoteByName.Call<DataSet>(remoteClient, "BusinessDetails_DALC_GetBusinessDetails", args);
-                webexception = (BrasatiaException.BrasatiaException)args[2];
+                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
+                DataSet result = remoteClient.Gst_bussinessdetail_GetDatabussinessdetaillist(Assesseeid, PremiseId, ref e);
+                webexception = e;
                 return result;
             }
             public bool DeleteBusinessDetails(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)

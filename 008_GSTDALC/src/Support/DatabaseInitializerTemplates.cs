@@ -63,6 +63,12 @@ namespace Support
             return Read("ComputationStructure", "select * from ComputationStructure where DealerType = ? and GSTVersion = ?", ref webexception, (int)DType, GSTVer);
         }
 
+        /// <summary>The computation structure of a dealer type for one summary return type.</summary>
+        public static DataSet GetComputationStructureSummary(this DatabaseInitializer template, DealerType DType, ReturnType SummaryType, ref WebtelException.WebtelException webexception)
+        {
+            return Read("ComputationStructureSummary", "select * from ComputationStructureSummary where DealerType = ? and ReturnType = ?", ref webexception, (int)DType, (int)SummaryType);
+        }
+
         public static DataSet GetDashBoardComputationStructure(this DatabaseInitializer template, ReturnType Rtype, ref WebtelException.WebtelException webexception)
         {
             return Read("DashBoardComputationStructure", "select * from DashBoardComputationStructure where ReturnType = ?", ref webexception, (int)Rtype);
