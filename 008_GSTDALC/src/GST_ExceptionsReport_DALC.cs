@@ -13,7 +13,7 @@ namespace GSTDALC
     /// <summary>
     /// Data access for the exceptions report. It queries by assessee, premise and financial year.
     /// </summary>
-    public partial class GST_ExceptionsReport_DALC : BaseDALC
+    public partial class GST_ExceptionsReport_DALC : ReportProcedureDALC
     {
         Dictionary<string, string> param;
 

@@ -13,7 +13,7 @@ namespace GSTDALC
     /// Data access for the expense-wise report. It uses the same assessee, premise and year filter
     /// as the other monthly readers.
     /// </summary>
-    public partial class GST_ExpensiveWiseReport_DALC : BaseDALC
+    public partial class GST_ExpensiveWiseReport_DALC : ReportProcedureDALC
     {
         Dictionary<string, string> param;
 

@@ -14,7 +14,7 @@ namespace GSTDALC
     /// Reads filing tokens and current-month filing data. Monthly lookups filter by month, and
     /// annual lookups span Fyear to Fyear+1.
     /// </summary>
-    public partial class GST_FileToken_DALC : BaseDALC
+    public partial class GST_FileToken_DALC : ReportProcedureDALC
     {
         Dictionary<string, string> param;
 

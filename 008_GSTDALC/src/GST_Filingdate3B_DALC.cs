@@ -11,7 +11,7 @@ namespace GSTDALC
     /// <summary>
     /// Filing-date reads for the yearly and monthly views.
     /// </summary>
-    public partial class GST_Filingdate3B_DALC : BaseDALC
+    public partial class GST_Filingdate3B_DALC : ReportProcedureDALC
     {
         Dictionary<string, string> param;
 

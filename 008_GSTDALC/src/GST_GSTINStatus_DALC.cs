@@ -14,7 +14,7 @@ namespace GSTDALC
     /// Reads taxpayer-ID status lists, looks them up singly or in bulk, and clears the bulk search
     /// table.
     /// </summary>
-    public partial class GST_GSTINStatus_DALC : BaseDALC
+    public partial class GST_GSTINStatus_DALC : ReportProcedureDALC
     {
         /// <summary>
         /// param1 is declared but never assigned in this class.

@@ -12,7 +12,7 @@ namespace GSTDALC
     /// <summary>
     /// Monthly data access for the amendment form. The filter keys are lower-case here.
     /// </summary>
-    public partial class GST_GSTR7AMD_DALC : BaseDALC
+    public partial class GST_GSTR7AMD_DALC : ReportProcedureDALC
     {
         Dictionary<string, string> param;
 

@@ -12,7 +12,7 @@ namespace GSTDALC
     /// <summary>
     /// Monthly and section-wise readers that share one filter shape.
     /// </summary>
-    public partial class GST_GSTR7_DALC : BaseDALC
+    public partial class GST_GSTR7_DALC : ReportProcedureDALC
     {
         Dictionary<string, string> param;
 

@@ -12,7 +12,7 @@ namespace GSTDALC
     /// <summary>
     /// Monthly data access keyed by assessee, premise, year and month.
     /// </summary>
-    public partial class GST_GSTR8_DALC : BaseDALC
+    public partial class GST_GSTR8_DALC : ReportProcedureDALC
     {
         Dictionary<string, string> param;
 

@@ -12,7 +12,7 @@ namespace GSTDALC
     /// <summary>
     /// Reads registration details for one assessee and premise.
     /// </summary>
-    public partial class GST_GstRegistration_DALC : BaseDALC
+    public partial class GST_GstRegistration_DALC : ReportProcedureDALC
     {
         /// <summary>
         /// param1 is declared but never assigned.

@@ -6,21 +6,34 @@ using System.Data;
 namespace GSTDALC
 {
     /// <summary>
-    /// What GST_GSTR8_DALC calls on itself and on helpers no file of this part holds, joined to BaseDALC (DalcQueryRunner) and to the error object's log (DalcLog).
+    /// The helpers that the report, return and registration DALC classes which call one report procedure
+    /// (GST_ExceptionsReport_DALC, GST_ExpensiveWiseReport_DALC, GST_FileToken_DALC, GST_Filingdate3B_DALC,
+    /// GST_GSTINStatus_DALC, GST_GSTR7AMD_DALC, GST_GSTR7_DALC, GST_GSTR8_DALC, GST_GstRegistration_DALC) call
+    /// on themselves and that no file of this part holds, joined to BaseDALC (DalcQueryRunner) and to the
+    /// error object's log (DalcLog).
     /// </summary>
-    public partial class GST_GSTR8_DALC
+    public abstract class ReportProcedureDALC : BaseDALC
     {
-        private static class gsttable
+        protected ReportProcedureDALC()
+        {
+        }
+
+        protected ReportProcedureDALC(GSTApplicatationClass obj_GSTApplicatationClass)
+            : base(obj_GSTApplicatationClass)
+        {
+        }
+
+        protected static class gsttable
         {
             public static DataSet EmptyDataSet() { return new DataSet(); }
         }
 
-        private static class GSTHelpler
+        protected static class GSTHelpler
         {
             public static Dictionary<string, string> GetIParam() { return new Dictionary<string, string>(); }
         }
 
-        private static class BuildSqlQuery
+        protected static class BuildSqlQuery
         {
             /// <summary>Puts the procedure call, with its argument text, into the request under the procedure's name.</summary>
             public static void SetQuery(Dictionary<string, string> request, string procedureName, string arguments)
@@ -29,7 +42,7 @@ namespace GSTDALC
             }
         }
 
-        private static class StringHelper
+        protected static class StringHelper
         {
             public static string Join(params object[] parts)
             {
@@ -37,21 +50,26 @@ namespace GSTDALC
             }
         }
 
-        private static class DataRequest
+        protected static class DataRequest
         {
             public static DataSet GetDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new()
             {
                 return DalcQueryRunner.Select(dalc, queries, ref error);
             }
+
+            public static bool Get<T>(BaseDALC dalc, List<string> statements, ref T error) where T : WebtelException.WebtelException, new()
+            {
+                return DalcQueryRunner.Execute(dalc, statements, ref error);
+            }
         }
 
         /// <summary>The report procedure's name is not part of this source.</summary>
-        private static string SPName
+        protected static string SPName
         {
             get { throw new NotSupportedException("The report procedure name is not part of this source."); }
         }
 
-        private static partial class LogHelper
+        protected static class LogHelper
         {
             public static void WriteInfo(WebtelException.WebtelException error, object text) { DalcLog.Info(error, text); }
             public static void WriteError(WebtelException.WebtelException error, object text) { DalcLog.Error(error, text); }
