@@ -570,9 +570,9 @@ namespace GSTDALC
                 objSqlCommand.CommandType = System.Data.CommandType.Text;
                 objSqlCommand.CommandText = "select Name from master..sysdatabases where name=@name";
                 objSqlCommand.Parameters.AddWithValue("@name", s);
-                // The scalar is the database name itself, not a count, so Convert.ToInt32 throws
-                // for any real name. The catch then leaves the result false.
-                RowCount = Convert.ToInt32(objDatabase.ExecuteScaler(objSqlCommand));
+                // The scalar is the database name itself when the row exists.
+                object found = objDatabase.ExecuteScaler(objSqlCommand);
+                RowCount = found == null || found == DBNull.Value ? 0 : 1;
 
                 bool otg = objDatabase.CloseConnection();
 
