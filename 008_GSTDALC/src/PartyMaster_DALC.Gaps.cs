@@ -16,20 +16,6 @@ namespace GSTDALC
     /// </summary>
     public partial class PartyMaster_DALC
     {
-        /// <summary>The party-level names the pieces use, as values of PartyMasterLavel (the level set through ApplicationRegistration_DALC.GlobalPartyLevel).</summary>
-        private static class PartyLevel
-        {
-            public const PartyMasterLavel ALL = PartyMasterLavel.None;
-            public const PartyMasterLavel BY_ASSESSEE = PartyMasterLavel.Company;
-            public const PartyMasterLavel Assessee = PartyMasterLavel.Company;
-            public const PartyMasterLavel Assesse = PartyMasterLavel.Company;
-            public const PartyMasterLavel ASSESSEELEVEL = PartyMasterLavel.Company;
-            public const PartyMasterLavel BY_PREMISE = PartyMasterLavel.CompanyUnit;
-            public const PartyMasterLavel Premise = PartyMasterLavel.CompanyUnit;
-            public const PartyMasterLavel State = PartyMasterLavel.BRANCH;
-            public const PartyMasterLavel LOCALPARTY = PartyMasterLavel.BRANCH;
-        }
-
         private static class PartyLevelType
         {
             public const PartyMasterLavel Global = PartyMasterLavel.None;
