@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using GSTEntity;
-using MySql.Data.MySqlClient;
 
 namespace GSTDALC
 {
@@ -26,26 +25,8 @@ namespace GSTDALC
         /// </summary>
         public DataSet GetPurchaseImpgByID<T>(long Id, ref T webexception) where T : WebtelException.WebtelException
         {
-            DataSet ds = new DataSet();
-            try
-            {
-                if (clscustomValidation.CompDetails(mdl_dbname))
-                {
-                    clsMySQLDatabaseUtil db = new clsMySQLDatabaseUtil(mdl_dbname);
-                    if (db.OpenConnection())
-                    {
-                        MySqlCommand cmd = new MySqlCommand();
-                        cmd.Parameters.AddWithValue("@Id", Id);
-                        ds = db.GetDataSet(cmd, new List<string> { "select * from " + new GST_PurchaseIMPG().getTableName() + " where " + EntityBaseNew.KeyName + " = @Id" }, new List<string> { "SELECT_PURCHAGEREGISTERIMPG" });
-                        db.CloseConnection();
-                    }
-                }
-            }
-            catch (Exception ex)
-            {
-                DalcLog.Error(webexception, DalcLog.Format(ex));
-            }
-            return ds;
+            return Support.ParameterisedQuery.Select(mdl_dbname, "SELECT_PURCHAGEREGISTERIMPG",
+                "select * from " + new GST_PurchaseIMPG().getTableName() + " where " + EntityBaseNew.KeyName + " = @Id", ref webexception, "@Id", Id);
         }
 
         /// <summary>The month's IMPG purchase entries.</summary>
