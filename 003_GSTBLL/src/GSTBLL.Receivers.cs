@@ -17,10 +17,7 @@ namespace GSTBLL
             public static bool InsertReturnRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_Returns_DALC_InsertReturnRegister(bData, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_Returns_DALC_InsertReturnRegister(bData, ref webexception);
             }
             public static bool CheckIfReturnFiled(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, GSTUtility.ReturnType objReturnType, GSTUtility.ReturnAction objReturnAction, out BrasatiaException.BrasatiaException webexception)
             {

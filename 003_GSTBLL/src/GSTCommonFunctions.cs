@@ -13,24 +13,12 @@ namespace GSTBLL
 
         // The value conversions and period helpers of the advance-tax push.
 
-        /// <summary>The number the value holds, 0 when it holds none.</summary>
-        public static decimal StringToDecimal(object value)
-        {
-            decimal result;
-            return decimal.TryParse(Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture), System.Globalization.NumberStyles.Any, System.Globalization.CultureInfo.InvariantCulture, out result) ? result : 0m;
-        }
+        /// <summary>The number the value holds, 0 when it holds none (Utility.ConvertDecimal).</summary>
+        public static decimal StringToDecimal(object value) { return Utility.ConvertDecimal(value); }
 
-        public static long StringToLong(object value)
-        {
-            decimal number = StringToDecimal(value);
-            return number > long.MaxValue || number < long.MinValue ? 0L : (long)number;
-        }
+        public static long StringToLong(object value) { return Utility.ConvertLong(value); }
 
-        public static int ConvertToInt(object value)
-        {
-            decimal number = StringToDecimal(value);
-            return number > int.MaxValue || number < int.MinValue ? 0 : (int)number;
-        }
+        public static int ConvertToInt(object value) { return Utility.ConvertInt(value); }
 
         public static DateTime ConvertToDateTime(object value)
         {

@@ -20,10 +20,7 @@ namespace GSTBLL
             public static bool InsertPurchageRegisterDump(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST4PurchageRegisterMaster_DALC_InsertPurchageRegisterMasterDump(bData, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST4PurchageRegisterMaster_DALC_InsertPurchageRegisterMasterDump(bData, ref webexception);
             }
             public static DataSet GetInvoiceData(GetRemotClassObject remoteClient, long InvoiceId, out BrasatiaException.BrasatiaException webexception)
             {

@@ -16,10 +16,7 @@ namespace GSTBLL
             public static bool Insert6ISdADJ(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_6ISDAdjustment_DALC_Insert(bData, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_6ISDAdjustment_DALC_Insert(bData, ref webexception);
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Int32 Fyear, System.Int32 MonthId, out BrasatiaException.BrasatiaException webexception)
             {

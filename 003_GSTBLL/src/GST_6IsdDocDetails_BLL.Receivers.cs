@@ -16,10 +16,7 @@ namespace GSTBLL
             public static bool Insert6ISdADJ(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_6IsdDocDetails_DALC_Insert(bData, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_6IsdDocDetails_DALC_Insert(bData, ref webexception);
             }
         }
         static class GSTdalc_6IsddocDetailsalc

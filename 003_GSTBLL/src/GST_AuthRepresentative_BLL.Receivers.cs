@@ -30,10 +30,7 @@ namespace GSTBLL
             public bool DeleteGST_AuthRepresentative(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AuthRepresentative_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_AuthRepresentative_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref webexception);
             }
         }
     }

@@ -39,10 +39,7 @@ namespace GSTBLL
             public bool InsertQueryBulk(GetRemotClassObject remoteClient, string tagName, DataSet xdoc, Hashtable AssesseeList, ref Hashtable PartyList, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_BackupRestoreDALC_InsertQueryBulk(tagName, System.Text.Encoding.UTF8.GetBytes(xdoc.GetXml()), AssesseeList, ref PartyList, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_BackupRestoreDALC_InsertQueryBulk(tagName, System.Text.Encoding.UTF8.GetBytes(xdoc.GetXml()), AssesseeList, ref PartyList, ref webexception);
             }
             public DataSet GetDynamicQuery(GetRemotClassObject remoteClient, string BackupTable, string Query)
             {

@@ -34,10 +34,7 @@ namespace GSTBLL
             public bool UpdateDelFlag(GetRemotClassObject remoteClient, long CertificateId, int DelFlag, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CertificateB1Master_DALC_UpdateDelFlag(CertificateId, DelFlag, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_CertificateB1Master_DALC_UpdateDelFlag(CertificateId, DelFlag, ref webexception);
             }
         }
     }

@@ -52,18 +52,12 @@ namespace GSTBLL
             public static DataSet GetGST_GSTFillingStepALL(GetRemotClassObject remoteClient, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GetGST_GSTFillingStepallALL(MonthId, Fyear, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GetGST_GSTFillingStepallALL(MonthId, Fyear, ref webexception);
             }
             public static bool DeleteWrongReturnFilingstaus(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.DeleteWrongReturnFilingstaus(ref e);
-                webexception = e;
-                return result;
+                return remoteClient.DeleteWrongReturnFilingstaus(ref webexception);
             }
         }
     }

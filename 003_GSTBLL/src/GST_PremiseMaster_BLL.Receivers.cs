@@ -185,18 +185,12 @@ namespace GSTBLL
             public static System.Data.DataSet SP_GST_GetPremiseYearView(GetRemotClassObject remoteClient, long Aseesseeid, long Premiseid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                System.Data.DataSet result = remoteClient.GetDataYearly(Aseesseeid, Premiseid, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GetDataYearly(Aseesseeid, Premiseid, ref webexception);
             }
             public static bool SP_GST_IsValidGstin(GetRemotClassObject remoteClient, double AssesseeId, string GSTIN, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CompanyMaster_DALC_IsGstinExist(AssesseeId, GSTIN, PremiseId, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_CompanyMaster_DALC_IsGstinExist(AssesseeId, GSTIN, PremiseId, ref webexception);
             }
         }
     }

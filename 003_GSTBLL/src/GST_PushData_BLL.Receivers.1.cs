@@ -43,8 +43,7 @@ namespace GSTBLL
 		{
 			public static long Val(object value)
 			{
-				decimal number;
-				return decimal.TryParse(Convert.ToString(value, CultureInfo.InvariantCulture), NumberStyles.Any, CultureInfo.InvariantCulture, out number) ? (long)number : 0L;
+				return (long)Utility.ConvertDecimal(value);
 			}
 		}
 
@@ -257,7 +256,7 @@ namespace GSTBLL
 		/// <summary>A yyyyMMdd number as a date text Convert.ToDateTime reads.</summary>
 		private static string Format_Date(long yyyymmdd)
 		{
-			return DateTime.ParseExact(yyyymmdd.ToString(CultureInfo.InvariantCulture), "yyyyMMdd", CultureInfo.InvariantCulture).ToString("yyyy-MM-dd", CultureInfo.InvariantCulture);
+			return ParseDigitsDate(yyyymmdd.ToString(CultureInfo.InvariantCulture)).ToString("yyyy-MM-dd", CultureInfo.InvariantCulture);
 		}
 
 		private static bool IsValidTaxRate(decimal rate) { return GSTCommonFunctions.IsValidGSTRate(rate); }

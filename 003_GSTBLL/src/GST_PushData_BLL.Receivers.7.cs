@@ -56,36 +56,13 @@ namespace GSTBLL
 		/// </summary>
 		private static class Misc
 		{
-			public static string getmyType(object value)
-			{
-				if (value == null || value == DBNull.Value)
-					return string.Empty;
-				return Convert.ToString(value, CultureInfo.InvariantCulture);
-			}
+			public static string getmyType(object value) { return Utility.ConvertString(value); }
 
-			public static decimal getdecimal(object value)
-			{
-				decimal result;
-				return decimal.TryParse(getmyType(value).Trim(), NumberStyles.Any, CultureInfo.InvariantCulture, out result) ? result : 0;
-			}
+			public static decimal getdecimal(object value) { return Utility.ConvertDecimal(value); }
 
-			public static int getint(object value)
-			{
-				int result;
-				if (int.TryParse(getmyType(value).Trim(), NumberStyles.Integer, CultureInfo.InvariantCulture, out result))
-					return result;
-				decimal number = getdecimal(value);
-				return number > int.MaxValue || number < int.MinValue ? 0 : (int)number;
-			}
+			public static int getint(object value) { return Utility.ConvertInt(value); }
 
-			public static long getlong(object value)
-			{
-				long result;
-				if (long.TryParse(getmyType(value).Trim(), NumberStyles.Integer, CultureInfo.InvariantCulture, out result))
-					return result;
-				decimal number = getdecimal(value);
-				return number > long.MaxValue || number < long.MinValue ? 0 : (long)number;
-			}
+			public static long getlong(object value) { return Utility.ConvertLong(value); }
 
 			public static DateTime getDateTimeAsDB(string digits)
 			{

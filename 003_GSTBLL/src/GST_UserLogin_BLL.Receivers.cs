@@ -23,10 +23,7 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_UserLogin_DALC_Insert(bData, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_UserLogin_DALC_Insert(bData, ref webexception);
             }
         }
     }

@@ -40,10 +40,7 @@ namespace GSTBLL
             public static DataSet GetInvoiceWiseData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Formtype, ReturnModule section, string POS, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_InvoicewiseReport_DAL(AssesseeId, PremiseId, Fyear, Formtype, section, POS, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_InvoicewiseReport_DAL(AssesseeId, PremiseId, Fyear, Formtype, section, POS, ref webexception);
             }
         }
     }

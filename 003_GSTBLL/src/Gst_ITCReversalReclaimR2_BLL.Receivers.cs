@@ -22,10 +22,7 @@ namespace GSTBLL
             public static DataSet GetITCReverseReclaimR2(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.DALC_GetITCReversalRclaimR2Data(AssesseeId, PremiseId, MonthId, Fyear, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.DALC_GetITCReversalRclaimR2Data(AssesseeId, PremiseId, MonthId, Fyear, ref webexception);
             }
         }
     }

@@ -22,18 +22,12 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                    bool result = remoteClient.GST_AdditionReduction_DALC(bData, ref e);
-                    webexception = e;
-                    return result;
+                    return remoteClient.GST_AdditionReduction_DALC(bData, ref webexception);
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                    DataSet result = remoteClient.DALC_GetAdditionReductionMismatchData(AssesseeId, PremiseId, MonthId, Fyear, ref e);
-                    webexception = e;
-                    return result;
+                    return remoteClient.DALC_GetAdditionReductionMismatchData(AssesseeId, PremiseId, MonthId, Fyear, ref webexception);
                 }
             }
         }

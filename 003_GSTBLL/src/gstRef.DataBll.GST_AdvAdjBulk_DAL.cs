@@ -32,10 +32,7 @@ namespace GSTBLL
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                    DataSet result = remoteClient.GST_AdvadjBulk_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref e);
-                    webexception = e;
-                    return result;
+                    return remoteClient.GST_AdvadjBulk_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 }
             }
         }

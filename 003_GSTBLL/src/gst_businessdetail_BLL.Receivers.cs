@@ -18,18 +18,12 @@ namespace GSTBLL
             public bool InsertBussiness_details(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_bussinessdetail_DALC_InsertHSNdatalist(bData, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.GST_bussinessdetail_DALC_InsertHSNdatalist(bData, ref webexception);
             }
             public DataSet GetBussiness_details(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.Gst_bussinessdetail_GetDatabussinessdetaillist(Assesseeid, PremiseId, ref e);
-                webexception = e;
-                return result;
+                return remoteClient.Gst_bussinessdetail_GetDatabussinessdetaillist(Assesseeid, PremiseId, ref webexception);
             }
             public bool DeleteBusinessDetails(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
