@@ -14,7 +14,7 @@ namespace GSTDALC
     /// <summary>
     /// Reads the Form CMP-08 data for a premise.
     /// </summary>
-    public partial class GST_CMp08_DALC : BaseDALC
+    public partial class GST_CMp08_DALC : LoggedStepDALC
     {
 
         public GST_CMp08_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -15,7 +15,7 @@ namespace GSTDALC
     /// Data access for tax payment challans and their paid-tax lines. Every method catches its own
     /// exceptions, logs them and returns a default result, so callers never see a throw from here.
     /// </summary>
-    public partial class GST_Challan_DALC : BaseDALC
+    public partial class GST_Challan_DALC : LoggedStepDALC
     {
         /// <summary>
         /// Rebuilt by each method that queries, which means one instance should not serve two calls

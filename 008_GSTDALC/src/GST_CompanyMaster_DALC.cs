@@ -15,7 +15,7 @@ namespace GSTDALC
     /// Class for CompanyMaster DALC
     /// </summary>
     [Serializable]
-    public partial class GST_CompanyMaster_DALC : BaseDALC
+    public partial class GST_CompanyMaster_DALC : LoggedStepDALC
     {
         /// <summary>
         /// Rebuilt by each query method, so instances are not shared across concurrent calls.

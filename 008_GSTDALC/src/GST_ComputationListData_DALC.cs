@@ -12,7 +12,7 @@ namespace GSTDALC
     /// <summary>
     /// Reads the stored monthly computation for one assessee, premise, month and dealer type.
     /// </summary>
-    public partial class GST_ComputationListData_DALC : BaseDALC
+    public partial class GST_ComputationListData_DALC : LoggedStepDALC
     {
         #region "Variables"
         private Dictionary<string, string> LstQuery;

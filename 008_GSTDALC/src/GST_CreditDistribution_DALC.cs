@@ -12,7 +12,7 @@ namespace GSTDALC
     /// <summary>
     /// Creadit Distribution Data
     /// </summary>
-    public partial class GST_CreditDistribution_DALC : BaseDALC
+    public partial class GST_CreditDistribution_DALC : LoggedStepDALC
     {
         /// <summary>
         /// Rebuilt on every read, so instances are not shared across concurrent calls.

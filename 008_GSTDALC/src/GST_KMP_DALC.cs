@@ -8,7 +8,7 @@ namespace GSTDALC
     /// <summary>
     /// Data access for key managerial persons (KMP).
     /// </summary>
-    public partial class GST_KMP_DALC : BaseDALC
+    public partial class GST_KMP_DALC : StatementDALC
     {
 
         Dictionary<string, string> htParam;

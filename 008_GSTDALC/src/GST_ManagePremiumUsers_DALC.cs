@@ -9,7 +9,7 @@ namespace GSTDALC
     /// <summary>
     /// Stores and reads per-user flags for wgst, eway and staging in tbl_managepremiumusers.
     /// </summary>
-    public partial class GST_ManagePremiumUsers_DALC : BaseDALC
+    public partial class GST_ManagePremiumUsers_DALC : StatementDALC
     {
 
         Dictionary<string, string> htParam;

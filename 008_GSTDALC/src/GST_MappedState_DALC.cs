@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Reads every mapped-state row through the "SelectAll" operation. On an exception it logs the
     /// error and returns an empty DataSet.
     /// </summary>
-    public partial class GST_MappedState_DALC : BaseDALC
+    public partial class GST_MappedState_DALC : StatementDALC
     {
 
         Dictionary<string, string> htParam;

@@ -5,7 +5,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    public partial class GST_OpeningBal_DALC : BaseDALC
+    public partial class GST_OpeningBal_DALC : StatementDALC
     {
 
         Dictionary<string, string> htParam;

@@ -9,7 +9,7 @@ namespace GSTDALC
     /// Data access for partners. Rows in gst_partner_master are keyed by assessee, premise and KMP
     /// id.
     /// </summary>
-    public partial class GST_Partner_DALC : BaseDALC
+    public partial class GST_Partner_DALC : StatementDALC
     {
 
         Dictionary<string, string> htParam;

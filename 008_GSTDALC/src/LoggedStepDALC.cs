@@ -6,11 +6,22 @@ using System.Data;
 namespace GSTDALC
 {
     /// <summary>
-    /// What GST_Challan_DALC calls on itself and on helpers no file of this part holds, joined to BaseDALC (DalcQueryRunner) and to the error object's log (DalcLog).
+    /// The trace and error-log helpers that the CMP-08, challan, company master, computation list and credit
+    /// distribution DALC classes call on themselves and that no file of this part holds, written to the error
+    /// object's log (DalcLog).
     /// </summary>
-    public partial class GST_Challan_DALC
+    public abstract class LoggedStepDALC : BaseDALC
     {
-        private static class GstServerLogUtility
+        protected LoggedStepDALC()
+        {
+        }
+
+        protected LoggedStepDALC(GSTApplicatationClass obj_GSTApplicatationClass)
+            : base(obj_GSTApplicatationClass)
+        {
+        }
+
+        protected static class GstServerLogUtility
         {
             public static void WriteTextToLogFile(WebtelException.WebtelException error, params string[] parts)
             {
@@ -43,7 +54,7 @@ namespace GSTDALC
             }
         }
 
-        private static class LogUtil
+        protected static class LogUtil
         {
             public enum Message { Method_Sucess, Method_Failure }
             public enum MessageType { Sucess, Failure }
@@ -51,7 +62,7 @@ namespace GSTDALC
             public enum MessageLayer { DALC }
         }
 
-        private static class GSTErrorLog
+        protected static class GSTErrorLog
         {
             public static void WriteErrorLog(WebtelException.WebtelException error, Exception ex) { DalcLog.Error(error, DalcLog.Format(ex)); }
         }

@@ -6,16 +6,27 @@ using System.Data;
 namespace GSTDALC
 {
     /// <summary>
-    /// What GST_KMP_DALC calls on itself and on helpers no file of this part holds, joined to BaseDALC (DalcQueryRunner) and to the error object's log (DalcLog).
+    /// The statement runner (OBJWEBTEL), the error helpers and the parameter collection that the KMP, premium-user,
+    /// mapped-state, opening-balance, partner and party-wise report DALC classes call on themselves and that no file
+    /// of this part holds, joined to BaseDALC (DalcQueryRunner, InsertQuery) and to the error object's log (DalcLog).
     /// </summary>
-    public partial class GST_KMP_DALC
+    public abstract class StatementDALC : BaseDALC
     {
-        private Dictionary<string, string> GetParameters()
+        protected StatementDALC()
+        {
+        }
+
+        protected StatementDALC(GSTApplicatationClass obj_GSTApplicatationClass)
+            : base(obj_GSTApplicatationClass)
+        {
+        }
+
+        protected Dictionary<string, string> GetParameters()
         {
             return new Dictionary<string, string>();
         }
 
-        private static class OBJWEBTEL
+        protected static class OBJWEBTEL
         {
             public static DataSet ExecuteDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new()
             {
@@ -35,9 +46,17 @@ namespace GSTDALC
                     list.Add(Convert.ToString(entry.Value));
                 return DalcQueryRunner.Execute(dalc, list, ref error);
             }
+
+            public static long executeTransaction<T>(BaseDALC dalc, string statement, ref T error) where T : WebtelException.WebtelException, new()
+            {
+                if (error == null)
+                    error = new T();
+                WebtelException.WebtelException carrier = error;
+                return dalc.InsertQuery(statement, ref carrier);
+            }
         }
 
-        private static class ErrorHandlers
+        protected static class ErrorHandlers
         {
             public static WebtelException.WebtelException GetWebtelExceptionFromExceptionObject(Exception ex)
             {
