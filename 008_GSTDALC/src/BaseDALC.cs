@@ -1731,7 +1731,7 @@ namespace GSTDALC
                     cmd = null;
                 }
             }
-            tempds.RemotingFormat = SerializationFormat.Binary; 
+            tempds.RemotingFormat = SerializationFormat.Xml; 
             return tempds;
         }
 
@@ -1795,7 +1795,7 @@ namespace GSTDALC
                     SqlDbUtil = null;
                 }
             }
-            tempds.RemotingFormat = SerializationFormat.Binary; 
+            tempds.RemotingFormat = SerializationFormat.Xml; 
             return tempds;
         }
 
@@ -1834,7 +1834,7 @@ namespace GSTDALC
                 MySqlCmd = null;
             }
 
-            tempds.RemotingFormat = SerializationFormat.Binary; 
+            tempds.RemotingFormat = SerializationFormat.Xml; 
             return tempds;
         }
 
@@ -1925,7 +1925,7 @@ namespace GSTDALC
                 cmd = null;
             }
 
-            tempds.RemotingFormat = SerializationFormat.Binary; 
+            tempds.RemotingFormat = SerializationFormat.Xml; 
             return tempds;
         }
 
@@ -2641,7 +2641,7 @@ namespace GSTDALC
                 MySqlCmd = null;
             }
 
-            tempds.RemotingFormat = SerializationFormat.Binary; 
+            tempds.RemotingFormat = SerializationFormat.Xml; 
             return tempds;
         }
 

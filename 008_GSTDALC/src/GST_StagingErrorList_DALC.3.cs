@@ -215,7 +215,7 @@ namespace GSTDALC
                     webexception.RequestComplete(EnumWebResultType.NoRecord);
                 }
             }
-            dsResult.RemotingFormat = System.Data.SerializationFormat.Binary;
+            dsResult.RemotingFormat = System.Data.SerializationFormat.Xml;
             return dsResult;
         }
 
@@ -249,7 +249,7 @@ namespace GSTDALC
                     webexception.RequestComplete(EnumWebResultType.NoRecord);
                 }
             }
-            ds.RemotingFormat = System.Data.SerializationFormat.Binary;
+            ds.RemotingFormat = System.Data.SerializationFormat.Xml;
             return ds;
         }
 

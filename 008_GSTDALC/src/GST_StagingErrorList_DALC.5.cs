@@ -237,7 +237,7 @@ namespace GSTDALC
                     webexception.ErrorCode = ChangeWord.Qwc_InvalidConst;
                 }
             }
-            ds.RemotingFormat = SerializationFormat.Binary;
+            ds.RemotingFormat = SerializationFormat.Xml;
             return ds;
         }
     }

@@ -56,7 +56,7 @@ namespace GSTDALC
                 }
             }
             // Set on every path, including the empty dataset.
-            dsData.RemotingFormat = SerializationFormat.Binary;
+            dsData.RemotingFormat = SerializationFormat.Xml;
             return dsData;
         }
     }

@@ -430,7 +430,7 @@ namespace GSTDALC
             DataSet dsCrDb = new DataSet();
             ProcedureDALC objCrDb = new ProcedureDALC(obj_GSTApplicatationClass);
             dsCrDb = objCrDb.GetDbCrList(Assesseeid, PremiseId, Fyear, MonthId, ref webexception);
-            dsCrDb.RemotingFormat = SerializationFormat.Binary;
+            dsCrDb.RemotingFormat = SerializationFormat.Xml;
             return dsCrDb;
         }
 
