@@ -27,9 +27,9 @@ namespace GSTAPIUtility.ewaybillapi.Clients
         /// </summary>
         protected internal override void BuildHeaders(HttpClient client, string TxnID)
         {
-            client.DefaultRequestHeaders.Add(ewaybillConstants.client_id, ewaybillConstants.client_id);
-            client.DefaultRequestHeaders.Add(ewaybillConstants.client_secret, ewaybillConstants.client_secret);
-            client.DefaultRequestHeaders.Add("gstin", this._gstin);
+            client.DefaultRequestHeaders.Add(ewaybillConstants.header_client_id, ewaybillConstants.client_id);
+            client.DefaultRequestHeaders.Add(ewaybillConstants.header_client_secret, ewaybillConstants.client_secret);
+            client.DefaultRequestHeaders.Add(ewaybillConstants.header_Gst_in, this._gstin);
             client.DefaultRequestHeaders.Add(ewaybillConstants.json_label_token, _authclient._AuthToken);
         }
     }

@@ -60,7 +60,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 else if (eresult.ResultData.Error != null)
                 {
                     _data.Status = ewaybillConstants.json_label_status_failure;
-                    string temps = eresult.ResultData.Error.ToString();
+                    string temps = UtilityModule.Decrypt(eresult.ResultData.Error);
                     _getewaybill = Newtonsoft.Json.JsonConvert.DeserializeObject<EWAY_VehicleResponseData>(temps);
                     _getewaybill._Status = ewaybillConstants.json_label_status_failure;
                     _getewaybill._JSONStr = temps;
