@@ -7,7 +7,7 @@ namespace ELDABEX.Tests
 {
     public class EwayBillJsonTests
     {
-        private static DataSet OneBill()
+        internal static DataSet OneBill()
         {
             var masters = new DataTable("masters");
             foreach (var c in new[] { "Id", "RowId", "TransactionId", "genMode", "userGstin", "supplyType", "subSupplyType", "docType",
