@@ -3,11 +3,13 @@ namespace ELDABEX.API
     /// <summary>
     /// Names of the public-API and authentication calls. End points and the API user name come
     /// from settings (ELDABEX.&lt;name&gt;); header and parameter names are those of the portal API.
+    /// The sign-in and the taxpayer search take the reply's data when its status holds Failure's
+    /// value, "1", and read Success's, "0", as a reply without data: the values are what they need.
     /// </summary>
     public static class Constants
     {
-        public const string Success = "1";
-        public const string Failure = "0";
+        public const string Success = "0";
+        public const string Failure = "1";
         public const string Undetermined = "-1";
         public const int HTTP_STATUS_SUCCESS = 200;
 

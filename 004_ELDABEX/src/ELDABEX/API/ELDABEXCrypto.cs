@@ -9,7 +9,8 @@ namespace ELDABEX.API
     /// <summary>
     /// The portal's encryption: AES-256-ECB with PKCS7 padding for payloads and keys, HMAC-SHA256
     /// for payload checks, and RSA (PKCS#1 v1.5) with the portal's public key for the app key. The
-    /// public key certificate is the file named by the setting ELDABEX.public_key_file.
+    /// public key certificate is the file named by the setting ELDABEX.public_key_file, a relative
+    /// name taken from the folder of this library.
     /// </summary>
     public static class ELDABEXCrypto
     {
@@ -47,6 +48,7 @@ namespace ELDABEX.API
         public static string RSA_Encryption(byte[] appKey)
         {
             string file = ELDABEXSettings.Get("public_key_file");
+            if (file.Length > 0) file = Path.Combine(Path.GetDirectoryName(typeof(ELDABEXCrypto).Assembly.Location), file);
             if (string.IsNullOrEmpty(file) || !File.Exists(file))
                 throw new FileNotFoundException("The portal's public key certificate (setting ELDABEX.public_key_file) is not there.", file);
             X509Certificate2 cert = new X509Certificate2(file);

@@ -48,7 +48,7 @@ namespace ELDABEX.API
             ELDABEXResult<TokenResponseModel> authresponse = new ELDABEXResult<TokenResponseModel>();
             PublicAPIAuthRequestModel authreqmodel = new PublicAPIAuthRequestModel();
             authreqmodel.UserName = Constants.APIConfig.UserName;
-            authreqmodel.password = this.userid;
+            authreqmodel.password = this.password;
             authreqmodel.key = ELDABEXCrypto.Encrypt_AES_ECB_Base64(this.password, this.ELDABEXConstants.EncryptedAuthKey);
             authreqmodel.txnid = ELDABEXCrypto.RSA_Encryption(this.ELDABEXConstants.EncryptedAuthKey);
             PublicAPIAuthRequestModel request = authreqmodel;
@@ -57,7 +57,7 @@ namespace ELDABEX.API
             ResDataLength = this.getResponseDataLength();
             authresponse.error = authresponse.data.error;
             authresponse.error_cd = authresponse.data.status;
-            if (authresponse.error == 400)
+            if (authresponse.error == null)
             {
 	            if (authresponse.data.status.Contains(Constants.Failure))
 	            {

@@ -7,6 +7,7 @@ namespace GSTAPIUtility.Map
 {
   public class MapApiClient
   {
+    private const string DefaultUrl = "https://maps.googleapis.com/maps/api/distancematrix/json";
     private string url;
     private TimeSpan tout = TimeSpan.FromMinutes(15.0);
 
@@ -89,7 +90,7 @@ namespace GSTAPIUtility.Map
       this.tout = TimeSpan.FromMinutes(15.0);
       using (HttpClient httpClient = this.getHttpClient())
       {
-        HttpResponseMessage response = await httpClient.GetAsync(this.url);
+        HttpResponseMessage response = await httpClient.GetAsync(this.url.Replace(DefaultUrl, ELDABEX.API.ELDABEXSettings.Get("maps_url", DefaultUrl)));
         return this.BuildResponse(response);
       }
     }
