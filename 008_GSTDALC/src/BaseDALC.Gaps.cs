@@ -24,37 +24,74 @@ namespace GSTDALC
         /// <summary>The log and error object the DALC classes write their trace to.</summary>
         protected BrasatiaException.BrasatiaException BrasatiaError = new BrasatiaException.BrasatiaException();
 
-        /// <summary>Runs each query of the collection (key = table name, value = SQL) and returns the tables.</summary>
+        /// <summary>Runs the request collection (DalcQueryRunner.Select) on the given DALC.</summary>
         public DataSet GetData(BaseDALC dalc, IDictionary parameters, ref BrasatiaException.BrasatiaException webexception)
         {
-            return dalc.RunQueries(parameters, ref webexception);
+            return DalcQueryRunner.Select(dalc, parameters, ref webexception);
         }
 
         public DataSet GetData(IDictionary parameters, ref BrasatiaException.BrasatiaException webexception)
         {
-            return RunQueries(parameters, ref webexception);
+            return DalcQueryRunner.Select(this, parameters, ref webexception);
         }
 
         public DataSet GetData(IDictionary parameters, ref WebtelException.WebtelException webexception)
         {
-            return GetDataSet(ToQueries(parameters), ref webexception);
+            return DalcQueryRunner.Select(this, parameters, ref webexception);
         }
 
         public DataSet ExecuteDataSet(BaseDALC dalc, IDictionary parameters, ref BrasatiaException.BrasatiaException webexception)
         {
-            return dalc.RunQueries(parameters, ref webexception);
+            return DalcQueryRunner.Select(dalc, parameters, ref webexception);
         }
 
         public DataSet ExecuteDataSet(BaseDALC dalc, IDictionary parameters, ref WebtelException.WebtelException webexception)
         {
-            return dalc.GetDataSet(ToQueries(parameters), ref webexception);
+            return DalcQueryRunner.Select(dalc, parameters, ref webexception);
         }
 
-        /// <summary>Runs each query of the collection (key = table name, value = SQL) on this DALC.</summary>
+        /// <summary>Runs the request collection (DalcQueryRunner.Select) on this DALC.</summary>
         public DataSet ExecuteDataSet<T>(IDictionary parameters, ref T webexception) where T : WebtelException.WebtelException
         {
             WebtelException.WebtelException error = webexception ?? new WebtelException.WebtelException();
-            return GetDataSet(ToQueries(parameters), ref error);
+            return DalcQueryRunner.Select(this, parameters, ref error);
+        }
+
+        /// <summary>
+        /// The table a request collection's conditions and selection pairs read (DalcQueryRunner.Select):
+        /// GST_X_DALC reads GST_X unless it names its own table.
+        /// </summary>
+        protected internal virtual string TableName { get { return GetType().Name.Replace("_DALC", ""); } }
+
+        /// <summary>The database the DALC works on.</summary>
+        internal string DatabaseName { get { return mdl_dbname; } }
+
+        /// <summary>Calls the procedure with the collection's entries as its parameters (DalcQueryRunner.Call).</summary>
+        protected DataSet GetSqlData<T>(string procedureName, IDictionary parameters, ref T webexception) where T : WebtelException.WebtelException, new()
+        {
+            return DalcQueryRunner.Call(this, procedureName, parameters, ref webexception);
+        }
+
+        protected Dictionary<string, string> GetProcedureParams()
+        {
+            return new Dictionary<string, string>();
+        }
+
+        /// <summary>
+        /// The parameters of the return-preparation requests (ACTION_TYPE, the key they go under):
+        /// each follows the request's procedure ("#name@", the DALC's ApplicationActions) as a
+        /// "@NAME=value" part of a named request (DalcQueryRunner.Select).
+        /// </summary>
+        protected static class PARAM_RETURN_PREPARATION
+        {
+            public const string ACTION_TYPE = "ACTION_TYPE";
+            public const string ASSESSEE_ID = "@ASSESSEE_ID=";
+            public const string PREMISE_ID = "@PREMISE_ID=";
+            public const string FINANCIAL_YEAR = "@FINANCIAL_YEAR=";
+            public const string MONTH_PERIOD = "@MONTH_PERIOD=";
+            public const string QUARTER_LIST = "@QUARTER_LIST=";
+            public const string RETURN_MODULE_TYPE = "@RETURN_MODULE_TYPE=";
+            public const string RETURN_TYPE_ID = "@RETURN_TYPE_ID=";
         }
 
         /// <summary>Runs one update statement (Update(string)).</summary>
@@ -79,22 +116,6 @@ namespace GSTDALC
         public void ELogError(Exception ex)
         {
             BrasatiaError.AddDetailException(ex.ToString());
-        }
-
-        private DataSet RunQueries(IDictionary parameters, ref BrasatiaException.BrasatiaException webexception)
-        {
-            if (webexception == null)
-                webexception = new BrasatiaException.BrasatiaException();
-            WebtelException.WebtelException error = webexception;
-            return GetDataSet(ToQueries(parameters), ref error);
-        }
-
-        private static Dictionary<string, string> ToQueries(IDictionary parameters)
-        {
-            Dictionary<string, string> queries = new Dictionary<string, string>();
-            foreach (DictionaryEntry entry in parameters)
-                queries[Convert.ToString(entry.Key)] = Convert.ToString(entry.Value);
-            return queries;
         }
 
         /// <summary>An empty DataSet, what the DALC methods return when nothing was read.</summary>

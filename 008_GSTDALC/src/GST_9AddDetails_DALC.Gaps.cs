@@ -10,27 +10,10 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_9AddDetails_DALC
     {
-        private static class PARAM_RETURN_PREPARATION
-        {
-            public const string ACTION_TYPE = "ACTION_TYPE";
-            public const string ASSESSEE_ID = "ASSESSEE_ID";
-            public const string PREMISE_ID = "PREMISE_ID";
-            public const string FINANCIAL_YEAR = "FINANCIAL_YEAR";
-            public const string MONTH_PERIOD = "MONTH_PERIOD";
-            public const string QUARTER_LIST = "QUARTER_LIST";
-            public const string RETURN_MODULE_TYPE = "RETURN_MODULE_TYPE";
-            public const string RETURN_TYPE_ID = "RETURN_TYPE_ID";
-        }
-
-        private Dictionary<string, string> GetProcedureParams()
-        {
-            return new Dictionary<string, string>();
-        }
-
         private static class ApplicationActions
         {
-            public const string GetAdditionalDetails = "GetAdditionalDetails";
-            public const string GetDataForAnotherPremise = "GetDataForAnotherPremise";
+            public const string GetAdditionalDetails = "#GetAdditionalDetails@";
+            public const string GetDataForAnotherPremise = "#GetDataForAnotherPremise@";
         }
 
         private static class InstanceHolder322

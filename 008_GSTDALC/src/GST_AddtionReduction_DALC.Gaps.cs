@@ -10,23 +10,9 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_AddtionReduction_DALC
     {
-        private static class PARAM_RETURN_PREPARATION
-        {
-            public const string ACTION_TYPE = "ACTION_TYPE";
-            public const string ASSESSEE_ID = "ASSESSEE_ID";
-            public const string PREMISE_ID = "PREMISE_ID";
-            public const string FINANCIAL_YEAR = "FINANCIAL_YEAR";
-            public const string MONTH_PERIOD = "MONTH_PERIOD";
-        }
-
-        private Dictionary<string, string> GetProcedureParams()
-        {
-            return new Dictionary<string, string>();
-        }
-
         private static class ApplicationActions
         {
-            public const string ADDITIONREDUCTION = "ADDITIONREDUCTION";
+            public const string ADDITIONREDUCTION = "#ADDITIONREDUCTION@";
         }
 
         private static class PeriodFormatter

@@ -10,28 +10,14 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_AdjustmentofOffsetLiability_DALC
     {
-        private static class PARAM_RETURN_PREPARATION
-        {
-            public const string ACTION_TYPE = "ACTION_TYPE";
-            public const string ASSESSEE_ID = "ASSESSEE_ID";
-            public const string PREMISE_ID = "PREMISE_ID";
-            public const string FINANCIAL_YEAR = "FINANCIAL_YEAR";
-            public const string MONTH_PERIOD = "MONTH_PERIOD";
-        }
-
-        private Dictionary<string, string> GetProcedureParams()
-        {
-            return new Dictionary<string, string>();
-        }
-
         private static class ApplicationActions
         {
-            public const string ADJUSTOFFSETLIABILITY = "ADJUSTOFFSETLIABILITY";
+            public const string ADJUSTOFFSETLIABILITY = "#ADJUSTOFFSETLIABILITY@";
         }
 
         private static class Data
         {
-            public const string GST_AdjustmentofOffsetLiabilityById = "GST_AdjustmentofOffsetLiabilityById";
+            public const string GST_AdjustmentofOffsetLiabilityById = "#GST_AdjustmentofOffsetLiabilityById@";
         }
     }
 }

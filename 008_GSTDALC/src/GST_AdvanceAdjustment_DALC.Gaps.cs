@@ -12,9 +12,14 @@ namespace GSTDALC
     {
         private static class DatabaseHandler
         {
+            /// <summary>Calls the procedures of Query (joined by ";"), each with the "&amp;"-joined "@name=value" pairs of Parameter, as a named request.</summary>
             public static DataSet ExecuteDataset<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new()
             {
-                return DalcQueryRunner.Select(dalc, queries, ref error);
+                string parameters = Convert.ToString(queries[GSTUtility.CommonConstants.Parameter]).Replace("&", "");
+                string request = string.Empty;
+                foreach (string procedure in Convert.ToString(queries[GSTUtility.CommonConstants.Query]).Split(';'))
+                    request += "#" + procedure + "@" + parameters + "@";
+                return DalcQueryRunner.Select(dalc, new Dictionary<string, string> { { GSTUtility.CommonConstants.Query, request } }, ref error);
             }
 
             public static DataSet ExecuteDataset<T>(BaseDALC dalc, string procedureName, List<MySql.Data.MySqlClient.MySqlParameter> parameters, ref T error) where T : WebtelException.WebtelException, new()

@@ -10,6 +10,9 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_ApiLoginMaster_DALC
     {
+        /// <summary>The table its selections read (the one its statements name).</summary>
+        protected internal override string TableName { get { return "Gst_API_Login_Master"; } }
+
         private static Dictionary<string, string> hashDefault()
         {
             return new Dictionary<string, string>();

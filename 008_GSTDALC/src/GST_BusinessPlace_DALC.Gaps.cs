@@ -10,6 +10,9 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_BusinessPlace_DALC
     {
+        /// <summary>The table its selections read (the one its update names).</summary>
+        protected internal override string TableName { get { return "BusinessPlace"; } }
+
         /// <summary>The select and insert runners the application object hands out.</summary>
         private static class obj_GSTApplicatationClass
         {

@@ -10,11 +10,6 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_EmailDesign_DALC
     {
-        private DataSet GetSqlData<T>(string tableName, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new()
-        {
-            return DalcQueryRunner.Select(this, queries, ref error);
-        }
-
         private static class Constants
         {
             public const string OPERATION_SUCCESS = "OPERATION_SUCCESS";

@@ -10,6 +10,9 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_GSTRFilingSteps_DALC
     {
+        /// <summary>The table its selections read (the one its statements name).</summary>
+        protected internal override string TableName { get { return "TblGSTRFilingSteps"; } }
+
         private Dictionary<string, string> GetSetDictionary()
         {
             return new Dictionary<string, string>();

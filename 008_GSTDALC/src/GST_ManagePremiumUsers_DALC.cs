@@ -11,6 +11,8 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_ManagePremiumUsers_DALC : StatementDALC
     {
+        /// <summary>The table its selections read (the one its statements name).</summary>
+        protected internal override string TableName { get { return "tbl_managepremiumusers"; } }
 
         Dictionary<string, string> htParam;
 

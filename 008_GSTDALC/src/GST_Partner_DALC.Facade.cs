@@ -10,6 +10,9 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_Partner_DALC
     {
+        /// <summary>The table its selections read (the one its deletes name).</summary>
+        protected internal override string TableName { get { return "gst_partner_master"; } }
+
         /// <summary>An instance that only forwards; it opens no database.</summary>
         public GST_Partner_DALC()
         {

@@ -20,9 +20,13 @@ namespace GSTDALC
 
         private static class objGSTEntityClass
         {
+            /// <summary>Calls the procedure each entry names with its parameters ("SP_MasterLog?Id=0") as a named request.</summary>
             public static DataSet GetDataSetFromTable<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new()
             {
-                return DalcQueryRunner.Select(dalc, queries, ref error);
+                Dictionary<string, string> requests = new Dictionary<string, string>();
+                foreach (DictionaryEntry entry in queries)
+                    requests[Convert.ToString(entry.Key)] = "#" + Convert.ToString(entry.Value).Replace("?", "@").Replace("&", "@");
+                return DalcQueryRunner.Select(dalc, requests, ref error);
             }
         }
 

@@ -10,6 +10,9 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_UserLogin_DALC
     {
+        /// <summary>The table its selections read (the user master, where the admin account is).</summary>
+        protected internal override string TableName { get { return "GST_TBUserMaster"; } }
+
         private Dictionary<string, string> InitParametersCollection()
         {
             return new Dictionary<string, string>();

@@ -9,6 +9,9 @@ namespace GSTDALC
     /// </summary>
     public partial class gst_TransporterMaster_DALC
     {
+        /// <summary>The table its selections read (the one its update names).</summary>
+        protected internal override string TableName { get { return "GST_TBTransporterMaster"; } }
+
         private Dictionary<string, string> InitParametersCollection()
         {
             return new Dictionary<string, string>();

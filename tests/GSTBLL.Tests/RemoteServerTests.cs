@@ -31,7 +31,7 @@ namespace GSTBLL.Tests
         }
     }
 
-    public class RemoteServerTests : IClassFixture<RemoteClient>
+    public partial class RemoteServerTests : IClassFixture<RemoteClient>
     {
         readonly RemoteClient client;
 

@@ -10,9 +10,9 @@ namespace GSTBLL.Tests
     /// <summary>
     /// Test helper: the server side of the remoting tests, in a process of its own. It prepares the
     /// organisation database through the server object the way the server program's start does
-    /// (010 ApplicationModule / frm_Splash: database type, organisation database, wgst org), then
-    /// serves GetRemotClassObject as a singleton named "WGSTServer" on an HTTP channel until its
-    /// standard input closes.
+    /// (010 ApplicationModule / frm_Splash: database type, organisation database and its schema
+    /// update, wgst org), then serves GetRemotClassObject as a singleton named "WGSTServer" on an
+    /// HTTP channel until its standard input closes.
     /// </summary>
     public static class ServerHost
     {
@@ -27,6 +27,7 @@ namespace GSTBLL.Tests
             server.GSTApplicatationClass_Setdbname(TestDatabase);
             if (!server.GSTApplicatationClass_CheckOrganisationMaster(server.GSTApplicatationClass_Getdbname()))
                 server.GSTApplicatationClass_CreateOrganisationMaster();
+            server.GSTApplicatationClass_UpdateDatabase(TestDatabase);
             if (!server.GSTApplicatationClass_Checkwgstorg())
                 server.GSTApplicatationClass_Createwgstorg();
 

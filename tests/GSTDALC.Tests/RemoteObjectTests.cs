@@ -130,5 +130,26 @@ namespace GSTDALC.Tests
             Assert.Equal(1L, remote.PushData_DALC_TableRowCount("GST_PremiseMaster"));
             Assert.Equal(-1L, remote.PushData_DALC_TableRowCount("GST_NoSuchTable"));
         }
+
+        [Fact]
+        public void NamedRequestsCallTheirProcedureWithItsParameters()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_named");
+            Run("CREATE DATABASE gstdalc_t_named");
+            Run("CREATE PROCEDURE gstdalc_t_named.USP_GSTR2ATCSCreditReceived(total BIGINT, ej BIGINT, ent INT, pro INT) SELECT total, ej, ent, pro");
+            GetRemotClassObject remote = new GetRemotClassObject();
+            remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
+            remote.GSTApplicatationClass_Setdbname("gstdalc_t_named");
+
+            // "#USP_GSTR2ATCSCreditReceived@@total1@ej2@ent2020@pro5"
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+            System.Data.DataRow row = remote.DALC_GSTR2AGetTCSCreditData(1, 2, 2020, 5, ref error).Tables[0].Rows[0];
+            Assert.Equal(new object[] { 1L, 2L, 2020, 5 }, row.ItemArray);
+
+            // "SP_MasterLog?Id=0": no file holds the procedure, so the read stops there and says so.
+            BrasatiaException.BrasatiaException missing = new BrasatiaException.BrasatiaException();
+            Assert.Empty(remote.DALC_GetTransferLogData(ref missing).Tables);
+            Assert.Contains(missing.errlist, line => line.Contains("SP_MasterLog"));
+        }
     }
 }

@@ -100,6 +100,48 @@ namespace Support
             return Execute(database, new List<string> { statement }, ref webexception, parameters);
         }
 
+        /// <summary>
+        /// Calls the stored procedures in order, each with its parameters, in one transaction, and adds
+        /// their result sets to the list in order; true when all of them ran (none is added when one fails).
+        /// </summary>
+        public static bool Call<T>(string database, List<KeyValuePair<string, List<MySqlParameter>>> calls, List<DataTable> tables, ref T webexception) where T : WebtelException.WebtelException
+        {
+            if (!clscustomValidation.CompDetails(database))
+            {
+                DalcLog.Error(webexception, "The database " + database + " could not be reached");
+                return false;
+            }
+            try
+            {
+                using (MySqlConnection connection = new MySqlConnection(clsMySQLDatabaseUtil.GetMySqlConnectionString(database)))
+                {
+                    connection.Open();
+                    MySqlTransaction transaction = connection.BeginTransaction();
+                    foreach (KeyValuePair<string, List<MySqlParameter>> call in calls)
+                    {
+                        MySqlCommand cmd = new MySqlCommand(call.Key, connection, transaction);
+                        cmd.CommandType = CommandType.StoredProcedure;
+                        cmd.Parameters.AddRange(call.Value.ToArray());
+                        DataSet ds = new DataSet();
+                        new MySqlDataAdapter(cmd).Fill(ds);
+                        while (ds.Tables.Count > 0)
+                        {
+                            tables.Add(ds.Tables[0]);
+                            ds.Tables.RemoveAt(0);
+                        }
+                    }
+                    transaction.Commit();
+                    return true;
+                }
+            }
+            catch (Exception ex)
+            {
+                tables.Clear();
+                DalcLog.Error(webexception, DalcLog.Format(ex));
+                return false;
+            }
+        }
+
         private static MySqlCommand Command(object[] parameters)
         {
             MySqlCommand cmd = new MySqlCommand();
