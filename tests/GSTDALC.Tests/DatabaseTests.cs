@@ -2,6 +2,8 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.IO;
+using System.Text.RegularExpressions;
+using System.Xml;
 using GSTDALC;
 using GSTUtility;
 using MySql.Data.MySqlClient;
@@ -90,8 +92,45 @@ namespace GSTDALC.Tests
             Assert.False(GSTApplicatationClass.CheckMySqlDatabase("gstdalc_t_no_such_db"));
         }
 
+        static long Count(string sql)
+        {
+            using (MySqlConnection con = Server())
+                return Convert.ToInt64(new MySqlCommand(sql, con).ExecuteScalar());
+        }
+
+        /// <summary>
+        /// True when what the schema statement makes stands in the database it ran in (or the one
+        /// it names): CreateTable skips a failing statement without a word, so this is how a
+        /// statement that failed shows. Names are compared with their letter case.
+        /// </summary>
+        static bool Made(string statement, string database)
+        {
+            Match m = Regex.Match(statement, @"^CREATE (TABLE IF NOT EXISTS|OR REPLACE VIEW|PROCEDURE|DATABASE IF NOT EXISTS) ([\w.`]+)");
+            if (!m.Success)
+                return statement.StartsWith("DROP PROCEDURE IF EXISTS ");
+            string name = m.Groups[2].Value.Replace("`", "");
+            if (m.Groups[1].Value.StartsWith("DATABASE"))
+                return DatabaseExists(name);
+            if (name.Contains("."))
+            {
+                database = name.Substring(0, name.IndexOf('.'));
+                name = name.Substring(name.IndexOf('.') + 1);
+            }
+            string sql = m.Groups[1].Value == "PROCEDURE"
+                ? "select count(*) from information_schema.ROUTINES where ROUTINE_SCHEMA = @d and binary ROUTINE_NAME = @n"
+                : "select count(*) from information_schema.TABLES where TABLE_SCHEMA = @d and binary TABLE_NAME = @n and TABLE_TYPE = @k";
+            using (MySqlConnection con = Server())
+            {
+                MySqlCommand cmd = new MySqlCommand(sql, con);
+                cmd.Parameters.AddWithValue("@d", database);
+                cmd.Parameters.AddWithValue("@n", name);
+                cmd.Parameters.AddWithValue("@k", m.Groups[1].Value.EndsWith("VIEW") ? "VIEW" : "BASE TABLE");
+                return Convert.ToInt32(cmd.ExecuteScalar()) > 0;
+            }
+        }
+
         [Fact]
-        public void CreateOrganisationMasterCreatesItsDatabaseAndTables()
+        public void TheShippedSchemaRunsWhole_AndASecondStartKeepsTheData()
         {
             Run("DROP DATABASE IF EXISTS gstdalc_t_org");
             GSTApplicatationClass app = new GSTApplicatationClass();
@@ -99,11 +138,27 @@ namespace GSTDALC.Tests
 
             Assert.True(app.CreateOrganisationMaster());
             Assert.True(DatabaseExists("gstdalc_t_org"));
-
             Assert.True(app.CreateTable("TableCreateMysql.xml", "gstdalc_t_org"));
-            Assert.True(TableExists("gstdalc_t_org", "AssesseeMaster"));
-            Assert.True(TableExists("gstdalc_t_org", "Gst_ApiLoginMaster"));
             Assert.False(File.Exists(SetupFolder + "\\TableCreate.sql"));
+
+            XmlDocument schema = new XmlDocument();
+            schema.Load(Path.Combine(Path.Combine(ProgramFolder, "Setup"), "TableCreateMysql.xml"));
+            XmlNodeList nodes = schema.SelectNodes("document/node");
+            Assert.True(nodes.Count > 300);
+            foreach (XmlNode node in nodes)
+                Assert.True(Made(node.InnerText.Trim(), "gstdalc_t_org"), node.InnerText);
+
+            // Rows in the organisation database and, through its view, in the cc_gst database the
+            // given SQL names; the start-up's update and repair steps run the file again.
+            Run("INSERT INTO gstdalc_t_org.GST_CompanyMaster (CompanyName, PanNo) VALUES ('Alpha', 'AAAPA1234A')");
+            Run("DELETE FROM cc_gst.cc_gst_pend_dtls WHERE tin_new = 'gstdalc_t'");
+            Run("INSERT INTO gstdalc_t_org.cc_gst_pend_dtls (tin_new, trd_loc_cd, fyear, month_id) VALUES ('gstdalc_t', '9', '2024', 4)");
+            Assert.True(app.CreateTableUpdate("TableCreateMysql.xml", "gstdalc_t_org"));
+            Assert.True(app.CreateTable("TableCreateMysql.xml", "gstdalc_t_org"));
+
+            Assert.Equal(1, Count("select count(*) from gstdalc_t_org.GST_CompanyMaster where PanNo = 'AAAPA1234A'"));
+            Assert.Equal(1, Count("select count(*) from cc_gst.cc_gst_pend_dtls where tin_new = 'gstdalc_t' and month_id = 4"));
+            Run("DELETE FROM cc_gst.cc_gst_pend_dtls WHERE tin_new = 'gstdalc_t'");
         }
 
         [Fact]

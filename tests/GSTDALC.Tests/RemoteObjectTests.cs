@@ -103,13 +103,39 @@ namespace GSTDALC.Tests
             remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
             Assert.True(remote.GSTApplicatationClass_RepairDatabase("wgstorganisation"));
             Run("DELETE FROM wgstorganisation.Gst_ApiLoginMaster");
-            Run("INSERT INTO wgstorganisation.Gst_ApiLoginMaster (ID, Userid, FlagC1) VALUES (5, 'user1', 'OLD')");
+            Run("INSERT INTO wgstorganisation.Gst_ApiLoginMaster (ID, Userid, FlagC1) VALUES (5, 'user1', 'OLD'), (6, 'user2', 'OLD')");
 
             System.Data.DataSet ds = remote.GetAPILoginData();
             Assert.Equal("user1", ds.Tables["getCDKey"].Rows[0]["Userid"]);
 
+            // Only the login of the given id takes the key.
             Assert.Equal(1, remote.UpdateApiLogingDetails("NEWKEY", 5));
-            Assert.Equal(1, Count("select count(*) from wgstorganisation.Gst_ApiLoginMaster where FlagC1 = 'NEWKEY' and @d = @d", "x"));
+            Assert.Equal(1, Count("select count(*) from wgstorganisation.Gst_ApiLoginMaster where FlagC1 = 'NEWKEY' and ID = 5 and @d = @d", "x"));
+            Assert.Equal(1, Count("select count(*) from wgstorganisation.Gst_ApiLoginMaster where FlagC1 = 'OLD' and @d = @d", "x"));
+        }
+
+        [Fact]
+        public void TheRegistrationNumbersAndTallyImportSettingsAreReadThroughTheShippedProcedures()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_procs");
+            GetRemotClassObject remote = new GetRemotClassObject();
+            remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
+            remote.GSTApplicatationClass_Setdbname("gstdalc_t_procs");
+            Assert.True(remote.GSTApplicatationClass_CreateOrganisationMaster());
+            Run("INSERT INTO gstdalc_t_procs.GST_GstRegistration (AssesseeId, PremiseId, REGISTRATION_NUMBER) VALUES (1, 1, '27AAAPA1234A1Z5'), (1, 2, '27AAAPA1234A1Z5'), (2, 3, '07AAACB5678B1Z2'), (3, 4, '')");
+            Run("INSERT INTO gstdalc_t_procs.GST_TallyImportSettingMas (AssesseeId, PremiseId, Fyear, MonthId) VALUES (1, 2, 2024, 4), (1, 3, 2024, 4), (1, 2, 2024, 5)");
+
+            // Each registration once, blank ones left out: RepairDatabase and UpdateDatabase of 003
+            // name a database after each.
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+            System.Data.DataTable numbers = remote.GetDataset("call prc_listregistrationnumber", ref error).Tables[0];
+            Assert.Equal(2, numbers.Rows.Count);
+            Assert.Equal("07AAACB5678B1Z2", numbers.Rows[0]["REGISTRATION_NUMBER"]);
+
+            WebtelException.WebtelException webexception = new WebtelException.WebtelException();
+            System.Data.DataSet settings = remote.DALC_GetImportFromTallyData(1, 2, ref webexception);
+            Assert.Equal(2, settings.Tables[0].Rows.Count);
+            Assert.Equal(5, Convert.ToInt32(settings.Tables[0].Rows[1]["MonthId"]));
         }
 
         [Fact]
