@@ -122,12 +122,14 @@ namespace GSTDALC.Tests
             remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
             remote.GSTApplicatationClass_Setdbname("gstdalc_t_procs");
             Assert.True(remote.GSTApplicatationClass_CreateOrganisationMaster());
+            // No registration gives no DataSet, which 003's dtr_TaxRegNumber tests for.
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+            Assert.Null(remote.GetDataset("call prc_listregistrationnumber", ref error));
             Run("INSERT INTO gstdalc_t_procs.GST_GstRegistration (AssesseeId, PremiseId, REGISTRATION_NUMBER) VALUES (1, 1, '27AAAPA1234A1Z5'), (1, 2, '27AAAPA1234A1Z5'), (2, 3, '07AAACB5678B1Z2'), (3, 4, '')");
             Run("INSERT INTO gstdalc_t_procs.GST_TallyImportSettingMas (AssesseeId, PremiseId, Fyear, MonthId) VALUES (1, 2, 2024, 4), (1, 3, 2024, 4), (1, 2, 2024, 5)");
 
             // Each registration once, blank ones left out: RepairDatabase and UpdateDatabase of 003
             // name a database after each.
-            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
             System.Data.DataTable numbers = remote.GetDataset("call prc_listregistrationnumber", ref error).Tables[0];
             Assert.Equal(2, numbers.Rows.Count);
             Assert.Equal("07AAACB5678B1Z2", numbers.Rows[0]["REGISTRATION_NUMBER"]);
