@@ -16,6 +16,9 @@ namespace GSTDALC
     /// </summary>
     public partial class PartyMaster_DALC
     {
+        /// <summary>The table its conditions read: the party rows under the PMC alias (party_master_child).</summary>
+        protected internal override string TableName { get { return "party_master_child"; } }
+
         private static class PartyLevelType
         {
             public const PartyMasterLavel Global = PartyMasterLavel.None;

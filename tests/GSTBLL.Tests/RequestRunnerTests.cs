@@ -48,8 +48,8 @@ namespace GSTBLL.Tests
         [Fact]
         public void Party_list_reads_its_where_clause_under_the_alias_it_names()
         {
-            OnTestDatabase("DELETE FROM PartyMaster");
-            OnTestDatabase("INSERT INTO PartyMaster (COMPANY_ID, ASSESSEE_ID, PREMISE_ID) VALUES (1, 10, 2), (1, 11, 2), (1, 12, 3), (9, 13, 2)");
+            OnTestDatabase("DELETE FROM party_master_child");
+            OnTestDatabase("INSERT INTO party_master_child (COMPANY_ID, ASSESSEE_ID, PREMISE_ID) VALUES (1, 10, 2), (1, 11, 2), (1, 12, 3), (9, 13, 2)");
             BrasatiaException.BrasatiaException error;
 
             DataSet parties = OnServersDatabase(() => new PartyMaster_BLL().GetDataPartylist(1, 2, out error));
