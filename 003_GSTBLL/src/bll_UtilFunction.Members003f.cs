@@ -4,15 +4,31 @@ using System.Data;
 namespace GSTBLL
 {
 	/// <summary>
-	/// Members the sales register calls whose logic is not part of this source: nothing beside their
-	/// callers tells which rows they delete or how they reshape the data, so they refuse the call
-	/// (the callers' catch blocks show it) instead of deleting or answering wrongly.
+	/// Members the sales register calls. The child-record delete works on the invoice the caller marked;
+	/// the logic of the other two is not part of this source: nothing beside their callers tells which rows
+	/// they delete or how they reshape the data, so they refuse the call (the callers' catch blocks show it)
+	/// instead of deleting or answering wrongly.
 	/// </summary>
 	public partial class bll_UtilFunction
 	{
+		/// <summary>
+		/// Deletes through the server object the rows of the child table (and of the reference table) whose key
+		/// column holds the id of the owner's parentTable row, the one its delete marked, and then that row.
+		/// </summary>
 		public static void fnDeleteChildrecords(bll_UtilFunction owner, string childTable, string parentTable, string parentKey, string referenceTable)
 		{
-			throw new NotSupportedException("fnDeleteChildrecords: the deletion of " + childTable + " rows is not part of this source.");
+			BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+			owner.remoteClient.SelectItaxClient(ClientDBName);
+			owner.remoteClient.SaleRegisterMaster_DALC_DeleteChildRecords(childTable, parentTable, parentKey, referenceTable, PendingRow(owner, parentTable).GetID(), ref error);
+		}
+
+		/// <summary>The owner's row of the table: its public field of that entity type (DataGST_SaleRegisterMaster for GST_SaleRegisterMaster).</summary>
+		static GSTEntity.EntityBaseNew PendingRow(bll_UtilFunction owner, string table)
+		{
+			foreach (System.Reflection.FieldInfo field in owner.GetType().GetFields())
+				if (field.FieldType.Name == table)
+					return (GSTEntity.EntityBaseNew)field.GetValue(owner);
+			throw new MissingFieldException(owner.GetType().Name, "Data" + table);
 		}
 
 		public static void fnDeleteAllELDABEXInvoices(bll_UtilFunction owner)

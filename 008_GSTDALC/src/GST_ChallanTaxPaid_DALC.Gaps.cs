@@ -23,10 +23,12 @@ namespace GSTDALC
 
             public static class obj_Delete_Method
             {
-                /// <summary>The delete-by-id statement of this table is not part of this source.</summary>
-                public static bool Delete<T>(BaseDALC dalc, object id, DbType idType, ref T error) where T : WebtelException.WebtelException, new()
+                /// <summary>Deletes the GST_ChallanTaxPaid row of that id (its key column ChallanTaxPaid_Id, which the by-id read filters on).</summary>
+                public static bool Delete<T>(GST_ChallanTaxPaid_DALC dalc, object id, DbType idType, ref T error) where T : WebtelException.WebtelException, new()
                 {
-                    throw new NotSupportedException("The delete statement of " + dalc.GetType().Name + " is not part of this source.");
+                    if (error == null)
+                        error = new T();
+                    return Support.ParameterisedQuery.Execute(dalc.mdl_dbname, "DELETE FROM GST_ChallanTaxPaid WHERE ChallanTaxPaid_Id = @id", ref error, "@id", Convert.ToInt64(id));
                 }
             }
         }

@@ -53,6 +53,7 @@ namespace GSTDALC
                 }
                 #endregion
                 long lRet = OBJWEBTEL.executeTransaction(this, strSQL, ref webex);
+                blnRet = lRet > 0;
              
                 GSTApplicatationClass.saveTrace(webex, "Exiting GST_ManagePremiumUsers_DALC Bussiness");
             }

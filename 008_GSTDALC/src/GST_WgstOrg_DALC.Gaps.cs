@@ -81,10 +81,17 @@ namespace GSTDALC
 
         private static class GSTDataAccess
         {
-            /// <summary>The application-parameter store the backup path is written to is not part of this source.</summary>
+            /// <summary>
+            /// Writes the parameter into the base application parameters file the backup and restore read
+            /// (Configuration\BaseApplicationParameters.Config): the attribute of that name on GSTConfigration/ApplicationPaths.
+            /// </summary>
             public static bool UpdateBaseApplicationParameters(GSTApplicatationClass application, string name, string value)
             {
-                throw new NotSupportedException("The application-parameter store is not part of this source.");
+                System.Xml.XmlDocument parameters = new System.Xml.XmlDocument();
+                parameters.Load(sBaseAppParamsFilePath);
+                ((System.Xml.XmlElement)parameters.SelectSingleNode("GSTConfigration/ApplicationPaths")).SetAttribute(name, value);
+                parameters.Save(sBaseAppParamsFilePath);
+                return true;
             }
         }
 

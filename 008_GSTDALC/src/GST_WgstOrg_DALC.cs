@@ -32,7 +32,7 @@ namespace GSTDALC
         private DataSet xDataset = null;
         private BrasatiaException.BrasatiaException xWEx = null;
         public GSTApplicatationClass obj_GSTApplicatationClass;
-        private string sBaseAppParamsFilePath = AppDomain.CurrentDomain.BaseDirectory + @"Configuration\BaseApplicationParameters.Config";
+        private static readonly string sBaseAppParamsFilePath = AppDomain.CurrentDomain.BaseDirectory + @"Configuration\BaseApplicationParameters.Config";
         private string sOraclDBDetailsFilePath = AppDomain.CurrentDomain.BaseDirectory + @"Configuration\DBConnection.xml";
         private string sAutoMysqlDumpConfig = string.Empty;
         private string sConfigDBName = string.Empty;

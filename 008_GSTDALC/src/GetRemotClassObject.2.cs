@@ -151,6 +151,14 @@ namespace GSTDALC
         }
 
         /// <summary>
+        /// Deletes the child, reference and parent rows of a sale invoice (bll_UtilFunction.fnDeleteChildrecords)
+        /// </summary>
+        public bool SaleRegisterMaster_DALC_DeleteChildRecords(string childTable, string parentTable, string parentKey, string referenceTable, long parentId, ref BrasatiaException.BrasatiaException webexception)
+        {
+            return new SaleRegisterMaster_DALC(obj_GSTApplicatationClass).DeleteChildRecords(childTable, parentTable, parentKey, referenceTable, parentId, ref webexception);
+        }
+
+        /// <summary>
         /// Method to send gstr1 data on invoice no. basis
         /// </summary>       
         public DataSet SaleRegisterMaster_DALC_GSTR1GetInvoiceListByInvoiceNo(double AssesseeId, double PremiseId, int Fyear, int MonthId, string InvoiceNo, ref BrasatiaException.BrasatiaException webexception)

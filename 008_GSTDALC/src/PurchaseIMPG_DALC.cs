@@ -8,9 +8,9 @@ namespace GSTDALC
     /// <summary>
     /// The imported-goods (IMPG) and SEZ purchase data access that GetRemotClassObject.12.cs and
     /// GetRemotClassObject.Part13.cs reach as PurchaseIMPG_DALC. Its entries are written by BaseDALC.InsertNew
-    /// and UpdateNew (GST_PurchaseIMPG rows) and one entry is read back by its key; the queries that list,
-    /// compare and settle them are not part of this source, like those of GST_PurchaseIMPG2B_DALC, so those
-    /// reads stop with NotSupportedException.
+    /// and UpdateNew (GST_PurchaseIMPG rows) and read back by their key, for a month and for a range of
+    /// months; the queries that compare and settle them and the SEZ reads are not part of this source, like
+    /// those of GST_PurchaseIMPG2B_DALC, so those reads stop with NotSupportedException.
     /// </summary>
     public partial class PurchaseIMPG_DALC : BaseDALC
     {
@@ -25,14 +25,13 @@ namespace GSTDALC
         /// </summary>
         public DataSet GetPurchaseImpgByID<T>(long Id, ref T webexception) where T : WebtelException.WebtelException
         {
-            return Support.ParameterisedQuery.Select(mdl_dbname, "SELECT_PURCHAGEREGISTERIMPG",
-                "select * from " + new GST_PurchaseIMPG().getTableName() + " where " + EntityBaseNew.KeyName + " = @Id", ref webexception, "@Id", Id);
+            return Entries(EntityBaseNew.KeyName + " = @Id", ref webexception, "@Id", Id);
         }
 
-        /// <summary>The month's IMPG purchase entries.</summary>
+        /// <summary>The month's IMPG purchase entries: the assessee's premise's rows of that financial year and month.</summary>
         public DataSet GetPurchageIMPG<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
         {
-            throw NotPartOfSource("the month's IMPG purchase entries");
+            return Entries(YearFilter + " and MonthId = @month", ref webexception, "@assessee", AssesseeId, "@premise", PremiseId, "@fyear", Fyear, "@month", MonthId);
         }
 
         /// <summary>The month's IMPG SEZ purchase entries.</summary>
@@ -41,10 +40,15 @@ namespace GSTDALC
             throw NotPartOfSource("the month's IMPG SEZ purchase entries");
         }
 
-        /// <summary>The month's IMPG purchase list.</summary>
+        /// <summary>
+        /// The month's IMPG purchase list; a MonthId of zero or less lists the whole financial year, as the
+        /// 2B list (GST_PurchaseIMPG2B_DALC.GetPurchageIMPG_2BList) does.
+        /// </summary>
         public DataSet GetPurchageIMPGList<T>(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref T webexception) where T : WebtelException.WebtelException
         {
-            throw NotPartOfSource("the month's IMPG purchase list");
+            if (MonthId > 0)
+                return GetPurchageIMPG(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return Entries(YearFilter, ref webexception, "@assessee", AssesseeId, "@premise", PremiseId, "@fyear", Fyear);
         }
 
         /// <summary>The month's settled IMPG entries.</summary>
@@ -71,10 +75,14 @@ namespace GSTDALC
             throw NotPartOfSource("the month's IMPG SEZ comparison with the purchase register");
         }
 
-        /// <summary>The IMPG purchase entries of a month range.</summary>
+        /// <summary>
+        /// The IMPG purchase entries of a month range of the financial year, which runs from April (4) to March (3):
+        /// a range such as 10 to 2 takes October to February. (MonthId + 8) % 12 is a month's place in that year.
+        /// </summary>
         public DataSet GetPurchageIMPGAnnually<T>(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref T webexception) where T : WebtelException.WebtelException
         {
-            throw NotPartOfSource("the IMPG purchase entries of a month range");
+            return Entries(YearFilter + " and (MonthId + 8) % 12 between (@from + 8) % 12 and (@to + 8) % 12", ref webexception,
+                "@assessee", AssesseeId, "@premise", PremiseId, "@fyear", Fyear, "@from", MonthFrom, "@to", MonthTo);
         }
 
         /// <summary>The year's IMPG annual actions.</summary>
@@ -129,6 +137,15 @@ namespace GSTDALC
         public DataSet Get2PurchageDataCompAnnuallyIMPGSEZ<T>(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref T webexception) where T : WebtelException.WebtelException
         {
             throw NotPartOfSource("the IMPG SEZ comparison of a month range");
+        }
+
+        private const string YearFilter = "AssesseeId = @assessee and PremiseId = @premise and Fyear = @fyear";
+
+        /// <summary>The GST_PurchaseIMPG rows (the table the entity rows are written to) that meet the filter, in the order they were entered.</summary>
+        private DataSet Entries<T>(string filter, ref T webexception, params object[] parameters) where T : WebtelException.WebtelException
+        {
+            return Support.ParameterisedQuery.Select(mdl_dbname, "SELECT_PURCHAGEREGISTERIMPG",
+                "select * from " + new GST_PurchaseIMPG().getTableName() + " where " + filter + " order by " + EntityBaseNew.KeyName, ref webexception, parameters);
         }
 
         private static NotSupportedException NotPartOfSource(string job)

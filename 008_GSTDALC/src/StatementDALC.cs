@@ -8,7 +8,7 @@ namespace GSTDALC
     /// <summary>
     /// The statement runner (OBJWEBTEL), the error helpers and the parameter collection that the KMP, premium-user,
     /// mapped-state, opening-balance, partner and party-wise report DALC classes call on themselves and that no file
-    /// of this part holds, joined to BaseDALC (DalcQueryRunner, InsertQuery) and to the error object's log (DalcLog).
+    /// of this part holds, joined to BaseDALC (DalcQueryRunner), ParameterisedQuery and to the error object's log (DalcLog).
     /// </summary>
     public abstract class StatementDALC : BaseDALC
     {
@@ -47,12 +47,12 @@ namespace GSTDALC
                 return DalcQueryRunner.Execute(dalc, list, ref error);
             }
 
-            public static long executeTransaction<T>(BaseDALC dalc, string statement, ref T error) where T : WebtelException.WebtelException, new()
+            /// <summary>Runs the statement in a transaction on the DALC's database; the number of rows it changed (-1 when it failed).</summary>
+            public static long executeTransaction<T>(StatementDALC dalc, string statement, ref T error) where T : WebtelException.WebtelException, new()
             {
                 if (error == null)
                     error = new T();
-                WebtelException.WebtelException carrier = error;
-                return dalc.InsertQuery(statement, ref carrier);
+                return Support.ParameterisedQuery.Run(dalc.mdl_dbname, new List<string> { statement }, ref error);
             }
         }
 

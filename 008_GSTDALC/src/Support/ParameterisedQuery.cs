@@ -50,29 +50,37 @@ namespace Support
         /// <summary>Runs the statements in one transaction; true when all of them ran.</summary>
         public static bool Execute<T>(string database, List<string> statements, ref T webexception, params object[] parameters) where T : WebtelException.WebtelException
         {
+            return Run(database, statements, ref webexception, parameters) >= 0;
+        }
+
+        /// <summary>Runs the statements in one transaction; the number of rows they changed, or -1 when one of them failed.</summary>
+        public static long Run<T>(string database, List<string> statements, ref T webexception, params object[] parameters) where T : WebtelException.WebtelException
+        {
             if (!clscustomValidation.CompDetails(database))
             {
                 DalcLog.Error(webexception, "The database " + database + " could not be reached");
-                return false;
+                return -1;
             }
             clsMySQLDatabaseUtil db = new clsMySQLDatabaseUtil(database);
-            bool done = false;
+            long changed = -1;
             try
             {
                 if (db.OpenConnection() && db.StartTransaction())
                 {
-                    done = true;
+                    changed = 0;
                     foreach (string statement in statements)
                     {
                         MySqlCommand cmd = Command(parameters);
                         cmd.CommandText = statement;
-                        if (db.ExecuteNonQuery(cmd) == -9)
+                        int rows = db.ExecuteNonQuery(cmd);
+                        if (rows == -9)
                         {
-                            done = false;
+                            changed = -1;
                             break;
                         }
+                        changed += Math.Max(rows, 0);
                     }
-                    if (done)
+                    if (changed >= 0)
                         db.CommitTransaction();
                     else
                     {
@@ -85,14 +93,14 @@ namespace Support
             }
             catch (Exception ex)
             {
-                done = false;
+                changed = -1;
                 DalcLog.Error(webexception, DalcLog.Format(ex));
             }
             finally
             {
                 db.CloseConnection();
             }
-            return done;
+            return changed;
         }
 
         public static bool Execute<T>(string database, string statement, ref T webexception, params object[] parameters) where T : WebtelException.WebtelException

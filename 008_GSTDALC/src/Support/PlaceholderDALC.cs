@@ -1,13 +1,14 @@
 using System;
 using System.Data;
 using GSTDALC;
+using GSTEntity;
 
 namespace Support
 {
     /// <summary>
     /// The return-profile data access of GetRemotClassObject.12.cs (GST_ManageReturnProfile_DALC): the
-    /// profile rows are written by BaseDALC.InsertNew; their read query is not part of this source, so the
-    /// read stops with NotSupportedException.
+    /// profile rows are written by BaseDALC.InsertNew to GST_ManageReturnProfile and read back for an
+    /// assessee's premise and financial year.
     /// </summary>
     internal sealed class PlaceholderDALC : BaseDALC
     {
@@ -18,7 +19,9 @@ namespace Support
 
         public DataSet GST_ManageReturnProfile_DALC_GetData(long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            throw new NotSupportedException("The return profile query is not part of this source.");
+            string table = new GST_ManageReturnProfile().getTableName();
+            return ParameterisedQuery.Select(mdl_dbname, table, "select * from " + table + " where AssesseeId = @assessee and PremiseId = @premise and Fyear = @fyear order by Id",
+                ref webexception, "@assessee", AssesseeId, "@premise", PremiseId, "@fyear", Fyear);
         }
     }
 }
