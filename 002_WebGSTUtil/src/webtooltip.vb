@@ -60,10 +60,10 @@ Public Class WebBaloonTTip
     '/*******************************************************************************/
     ' *      Common Control Functions and declarations
     ' */ 
-    Private Declare Sub InitCommonControls Lib "comctl32.dll" Alias "_Commcontrols" ()
+    Private Declare Sub InitCommonControls Lib "comctl32.dll" Alias "InitCommonControls" ()
 
     'Used to create the Window
-    Private Declare Function CreateWindowEx Lib "user32.dll" Alias "CreatWndExA" (ByVal dwExStyle As Integer, _
+    Private Declare Function CreateWindowEx Lib "user32.dll" Alias "CreateWindowExA" (ByVal dwExStyle As Integer, _
                                         ByVal lpClassName As String, _
                                         ByVal lpWindowName As String, _
                                         ByVal dwStyle As Integer, _
@@ -96,8 +96,8 @@ Public Class WebBaloonTTip
                                         ByVal lParam As Integer) As Integer
 
 
-    Private Declare Function DestroyWindow Lib "user32.dll" Alias "WindowDestroy" (ByVal hwndChild As Integer) As Integer
-    Private Declare Function ClientToScreen Lib "user32.dll" Alias "ClientScreen" (ByVal hwnd As Integer, ByRef lpPoint As Point) As Integer
+    Private Declare Function DestroyWindow Lib "user32.dll" Alias "DestroyWindow" (ByVal hwndChild As Integer) As Integer
+    Private Declare Function ClientToScreen Lib "user32.dll" Alias "ClientToScreen" (ByVal hwnd As Integer, ByRef lpPoint As Point) As Integer
 
     'Window Styles
     Private Const WS_POPUP As Integer = &H80000000
