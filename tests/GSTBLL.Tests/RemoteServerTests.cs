@@ -23,6 +23,13 @@ namespace GSTBLL.Tests
             ApplicationRegistration_BLL registration = new ApplicationRegistration_BLL();
             ChannelRegistered = registration.RegisterChanel();
             ServerActivated = registration.ActivateServer("127.0.0.1");
+            // The client database, and its tables from the shipped schema, as the programs' start takes them
+            // (a business object made after the activation reaches the server).
+            new ApplicationRegistration_BLL().Getdbname();
+            using (GSTApplicatationClass application = new GSTApplicatationClass())
+            {
+                application.UpdateDatabase();
+            }
         }
 
         public void Dispose()
@@ -31,7 +38,7 @@ namespace GSTBLL.Tests
         }
     }
 
-    public class RemoteServerTests : IClassFixture<RemoteClient>
+    public partial class RemoteServerTests : IClassFixture<RemoteClient>
     {
         readonly RemoteClient client;
 

@@ -1,0 +1,133 @@
+using System;
+using System.Data;
+using MySql.Data.MySqlClient;
+using Xunit;
+
+namespace GSTBLL.Tests
+{
+    /// <summary>
+    /// The reads, deletes and saves the business classes run on rows of the client database: rows are put
+    /// in by hand (the entity inserts stop at the hidden strings of BaseDALC's write path).
+    /// </summary>
+    public partial class RemoteServerTests
+    {
+        /// <summary>Runs one statement on the test database with the values as @p0, @p1, ...; answers the new row's id.</summary>
+        static long Put(string sql, params object[] values)
+        {
+            return Run(sql, values, command => { command.ExecuteNonQuery(); return command.LastInsertedId; });
+        }
+
+        static long Count(string table, string filter, params object[] values)
+        {
+            return Run("select count(*) from " + table + " where " + filter, values, command => Convert.ToInt64(command.ExecuteScalar()));
+        }
+
+        static long Run(string sql, object[] values, Func<MySqlCommand, long> run)
+        {
+            using (MySqlConnection connection = new MySqlConnection("Server=127.0.0.1;Port=3306;Uid=wgst;Pwd=wgst;Database=" + ServerHost.TestDatabase))
+            {
+                connection.Open();
+                using (MySqlCommand command = new MySqlCommand(sql, connection))
+                {
+                    for (int i = 0; i < values.Length; i++)
+                        command.Parameters.AddWithValue("@p" + i, values[i]);
+                    return run(command);
+                }
+            }
+        }
+
+        /// <summary>The "Fyear/MonthId" of each row, in order.</summary>
+        static string Periods(DataSet ds)
+        {
+            Assert.NotNull(ds);
+            Assert.Equal(1, ds.Tables.Count);
+            string periods = "";
+            foreach (DataRow row in ds.Tables[0].Rows)
+                periods += (periods.Length > 0 ? " " : "") + row["Fyear"] + (ds.Tables[0].Columns.Contains("MonthId") ? "/" + row["MonthId"] : "");
+            return periods;
+        }
+
+        [Fact]
+        public void Sale_invoice_delete_removes_the_marked_invoices_child_reference_and_own_rows()
+        {
+            long invoice = Put("insert into GST_SaleRegisterMaster (VoucherNo) values ('S-1')");
+            long other = Put("insert into GST_SaleRegisterMaster (VoucherNo) values ('S-2')");
+            foreach (string table in new[] { "GST_ChallanInvoice", "GST_CreditNotes", "GST_ReferenceChallan" })
+            {
+                Put("insert into " + table + " (SaleRegisterMasterId) values (@p0)", invoice);
+                Put("insert into " + table + " (SaleRegisterMasterId) values (@p0)", other);
+            }
+
+            // DeleteSaleRegister's first steps: the invoice marked on the holder, then its child records.
+            GST_SaleRegisterMaster_BLL sales = new GST_SaleRegisterMaster_BLL();
+            sales.DataGST_SaleRegisterMaster.SetId(invoice);
+            sales.DataGST_SaleRegisterMaster.DeleteRow = 1;
+            Within(() =>
+            {
+                bll_UtilFunction.fnDeleteChildrecords(sales, "GST_ChallanInvoice", "GST_SaleRegisterMaster", "SaleRegisterMasterId", "GST_ReferenceChallan");
+                bll_UtilFunction.fnDeleteChildrecords(sales, "GST_CreditNotes", "GST_SaleRegisterMaster", "SaleRegisterMasterId", "GST_ReferenceChallan");
+                return true;
+            });
+
+            foreach (string table in new[] { "GST_ChallanInvoice", "GST_CreditNotes", "GST_ReferenceChallan" })
+            {
+                Assert.Equal(0, Count(table, "SaleRegisterMasterId = @p0", invoice));
+                Assert.Equal(1, Count(table, "SaleRegisterMasterId = @p0", other));
+            }
+            Assert.Equal(0, Count("GST_SaleRegisterMaster", "Id = @p0", invoice));
+            Assert.Equal(1, Count("GST_SaleRegisterMaster", "Id = @p0", other));
+        }
+
+        [Fact]
+        public void Period_reads_answer_the_rows_of_the_assessees_premise_and_period()
+        {
+            long assessee = DateTime.Now.Ticks % 1000000000;
+            foreach (int[] period in new[] { new[] { 2024, 4 }, new[] { 2024, 11 }, new[] { 2024, 2 }, new[] { 2024, 3 }, new[] { 2023, 11 } })
+            {
+                Put("insert into GST_PurchaseIMPG (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 7, @p1, @p2)", assessee, period[0], period[1]);
+                Put("insert into GST_TdsTcs2x (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 7, @p1, @p2)", assessee, period[0], period[1]);
+            }
+            Put("insert into GST_PurchaseIMPG (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 8, 2024, 11)", assessee);
+            Put("insert into GST_ManageReturnProfile (AssesseeId, PremiseId, Fyear) values (@p0, 7, 2024)", assessee);
+            Put("insert into GST_ManageReturnProfile (AssesseeId, PremiseId, Fyear) values (@p0, 7, 2023)", assessee);
+
+            BrasatiaException.BrasatiaException error = null;
+            WebtelException.WebtelException failure;
+            GST_PurchaseIMPG_BLL impg = new GST_PurchaseIMPG_BLL();
+            Assert.Equal("2024/11", Periods(Within(() => impg.GetDataPurchageImpg(assessee, 7, 2024, 11, ref error))));
+            Assert.Equal("2024/4 2024/11 2024/2 2024/3", Periods(Within(() => impg.GetDataPurchageImpgList(assessee, 7, 2024, 0, ref error))));
+            // The financial year runs April to March: October to February takes November and February.
+            Assert.Equal("2024/11 2024/2", Periods(Within(() => impg.GetDataPurchageImpgAnnually(assessee, 7, 2024, 10, 2, ref error))));
+            Assert.Equal("2024/11", Periods(Within(() => new GST_TdsTcs2x_BLL().GetCurrentMonthData(assessee, 7, 2024, 11, out failure))));
+            Assert.Equal("2024", Periods(Within(() => new GST_ManageReturnProfile_BLL().GetData_ManageReturnProfile(assessee, 7, 2024, out error))));
+        }
+
+        [Fact]
+        public void Challan_tax_paid_delete_removes_that_row()
+        {
+            long paid = Put("insert into GST_ChallanTaxPaid () values ()");
+            long kept = Put("insert into GST_ChallanTaxPaid () values ()");
+            WebtelException.WebtelException failure;
+
+            Assert.True(Within(() => new GST_ChallanTaxPaid_BLL().Delete(paid.ToString(), out failure)));
+
+            Assert.Equal(0, Count("GST_ChallanTaxPaid", "ChallanTaxPaid_Id = @p0", paid));
+            Assert.Equal(1, Count("GST_ChallanTaxPaid", "ChallanTaxPaid_Id = @p0", kept));
+        }
+
+        [Fact]
+        public void Saved_user_permission_answers_true_for_a_new_and_an_updated_row()
+        {
+            int user = (int)(DateTime.Now.Ticks % 1000000000);
+            BrasatiaException.BrasatiaException error = null;
+            GST_ManagePremiumUser_BLL users = new GST_ManagePremiumUser_BLL();
+
+            Assert.True(Within(() => users.SaveUserPermission(0, 1, 0, 1, user, ref error)));
+            Assert.Equal(1, Count("tbl_managepremiumusers", "fk_userid = @p0 and wgst = 1 and eway = 0 and staging = 1", user));
+
+            long id = Run("select pk_modid from tbl_managepremiumusers where fk_userid = @p0", new object[] { user }, command => Convert.ToInt64(command.ExecuteScalar()));
+            Assert.True(Within(() => users.SaveUserPermission((int)id, 0, 1, 0, user, ref error)));
+            Assert.Equal(1, Count("tbl_managepremiumusers", "pk_modid = @p0 and wgst = 0 and eway = 1 and staging = 0", id));
+        }
+    }
+}
