@@ -14,13 +14,14 @@ namespace TBUtility
     {
         /// <summary>
         /// Folder and file name set by SendOption; the saved settings go to settingFolderPath + "\"
-        /// + configFilePath, so SendOption must run before Submit is clicked.
+        /// + configFilePath and are read back from there on Load, so SendOption must run before the
+        /// form is shown.
         /// </summary>
         private string settingFolderPath = string.Empty;
         private string configFilePath = string.Empty;
         /// <summary>
-        /// Fallback values used by readConfigMethod when TallyConfig.xml is absent or a node lookup
-        /// throws.
+        /// Fallback values used by readConfigMethod when no settings were saved or a value is
+        /// missing from them.
         /// </summary>
         private string DefaultPortNum = string.Empty; 
         private string DefaultTallyServer = string.Empty;
@@ -242,19 +243,20 @@ namespace TBUtility
 
 
         /// <summary>
-        /// Each node is looked up separately. A missing node makes InnerText throw on null, and the
-        /// catch puts in the default instead. SelectSingleNode with a bare name only matches the
-        /// document element, so at most one of the three lookups can find its node.
+        /// Reads back the settings that DeleteAndSaveConfifuration saved: the TALLYSERVER, PORT and
+        /// TDLFILEPATH attributes of the saved line, read inside a root element. Each value is
+        /// looked up separately; a missing one makes InnerText throw on null, and the catch puts
+        /// in the default instead.
         /// </summary>
         private void readConfigMethod()
         {
-            if (File.Exists(Application.StartupPath + "\\TallyConfig.xml"))
+            if (File.Exists(settingFolderPath + "\\" + configFilePath))
             {
                 XmlDocument doc = new XmlDocument();
-                doc.Load(Application.StartupPath + "\\TallyConfig.xml");
+                doc.LoadXml("<SETTINGS>" + File.ReadAllText(settingFolderPath + "\\" + configFilePath) + "</SETTINGS>");
                 try
                 {
-                    txtTallyServer.Text = doc.SelectSingleNode("TALLYSERVER").InnerText;
+                    txtTallyServer.Text = doc.SelectSingleNode("//@TALLYSERVER").InnerText;
                 }
                 catch (System.Exception)
                 {
@@ -262,7 +264,7 @@ namespace TBUtility
                 }
                 try
                 {
-                    txtPortNumber.Text = doc.SelectSingleNode("PORT").InnerText;
+                    txtPortNumber.Text = doc.SelectSingleNode("//@PORT").InnerText;
                 }
                 catch (System.Exception)
                 {
@@ -270,7 +272,7 @@ namespace TBUtility
                 }
                 try
                 {
-                    txtTDLPath.Text = doc.SelectSingleNode("TDLFILEPATH").InnerText;
+                    txtTDLPath.Text = doc.SelectSingleNode("//@TDLFILEPATH").InnerText;
                 }
                 catch (System.Exception)
                 {

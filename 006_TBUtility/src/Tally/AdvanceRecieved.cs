@@ -262,7 +262,7 @@ namespace TBUtility.Tally
 		private List<AdvanceSaleItemDetail> ParseXmltoListItem(XmlNode objNodeTally)
 		{
 			List<AdvanceSaleItemDetail> list = new List<AdvanceSaleItemDetail>();
-			XmlNodeList xmlNodeList = objNodeTally.SelectNodes("//UDF:ADVANCERRCIPTDETAILSGEPF", _nsmgr);
+			XmlNodeList xmlNodeList = objNodeTally.SelectNodes(".//UDF:ADVANCERRCIPTDETAILSGEPF", _nsmgr);
 			if (xmlNodeList != null)
 			{
 				IEnumerator enumerator = default(IEnumerator);
@@ -282,7 +282,7 @@ namespace TBUtility.Tally
 							IEnumerator enumerator2 = default(IEnumerator);
 							try
 							{
-								enumerator2 = xmlNode.SelectNodes("//UDF:ADVANCADJUSTTAXDETAILSGEPUF", _nsmgr).GetEnumerator();
+								enumerator2 = xmlNode.SelectNodes(".//UDF:ADVANCADJUSTTAXDETAILSGEPUF", _nsmgr).GetEnumerator();
 								while (enumerator2.MoveNext())
 								{
 									XmlNode xmlNode2 = (XmlNode)enumerator2.Current;
