@@ -1158,7 +1158,7 @@ chk:
         Try
             Dim LiveXmlloc As String = ""
             Dim InstallloupdateXmlloc As String = ""
-            LiveXmlloc = "http://liveupdate.vendor.example/liveupdate/GSTCorporate/APILiveUpdate.xml"
+            LiveXmlloc = My.Settings.LiveUpdateXml
             Try
                 If System.IO.Directory.Exists(Application.StartupPath & "\APItemp") Then
                     File.SetAttributes(Application.StartupPath & "\APItemp", FileAttributes.Normal)

@@ -5,15 +5,16 @@ Imports System.Runtime.Remoting.Channels.Http
 
 ''' <summary>
 ''' Test fixture: a fresh copy of the server's program folder (010_WGSTSRV/src/bin/Debug) with
-''' this test assembly beside it as harness.exe (see StartupHarness), the licence stand-in
-''' listening on 127.0.0.1:8099 (started here when it isn't), and a remoting client channel.
+''' this test assembly beside it as harness.exe (see StartupHarness), the licence and live-update
+''' stand-ins listening on 127.0.0.1:8099 and 8104 (started here when they aren't), and a remoting
+''' client channel.
 ''' </summary>
 Public Class ProgramFolder
     Implements IDisposable
 
     Public ReadOnly Root As String
     Public ReadOnly Harness As String = "harness.exe"
-    Private ReadOnly _licence As Process
+    Private ReadOnly _standIns As New List(Of Process)
 
     Public Class RunResult
         Public Exited As Boolean
@@ -45,14 +46,18 @@ Public Class ProgramFolder
         Next
         IO.File.Copy(self, Path.Combine(Root, Harness), True)
         IO.File.Copy(Path.Combine(program, "WGSTSRV.exe.config"), Path.Combine(Root, Harness & ".config"), True)
-        If Not Listening(8099) Then
-            _licence = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(repo, "stubs", "licence", "server.py") & """") With {.UseShellExecute = False})
-            Dim deadline As Date = Now.AddSeconds(10)
-            While Not Listening(8099) AndAlso Now < deadline
-                Threading.Thread.Sleep(100)
-            End While
-        End If
+        StartStandIn(repo, "licence", 8099)
+        StartStandIn(repo, "liveupdate", 8104)
         ChannelServices.RegisterChannel(New HttpClientChannel("wgstsrv-tests", Nothing), False)
+    End Sub
+
+    Private Sub StartStandIn(ByVal repo As String, ByVal folder As String, ByVal port As Integer)
+        If Listening(port) Then Return
+        _standIns.Add(Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(repo, "stubs", folder, "server.py") & """ " & port) With {.UseShellExecute = False}))
+        Dim deadline As Date = Now.AddSeconds(10)
+        While Not Listening(port) AndAlso Now < deadline
+            Threading.Thread.Sleep(100)
+        End While
     End Sub
 
     Private Shared Sub CopyFolder(ByVal source As String, ByVal target As String)
@@ -98,7 +103,9 @@ Public Class ProgramFolder
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If _licence IsNot Nothing AndAlso Not _licence.HasExited Then _licence.Kill()
+        For Each standIn As Process In _standIns
+            If Not standIn.HasExited Then standIn.Kill()
+        Next
         Try
             Directory.Delete(Root, True)
         Catch ex As Exception

@@ -9,7 +9,7 @@ Imports Xunit
 ''' The server program's start, run from a copy of its program folder (010_WGSTSRV/src/bin/Debug)
 ''' in processes of their own: the start up to the licence wall, the start-up behind it, and the
 ''' rules the start rests on. Needs an X display (xvfb-run), MariaDB with the user the shipped
-''' settings name, and the licence stand-in (started here when it isn't listening).
+''' settings name, and the licence and live-update stand-ins (started here when they aren't listening).
 ''' </summary>
 Public Class ServerStartTests
     Implements IClassFixture(Of ProgramFolder)
@@ -130,6 +130,20 @@ Public Class ServerStartTests
         Assert.Equal("False", Folder.Run("dbupdate", 60).Output.Trim)
         File.Delete(installed)
         Assert.Equal("True", Folder.Run("dbupdate", 60).Output.Trim)
+    End Sub
+
+    <Fact>
+    Public Sub LiveUpdateCheck_AnswersTrueForANewerVersion_FalseForTheSame()
+        ' The shipped Config\APILiveUpdate.xml against the one the live-update stand-in serves.
+        Assert.Equal("True", Folder.Run("liveupdate", 60).Output.Trim)
+        Dim config As String = Path.Combine(Folder.Root, "Config", "APILiveUpdate.xml")
+        Dim shipped As String = File.ReadAllText(config)
+        Try
+            File.Copy(Path.Combine(Folder.Root, "APItemp", "APILiveUpdate.xml"), config, True)
+            Assert.Equal("False", Folder.Run("liveupdate", 60).Output.Trim)
+        Finally
+            File.WriteAllText(config, shipped)
+        End Try
     End Sub
 
     <Fact>

@@ -16,6 +16,9 @@ Imports GSTUtility
 '''              "serving PORT" and serves until its standard input closes.
 '''   refusal  - the licence service's check of a CD key (frm_Splash.ChkLastReg), which the start
 '''              runs behind a passed licence check; the stand-in refuses every key.
+'''   liveupdate - the live-update check the start runs for premium keys behind a passed licence
+'''              check (BackgroundWorker1_DoWork: DownloadUpdatexml, then compareXMLAPIFiles);
+'''              prints what compareXMLAPIFiles answers.
 '''   multiuser, dbupdate, port - prints what CheckMultiUser, CheckDBUpdate or GetPort answer.
 ''' </summary>
 Public Module StartupHarness
@@ -42,6 +45,11 @@ Public Module StartupHarness
                 watcher.Start()
                 CallOn(splash, "ChkLastReg")
                 Console.WriteLine("CHECK RETURNED")
+            Case "liveupdate"
+                Directory.CreateDirectory(Application.StartupPath & "\APItemp")
+                Dim splash As New WGSTSRV.frm_Splash
+                CallOn(splash, "DownloadUpdatexml")
+                Console.WriteLine(CallOn(splash, "compareXMLAPIFiles"))
             Case "multiuser"
                 Console.WriteLine(CallProgram("WGSTSRV.ApplicationModule", "CheckMultiUser"))
             Case "dbupdate"

@@ -53,6 +53,15 @@ Namespace My
                 Return CType(Me("STSRV_MelsaRex_Service1"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://liveupdate.vendor.example/liveupdate/GSTCorporate/APILiveUpdate.xml")>  _
+        Public ReadOnly Property LiveUpdateXml() As String
+            Get
+                Return CType(Me("LiveUpdateXml"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
