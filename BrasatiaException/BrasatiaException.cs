@@ -25,7 +25,10 @@ namespace BrasatiaException
         protected BrasatiaException(SerializationInfo info, StreamingContext context)
             : base(info, context)
         {
-            MessageType = (MessageTypes?)info.GetValue("MessageType", typeof(MessageTypes?));
+            // A WebtelException read back as a BrasatiaException (GSTBLL's ExceptionCarrier) has no MessageType.
+            foreach (SerializationEntry entry in info)
+                if (entry.Name == "MessageType")
+                    MessageType = (MessageTypes?)info.GetValue("MessageType", typeof(MessageTypes?));
         }
 
         public override void GetObjectData(SerializationInfo info, StreamingContext context)

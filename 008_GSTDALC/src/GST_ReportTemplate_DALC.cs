@@ -20,6 +20,7 @@ namespace GSTDALC
         }
         public DataSet GetReportData(long AssesseeId, long PremiseId, int QueryType, int ReportType, ref WebtelException.WebtelException webexception)
         {
+            WebtelError = webexception;
             DataSet dsData = new DataSet();
             // _HashJoins is rebuilt on every call, so a CONDITION from an earlier call never
             // carries over.
@@ -53,7 +54,7 @@ namespace GSTDALC
         public DataSet GetReportDataProc(long AsseseeId, long Premiseid,int Fyear, int Monthid, string Procname, int QueryType, int ReportType,
                    ref WebtelException.WebtelException webexception)
         {
-          
+            WebtelError = webexception;
             DataSet dsData = new DataSet();
             _HashJoins = new GSTUtility_DataStructure().GetHashJoin();
             try

@@ -35,7 +35,7 @@ namespace GSTDALC
                 myCommand.Connection = myConnection;
                 myCommand.CommandText = "GetClientCDKey";
                 MySqlDataAdapter myDataAdapter = new MySqlDataAdapter(myCommand);
-                myDataAdapter.Fill(ds, "getCDKey");
+                myDataAdapter.Fill(ds, "Gst_ApiLoginMaster");
                 myConnection.Close();
             }
             catch (Exception ex)

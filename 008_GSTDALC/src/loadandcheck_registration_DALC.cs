@@ -58,6 +58,7 @@
             /// <returns>DataSet</returns>
             public DataSet DALC_loadandcheck_registration_GetDataSet(string ProcName, long AssesseeId, long PremiseId, ref WebtelException.WebtelException webexception)
             {
+                WebtelError = webexception;
                 // Starts as an empty DataSet. If AppDatabasetype is neither MySQL nor SQL Server, this empty
                 // set passes through to the naming step.
                 DataSet ds = new DataSet();
@@ -197,6 +198,7 @@
             /// <returns>DataSet</returns>
             public DataSet DALC_loadandcheck_registration_GetData(long AssesseeId, long PremiseId, ref WebtelException.WebtelException webexception)
             {
+                WebtelError = webexception;
                 // Returned unchanged if building the queries throws before FillDataSet runs.
                 DataSet ds = new DataSet();
                 // Dictionary.Add throws on a duplicate key, so each KEY_ constant below must be

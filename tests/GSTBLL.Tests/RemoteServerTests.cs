@@ -1,7 +1,9 @@
 using System;
+using System.Data;
 using System.Runtime.Remoting;
 using System.Threading.Tasks;
 using GSTDALC;
+using GSTUtility;
 using MySql.Data.MySqlClient;
 using Xunit;
 
@@ -100,6 +102,48 @@ namespace GSTBLL.Tests
 
             OnTestDatabase("INSERT INTO AssesseeMaster (AssesseeName) VALUES (@name)", "test assessee");
             Assert.True(Within(read));
+        }
+
+        [Fact]
+        public void List_read_hands_back_the_rows_of_its_table_call_after_call()
+        {
+            OnTestDatabase("CREATE TABLE IF NOT EXISTS mst_computation (Id INT AUTO_INCREMENT PRIMARY KEY, AssesseeId BIGINT, PremiseId BIGINT, Fyear INT, MonthId INT, USERTYPE INT, TaxAmount DECIMAL(18,2))");
+            OnTestDatabase("DELETE FROM mst_computation");
+            OnTestDatabase("INSERT INTO mst_computation (AssesseeId, PremiseId, Fyear, MonthId, USERTYPE, TaxAmount) VALUES (7, 3, 2024, 5, 1, 10.5), (7, 3, 2024, 5, 1, 2), (7, 3, 2024, 6, 1, 99)");
+
+            // Three calls in a row: a client connection the channel failed to give back would hold the third.
+            for (int call = 0; call < 3; call++)
+            {
+                WebtelException.WebtelException error = null;
+                DataSet rows = Within(() => new GST_ComputationListData_BLL().GetData(7, 3, 2024, 5, DealerType.Regular, out error));
+                Assert.Equal(new object[] { 10.5m, 2m }, new[] { rows.Tables["mst_computation"].Rows[0]["TaxAmount"], rows.Tables["mst_computation"].Rows[1]["TaxAmount"] });
+                Assert.False(error.IsError);
+            }
+        }
+
+        [Fact]
+        public void Failed_reads_hand_back_their_carrier_with_the_servers_error()
+        {
+            BrasatiaException.BrasatiaException error = null;
+            Within(() => new GST_ReportTemplate_BLL().GetReportTemplateData(7, 3, 0, 1, out error));
+            Assert.True(error.IsError);
+            Assert.Contains("report-template query is not part of this source", error.ToString());
+
+            Within(() => new GST_loadandcheck_registration_BLL().loadandcheck_registrationGetData(7, 3, out error));
+            Assert.Equal("Error", error.getExceptionMessage());
+            Assert.Contains("is not part of this source", error.ToString());
+        }
+
+        [Fact]
+        public void Premise_UpdateDelFlag_leaves_the_server_serving()
+        {
+            BrasatiaException.BrasatiaException error = null;
+            Assert.False(Within(() => new GST_PremiseMaster_BLL().UpdateDelFlag(3, 1, out error)));
+            Assert.NotNull(error);
+            using (GetRemotClassObject remote = new GetRemotClassObject())
+            {
+                Assert.Equal(ServerHost.TestDatabase, remote.GSTApplicatationClass_Getdbname());
+            }
         }
     }
 }

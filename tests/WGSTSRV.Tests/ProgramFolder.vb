@@ -75,20 +75,24 @@ Public Class ProgramFolder
         End Try
     End Function
 
-    ''' <summary>Starts mono on a program of the folder, with the folder as working directory.</summary>
-    Public Function Start(ByVal exe As String, ByVal args As String) As Process
+    ''' <summary>
+    ''' Starts mono on a program of the folder, with the folder as working directory; home, when
+    ''' given, is its HOME (the documents folder, whose first three characters root the registration folder).
+    ''' </summary>
+    Public Function Start(ByVal exe As String, ByVal args As String, Optional ByVal home As String = Nothing) As Process
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(Root, exe) & """ " & args)
         info.WorkingDirectory = Root
         info.UseShellExecute = False
         info.RedirectStandardInput = True
         info.RedirectStandardOutput = True
         info.EnvironmentVariables("MONO_IOMAP") = "all"
+        If home IsNot Nothing Then info.EnvironmentVariables("HOME") = home
         Return Process.Start(info)
     End Function
 
     ''' <summary>Runs the harness in the given mode until it ends or the time is up.</summary>
-    Public Function Run(ByVal mode As String, ByVal seconds As Integer) As RunResult
-        Using proc As Process = Start(Harness, mode)
+    Public Function Run(ByVal mode As String, ByVal seconds As Integer, Optional ByVal home As String = Nothing) As RunResult
+        Using proc As Process = Start(Harness, mode, home)
             Dim output = proc.StandardOutput.ReadToEndAsync()
             Dim exited As Boolean = proc.WaitForExit(seconds * 1000)
             If Not exited Then proc.Kill()

@@ -96,6 +96,28 @@ Public Class ServerStartTests
     End Sub
 
     <Fact>
+    Public Sub UpdateCDkey_AsksTheLicenceServiceToMoveTheSavedApiLogin_TheUpdateMovesThatLogin()
+        Dim dbname As String = "wgstsrv_test_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim dataConfig As String = Path.Combine(Folder.Root, "DataConfig.xml")
+        Dim shipped As String = File.ReadAllText(dataConfig)
+        ' The organisation database and the one GetAPILoginData reads (Database) are the test's own.
+        File.WriteAllText(dataConfig, Text.RegularExpressions.Regex.Replace(shipped, "<(BLLdbname|Database)>[^<]*</", "<$1>" & dbname & "</"))
+        ' The new CD key as the registration dialog saves it, in a registration folder inside the program folder (HOME "./").
+        Directory.CreateDirectory(Path.Combine(Folder.Root, "MYGSTDATA"))
+        File.WriteAllText(Path.Combine(Folder.Root, "MYGSTDATA", "UsrKey.ini"), "2450201~2450201~2450201")
+        Try
+            Dim result = Folder.Run("cdkey", 180, "./")
+            Assert.True(result.Exited, "the harness did not end: " & result.Output)
+            Assert.Contains("UPDATECDKEY ChangeCDKeyGST refused", result.Output)
+            Assert.Contains("LOGINS 2450201,other", result.Output)
+        Finally
+            File.WriteAllText(dataConfig, shipped)
+            Directory.Delete(Path.Combine(Folder.Root, "MYGSTDATA"), True)
+            DropDatabase(dbname)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LicenceServiceRefusal_ShowsfrmDuplicate_AndEndsTheProgram()
         Dim result = Folder.Run("refusal", 120)
         Assert.True(result.Exited, "the program did not end: " & result.Output)

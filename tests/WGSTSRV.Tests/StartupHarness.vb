@@ -16,6 +16,7 @@ Imports GSTUtility
 '''              "serving PORT" and serves until its standard input closes.
 '''   refusal  - the licence service's check of a CD key (frm_Splash.ChkLastReg), which the start
 '''              runs behind a passed licence check; the stand-in refuses every key.
+'''   cdkey    - the move of the saved API login to a new CD key (MoveApiLogin).
 '''   multiuser, dbupdate, port - prints what CheckMultiUser, CheckDBUpdate or GetPort answer.
 ''' </summary>
 Public Module StartupHarness
@@ -32,6 +33,8 @@ Public Module StartupHarness
                 Console.WriteLine("MAIN RETURNED")
             Case "server"
                 Return Serve()
+            Case "cdkey"
+                Return MoveApiLogin()
             Case "refusal"
                 ' The licence service's check that CheckRegistration starts once a licence passed.
                 Dim splash As New WGSTSRV.frm_Splash
@@ -75,17 +78,7 @@ Public Module StartupHarness
             CallProgram("WGSTSRV.ApplicationModule", "MoveFiles")
         Catch ex As Exception
         End Try
-        ' The database type, read from Config\DatabaseConfig.xml as tmr_start_Tick reads it.
-        Dim config As New XmlDocument
-        config.Load(Application.StartupPath & "\Config\DatabaseConfig.xml")
-        If config.SelectSingleNode("DatabaseConfig/DatabaseType").InnerText <> "2" Then
-            Console.WriteLine("not MySQL")
-            Return 1
-        End If
-        Call New GetRemotClassObject().ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql)
-        splash.ServerName = config.SelectSingleNode("DatabaseConfig/MYSQLString/SystemIp").InnerText
-        CallOn(splash, "CheckMySQLDatabase")
-        CallProgram("WGSTSRV.ApplicationModule", "CheckOrganisation")
+        If Not StartDatabases(splash) Then Return 1
         If CBool(CallProgram("WGSTSRV.ApplicationModule", "CheckDBUpdate")) Then
             Dim GSTApplication As New GSTBLL.GSTApplicatationClass
             If GSTApplication.UpdateDatabase() Then
@@ -98,6 +91,48 @@ Public Module StartupHarness
         If Not CBool(CallOn(splash, "ActivateServer", port)) Then Return 1
         Console.WriteLine("serving " & port)
         Console.In.ReadToEnd()
+        Return 0
+    End Function
+
+    ''' <summary>tmr_start_Tick's database steps: the type, read from Config\DatabaseConfig.xml as it reads it, then the organisation.</summary>
+    Private Function StartDatabases(ByVal splash As WGSTSRV.frm_Splash) As Boolean
+        Dim config As New XmlDocument
+        config.Load(Application.StartupPath & "\Config\DatabaseConfig.xml")
+        If config.SelectSingleNode("DatabaseConfig/DatabaseType").InnerText <> "2" Then
+            Console.WriteLine("not MySQL")
+            Return False
+        End If
+        Call New GetRemotClassObject().ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql)
+        splash.ServerName = config.SelectSingleNode("DatabaseConfig/MYSQLString/SystemIp").InnerText
+        CallOn(splash, "CheckMySQLDatabase")
+        CallProgram("WGSTSRV.ApplicationModule", "CheckOrganisation")
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' UpdateCDkey as the Register menu runs it once a 2018 activation passed: the API login saved
+    ''' under the earlier CD key 1450201 (another login beside it) is to move to the CD key now saved.
+    ''' Prints how it ended, then the logins' keys after the update that UpdateCDkey makes once the
+    ''' licence service agreed (UpdateApiLogingDetails of the first login).
+    ''' </summary>
+    Private Function MoveApiLogin() As Integer
+        Dim splash As New WGSTSRV.frm_Splash
+        If Not StartDatabases(splash) Then Return 1
+        Dim remote As New GetRemotClassObject
+        Using connection As New MySql.Data.MySqlClient.MySqlConnection(remote.GetMySqlConnectionString())
+            connection.Open()
+            Call New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO Gst_ApiLoginMaster (ID, Userid, Password, FlagC1) VALUES (1, 'user', 'pwd', '1450201'), (2, 'other', 'pwd', 'other')", connection).ExecuteNonQuery()
+        End Using
+        Program.GetType("WGSTSRV.mdlGlbVariables", True).GetField("IsActivate_2018", Flags).SetValue(Nothing, True)
+        Try
+            CallOn(splash, "UpdateCDkey", "1450201")
+            Console.WriteLine("UPDATECDKEY RETURNED")
+        Catch ex As TargetInvocationException
+            Console.WriteLine("UPDATECDKEY " & ex.InnerException.Message)
+        End Try
+        remote.UpdateApiLogingDetails("2450201", 1)
+        Dim logins As DataTable = remote.GetAPILoginData().Tables("Gst_ApiLoginMaster")
+        Console.WriteLine("LOGINS " & String.Join(",", logins.Select("", "ID").Select(Function(row) CStr(row("FlagC1")))))
         Return 0
     End Function
 
