@@ -25,6 +25,8 @@ namespace GSTBLL.Tests
             ApplicationRegistration_BLL registration = new ApplicationRegistration_BLL();
             ChannelRegistered = registration.RegisterChanel();
             ServerActivated = registration.ActivateServer("127.0.0.1");
+            // The client database the business classes select on the server before each call.
+            bll_UtilFunction.ClientDBName = ServerHost.TestDatabase;
         }
 
         public void Dispose()
@@ -107,8 +109,8 @@ namespace GSTBLL.Tests
         [Fact]
         public void List_read_hands_back_the_rows_of_its_table_call_after_call()
         {
-            OnTestDatabase("CREATE TABLE IF NOT EXISTS mst_computation (Id INT AUTO_INCREMENT PRIMARY KEY, AssesseeId BIGINT, PremiseId BIGINT, Fyear INT, MonthId INT, USERTYPE INT, TaxAmount DECIMAL(18,2))");
-            OnTestDatabase("DELETE FROM mst_computation");
+            OnTestDatabase("DROP TABLE IF EXISTS mst_computation");
+            OnTestDatabase("CREATE TABLE mst_computation (Id INT AUTO_INCREMENT PRIMARY KEY, AssesseeId BIGINT, PremiseId BIGINT, Fyear INT, MonthId INT, USERTYPE INT, TaxAmount DECIMAL(18,2))");
             OnTestDatabase("INSERT INTO mst_computation (AssesseeId, PremiseId, Fyear, MonthId, USERTYPE, TaxAmount) VALUES (7, 3, 2024, 5, 1, 10.5), (7, 3, 2024, 5, 1, 2), (7, 3, 2024, 6, 1, 99)");
 
             // Three calls in a row: a client connection the channel failed to give back would hold the third.
