@@ -7,8 +7,8 @@ namespace GSTBLL
 {
     /// <summary>
     /// Hands a server method's result carrier back under the carrier type the business method
-    /// declares: WebtelException and BrasatiaException carry the same data (BrasatiaException adds
-    /// nothing), so a WebtelException is copied field for field into a BrasatiaException.
+    /// declares: BrasatiaException carries WebtelException's data and only adds MessageType (left
+    /// unset here), so a WebtelException is copied field for field into a BrasatiaException.
     /// </summary>
     public static class ExceptionCarrier
     {
