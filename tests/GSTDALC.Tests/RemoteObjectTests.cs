@@ -103,10 +103,10 @@ namespace GSTDALC.Tests
             remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
             Assert.True(remote.GSTApplicatationClass_RepairDatabase("wgstorganisation"));
             Run("DELETE FROM wgstorganisation.Gst_ApiLoginMaster");
-            Run("INSERT INTO wgstorganisation.Gst_ApiLoginMaster (ID, Userid, FlagC1) VALUES (5, 'user1', 'OLD')");
+            Run("INSERT INTO wgstorganisation.Gst_ApiLoginMaster (ID, Userid, FlagC1) VALUES (5, 'user1', 'OLD'), (6, 'user2', 'OTHER')");
 
             System.Data.DataSet ds = remote.GetAPILoginData();
-            Assert.Equal("user1", ds.Tables["getCDKey"].Rows[0]["Userid"]);
+            Assert.Equal("user1", ds.Tables["Gst_ApiLoginMaster"].Rows[0]["Userid"]);
 
             Assert.Equal(1, remote.UpdateApiLogingDetails("NEWKEY", 5));
             Assert.Equal(1, Count("select count(*) from wgstorganisation.Gst_ApiLoginMaster where FlagC1 = 'NEWKEY' and @d = @d", "x"));

@@ -111,9 +111,7 @@ Public Module StartupHarness
 
     ''' <summary>
     ''' UpdateCDkey as the Register menu runs it once a 2018 activation passed: the API login saved
-    ''' under the earlier CD key 1450201 (another login beside it) is to move to the CD key now saved.
-    ''' Prints how it ended, then the logins' keys after the update that UpdateCDkey makes once the
-    ''' licence service agreed (UpdateApiLogingDetails of the first login).
+    ''' under the earlier CD key 1450201 is to move to the CD key now saved. Prints how it ended.
     ''' </summary>
     Private Function MoveApiLogin() As Integer
         Dim splash As New WGSTSRV.frm_Splash
@@ -121,7 +119,7 @@ Public Module StartupHarness
         Dim remote As New GetRemotClassObject
         Using connection As New MySql.Data.MySqlClient.MySqlConnection(remote.GetMySqlConnectionString())
             connection.Open()
-            Call New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO Gst_ApiLoginMaster (ID, Userid, Password, FlagC1) VALUES (1, 'user', 'pwd', '1450201'), (2, 'other', 'pwd', 'other')", connection).ExecuteNonQuery()
+            Call New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO Gst_ApiLoginMaster (ID, Userid, Password, FlagC1) VALUES (1, 'user', 'pwd', '1450201')", connection).ExecuteNonQuery()
         End Using
         Program.GetType("WGSTSRV.mdlGlbVariables", True).GetField("IsActivate_2018", Flags).SetValue(Nothing, True)
         Try
@@ -130,9 +128,6 @@ Public Module StartupHarness
         Catch ex As TargetInvocationException
             Console.WriteLine("UPDATECDKEY " & ex.InnerException.Message)
         End Try
-        remote.UpdateApiLogingDetails("2450201", 1)
-        Dim logins As DataTable = remote.GetAPILoginData().Tables("Gst_ApiLoginMaster")
-        Console.WriteLine("LOGINS " & String.Join(",", logins.Select("", "ID").Select(Function(row) CStr(row("FlagC1")))))
         Return 0
     End Function
 
