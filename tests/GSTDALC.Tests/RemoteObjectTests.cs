@@ -106,7 +106,7 @@ namespace GSTDALC.Tests
             Run("INSERT INTO wgstorganisation.Gst_ApiLoginMaster (ID, Userid, FlagC1) VALUES (5, 'user1', 'OLD'), (6, 'user2', 'OLD')");
 
             System.Data.DataSet ds = remote.GetAPILoginData();
-            Assert.Equal("user1", ds.Tables["getCDKey"].Rows[0]["Userid"]);
+            Assert.Equal("user1", ds.Tables["Gst_ApiLoginMaster"].Rows[0]["Userid"]);
 
             // Only the login of the given id takes the key.
             Assert.Equal(1, remote.UpdateApiLogingDetails("NEWKEY", 5));
