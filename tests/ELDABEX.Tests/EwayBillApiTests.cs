@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
-using System.IO;
 using EWayBill;
 using GSTAPIUtility.ewaybillapi.Clients;
 using GSTAPIUtility.ewaybillapi.Model;
@@ -12,34 +11,16 @@ namespace ELDABEX.Tests
 {
     /// <summary>
     /// The e-way bill jobs through 004's clients, with bills built by 009, against stubs/ewaybill (started by
-    /// .ci/services) as this project's app.config points them. The runner keeps one application domain
-    /// (-noappdomain) whose configuration is its own, so the jobs run in a domain whose configuration file is
-    /// this assembly's, as in a program that ships those ewaybill.* settings.
+    /// .ci/services) as this project's app.config points them (TestSettings: the runner reads its own
+    /// configuration, not this assembly's).
     /// </summary>
     public class EwayBillApiTests
     {
         const string Supplier = "29AAACB1234C1Z5", Recipient = "27AAACD5678E1Z2", Transporter = "29AAACT1111F1Z1";
 
-        static readonly JobRunner ProgramDomain = (JobRunner)AppDomain.CreateDomain("ewaybill", null, new AppDomainSetup
+        public EwayBillApiTests()
         {
-            ApplicationBase = Path.GetDirectoryName(typeof(EwayBillApiTests).Assembly.Location),
-            ConfigurationFile = typeof(EwayBillApiTests).Assembly.Location + ".config"
-        }).CreateInstanceAndUnwrap(typeof(JobRunner).Assembly.FullName, typeof(JobRunner).FullName);
-
-        /// <summary>Runs a job in its domain and hands back how it failed (xunit's failures don't cross domains).</summary>
-        public sealed class JobRunner : MarshalByRefObject
-        {
-            public string Run(CrossAppDomainDelegate job)
-            {
-                try { job(); return null; }
-                catch (Exception e) { return e.ToString(); }
-            }
-        }
-
-        static void InProgramDomain(CrossAppDomainDelegate job)
-        {
-            string failure = ProgramDomain.Run(job);
-            Assert.True(failure == null, failure);
+            TestSettings.Load();
         }
 
         static AuthClient SignIn(string gstin, string password = "secret-1")
@@ -71,11 +52,6 @@ namespace ELDABEX.Tests
 
         [Fact]
         public void Bills_are_generated_refused_again_read_moved_cancelled_and_consolidated()
-        {
-            InProgramDomain(BillsRunThroughTheirJobs);
-        }
-
-        static void BillsRunThroughTheirJobs()
         {
             AuthClient auth = SignIn(Supplier);
             AuthClient wrong = SignIn(Supplier, "not-the-password");
@@ -127,11 +103,6 @@ namespace ELDABEX.Tests
 
         [Fact]
         public void The_days_bills_are_listed_to_the_transporter_and_the_recipient_who_rejects_one()
-        {
-            InProgramDomain(TheDaysBillsAreListed);
-        }
-
-        static void TheDaysBillsAreListed()
         {
             AuthClient supplier = SignIn(Supplier), transporter = SignIn(Transporter), recipient = SignIn(Recipient);
             long ewbNo = new BillGeneration_Client(supplier, Supplier).EwaybillGeneration(TwoBills()[0].Item3, "gen").ResObj.ewayBillNo;
