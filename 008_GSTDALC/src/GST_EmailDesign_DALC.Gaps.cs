@@ -27,15 +27,10 @@ namespace GSTDALC
 
         private static class ModFunctions
         {
-            /// <summary>The DataSet in binary form, as the remoting callers exchange it.</summary>
+            /// <summary>The DataSet compressed, as 003's Get_EmailDoc opens it (DataSetCodec.DecompressDataSet).</summary>
             public static byte[] DataSetToByteArray(DataSet data)
             {
-                data.RemotingFormat = SerializationFormat.Binary;
-                using (System.IO.MemoryStream stream = new System.IO.MemoryStream())
-                {
-                    new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(stream, data);
-                    return stream.ToArray();
-                }
+                return DataSetCodec.CompressDataSet(data);
             }
 
             public static void LogMessage(WebtelException.WebtelException error, object text)

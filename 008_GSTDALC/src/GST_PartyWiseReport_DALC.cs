@@ -9,6 +9,8 @@ namespace GSTDALC
     {
 
         Dictionary<string, string> htParam;
+        /// <summary>The table its conditions read: its entity's (the server builds it as a subclass of another name).</summary>
+        protected internal override string TableName { get { return "Gst_PartyWiseReport"; } }
         /* Constructor Function */
         public GST_PartyWiseReport_DALC(GSTApplicatationClass obj_GSTApplicatationClass) :
             base(obj_GSTApplicatationClass)
