@@ -10,6 +10,9 @@ namespace GSTDALC
     /// </summary>
     public partial class GST_BankMaster_DALC
     {
+        /// <summary>The table its selection reads (the one its update names).</summary>
+        protected internal override string TableName { get { return "GST_Bank_Master"; } }
+
         private static Dictionary<string, string> hashDefault()
         {
             return new Dictionary<string, string>();

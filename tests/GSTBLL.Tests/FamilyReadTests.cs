@@ -1,0 +1,124 @@
+using System.Data;
+using Xunit;
+
+namespace GSTBLL.Tests
+{
+    /// <summary>
+    /// One list read per family of masters, returns and challans: rows put into the family's table by
+    /// hand on the organisation database the server's start-up made, read back through the family's
+    /// business class over the program's channel.
+    /// </summary>
+    public partial class RemoteServerTests
+    {
+        [Fact]
+        public void Company_list_and_PAN_check_read_the_company_master()
+        {
+            OnTestDatabase("DELETE FROM GST_CompanyMaster");
+            OnTestDatabase("INSERT INTO GST_CompanyMaster (CompanyName, PanNo) VALUES (@name, 'ABCDE1234F'), ('Other', 'PQRST6789K')", "Asha Traders");
+            WebtelException.WebtelException error;
+            GST_CompanyList_BLL companies = new GST_CompanyList_BLL();
+
+            Assert.Equal(2, OnServersDatabase(() => companies.GetAssesseeList(out error)).Rows.Count);
+            Assert.True(OnServersDatabase(() => companies.IsPanExist("ABCDE1234F", out error)));
+            Assert.False(OnServersDatabase(() => companies.IsPanExist("ZZZZZ0000Z", out error)));
+        }
+
+        [Fact]
+        public void KMP_list_of_an_assessee_reads_the_KMP_table()
+        {
+            OnTestDatabase("DELETE FROM GST_KMP");
+            OnTestDatabase("INSERT INTO GST_KMP (assesseeid, typeid2, Name) VALUES (4, 0, @name), (5, 0, 'other'), (0, 4, 'second')", "director");
+            BrasatiaException.BrasatiaException error = null;
+
+            DataSet kmp = OnServersDatabase(() => new GST_KMP_BLL().GetKMPDataByAssesseeId(4, ref error));
+
+            Assert.Equal("director", kmp.Tables["Operation"].Rows[0]["Name"]);
+            Assert.Equal("second", kmp.Tables["Operation2"].Rows[0]["Name"]);
+        }
+
+        [Fact]
+        public void Bank_list_reads_the_bank_master()
+        {
+            OnTestDatabase("DELETE FROM GST_Bank_Master");
+            OnTestDatabase("INSERT INTO GST_Bank_Master (ID, ASSESSEEID, PREMISEID, BANKNAME) VALUES (0, 3, 4, @name), (0, 3, 5, 'other')", "State Bank");
+            BrasatiaException.BrasatiaException error = null;
+
+            DataSet banks = OnServersDatabase(() => new GST_BankMaster_BLL().GetBankMasterData(3, 4, ref error));
+
+            Assert.Equal("State Bank", banks.Tables[0].Rows[0]["BANKNAME"]);
+            Assert.Equal(1, banks.Tables[0].Rows.Count);
+        }
+
+        [Fact]
+        public void Business_place_list_reads_the_verticals_places()
+        {
+            OnTestDatabase("DELETE FROM BusinessPlace");
+            OnTestDatabase("INSERT INTO BusinessPlace (BusinessPlace_Name, BusinessPlace_IsAlloted, BusinessPlace_IsCurrent, BusinessVertical_Id) VALUES (@name, 1, 1, 6), ('elsewhere', 1, 1, 7)", "Pune");
+            BrasatiaException.BrasatiaException error;
+
+            DataSet places = OnServersDatabase(() => new GST_BusinessPlace_BLL().GetAllBusinessPlaceList(6, out error));
+
+            Assert.Equal("Pune", places.Tables["@Filter"].Rows[0]["BusinessPlace_Name"]);
+            Assert.Equal(1, places.Tables["@Filter"].Rows.Count);
+        }
+
+        [Fact]
+        public void Transporter_list_reads_the_premises_transporters()
+        {
+            OnTestDatabase("DELETE FROM GST_TBTransporterMaster");
+            OnTestDatabase("INSERT INTO GST_TBTransporterMaster (TransporterName, AssesseeId, PremiseId) VALUES (@name, 3, 4), ('other', 3, 5)", "Fast Lorries");
+            BrasatiaException.BrasatiaException error;
+
+            DataSet transporters = OnServersDatabase(() => new gst_TransporterMaster_BLL().GetDataTransportMaster(3, 4, out error));
+
+            Assert.Equal("Fast Lorries", transporters.Tables[0].Rows[0]["TransporterName"]);
+            Assert.Equal(1, transporters.Tables[0].Rows.Count);
+        }
+
+        [Fact]
+        public void GSTR1_summary_counts_the_months_sales_headers()
+        {
+            OnTestDatabase("DELETE FROM t_sales_b2b_invoice_header");
+            OnTestDatabase("DELETE FROM t_sales_b2cs_header");
+            OnTestDatabase("INSERT INTO t_sales_b2b_invoice_header (RegID, PremiseId, FY, MonthId, B2B_IsAmended) VALUES (3, 4, 2024, 5, 'N'), (3, 4, 2024, 5, 'Y'), (3, 4, 2024, 6, 'N')");
+            OnTestDatabase("INSERT INTO t_sales_b2cs_header (RegID, PremId, FY, MonthId) VALUES (3, 4, 2024, 5), (3, 4, 2024, 5)");
+            BrasatiaException.BrasatiaException error;
+
+            DataSet summary = OnServersDatabase(() => new Gst_Returns_BLL().GetGSTR1Summary(3, 4, 2024, 5, out error));
+
+            Assert.Equal(1, summary.Tables["IN"].Rows.Count);
+            Assert.Equal(2, summary.Tables["INAmend"].Rows.Count);
+            Assert.Equal(1L, summary.Tables["selectB2BInvoiche"].Rows[0][0]);
+            Assert.Equal(2L, summary.Tables["selectB2CSHeader"].Rows[0][0]);
+        }
+
+        [Fact]
+        public void Challan_list_reads_the_months_challans_and_their_tax_paid()
+        {
+            OnTestDatabase("DELETE FROM gst_challantaxpaid");
+            OnTestDatabase("DELETE FROM GST_Challan");
+            long challan = Put("INSERT INTO GST_Challan (AsseseeId, PremiseId, Fyear, MonthId, ChallanNo) VALUES (3, 4, 2024, 5, 'C-5')");
+            Put("INSERT INTO GST_Challan (AsseseeId, PremiseId, Fyear, MonthId, ChallanNo) VALUES (3, 4, 2024, 6, 'C-6')");
+            Put("INSERT INTO gst_challantaxpaid (challanId, TaxHead) VALUES (@p0, 'IGST')", challan);
+            WebtelException.WebtelException error = null;
+
+            DataSet challans = OnServersDatabase(() => new GST_Challan_BLL().GetChallanList(3, 4, 2024, 5, ref error));
+
+            Assert.Equal("C-5", challans.Tables["gst_challan"].Rows[0]["ChallanNo"]);
+            Assert.Equal(1, challans.Tables["gst_challan"].Rows.Count);
+            Assert.Equal("IGST", challans.Tables["gst_challantaxpaid"].Rows[0]["TaxHead"]);
+        }
+
+        [Fact]
+        public void CMP08_read_answers_the_premises_latest_statement_of_the_year()
+        {
+            OnTestDatabase("DELETE FROM gstrt_cmp08");
+            OnTestDatabase("INSERT INTO gstrt_cmp08 (PremiseId, FYear, MonthId, CreatedDate) VALUES (4, 2024, 3, '2024-07-01'), (4, 2024, 6, '2024-10-01'), (5, 2024, 9, '2025-01-01')");
+            WebtelException.WebtelException error;
+
+            DataSet cmp08 = OnServersDatabase(() => new GST_CMP08_BLL().GetGST_CMP08(3, 4, 6, 2024, out error));
+
+            Assert.Equal(6, cmp08.Tables[0].Rows[0]["MonthId"]);
+        }
+    }
+}
