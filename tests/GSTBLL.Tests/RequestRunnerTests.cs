@@ -20,16 +20,19 @@ namespace GSTBLL.Tests
         }
 
         [Fact]
-        public void Note_list_reads_the_months_notes()
+        public void Note_lists_read_the_months_and_the_years_notes()
         {
             OnTestDatabase("DELETE FROM GST2_DbCrPurchaseRegister");
-            OnTestDatabase("INSERT INTO GST2_DbCrPurchaseRegister (AssesseeId, PremiseId, Fyear, MonthId, NoteNo) VALUES (1, 2, 2020, 5, @name), (1, 2, 2020, 6, 'N6')", "N5");
+            OnTestDatabase("INSERT INTO GST2_DbCrPurchaseRegister (AssesseeId, PremiseId, Fyear, MonthId, NoteNo) VALUES (1, 2, 2020, 5, @name), (1, 2, 2020, 6, 'N6'), (1, 2, 2021, 5, 'N7')", "N5");
             BrasatiaException.BrasatiaException error = null;
 
             DataSet notes = OnServersDatabase(() => new GSTR2_DebitCreditNoteRegister_BLL().GetDrCrList(1, 2, 2020, 5, ref error));
-
             Assert.Equal(1, notes.Tables[0].Rows.Count);
             Assert.Equal("N5", notes.Tables[0].Rows[0]["NoteNo"]);
+
+            // The yearly list hands its WebtelException carrier back as a BrasatiaException (ExceptionCarrier.AsBrasatia).
+            notes = OnServersDatabase(() => new GSTR2_DebitCreditNoteRegister_BLL().GetDrCrListYearly(1, 2, 2020, ref error));
+            Assert.Equal(2, notes.Tables[0].Rows.Count);
         }
 
         [Fact]
