@@ -13,13 +13,15 @@ namespace GSTBLL
 	{
 		/// <summary>
 		/// Deletes through the server object the rows of the child table (and of the reference table) whose key
-		/// column holds the id of the owner's parentTable row, the one its delete marked, and then that row.
+		/// column holds the id of the owner's parentTable row, the one its delete marked, and then that row;
+		/// a failed delete throws with the server's errors, which the caller's catch shows.
 		/// </summary>
 		public static void fnDeleteChildrecords(bll_UtilFunction owner, string childTable, string parentTable, string parentKey, string referenceTable)
 		{
 			BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
 			owner.remoteClient.SelectItaxClient(ClientDBName);
-			owner.remoteClient.SaleRegisterMaster_DALC_DeleteChildRecords(childTable, parentTable, parentKey, referenceTable, PendingRow(owner, parentTable).GetID(), ref error);
+			if (!owner.remoteClient.SaleRegisterMaster_DALC_DeleteChildRecords(childTable, parentTable, parentKey, referenceTable, PendingRow(owner, parentTable).GetID(), ref error))
+				throw new InvalidOperationException(string.Join(Environment.NewLine, error.errlist));
 		}
 
 		/// <summary>The owner's row of the table: its public field of that entity type (DataGST_SaleRegisterMaster for GST_SaleRegisterMaster).</summary>
