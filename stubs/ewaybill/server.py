@@ -174,17 +174,22 @@ def reject(gstin, req):
     return {'ewayBillNo': bill['ewbNo'], 'ewbRejectedDate': bill['ewbRejectedDate']}
 
 
-def update_vehicle(gstin, req):
-    bill = active_bill(field(req, 'ewbNo'))
-    if gstin not in (bill['userGstin'], field(bill, 'transporterId')):
-        raise Refused('2007')
+def part_b_of(req):
+    """The vehicle or transport document that an update or a trip sheet names; one of the two is required."""
     part_b = {'vehicleNo': str(field(req, 'vehicleNo')), 'fromPlace': field(req, 'fromPlace'),
               'fromState': field(req, 'fromState', 0), 'transMode': str(field(req, 'transMode')),
               'transDocNo': str(field(req, 'transDocNo') or field(req, 'docNo')),
               'transDocDate': str(field(req, 'transDocDate') or field(req, 'docDate'))}
     if not (part_b['vehicleNo'] or part_b['transDocNo']):
         raise Refused('2008')
-    move(bill, gstin, part_b)
+    return part_b
+
+
+def update_vehicle(gstin, req):
+    bill = active_bill(field(req, 'ewbNo'))
+    if gstin not in (bill['userGstin'], field(bill, 'transporterId')):
+        raise Refused('2007')
+    move(bill, gstin, part_b_of(req))
     return {'vehUpdDate': bill['VehiclListDetails'][0]['enteredDate'], 'validUpto': bill['validUpto']}
 
 
@@ -192,11 +197,7 @@ def consolidate(gstin, req):
     listed = [active_bill(field(b, 'ewbNo')) for b in field(req, 'tripSheetEwbBills', []) or []]
     if not listed:
         raise Refused('2009')
-    part_b = {'vehicleNo': str(field(req, 'vehicleNo')), 'fromPlace': field(req, 'fromPlace'),
-              'fromState': field(req, 'fromState', 0), 'transMode': str(field(req, 'transMode')),
-              'transDocNo': str(field(req, 'transDocNo')), 'transDocDate': str(field(req, 'transDocDate'))}
-    if not (part_b['vehicleNo'] or part_b['transDocNo']):
-        raise Refused('2008')
+    part_b = part_b_of(req)
     trip_no = next(trip_numbers)
     for bill in listed:
         move(bill, gstin, part_b, trip_no)

@@ -155,7 +155,7 @@ Public Class ServerStartTests
 
     <Fact>
     Public Sub LiveUpdateCheck_AnswersTrueForANewerVersion_FalseForTheSame()
-        ' The shipped Config\APILiveUpdate.xml against the one the live-update stand-in serves.
+        ' The Config\APILiveUpdate.xml the start writes against the one the live-update stand-in serves.
         Assert.Equal("True", Folder.Run("liveupdate", 60).Output.Trim)
         Dim config As String = Path.Combine(Folder.Root, "Config", "APILiveUpdate.xml")
         Dim shipped As String = File.ReadAllText(config)

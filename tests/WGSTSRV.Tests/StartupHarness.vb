@@ -49,6 +49,8 @@ Public Module StartupHarness
                 CallOn(splash, "ChkLastReg")
                 Console.WriteLine("CHECK RETURNED")
             Case "liveupdate"
+                ' tmr_start_Tick writes Config\APILiveUpdate.xml (CreateConfigFile) before the check.
+                CallProgram("WGSTSRV.ApplicationModule", "CreateConfigFile")
                 Directory.CreateDirectory(Application.StartupPath & "\APItemp")
                 Dim splash As New WGSTSRV.frm_Splash
                 CallOn(splash, "DownloadUpdatexml")
