@@ -57,17 +57,30 @@ namespace GSTBLL.Tests
             return task.Result;
         }
 
-        /// <summary>Runs one statement on the test's organisation database, beside the server.</summary>
-        static void OnTestDatabase(string sql, string name = null)
+        /// <summary>
+        /// Runs one statement on the test's organisation database, beside the server, with the values as
+        /// @p0, @p1, ...; answers the new row's id.
+        /// </summary>
+        static long OnTestDatabase(string sql, params object[] values)
+        {
+            return Run(sql, values, command => { command.ExecuteNonQuery(); return command.LastInsertedId; });
+        }
+
+        static long Count(string table, string filter, params object[] values)
+        {
+            return Run("select count(*) from " + table + " where " + filter, values, command => Convert.ToInt64(command.ExecuteScalar()));
+        }
+
+        static long Run(string sql, object[] values, Func<MySqlCommand, long> run)
         {
             using (MySqlConnection connection = new MySqlConnection("Server=127.0.0.1;Port=3306;Uid=wgst;Pwd=wgst;Database=" + ServerHost.TestDatabase))
             {
                 connection.Open();
                 using (MySqlCommand command = new MySqlCommand(sql, connection))
                 {
-                    if (name != null)
-                        command.Parameters.AddWithValue("@name", name);
-                    command.ExecuteNonQuery();
+                    for (int i = 0; i < values.Length; i++)
+                        command.Parameters.AddWithValue("@p" + i, values[i]);
+                    return run(command);
                 }
             }
         }
@@ -107,7 +120,7 @@ namespace GSTBLL.Tests
             OnTestDatabase("DELETE FROM AssesseeMaster");
             Assert.False(Within(read));
 
-            OnTestDatabase("INSERT INTO AssesseeMaster (AssesseeName) VALUES (@name)", "test assessee");
+            OnTestDatabase("INSERT INTO AssesseeMaster (AssesseeName) VALUES (@p0)", "test assessee");
             Assert.True(Within(read));
         }
 

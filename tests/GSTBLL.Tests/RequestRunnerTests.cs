@@ -9,29 +9,19 @@ namespace GSTBLL.Tests
     /// </summary>
     public partial class RemoteServerTests
     {
-        /// <summary>A read on the database the server names, which the client programs select first.</summary>
-        static T OnServersDatabase<T>(System.Func<T> read)
-        {
-            return Within(() =>
-            {
-                new ApplicationRegistration_BLL().Getdbname();
-                return read();
-            });
-        }
-
         [Fact]
         public void Note_lists_read_the_months_and_the_years_notes()
         {
             OnTestDatabase("DELETE FROM GST2_DbCrPurchaseRegister");
-            OnTestDatabase("INSERT INTO GST2_DbCrPurchaseRegister (AssesseeId, PremiseId, Fyear, MonthId, NoteNo) VALUES (1, 2, 2020, 5, @name), (1, 2, 2020, 6, 'N6'), (1, 2, 2021, 5, 'N7')", "N5");
+            OnTestDatabase("INSERT INTO GST2_DbCrPurchaseRegister (AssesseeId, PremiseId, Fyear, MonthId, NoteNo) VALUES (1, 2, 2020, 5, @p0), (1, 2, 2020, 6, 'N6'), (1, 2, 2021, 5, 'N7')", "N5");
             BrasatiaException.BrasatiaException error = null;
 
-            DataSet notes = OnServersDatabase(() => new GSTR2_DebitCreditNoteRegister_BLL().GetDrCrList(1, 2, 2020, 5, ref error));
+            DataSet notes = Within(() => new GSTR2_DebitCreditNoteRegister_BLL().GetDrCrList(1, 2, 2020, 5, ref error));
             Assert.Equal(1, notes.Tables[0].Rows.Count);
             Assert.Equal("N5", notes.Tables[0].Rows[0]["NoteNo"]);
 
             // The yearly list hands its WebtelException carrier back as a BrasatiaException (ExceptionCarrier.AsBrasatia).
-            notes = OnServersDatabase(() => new GSTR2_DebitCreditNoteRegister_BLL().GetDrCrListYearly(1, 2, 2020, ref error));
+            notes = Within(() => new GSTR2_DebitCreditNoteRegister_BLL().GetDrCrListYearly(1, 2, 2020, ref error));
             Assert.Equal(2, notes.Tables[0].Rows.Count);
         }
 
@@ -39,13 +29,13 @@ namespace GSTBLL.Tests
         public void KMP_PAN_check_reads_its_condition_on_the_KMP_table()
         {
             OnTestDatabase("DELETE FROM GST_KMP");
-            OnTestDatabase("INSERT INTO GST_KMP (typeid2, pan) VALUES (7, @name), (1, @name)", "ABCDE1234F");
+            OnTestDatabase("INSERT INTO GST_KMP (typeid2, pan) VALUES (7, @p0), (1, @p0)", "ABCDE1234F");
             BrasatiaException.BrasatiaException error;
             System.Func<bool> check = () => new GST_KMP_BLL().IsPanExist(1, "ABCDE1234F", out error);
 
-            Assert.False(OnServersDatabase(check));
-            OnTestDatabase("INSERT INTO GST_KMP (typeid2, pan) VALUES (8, @name)", "ABCDE1234F");
-            Assert.True(OnServersDatabase(check));
+            Assert.False(Within(check));
+            OnTestDatabase("INSERT INTO GST_KMP (typeid2, pan) VALUES (8, @p0)", "ABCDE1234F");
+            Assert.True(Within(check));
         }
 
         [Fact]
@@ -55,7 +45,7 @@ namespace GSTBLL.Tests
             OnTestDatabase("INSERT INTO party_master_child (COMPANY_ID, ASSESSEE_ID, PREMISE_ID) VALUES (1, 10, 2), (1, 11, 2), (1, 12, 3), (9, 13, 2)");
             BrasatiaException.BrasatiaException error;
 
-            DataSet parties = OnServersDatabase(() => new PartyMaster_BLL().GetDataPartylist(1, 2, out error));
+            DataSet parties = Within(() => new PartyMaster_BLL().GetDataPartylist(1, 2, out error));
 
             Assert.Equal(2, parties.Tables[0].Rows.Count);
         }
@@ -64,13 +54,13 @@ namespace GSTBLL.Tests
         public void User_reads_take_the_selection_pairs_on_the_user_master()
         {
             OnTestDatabase("DELETE FROM GST_TBUserMaster");
-            OnTestDatabase("INSERT INTO GST_TBUserMaster (UserId, UserName) VALUES (5, @name)", "asha");
+            OnTestDatabase("INSERT INTO GST_TBUserMaster (UserId, UserName) VALUES (5, @p0)", "asha");
             BrasatiaException.BrasatiaException error;
 
-            DataSet user = OnServersDatabase(() => new GST_UserMaster_BLL().GetUserData(5, out error));
+            DataSet user = Within(() => new GST_UserMaster_BLL().GetUserData(5, out error));
             Assert.Equal("asha", user.Tables["TBLCOLUMNS"].Rows[0]["UserName"]);
-            Assert.True(OnServersDatabase(() => new GST_UserMaster_BLL().IsExistUserName("asha", 0, "", out error)));
-            Assert.False(OnServersDatabase(() => new GST_UserMaster_BLL().IsExistUserName("asha", 5, "", out error)));
+            Assert.True(Within(() => new GST_UserMaster_BLL().IsExistUserName("asha", 0, "", out error)));
+            Assert.False(Within(() => new GST_UserMaster_BLL().IsExistUserName("asha", 5, "", out error)));
         }
     }
 }

@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using MySql.Data.MySqlClient;
 using Xunit;
 
 namespace GSTBLL.Tests
@@ -11,31 +10,6 @@ namespace GSTBLL.Tests
     /// </summary>
     public partial class RemoteServerTests
     {
-        /// <summary>Runs one statement on the test database with the values as @p0, @p1, ...; answers the new row's id.</summary>
-        static long Put(string sql, params object[] values)
-        {
-            return Run(sql, values, command => { command.ExecuteNonQuery(); return command.LastInsertedId; });
-        }
-
-        static long Count(string table, string filter, params object[] values)
-        {
-            return Run("select count(*) from " + table + " where " + filter, values, command => Convert.ToInt64(command.ExecuteScalar()));
-        }
-
-        static long Run(string sql, object[] values, Func<MySqlCommand, long> run)
-        {
-            using (MySqlConnection connection = new MySqlConnection("Server=127.0.0.1;Port=3306;Uid=wgst;Pwd=wgst;Database=" + ServerHost.TestDatabase))
-            {
-                connection.Open();
-                using (MySqlCommand command = new MySqlCommand(sql, connection))
-                {
-                    for (int i = 0; i < values.Length; i++)
-                        command.Parameters.AddWithValue("@p" + i, values[i]);
-                    return run(command);
-                }
-            }
-        }
-
         /// <summary>The "Fyear/MonthId" of each row, in order.</summary>
         static string Periods(DataSet ds)
         {
@@ -50,12 +24,12 @@ namespace GSTBLL.Tests
         [Fact]
         public void Sale_invoice_delete_removes_the_marked_invoices_child_reference_and_own_rows()
         {
-            long invoice = Put("insert into GST_SaleRegisterMaster (VoucherNo) values ('S-1')");
-            long other = Put("insert into GST_SaleRegisterMaster (VoucherNo) values ('S-2')");
+            long invoice = OnTestDatabase("insert into GST_SaleRegisterMaster (VoucherNo) values ('S-1')");
+            long other = OnTestDatabase("insert into GST_SaleRegisterMaster (VoucherNo) values ('S-2')");
             foreach (string table in new[] { "GST_ChallanInvoice", "GST_CreditNotes", "GST_ReferenceChallan" })
             {
-                Put("insert into " + table + " (SaleRegisterMasterId) values (@p0)", invoice);
-                Put("insert into " + table + " (SaleRegisterMasterId) values (@p0)", other);
+                OnTestDatabase("insert into " + table + " (SaleRegisterMasterId) values (@p0)", invoice);
+                OnTestDatabase("insert into " + table + " (SaleRegisterMasterId) values (@p0)", other);
             }
 
             // DeleteSaleRegister's first steps: the invoice marked on the holder, then its child records.
@@ -84,12 +58,12 @@ namespace GSTBLL.Tests
             long assessee = DateTime.Now.Ticks % 1000000000;
             foreach (int[] period in new[] { new[] { 2024, 4 }, new[] { 2024, 11 }, new[] { 2024, 2 }, new[] { 2024, 3 }, new[] { 2023, 11 } })
             {
-                Put("insert into GST_PurchaseIMPG (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 7, @p1, @p2)", assessee, period[0], period[1]);
-                Put("insert into GST_TdsTcs2x (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 7, @p1, @p2)", assessee, period[0], period[1]);
+                OnTestDatabase("insert into GST_PurchaseIMPG (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 7, @p1, @p2)", assessee, period[0], period[1]);
+                OnTestDatabase("insert into GST_TdsTcs2x (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 7, @p1, @p2)", assessee, period[0], period[1]);
             }
-            Put("insert into GST_PurchaseIMPG (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 8, 2024, 11)", assessee);
-            Put("insert into GST_ManageReturnProfile (AssesseeId, PremiseId, Fyear) values (@p0, 7, 2024)", assessee);
-            Put("insert into GST_ManageReturnProfile (AssesseeId, PremiseId, Fyear) values (@p0, 7, 2023)", assessee);
+            OnTestDatabase("insert into GST_PurchaseIMPG (AssesseeId, PremiseId, Fyear, MonthId) values (@p0, 8, 2024, 11)", assessee);
+            OnTestDatabase("insert into GST_ManageReturnProfile (AssesseeId, PremiseId, Fyear) values (@p0, 7, 2024)", assessee);
+            OnTestDatabase("insert into GST_ManageReturnProfile (AssesseeId, PremiseId, Fyear) values (@p0, 7, 2023)", assessee);
 
             BrasatiaException.BrasatiaException error = null;
             WebtelException.WebtelException failure;
@@ -105,8 +79,8 @@ namespace GSTBLL.Tests
         [Fact]
         public void Challan_tax_paid_delete_removes_that_row()
         {
-            long paid = Put("insert into GST_ChallanTaxPaid () values ()");
-            long kept = Put("insert into GST_ChallanTaxPaid () values ()");
+            long paid = OnTestDatabase("insert into GST_ChallanTaxPaid () values ()");
+            long kept = OnTestDatabase("insert into GST_ChallanTaxPaid () values ()");
             WebtelException.WebtelException failure;
 
             Assert.True(Within(() => new GST_ChallanTaxPaid_BLL().Delete(paid.ToString(), out failure)));

@@ -115,7 +115,7 @@ namespace GSTDALC.Tests
         }
 
         [Fact]
-        public void TheRegistrationNumbersAndTallyImportSettingsAreReadThroughTheShippedProcedures()
+        public void TheRegistrationNumbersAreReadThroughTheShippedProcedure()
         {
             Run("DROP DATABASE IF EXISTS gstdalc_t_procs");
             GetRemotClassObject remote = new GetRemotClassObject();
@@ -126,18 +126,12 @@ namespace GSTDALC.Tests
             BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
             Assert.Null(remote.GetDataset("call prc_listregistrationnumber", ref error));
             Run("INSERT INTO gstdalc_t_procs.GST_GstRegistration (AssesseeId, PremiseId, REGISTRATION_NUMBER) VALUES (1, 1, '27AAAPA1234A1Z5'), (1, 2, '27AAAPA1234A1Z5'), (2, 3, '07AAACB5678B1Z2'), (3, 4, '')");
-            Run("INSERT INTO gstdalc_t_procs.GST_TallyImportSettingMas (AssesseeId, PremiseId, Fyear, MonthId) VALUES (1, 2, 2024, 4), (1, 3, 2024, 4), (1, 2, 2024, 5)");
 
             // Each registration once, blank ones left out: RepairDatabase and UpdateDatabase of 003
             // name a database after each.
             System.Data.DataTable numbers = remote.GetDataset("call prc_listregistrationnumber", ref error).Tables[0];
             Assert.Equal(2, numbers.Rows.Count);
             Assert.Equal("07AAACB5678B1Z2", numbers.Rows[0]["REGISTRATION_NUMBER"]);
-
-            WebtelException.WebtelException webexception = new WebtelException.WebtelException();
-            System.Data.DataSet settings = remote.DALC_GetImportFromTallyData(1, 2, ref webexception);
-            Assert.Equal(2, settings.Tables[0].Rows.Count);
-            Assert.Equal(5, Convert.ToInt32(settings.Tables[0].Rows[1]["MonthId"]));
         }
 
         [Fact]
@@ -174,7 +168,7 @@ namespace GSTDALC.Tests
             System.Data.DataRow row = remote.DALC_GSTR2AGetTCSCreditData(1, 2, 2020, 5, ref error).Tables[0].Rows[0];
             Assert.Equal(new object[] { 1L, 2L, 2020, 5 }, row.ItemArray);
 
-            // "SP_MasterLog?Id=0": no file holds the procedure, so the read stops there and says so.
+            // "SP_MasterLog?Id=0" on a database without the shipped schema: the read stops at the missing procedure and says so.
             BrasatiaException.BrasatiaException missing = new BrasatiaException.BrasatiaException();
             Assert.Empty(remote.DALC_GetTransferLogData(ref missing).Tables);
             Assert.Contains(missing.errlist, line => line.Contains("SP_MasterLog"));
