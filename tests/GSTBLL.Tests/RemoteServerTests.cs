@@ -127,16 +127,15 @@ namespace GSTBLL.Tests
         [Fact]
         public void List_read_hands_back_the_rows_of_its_table_call_after_call()
         {
-            OnTestDatabase("DROP TABLE IF EXISTS mst_computation");
-            OnTestDatabase("CREATE TABLE mst_computation (Id INT AUTO_INCREMENT PRIMARY KEY, AssesseeId BIGINT, PremiseId BIGINT, Fyear INT, MonthId INT, USERTYPE INT, TaxAmount DECIMAL(18,2))");
-            OnTestDatabase("INSERT INTO mst_computation (AssesseeId, PremiseId, Fyear, MonthId, USERTYPE, TaxAmount) VALUES (7, 3, 2024, 5, 1, 10.5), (7, 3, 2024, 5, 1, 2), (7, 3, 2024, 6, 1, 99)");
+            OnTestDatabase("DELETE FROM mst_computation");
+            long first = OnTestDatabase("INSERT INTO mst_computation (AssesseeId, PremiseId, Fyear, MonthId, USERTYPE) VALUES (7, 3, 2024, 5, 1), (7, 3, 2024, 5, 1), (7, 3, 2024, 6, 1)");
 
             // Three calls in a row: a client connection the channel failed to give back would hold the third.
             for (int call = 0; call < 3; call++)
             {
                 WebtelException.WebtelException error = null;
                 DataSet rows = Within(() => new GST_ComputationListData_BLL().GetData(7, 3, 2024, 5, DealerType.Regular, out error));
-                Assert.Equal(new object[] { 10.5m, 2m }, new[] { rows.Tables["mst_computation"].Rows[0]["TaxAmount"], rows.Tables["mst_computation"].Rows[1]["TaxAmount"] });
+                Assert.Equal(new[] { first, first + 1 }, new[] { Convert.ToInt64(rows.Tables["mst_computation"].Rows[0]["Id"]), Convert.ToInt64(rows.Tables["mst_computation"].Rows[1]["Id"]) });
                 Assert.False(error.IsError);
             }
         }
