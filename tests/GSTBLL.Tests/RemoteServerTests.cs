@@ -57,17 +57,30 @@ namespace GSTBLL.Tests
             return task.Result;
         }
 
-        /// <summary>Runs one statement on the test's organisation database, beside the server.</summary>
-        static void OnTestDatabase(string sql, string name = null)
+        /// <summary>
+        /// Runs one statement on the test's organisation database, beside the server, with the values as
+        /// @p0, @p1, ...; answers the new row's id.
+        /// </summary>
+        static long OnTestDatabase(string sql, params object[] values)
+        {
+            return Run(sql, values, command => { command.ExecuteNonQuery(); return command.LastInsertedId; });
+        }
+
+        static long Count(string table, string filter, params object[] values)
+        {
+            return Run("select count(*) from " + table + " where " + filter, values, command => Convert.ToInt64(command.ExecuteScalar()));
+        }
+
+        static long Run(string sql, object[] values, Func<MySqlCommand, long> run)
         {
             using (MySqlConnection connection = new MySqlConnection("Server=127.0.0.1;Port=3306;Uid=wgst;Pwd=wgst;Database=" + ServerHost.TestDatabase))
             {
                 connection.Open();
                 using (MySqlCommand command = new MySqlCommand(sql, connection))
                 {
-                    if (name != null)
-                        command.Parameters.AddWithValue("@name", name);
-                    command.ExecuteNonQuery();
+                    for (int i = 0; i < values.Length; i++)
+                        command.Parameters.AddWithValue("@p" + i, values[i]);
+                    return run(command);
                 }
             }
         }
@@ -107,23 +120,22 @@ namespace GSTBLL.Tests
             OnTestDatabase("DELETE FROM AssesseeMaster");
             Assert.False(Within(read));
 
-            OnTestDatabase("INSERT INTO AssesseeMaster (AssesseeName) VALUES (@name)", "test assessee");
+            OnTestDatabase("INSERT INTO AssesseeMaster (AssesseeName) VALUES (@p0)", "test assessee");
             Assert.True(Within(read));
         }
 
         [Fact]
         public void List_read_hands_back_the_rows_of_its_table_call_after_call()
         {
-            OnTestDatabase("DROP TABLE IF EXISTS mst_computation");
-            OnTestDatabase("CREATE TABLE mst_computation (Id INT AUTO_INCREMENT PRIMARY KEY, AssesseeId BIGINT, PremiseId BIGINT, Fyear INT, MonthId INT, USERTYPE INT, TaxAmount DECIMAL(18,2))");
-            OnTestDatabase("INSERT INTO mst_computation (AssesseeId, PremiseId, Fyear, MonthId, USERTYPE, TaxAmount) VALUES (7, 3, 2024, 5, 1, 10.5), (7, 3, 2024, 5, 1, 2), (7, 3, 2024, 6, 1, 99)");
+            OnTestDatabase("DELETE FROM mst_computation");
+            long first = OnTestDatabase("INSERT INTO mst_computation (AssesseeId, PremiseId, Fyear, MonthId, USERTYPE) VALUES (7, 3, 2024, 5, 1), (7, 3, 2024, 5, 1), (7, 3, 2024, 6, 1)");
 
             // Three calls in a row: a client connection the channel failed to give back would hold the third.
             for (int call = 0; call < 3; call++)
             {
                 WebtelException.WebtelException error = null;
                 DataSet rows = Within(() => new GST_ComputationListData_BLL().GetData(7, 3, 2024, 5, DealerType.Regular, out error));
-                Assert.Equal(new object[] { 10.5m, 2m }, new[] { rows.Tables["mst_computation"].Rows[0]["TaxAmount"], rows.Tables["mst_computation"].Rows[1]["TaxAmount"] });
+                Assert.Equal(new[] { first, first + 1 }, new[] { Convert.ToInt64(rows.Tables["mst_computation"].Rows[0]["Id"]), Convert.ToInt64(rows.Tables["mst_computation"].Rows[1]["Id"]) });
                 Assert.False(error.IsError);
             }
         }
