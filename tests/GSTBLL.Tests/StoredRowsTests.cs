@@ -79,8 +79,8 @@ namespace GSTBLL.Tests
         [Fact]
         public void Challan_tax_paid_delete_removes_that_row()
         {
-            long paid = OnTestDatabase("insert into GST_ChallanTaxPaid () values ()");
-            long kept = OnTestDatabase("insert into GST_ChallanTaxPaid () values ()");
+            long paid = OnTestDatabase("insert into gst_challantaxpaid (challanId) values (1)");
+            long kept = OnTestDatabase("insert into gst_challantaxpaid (challanId) values (1)");
             WebtelException.WebtelException failure;
 
             Assert.True(Within(() => new GST_ChallanTaxPaid_BLL().Delete(paid.ToString(), out failure)));
