@@ -34,11 +34,5 @@ namespace GSTEntity
         {
             errorList.Add(new KeyValuePair<string, string>(tag, message));
         }
-
-        /// <summary>The errors added, in order.</summary>
-        public List<KeyValuePair<string, string>> GetErrorList()
-        {
-            return errorList;
-        }
     }
 }

@@ -167,9 +167,6 @@ namespace WebtelException
         /// <summary>The completion state handed to RequestComplete.</summary>
         public object Status { get; set; }
 
-        /// <summary>Every message and value logged, in order.</summary>
-        public IList<string> LogEntries { get { return log; } }
-
         /// <summary>The error texts collected.</summary>
         public List<string> errlist { get { return errList; } }
 

@@ -63,6 +63,7 @@ Public Class frmCalculator
         ' number with "." as the separator, whatever the culture.
         last = Val(txtData.Text & "")
         res = last
+        pendingOp = ChrW(0)
     End Sub
 
     Private Sub frmCalculator_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown

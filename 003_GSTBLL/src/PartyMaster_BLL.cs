@@ -312,7 +312,7 @@ namespace GSTBLL
 
         /// <summary>
         /// The AllCategory party-master type sends the queued party records. Every other type
-        /// delegates to InsertPartyVendorMaster.
+        /// delegates to InsertVendorMaster.
         /// </summary>
         public bool InsertPartyMaster(out BrasatiaException.BrasatiaException webexception)
         {

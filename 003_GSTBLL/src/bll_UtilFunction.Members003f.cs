@@ -13,7 +13,7 @@ namespace GSTBLL
 	{
 		/// <summary>
 		/// Deletes through the server object the rows of the child table (and of the reference table) whose key
-		/// column holds the id of the owner's parentTable row, the one its delete marked, and then that row;
+		/// column holds the id of the owner's parentTable row, the one its delete marked;
 		/// a failed delete throws with the server's errors, which the caller's catch shows.
 		/// </summary>
 		public static void fnDeleteChildrecords(bll_UtilFunction owner, string childTable, string parentTable, string parentKey, string referenceTable)

@@ -27,12 +27,6 @@ namespace GSTDALC
     {
         #region [ Private Declarations ]
 
-        /// <summary>
-        /// Keyed by the unformatted query text, so each key may be added only once per call; a
-        /// second Add with the same key throws, is caught below, and the method then returns the
-        /// empty DataSet.
-        /// </summary>
-
         #endregion
         
         #region [Public]

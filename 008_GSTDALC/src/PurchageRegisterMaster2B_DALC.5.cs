@@ -9,10 +9,6 @@ namespace GSTDALC
 {
     public partial class PurchageRegisterMaster2B_DALC : BaseDALC
     {
-         /// <summary>
-         /// This field is replaced with a new map at the start of each public method, so a call
-         /// never sees the keys of an earlier call.
-         /// </summary>
         #region Public Methods 
         /// <summary>
         /// Builds the filter map for one taxpayer, premise, year and month, then fetches the result

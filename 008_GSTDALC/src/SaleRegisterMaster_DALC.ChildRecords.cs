@@ -1,5 +1,4 @@
 using System.Collections.Generic;
-using GSTEntity;
 using Support;
 
 namespace GSTDALC
@@ -9,7 +8,8 @@ namespace GSTDALC
     {
         /// <summary>
         /// Deletes in one transaction the rows of the child table and of the reference table whose key column
-        /// holds the parent's id, then the parent row (its Id). The names are the client's table and column names.
+        /// holds the parent's id; the parent row is left to its caller's own delete. The names are the client's
+        /// table and column names.
         /// </summary>
         public bool DeleteChildRecords(string childTable, string parentTable, string parentKey, string referenceTable, long parentId, ref BrasatiaException.BrasatiaException webexception)
         {
@@ -17,8 +17,7 @@ namespace GSTDALC
             return ParameterisedQuery.Execute(mdl_dbname, new List<string>
             {
                 "DELETE FROM " + Name(childTable) + byParent,
-                "DELETE FROM " + Name(referenceTable) + byParent,
-                "DELETE FROM " + Name(parentTable) + " WHERE " + EntityBaseNew.KeyName + " = @id"
+                "DELETE FROM " + Name(referenceTable) + byParent
             }, ref webexception, "@id", parentId);
         }
 

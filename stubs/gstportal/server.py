@@ -5,7 +5,8 @@ be had here; this one is written from those clients. Its paths are the ones the 
 settings name:
   POST /authenticate  public-API sign-in: txnid is the client's app key encrypted with the public key
       of 004's Keys/gstportal-stand-in.cer (its private key is private_key.pem here), key the password
-      encrypted with the app key; user name and password (also sent as is) must be in data.json.
+      encrypted with the app key; the user name and the password opened from key must be in
+      data.json (the plain password field carries the user id and is not checked).
       Answers an auth_token and sek, a new session key encrypted with the app key.
   GET  /search?gstin=...  taxpayer search in data.json: status "1" with the record in Base64, or
       status "0" with an error block when no taxpayer has that GSTIN.
@@ -48,7 +49,7 @@ def error(code, message):
 def sign_in(body):
     app_key = openssl(['pkeyutl', '-decrypt', '-inkey', PRIVATE_KEY], base64.b64decode(body['txnid']))
     password = aes(base64.b64decode(body['key']), app_key, decrypt=True).decode('utf-8')
-    if DATA['users'].get(body.get('username')) != password or body.get('password') != password:
+    if DATA['users'].get(body.get('username')) != password:
         return 401, error('AUTH_FAILED', 'Invalid user name or password')
     token, sek = secrets.token_hex(16), os.urandom(32)
     SESSIONS[token] = sek

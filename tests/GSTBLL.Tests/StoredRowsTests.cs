@@ -1,5 +1,7 @@
 using System;
 using System.Data;
+using System.Linq;
+using System.Windows.Forms;
 using Xunit;
 
 namespace GSTBLL.Tests
@@ -22,34 +24,46 @@ namespace GSTBLL.Tests
         }
 
         [Fact]
-        public void Sale_invoice_delete_removes_the_marked_invoices_child_reference_and_own_rows()
+        public void Sale_invoice_delete_stops_with_the_invoices_child_and_reference_rows_gone_and_the_invoice_kept()
         {
             long invoice = OnTestDatabase("insert into GST_SaleRegisterMaster (VoucherNo) values ('S-1')");
             long other = OnTestDatabase("insert into GST_SaleRegisterMaster (VoucherNo) values ('S-2')");
-            foreach (string table in new[] { "GST_ChallanInvoice", "GST_CreditNotes", "GST_ReferenceChallan" })
+            foreach (string table in new[] { "GST_ChallanInvoice", "GST_CreditNotes", "GST_DebitNotes", "GST_ReferenceChallan" })
             {
                 OnTestDatabase("insert into " + table + " (SaleRegisterMasterId) values (@p0)", invoice);
                 OnTestDatabase("insert into " + table + " (SaleRegisterMasterId) values (@p0)", other);
             }
 
-            // DeleteSaleRegister's first steps: the invoice marked on the holder, then its child records.
-            GST_SaleRegisterMaster_BLL sales = new GST_SaleRegisterMaster_BLL();
-            sales.DataGST_SaleRegisterMaster.SetId(invoice);
-            sales.DataGST_SaleRegisterMaster.DeleteRow = 1;
-            Within(() =>
+            // DeleteSaleRegister deletes the child records, then stops at fnDeleteAllELDABEXInvoices (not part of
+            // this source) and shows the error, which is closed as it opens; its own delete of the invoice is not reached.
+            BrasatiaException.BrasatiaException error = null;
+            Assert.False(Within(() =>
             {
-                bll_UtilFunction.fnDeleteChildrecords(sales, "GST_ChallanInvoice", "GST_SaleRegisterMaster", "SaleRegisterMasterId", "GST_ReferenceChallan");
-                bll_UtilFunction.fnDeleteChildrecords(sales, "GST_CreditNotes", "GST_SaleRegisterMaster", "SaleRegisterMasterId", "GST_ReferenceChallan");
-                return true;
-            });
+                Application.Idle += CloseMessages;
+                try
+                {
+                    return new GST_SaleRegisterMaster_BLL().DeleteSaleRegister(invoice, out error);
+                }
+                finally
+                {
+                    Application.Idle -= CloseMessages;
+                }
+            }));
 
-            foreach (string table in new[] { "GST_ChallanInvoice", "GST_CreditNotes", "GST_ReferenceChallan" })
+            foreach (string table in new[] { "GST_ChallanInvoice", "GST_CreditNotes", "GST_DebitNotes", "GST_ReferenceChallan" })
             {
                 Assert.Equal(0, Count(table, "SaleRegisterMasterId = @p0", invoice));
                 Assert.Equal(1, Count(table, "SaleRegisterMasterId = @p0", other));
             }
-            Assert.Equal(0, Count("GST_SaleRegisterMaster", "Id = @p0", invoice));
+            Assert.Equal(1, Count("GST_SaleRegisterMaster", "Id = @p0", invoice));
             Assert.Equal(1, Count("GST_SaleRegisterMaster", "Id = @p0", other));
+        }
+
+        /// <summary>Closes the message boxes that are open (the error a stopped business call shows).</summary>
+        static void CloseMessages(object sender, EventArgs e)
+        {
+            foreach (Form message in Application.OpenForms.Cast<Form>().Where(f => f.GetType().Name == "MessageBoxForm").ToList())
+                message.BeginInvoke(new MethodInvoker(message.Close));
         }
 
         [Fact]

@@ -15,32 +15,34 @@ Public Class FrmCalculatorTests
         onKeyDown.Invoke(form, New Object() {New KeyEventArgs(k)})
     End Sub
 
-    <Fact>
-    Public Sub DispalyCal_ChainsOperatorsLeftToRight_AndReturnsTotalOnEnter()
+    ' One call of the shared calculator on the field's value 5, with the keys pressed once it shows.
+    Private Shared Function Run(ParamArray presses As String()) As String
         Dim driven As Boolean = False
-        Dim shown As String = Nothing
         Dim drive As EventHandler =
             Sub(sender, e)
                 If driven Then Return
                 Dim form As Form = Application.OpenForms.OfType(Of frmCalculator)().FirstOrDefault()
                 If form Is Nothing OrElse Not form.Visible Then Return
                 driven = True
-                ' 5 (the field's value) + 3 * 2 = : each operator applies the one before it.
-                Press(form, "cPlus")
-                Press(form, "Digit3Button")
-                Press(form, "cMul")
-                Press(form, "Digit2Button")
-                shown = form.Controls.Find("txtData", True)(0).Text
-                Key(form, Keys.Enter)
+                For Each name As String In presses
+                    If name = "Enter" Then Key(form, Keys.Enter) Else If name = "Escape" Then Key(form, Keys.Escape) Else Press(form, name)
+                Next
             End Sub
         AddHandler Application.Idle, drive
         Try
             Dim result As String = frmCalculator.dispalyCal("+"c, 5D)
             Assert.True(driven)
-            Assert.Equal("2", shown)
-            Assert.Equal("16", result)
+            Return result
         Finally
             RemoveHandler Application.Idle, drive
         End Try
+    End Function
+
+    <Fact>
+    Public Sub DispalyCal_ChainsOperatorsLeftToRight_AndEachCallKeepsItsOwnTotal()
+        ' 5 + 3 + then Escape: each operator applies the one before it; Escape answers the total.
+        Assert.Equal("8", Run("cPlus", "Digit3Button", "cPlus", "Escape"))
+        ' The next call on the reused form starts with no operator pending: 5 + 3 * 2 =.
+        Assert.Equal("16", Run("cPlus", "Digit3Button", "cMul", "Digit2Button", "Enter"))
     End Sub
 End Class

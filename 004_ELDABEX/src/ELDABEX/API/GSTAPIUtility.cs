@@ -48,7 +48,7 @@ namespace ELDABEX.API
             ELDABEXResult<TokenResponseModel> authresponse = new ELDABEXResult<TokenResponseModel>();
             PublicAPIAuthRequestModel authreqmodel = new PublicAPIAuthRequestModel();
             authreqmodel.UserName = Constants.APIConfig.UserName;
-            authreqmodel.password = this.password;
+            authreqmodel.password = this.userid;
             authreqmodel.key = ELDABEXCrypto.Encrypt_AES_ECB_Base64(this.password, this.ELDABEXConstants.EncryptedAuthKey);
             authreqmodel.txnid = ELDABEXCrypto.RSA_Encryption(this.ELDABEXConstants.EncryptedAuthKey);
             PublicAPIAuthRequestModel request = authreqmodel;

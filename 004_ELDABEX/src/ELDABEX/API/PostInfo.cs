@@ -2,11 +2,12 @@ using System;
 
 namespace ELDABEX.API
 {
-    /// <summary>The decrypted answer to a submit/generate/offset call: its reference id or acknowledgement.</summary>
+    /// <summary>
+    /// The decrypted answer to a submit/generate/offset call. The clients only hand it on as the
+    /// result's Data; no code reads its fields, so none are declared.
+    /// </summary>
     [Serializable]
     public class PostInfo
     {
-        public string reference_id { get; set; }
-        public string ack_num { get; set; }
     }
 }

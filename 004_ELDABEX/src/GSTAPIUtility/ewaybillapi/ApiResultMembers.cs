@@ -10,7 +10,6 @@ namespace GSTAPIUtility.ewaybillapi
     public partial class ApiResult<T>
     {
         private readonly List<string> _logData = new List<string>();
-        private readonly List<string> _errors = new List<string>();
 
         [JsonIgnore]
         public T ResObj { get { return Data; } set { Data = value; } }
@@ -38,17 +37,14 @@ namespace GSTAPIUtility.ewaybillapi
         /// <summary>The raw request/response records of the call, for the log.</summary>
         public List<string> LogData { get { return _logData; } }
 
-        public List<string> Errors { get { return _errors; } }
-
         public void AddLog(string entry)
         {
             _logData.Add(entry);
         }
 
-        /// <summary>Adds an error text and keeps the newest one in ErrorMessage.</summary>
+        /// <summary>Keeps the newest error text in ErrorMessage.</summary>
         public void AddError(string error)
         {
-            _errors.Add(error);
             ErrorMessage = error;
         }
     }

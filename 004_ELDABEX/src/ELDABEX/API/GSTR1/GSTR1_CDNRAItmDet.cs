@@ -7,11 +7,5 @@ namespace ELDABEX.API.GSTR1
     [Serializable]
     public class GSTR1_CDNRAItmDet
     {
-        public double rt { get; set; }
-        public double txval { get; set; }
-        public double iamt { get; set; }
-        public double camt { get; set; }
-        public double samt { get; set; }
-        public double csamt { get; set; }
     }
 }

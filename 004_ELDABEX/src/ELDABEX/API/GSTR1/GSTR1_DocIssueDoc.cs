@@ -7,11 +7,5 @@ namespace ELDABEX.API.GSTR1
     [Serializable]
     public class GSTR1_DocIssueDoc
     {
-        public int num { get; set; }
-        public string from { get; set; }
-        public string to { get; set; }
-        public int totnum { get; set; }
-        public int cancel { get; set; }
-        public int net_issue { get; set; }
     }
 }

@@ -7,9 +7,5 @@ namespace ELDABEX.API.GSTR1
     [Serializable]
     public class GSTR1_cdnurNt
     {
-        public double rt { get; set; }
-        public double txval { get; set; }
-        public double iamt { get; set; }
-        public double csamt { get; set; }
     }
 }

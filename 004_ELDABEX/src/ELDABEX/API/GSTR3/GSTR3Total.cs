@@ -6,8 +6,5 @@ namespace ELDABEX.API.GSTR3
     [Serializable]
     public class GSTR3Total
     {
-        public string gstin { get; set; }
-        public string ret_period { get; set; }
-        public GSTR3_LdgDebitEntries ldg_debit_entries { get; set; }
     }
 }

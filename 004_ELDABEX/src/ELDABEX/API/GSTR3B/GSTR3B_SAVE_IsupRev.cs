@@ -7,10 +7,5 @@ namespace ELDABEX.API.GSTR3B
     [Serializable]
     public class GSTR3B_SAVE_IsupRev
     {
-        public double txval { get; set; }
-        public double iamt { get; set; }
-        public double camt { get; set; }
-        public double samt { get; set; }
-        public double csamt { get; set; }
     }
 }

@@ -9,8 +9,5 @@ namespace ELDABEX.API.GSTR3B
     {
         public double txval { get; set; }
         public double iamt { get; set; }
-        public double camt { get; set; }
-        public double samt { get; set; }
-        public double csamt { get; set; }
     }
 }

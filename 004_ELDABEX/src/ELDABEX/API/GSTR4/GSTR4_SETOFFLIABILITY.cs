@@ -7,9 +7,5 @@ namespace ELDABEX.API.GSTR4
     [Serializable]
     public class GSTR4_SETOFFLIABILITY
     {
-        public GSTR4_SETOFFIgst igst { get; set; }
-        public GSTR4_SETOFFCgst cgst { get; set; }
-        public GSTR4_SETOFFSgst sgst { get; set; }
-        public GSTR4_SETOFFCess cess { get; set; }
     }
 }

@@ -7,14 +7,5 @@ namespace ELDABEX.API.GSTR8
     [Serializable]
     public class UnregisteredNote
     {
-        public string chksum { get; set; }
-        public string flag { get; set; }
-        public string typ { get; set; }
-        public string ntty { get; set; }
-        public string nt_num { get; set; }
-        public string nt_dt { get; set; }
-        public double val { get; set; }
-        public string pos { get; set; }
-        public List<GSTR8_Itm> itms { get; set; }
     }
 }

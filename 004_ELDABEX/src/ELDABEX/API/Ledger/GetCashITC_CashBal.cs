@@ -7,12 +7,5 @@ namespace ELDABEX.API.Ledger
     [Serializable]
     public class GetCashITC_CashBal
     {
-        public double igst_tot_bal { get; set; }
-        public double cgst_tot_bal { get; set; }
-        public double sgst_tot_bal { get; set; }
-        public double cess_tot_bal { get; set; }
-        public GetCashITC_Igst igst { get; set; }
-        public GetCashITC_Cgst cgst { get; set; }
-        public GetCashITC_Sgst sgst { get; set; }
     }
 }

@@ -7,9 +7,5 @@ namespace ELDABEX.API.Ledger
     [Serializable]
     public class GetCashITC_ItcBal
     {
-        public double igst_bal { get; set; }
-        public double cgst_bal { get; set; }
-        public double sgst_bal { get; set; }
-        public double cess_bal { get; set; }
     }
 }
