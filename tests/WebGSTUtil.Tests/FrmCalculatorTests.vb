@@ -15,6 +15,9 @@ Public Class FrmCalculatorTests
         onKeyDown.Invoke(form, New Object() {New KeyEventArgs(k)})
     End Sub
 
+    ' The display just before the last key of the latest call.
+    Private Shared shown As String
+
     ' One call of the shared calculator on the field's value 5, with the keys pressed once it shows.
     Private Shared Function Run(ParamArray presses As String()) As String
         Dim driven As Boolean = False
@@ -25,6 +28,7 @@ Public Class FrmCalculatorTests
                 If form Is Nothing OrElse Not form.Visible Then Return
                 driven = True
                 For Each name As String In presses
+                    shown = form.Controls.Find("txtData", True)(0).Text
                     If name = "Enter" Then Key(form, Keys.Enter) Else If name = "Escape" Then Key(form, Keys.Escape) Else Press(form, name)
                 Next
             End Sub
@@ -44,5 +48,6 @@ Public Class FrmCalculatorTests
         Assert.Equal("8", Run("cPlus", "Digit3Button", "cPlus", "Escape"))
         ' The next call on the reused form starts with no operator pending: 5 + 3 * 2 =.
         Assert.Equal("16", Run("cPlus", "Digit3Button", "cMul", "Digit2Button", "Enter"))
+        Assert.Equal("2", shown)
     End Sub
 End Class
