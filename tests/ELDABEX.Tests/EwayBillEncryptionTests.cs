@@ -5,6 +5,12 @@ namespace ELDABEX.Tests
 {
     public class EwayBillEncryptionTests
     {
+        // ewaybillConstants reads its settings once, on first use: this project's come first, whichever class runs first.
+        public EwayBillEncryptionTests()
+        {
+            TestSettings.Load();
+        }
+
         [Fact]
         public void Aes_round_trip_with_a_key_from_CreateAesKeyBC()
         {
@@ -17,8 +23,11 @@ namespace ELDABEX.Tests
             Assert.NotEqual(payload, cipher);
             Assert.Equal(payload, ewayBillEncryption.DecryptBySymmerticKey(cipher, key));
             Assert.Equal(payload, System.Text.Encoding.UTF8.GetString(ewayBillEncryption.AesDecrypt(cipher, key)));
-            Assert.ThrowsAny<System.Security.Cryptography.CryptographicException>(
-                () => ewayBillEncryption.DecryptBySymmerticKey(cipher, ewaybillConstants.CreateAesKeyBC()));
+            // Another key gives a padding error, or now and then (a last byte of 1) other text.
+            string other = null;
+            try { other = ewayBillEncryption.DecryptBySymmerticKey(cipher, ewaybillConstants.CreateAesKeyBC()); }
+            catch (System.Security.Cryptography.CryptographicException) { }
+            Assert.NotEqual(payload, other);
         }
     }
 }
