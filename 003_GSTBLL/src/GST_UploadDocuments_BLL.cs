@@ -64,6 +64,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = DialogResult.None;
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(Lst);
 
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
@@ -75,7 +76,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == DialogResult.Retry)
                     {
-                        this.result = DialogResult.None;
+                        this.result = DialogResult.Retry;
                     }
                     else
                     {
@@ -102,6 +103,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = DialogResult.None;
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(Lst);
 
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
@@ -113,7 +115,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == DialogResult.Retry)
                     {
-                        this.result = DialogResult.None;
+                        this.result = DialogResult.Retry;
                     }
                     else
                     {
@@ -141,6 +143,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    result = DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     DS = GST_UploadDocuments_DAL.GetCurrentYearData(remoteClient, AssesseeId, PremiseId, Fyear, out webexception);
@@ -152,7 +155,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == DialogResult.Retry)
                     {
-                        result = DialogResult.None;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -178,6 +181,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     result = GST_UploadDocuments_DAL.GetFile(remoteClient, FileName);
@@ -189,7 +193,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == DialogResult.Retry)
                     {
-                        this.result = DialogResult.None;
+                        this.result = DialogResult.Retry;
                     }
                     else
                     {
