@@ -57,6 +57,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = System.Windows.Forms.DialogResult.None;
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(lstEPC);
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     result = GST_UserLogin_DAL.Insert(remoteClient, Bytes_XMlObjeEPCList, out webexception);
@@ -67,7 +68,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        this.result = System.Windows.Forms.DialogResult.None;
+                        this.result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -96,6 +97,7 @@ namespace GSTBLL
 
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     DS = GST_UserLogin_DAL.GetData(remoteClient, out webexception);
                     GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient);
@@ -105,7 +107,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
