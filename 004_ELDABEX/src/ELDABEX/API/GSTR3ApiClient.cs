@@ -267,13 +267,12 @@ namespace ELDABEX.API
             SubmitDATA sdt = new SubmitDATA();
             sdt.Gstin = GetGSTIN();
             sdt.RetPeriod = ret_period;
-            // The posted Data and HMAC come from this encrypted object, which holds only the GSTIN
-            // and period.
+            // The posted Data and HMAC come from the encrypted refund JSON.
             UnsignedDataInfo unsigndata_fetchcount = Encrypt<SubmitDATA>(sdt);
             UnsignedDataInfo unsigned = Encrypt<string>(jsn);
             GenerateRequestInfo genret = new GenerateRequestInfo();
-            genret.Data = unsigndata_fetchcount.Data;
-            genret.HMAC = unsigndata_fetchcount.HMAC;
+            genret.Data = unsigned.Data;
+            genret.HMAC = unsigned.HMAC;
             genret.Action = GSTR3ActionTypes.SUBMIT_REF;
             genret.Gstin = GetGSTIN();
             genret.RetPeriod = ret_period;
