@@ -88,7 +88,7 @@ namespace ELDABEX.API.PublicAPI
         }
 
         /// <summary>
-        /// ctj has no longer-named alias, unlike stj.
+        /// ctj has the longer-named alias center, as stj has state.
         /// </summary>
         public string ctj
         {
@@ -129,8 +129,8 @@ namespace ELDABEX.API.PublicAPI
 
         public string center
         {
-            get { return cxdt_; }
-            set { cxdt_ = value; }
+            get { return ctj_; }
+            set { ctj_ = value; }
         }
 
         public string gstin
