@@ -253,7 +253,7 @@ namespace GSTDALC
         {
             List<EntityPChild> objList = new List<EntityPChild>();
             objList = (List<EntityPChild>)GSTHelper.ByteArrayToObject(bData);
-            return GST_WindowServiceLog.Insert(new GSTDALC.dalconnobj(obj_GSTApplicatationClass), objList, ref webexception);
+            return GSTStaginEditLog.Insert(new GSTDALC.dalconnobj(obj_GSTApplicatationClass), objList, ref webexception);
         }
         public DataSet StagingEdit_DALC_LoadLogData(string FromDate, string ToDate, ref BrasatiaException.BrasatiaException webexception, string ModuleName)
         {

@@ -240,6 +240,8 @@ namespace GSTDALC
 
         private static class GSTStaginEditLog
         {
+            public static bool Insert(dalconnobj c, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException e) { return DalconnInsert(new GST_StagingErrorList_DALC(c.Application), entities, ref e); }
+
             public static DataSet LoadLogData(dalconnobj c, string FromDate, string ToDate, ref BrasatiaException.BrasatiaException e, string ModuleName)
             {
                 WebtelException.WebtelException w = Carrier(e);
