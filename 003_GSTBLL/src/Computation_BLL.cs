@@ -71,9 +71,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        // The Retry answer is overwritten here before the loop condition is
-                        // checked.
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -123,7 +121,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -166,7 +164,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -209,7 +207,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -251,7 +249,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -296,7 +294,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -337,7 +335,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -378,7 +376,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -419,7 +417,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -460,7 +458,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -502,7 +500,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -542,7 +540,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -582,7 +580,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -623,7 +621,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -665,7 +663,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -706,7 +704,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -746,7 +744,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -787,7 +785,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -827,7 +825,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -867,7 +865,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -908,7 +906,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -949,7 +947,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -993,7 +991,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {
@@ -1034,7 +1032,7 @@ namespace GSTBLL
                     result = objErrorHandling.ShowNetworkError(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = DialogResult.OK;
+                        result = DialogResult.Retry;
                     }
                     else
                     {

@@ -59,9 +59,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            // Replacing Retry with Yes makes the while test false, so the loop
-                            // ends instead of repeating.
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -108,7 +106,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -154,7 +152,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -233,7 +231,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -308,7 +306,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -393,7 +391,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -437,7 +435,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -483,7 +481,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -525,7 +523,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);
@@ -571,7 +569,7 @@ namespace GSTBLL
                         dialogResult = ShowXMLCon(this);
                         if (dialogResult == DialogResult.Retry)
                         {
-                            dialogResult = DialogResult.Yes;
+                            dialogResult = DialogResult.Retry;
                         }
                         else
                             FGOpenXML(this);

@@ -179,7 +179,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -219,7 +219,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else

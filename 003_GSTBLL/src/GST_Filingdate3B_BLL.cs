@@ -64,7 +64,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -104,7 +104,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -145,7 +145,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else

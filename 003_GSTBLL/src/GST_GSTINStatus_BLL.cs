@@ -64,7 +64,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -105,7 +105,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -142,7 +142,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -183,7 +183,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -220,7 +220,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -261,7 +261,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -301,7 +301,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else

@@ -46,7 +46,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -86,7 +86,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -140,7 +140,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if (msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else

@@ -84,7 +84,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);

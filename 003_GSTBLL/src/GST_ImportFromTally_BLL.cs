@@ -99,7 +99,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -144,7 +144,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -186,12 +186,12 @@ namespace GSTBLL
                 }
                 catch (System.Net.Sockets.SocketException sockexc)
                 {
-                    // After the dialog, control goes to the loop condition, and the method returns
+                    // After the dialog, Retry runs the call again; otherwise the method returns
                     // the initial false.
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);

@@ -88,12 +88,12 @@ namespace GSTBLL
                 }
                 catch (System.Net.Sockets.SocketException sockexc)
                 {
-                    // A network failure shows a retry or abort prompt. The returned value is then
-                    // the initial false.
+                    // A network failure shows a retry or abort prompt. Retry runs the call again;
+                    // abort returns the initial false.
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -132,7 +132,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -171,7 +171,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -210,7 +210,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -249,7 +249,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -288,7 +288,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -327,7 +327,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -365,7 +365,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);

@@ -186,8 +186,7 @@ namespace GSTBLL
                     dResult = ShowSocketErrorMsg(this);
                     if (dResult == System.Windows.Forms.DialogResult.Retry)
                     {
-                        // Setting OK here means the while test does not repeat the attempt.
-                        dResult = System.Windows.Forms.DialogResult.OK;
+                        dResult = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -202,7 +201,7 @@ namespace GSTBLL
                 }
                 break;
             }
-            while (dResult == System.Windows.Forms.DialogResult.Abort);
+            while (dResult == System.Windows.Forms.DialogResult.Retry);
             return booSaved;
         }
 
@@ -227,7 +226,7 @@ namespace GSTBLL
                     dResult = ShowSocketErrorMsg(this);
                     if (dResult == System.Windows.Forms.DialogResult.Retry)
                     {
-                        dResult = System.Windows.Forms.DialogResult.OK;
+                        dResult = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -242,7 +241,7 @@ namespace GSTBLL
                 }
                 break;
             }
-            while (dResult == System.Windows.Forms.DialogResult.Abort);
+            while (dResult == System.Windows.Forms.DialogResult.Retry);
             return dsTopCount;
         }
 

@@ -98,12 +98,12 @@ namespace GSTBLL
                 }
                 catch (System.Net.Sockets.SocketException sockexc)
                 {
-                    // On a network failure the user chooses retry or abort. The method then
+                    // On a network failure the user chooses retry or abort. On abort the method
                     // returns the initial false, because the insert result was never assigned.
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -149,7 +149,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);
@@ -195,7 +195,7 @@ namespace GSTBLL
                     dbDialogResult = FormUtils.AskRetryExceptionMsg(this);
                     if (dbDialogResult == DialogResult.Retry)
                     {
-                        dbDialogResult = DialogResult.OK;
+                        dbDialogResult = DialogResult.Retry;
                     }
                     else
                         FormUtils.EnableAbortException(this);

@@ -88,6 +88,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = System.Windows.Forms.DialogResult.None;
                     // Serializing inside the try means the list is read again on every pass of the
                     // loop.
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(LstEPC);
@@ -102,7 +103,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        this.result = System.Windows.Forms.DialogResult.None;
+                        this.result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -167,6 +168,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     DS = TransporterMaster_DAL.Get(remoteClient, AssesseeId, PremiseId, out webexception);
@@ -178,7 +180,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -206,6 +208,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     DS = TransporterMaster_DAL.GetInvNo(remoteClient, AssesseeId, PremiseId, out webexception);
@@ -217,7 +220,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -247,6 +250,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     result = TransporterMaster_DAL.DeleteTransporter(remoteClient, AssesseeId, PremiseId, LstInvoiceId, out webexception);
@@ -258,7 +262,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        this.result = System.Windows.Forms.DialogResult.None;
+                        this.result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -287,6 +291,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     DS = TransporterMaster_DAL.GetTransporterAndVehicleMasterBoth(remoteClient, AssesseeId, PremiseId, out webexception);
@@ -298,7 +303,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -329,6 +334,7 @@ namespace GSTBLL
 
                 try
                 {
+                    this.result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     result = TransporterMaster_DAL.DeleteTransporterSingleMaster(remoteClient, AssesseeId, PremiseId, LstInvoiceId, out webexception);
@@ -340,7 +346,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        this.result = System.Windows.Forms.DialogResult.None;
+                        this.result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {

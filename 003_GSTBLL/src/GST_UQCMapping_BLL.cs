@@ -64,6 +64,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = System.Windows.Forms.DialogResult.None;
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(LstEPC);
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     result = GST_UQCMapping_DAL.Insert(remoteClient, Bytes_XMlObjeEPCList, out webexception);
@@ -74,7 +75,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        this.result = System.Windows.Forms.DialogResult.None;
+                        this.result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -102,6 +103,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     DS = GST_UQCMapping_DAL.GetGST_UQCMappingList(remoteClient, out webexception);
@@ -113,7 +115,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -142,6 +144,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
 
                     DS = GST_UQCMapping_DAL.GST_GetDataForUQCMapping(remoteClient, out webexception);
@@ -153,7 +156,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {

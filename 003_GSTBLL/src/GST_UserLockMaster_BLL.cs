@@ -64,6 +64,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = System.Windows.Forms.DialogResult.None;
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(LstEPC);
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     result = SettingMaster_DAL.Insert(remoteClient, Bytes_XMlObjeEPCList, out webexception);
@@ -74,7 +75,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        this.result = System.Windows.Forms.DialogResult.None;
+                        this.result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -101,6 +102,7 @@ namespace GSTBLL
                 webexception = new BrasatiaException.BrasatiaException();
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     DS = SettingMaster_DAL.GetSingleOrAllSettingMasterList(remoteClient, UserID, pmb_AssessId, pmb_PremiseId, Fyear, Monthid, out webexception);
                     GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient);
@@ -110,7 +112,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -136,6 +138,7 @@ namespace GSTBLL
                 webexception = new BrasatiaException.BrasatiaException();
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     DS = SettingMaster_DAL.GetSingleOrAllSettingMasterList(remoteClient, UserID, Fyear, Monthid, out webexception);
                     GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient);
@@ -145,7 +148,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
@@ -171,6 +174,7 @@ namespace GSTBLL
                 webexception = new BrasatiaException.BrasatiaException();
                 try
                 {
+                    result = System.Windows.Forms.DialogResult.None;
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     DS = UserLock_DAL.GetUserList(remoteClient, out webexception);
                     GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient);
@@ -180,7 +184,7 @@ namespace GSTBLL
                     result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        result = System.Windows.Forms.DialogResult.None;
+                        result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {

@@ -67,6 +67,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    this.result = System.Windows.Forms.DialogResult.None;
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(LstEPC);
                     // The database is selected before the DAL call. The one-argument call after it
                     // runs only on success.
@@ -79,7 +80,7 @@ namespace GSTBLL
                     this.result = ExceptionHandling.Handle_HostNotFaund(this);
                     if (this.result == System.Windows.Forms.DialogResult.Retry)
                     {
-                        this.result = System.Windows.Forms.DialogResult.None;
+                        this.result = System.Windows.Forms.DialogResult.Retry;
                     }
                     else
                     {
