@@ -264,11 +264,7 @@ namespace ELDABEX.API
             ResDataLength = GSTR3Constants.ResDataLength5;
             ELDABEXResult<PostInfo> result = new ELDABEXResult<PostInfo>();
             string dsc = GetDSC(this);
-            SubmitDATA sdt = new SubmitDATA();
-            sdt.Gstin = GetGSTIN();
-            sdt.RetPeriod = ret_period;
             // The posted Data and HMAC come from the encrypted refund JSON.
-            UnsignedDataInfo unsigndata_fetchcount = Encrypt<SubmitDATA>(sdt);
             UnsignedDataInfo unsigned = Encrypt<string>(jsn);
             GenerateRequestInfo genret = new GenerateRequestInfo();
             genret.Data = unsigned.Data;
