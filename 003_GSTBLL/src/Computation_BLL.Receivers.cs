@@ -8,7 +8,7 @@ namespace GSTBLL
 {
     /// <summary>
     /// The server receivers of Computation_BLL, joined to the server object's Computation_DALC_*
-    /// members (GetRemotClassObject.2.cs and .3.cs). Members declared with
+    /// members (GetRemotClassObject.OnlineGstr1Gstr2.cs and .ComputationDrCrAdvance.cs). Members declared with
     /// WebtelException hand their carrier back as a BrasatiaException.
     /// </summary>
     public partial class Computation_BLL

@@ -10,8 +10,8 @@ namespace GSTBLL
 {
     /// <summary>
     /// The record builders, dialogs and server receivers of GST_2PurchageRegisterMaster_BLL, joined to
-    /// the business layer's helpers and to the server object's members (GetRemotClassObject.4.cs and
-    /// .2.cs).
+    /// the business layer's helpers and to the server object's members (GetRemotClassObject.ReturnsAndGstr2.cs and
+    /// .OnlineGstr1Gstr2.cs).
     /// </summary>
     public partial class GST_2PurchageRegisterMaster_BLL
     {

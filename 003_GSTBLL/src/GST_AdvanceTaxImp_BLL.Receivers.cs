@@ -3,7 +3,7 @@ using GSTDALC;
 
 namespace GSTBLL
 {
-    /// <summary>The server receivers of GST_AdvanceTaxImp_BLL, joined to the server object's members (GetRemotClassObject.3.cs).</summary>
+    /// <summary>The server receivers of GST_AdvanceTaxImp_BLL, joined to the server object's members (GetRemotClassObject.ComputationDrCrAdvance.cs).</summary>
     public partial class GST_AdvanceTaxImp_BLL
     {
         static class GST_AdvanceTaxImp_DALC

@@ -10,7 +10,7 @@ namespace GSTDALC
 {
     /// <summary>
     /// The client-side receiver GST_Annexure_BLL calls the annexure members of the server object
-    /// through (GetRemotClassObject.10.cs; the GSTR-9/8A pieces of .12.cs), and the fresh
+    /// through (GetRemotClassObject.EwayBillAndAnnexure.cs; the GSTR-9/8A pieces of .ImpgAndGstr2A.cs), and the fresh
     /// entities its Add methods start again with. It lives in GSTBLL, as only that class uses it.
     /// </summary>
     internal class GST_Annexure_DAL

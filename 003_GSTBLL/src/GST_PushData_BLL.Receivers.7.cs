@@ -467,7 +467,7 @@ namespace GSTBLL
 			return false;
 		}
 
-		/// <summary>The purchase note registers go to the GSTR-2 note register insert (GetRemotClassObject.4.cs).</summary>
+		/// <summary>The purchase note registers go to the GSTR-2 note register insert (GetRemotClassObject.ReturnsAndGstr2.cs).</summary>
 		private static class gService
 		{
 			public static bool InsertDebitCreaditNotePurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
@@ -496,7 +496,7 @@ namespace GSTBLL
 
 		#region receivers of the advance tax pushes
 
-		/// <summary>The advance tax (import) registers go to the advance tax import insert (GetRemotClassObject.3.cs).</summary>
+		/// <summary>The advance tax (import) registers go to the advance tax import insert (GetRemotClassObject.ComputationDrCrAdvance.cs).</summary>
 		private static class TransactionImport_DALC
 		{
 			public static bool GST_PurchaseAdvanceTax_Save(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
@@ -549,11 +549,11 @@ namespace GSTBLL
 
 	/// <summary>
 	/// Members of the server object the purchase note push and the advance tax push call on it,
-	/// joined to the facade members doing the job (they stand in GetRemotClassObject.3.cs and .4.cs).
+	/// joined to the facade members doing the job (they stand in GetRemotClassObject.ComputationDrCrAdvance.cs and .ReturnsAndGstr2.cs).
 	/// </summary>
 	internal static class GST_PushData_BLL_RemoteCalls7
 	{
-		// GetRemotClassObject.4.cs: the month's GSTR-2 debit/credit notes of the client and firm.
+		// GetRemotClassObject.ReturnsAndGstr2.cs: the month's GSTR-2 debit/credit notes of the client and firm.
 		public static DataSet GetDbCrPurchaseRegister(this GetRemotClassObject remoteClient, long assesseeId, long premiseId, int fyear, int monthId, ref WebtelException.WebtelException webexception)
 		{
 			BrasatiaException.BrasatiaException e = ExceptionCarrier.AsBrasatia(webexception) ?? new BrasatiaException.BrasatiaException();
@@ -562,7 +562,7 @@ namespace GSTBLL
 			return result;
 		}
 
-		// GetRemotClassObject.3.cs: the month's advance tax (import) registers of the client and firm.
+		// GetRemotClassObject.ComputationDrCrAdvance.cs: the month's advance tax (import) registers of the client and firm.
 		public static DataSet GetGST_AdvanceTaxImpMaster(this GetRemotClassObject remoteClient, long assesseeId, long premiseId, int fyear, int monthId, ref BrasatiaException.BrasatiaException webexception)
 		{
 			WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();

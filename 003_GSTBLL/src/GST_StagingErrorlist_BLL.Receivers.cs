@@ -10,7 +10,7 @@ namespace GSTBLL
     /// <summary>
     /// The record builders, dialogs and server receivers of GST_StagingErrorList_BLL, joined to the
     /// business layer's helpers and to the staging members of the server object
-    /// (GetRemotClassObject.9.cs).
+    /// (GetRemotClassObject.StagingAndGstr4.cs).
     /// </summary>
     public partial class GST_StagingErrorList_BLL
     {

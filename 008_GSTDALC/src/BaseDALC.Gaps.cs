@@ -15,7 +15,7 @@ namespace GSTDALC
     {
         /// <summary>
         /// For the DALC instances GetRemotClassObject builds without an application object only to
-        /// call their forwarding members (GetRemotClassObject.8.cs): no database is selected.
+        /// call their forwarding members (GetRemotClassObject.FilingStatus.cs): no database is selected.
         /// </summary>
         protected BaseDALC()
         {

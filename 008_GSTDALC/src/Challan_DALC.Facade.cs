@@ -6,7 +6,7 @@ using GSTUtility;
 namespace GSTDALC
 {
     /// <summary>
-    /// The name GetRemotClassObject.7.cs builds GST_Challan_DALC under, with the method names it calls,
+    /// The name GetRemotClassObject.Gstr3BAndRegistration.cs builds GST_Challan_DALC under, with the method names it calls,
     /// joined to that class's own methods.
     /// </summary>
     public class Challan_DALC : GST_Challan_DALC

@@ -4,7 +4,7 @@ namespace GSTDALC
 {
     public partial class EcomSaleRegisterMaster_DALC
     {
-        /// <summary>The e-commerce sale data (GetRemotClassObject.2.cs calls it as EcomSaleRegisterMaster_DALC.GetEcomSaleData(register, ...)).</summary>
+        /// <summary>The e-commerce sale data (GetRemotClassObject.OnlineGstr1Gstr2.cs calls it as EcomSaleRegisterMaster_DALC.GetEcomSaleData(register, ...)).</summary>
         public static DataSet GetEcomSaleData(EcomSaleRegisterMaster_DALC dalc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException error = webexception ?? new BrasatiaException.BrasatiaException();

@@ -6,7 +6,7 @@ using GSTUtility;
 namespace GSTDALC
 {
     /// <summary>
-    /// The name GetRemotClassObject.6.cs builds GST_2PurchaseRegisterDump_DALC under (unbound, each call taking the
+    /// The name GetRemotClassObject.Masters.cs builds GST_2PurchaseRegisterDump_DALC under (unbound, each call taking the
     /// application object), with the method names it calls, joined to that class's own methods.
     /// </summary>
     public class GST2DumpGetInvoice_DALC

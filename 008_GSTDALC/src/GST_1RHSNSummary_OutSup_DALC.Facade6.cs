@@ -6,7 +6,7 @@ using GSTUtility;
 namespace GSTDALC
 {
     /// <summary>
-    /// The calls GetRemotClassObject.6.cs makes on an unbound GST_1RHSNSummary_OutSup_DALC: each takes the
+    /// The calls GetRemotClassObject.Masters.cs makes on an unbound GST_1RHSNSummary_OutSup_DALC: each takes the
     /// application object and runs the method it names on an instance built for it.
     /// </summary>
     public partial class GST_1RHSNSummary_OutSup_DALC

@@ -1,6 +1,6 @@
 namespace GSTDALC
 {
-    /// <summary>The name GetRemotClassObject.10.cs builds GST_6IsdDocDetails_DALC under; the month's document details are that class's GetCurrentMonthData.</summary>
+    /// <summary>The name GetRemotClassObject.EwayBillAndAnnexure.cs builds GST_6IsdDocDetails_DALC under; the month's document details are that class's GetCurrentMonthData.</summary>
     public class GST_6Isd_Doc_Details_DALC : GST_6IsdDocDetails_DALC
     {
         public GST_6Isd_Doc_Details_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -5,7 +5,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    /// <summary>The method names GetRemotClassObject.7.cs calls on GST_AdjustmentOfITC_DALC, joined to its own methods.</summary>
+    /// <summary>The method names GetRemotClassObject.Gstr3BAndRegistration.cs calls on GST_AdjustmentOfITC_DALC, joined to its own methods.</summary>
     public partial class GST_AdjustmentOfITC_DALC
     {
         public DataSet DALC_GetAdjustmentOfITCData(long AssesseeId, long PremiseID, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)

@@ -5,7 +5,7 @@ using GSTEntity;
 namespace GSTDALC
 {
     /// <summary>
-    /// The names GetRemotClassObject.3.cs builds the advance-tax data layers under (GST_AdvanceTaxImpDALC,
+    /// The names GetRemotClassObject.ComputationDrCrAdvance.cs builds the advance-tax data layers under (GST_AdvanceTaxImpDALC,
     /// GST_AdvanceTaxImpMasterDALC, GST_AdvanceAdjustmentDALC), with the method names it calls, joined to
     /// GST_AdvanceTaxImp_DALC and GST_AdvanceAdjustment_DALC. The callers hold a WebtelException; the
     /// advance-tax layer reports through a BrasatiaException, carried back into it.
@@ -113,7 +113,7 @@ namespace GSTDALC
         }
     }
 
-    /// <summary>Advance adjustment (GST_AdvanceAdjustment_DALC) under the method names GetRemotClassObject.3.cs calls.</summary>
+    /// <summary>Advance adjustment (GST_AdvanceAdjustment_DALC) under the method names GetRemotClassObject.ComputationDrCrAdvance.cs calls.</summary>
     public class GST_AdvanceAdjustmentDALC : GST_AdvanceAdjustment_DALC
     {
         public GST_AdvanceAdjustmentDALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass) { }

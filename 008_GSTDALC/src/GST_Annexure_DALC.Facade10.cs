@@ -12,7 +12,7 @@ using System;
 
 namespace GSTDALC
 {
-    /// <summary>The calls GetRemotClassObject.10.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
+    /// <summary>The calls GetRemotClassObject.EwayBillAndAnnexure.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
     public partial class GST_Annexure_DALC
     {
         public DataSet GetCurrentYearData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, int TableId, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)

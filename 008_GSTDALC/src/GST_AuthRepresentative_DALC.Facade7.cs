@@ -5,7 +5,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    /// <summary>The method names GetRemotClassObject.7.cs calls on GST_AuthRepresentative_DALC, joined to its own methods.</summary>
+    /// <summary>The method names GetRemotClassObject.Gstr3BAndRegistration.cs calls on GST_AuthRepresentative_DALC, joined to its own methods.</summary>
     public partial class GST_AuthRepresentative_DALC
     {
         public bool GST_AuthRepresentative_DALC_InsertGST_AuthRepresentative(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)

@@ -5,7 +5,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    /// <summary>The method names GetRemotClassObject.7.cs calls on GST_ComputationListData_DALC, joined to its own methods.</summary>
+    /// <summary>The method names GetRemotClassObject.Gstr3BAndRegistration.cs calls on GST_ComputationListData_DALC, joined to its own methods.</summary>
     public partial class GST_ComputationListData_DALC
     {
         public bool GST_ComputationListData_DALC_ComputationListDataRegister(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)

@@ -6,7 +6,7 @@ using GSTUtility;
 namespace GSTDALC
 {
     /// <summary>
-    /// The accounting packages GetRemotClassObject.6.cs lists (unbound, taking the application
+    /// The accounting packages GetRemotClassObject.Masters.cs lists (unbound, taking the application
     /// object): the values of GSTUtility.AcctPkgDatabaseType, as rows of Id and Name.
     /// </summary>
     public class GST_GET_ACCT_PKG_DALC

@@ -3,7 +3,7 @@ using System.Data;
 namespace GSTDALC
 {
     /// <summary>
-    /// The name GetRemotClassObject.11.cs builds the e-way bill staging errors under
+    /// The name GetRemotClassObject.ReportsAndAnnualAudit.cs builds the e-way bill staging errors under
     /// (GST_EwayStagingErrorList_DALC), with the method names it calls.
     /// </summary>
     public class GST_GSTR2_ErrorStagingDALC : GST_EwayStagingErrorList_DALC

@@ -1,7 +1,7 @@
 namespace GSTDALC
 {
     /// <summary>
-    /// The name GetRemotClassObject.11.cs builds the ISD credit received under (GST_ISDCredit_DALC),
+    /// The name GetRemotClassObject.ReportsAndAnnualAudit.cs builds the ISD credit received under (GST_ISDCredit_DALC),
     /// with the method name it calls.
     /// </summary>
     public class GST_ISDCreditReceived_DALC : GST_ISDCredit_DALC

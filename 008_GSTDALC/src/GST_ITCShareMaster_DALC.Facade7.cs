@@ -5,7 +5,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    /// <summary>The method names GetRemotClassObject.7.cs calls on GST_ITCShareMaster_DALC, joined to its own methods.</summary>
+    /// <summary>The method names GetRemotClassObject.Gstr3BAndRegistration.cs calls on GST_ITCShareMaster_DALC, joined to its own methods.</summary>
     public partial class GST_ITCShareMaster_DALC
     {
         public DataSet GST_ITCShareMaster_DALC_GetITCPartyList(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)

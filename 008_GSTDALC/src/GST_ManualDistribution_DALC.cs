@@ -1,7 +1,7 @@
 namespace GSTDALC
 {
     /// <summary>
-    /// The name GetRemotClassObject.11.cs builds the e-way bill unit assignment under
+    /// The name GetRemotClassObject.ReportsAndAnnualAudit.cs builds the e-way bill unit assignment under
     /// (GST_AssignEwaybillUnit_DALC), with the method names it calls.
     /// </summary>
     public class GST_ManualDistribution_DALC : GST_AssignEwaybillUnit_DALC

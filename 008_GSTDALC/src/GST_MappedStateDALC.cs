@@ -1,7 +1,7 @@
 namespace GSTDALC
 {
     /// <summary>
-    /// The name GetRemotClassObject.11.cs builds the mapped states under (GST_MappedState_DALC), with
+    /// The name GetRemotClassObject.ReportsAndAnnualAudit.cs builds the mapped states under (GST_MappedState_DALC), with
     /// the method name it calls.
     /// </summary>
     public class GST_MappedStateDALC : GST_MappedState_DALC

@@ -5,7 +5,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    /// <summary>The calls GetRemotClassObject.10.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
+    /// <summary>The calls GetRemotClassObject.EwayBillAndAnnexure.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
     public partial class GST_NilData_DALC
     {
         public DataSet GetCurrentMonthData(GSTApplicatationClass connection, Int64 AssesseeId, Int64 PremiseId, Int32 Fyear, Int32 MonthId, ref BrasatiaException.BrasatiaException webexception)

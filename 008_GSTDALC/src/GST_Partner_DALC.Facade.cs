@@ -5,7 +5,7 @@ using GSTEntity;
 namespace GSTDALC
 {
     /// <summary>
-    /// The calls GetRemotClassObject (GetRemotClassObject.8.cs) makes on an unbound GST_Partner_DALC: each
+    /// The calls GetRemotClassObject (GetRemotClassObject.FilingStatus.cs) makes on an unbound GST_Partner_DALC: each
     /// takes the application object and runs the method it names on an instance built for it.
     /// </summary>
     public partial class GST_Partner_DALC

@@ -5,7 +5,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    /// <summary>The method names GetRemotClassObject.7.cs calls on GST_Returns_DALC, joined to its own methods.</summary>
+    /// <summary>The method names GetRemotClassObject.Gstr3BAndRegistration.cs calls on GST_Returns_DALC, joined to its own methods.</summary>
     public partial class GST_Returns_DALC
     {
         public bool GST_Returns_DALC_CheckIfReturnFiled(long AssesseeId, long PremiseId, int Fyear, int MonthId, ReturnType objReturnType, ReturnAction objReturnAction, ref BrasatiaException.BrasatiaException webexception)

@@ -1,6 +1,6 @@
 namespace GSTDALC
 {
-    /// <summary>The name GetRemotClassObject.10.cs builds gst_TransporterMaster_DALC under for the single-transporter calls, joined to that class's GST_SingleTransportMaster_DALC_DeleteDelFlag and Gst_TransportMasterCheckDisplayNameExists.</summary>
+    /// <summary>The name GetRemotClassObject.EwayBillAndAnnexure.cs builds gst_TransporterMaster_DALC under for the single-transporter calls, joined to that class's GST_SingleTransportMaster_DALC_DeleteDelFlag and Gst_TransportMasterCheckDisplayNameExists.</summary>
     public class GST_SingleTransportMaster_DALC : gst_TransporterMaster_DALC
     {
         public GST_SingleTransportMaster_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -5,7 +5,7 @@ using GSTEntity;
 namespace GSTDALC
 {
     /// <summary>
-    /// The name GetRemotClassObject (GetRemotClassObject.8.cs) builds GST_WgstOrg_DALC under: each
+    /// The name GetRemotClassObject (GetRemotClassObject.FilingStatus.cs) builds GST_WgstOrg_DALC under: each
     /// call takes the application object and runs on a GST_WgstOrg_DALC built for it.
     /// </summary>
     public class GST_WgstOrgListDALC

@@ -5,7 +5,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    /// <summary>The method names GetRemotClassObject.7.cs calls on GST_smaster_DALC, joined to its own methods.</summary>
+    /// <summary>The method names GetRemotClassObject.Gstr3BAndRegistration.cs calls on GST_smaster_DALC, joined to its own methods.</summary>
     public partial class GST_smaster_DALC
     {
         public bool GST_smaster_DALC_Insertsmaster(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)

@@ -5,7 +5,7 @@ using GSTEntity;
 namespace GSTDALC
 {
     /// <summary>
-    /// The DALC calls GetRemotClassObject.9.cs makes through a dalconnobj, under the names it uses
+    /// The DALC calls GetRemotClassObject.StagingAndGstr4.cs makes through a dalconnobj, under the names it uses
     /// (some are those of the entity the call saves), each joined to the DALC class that does the
     /// job, built on the connection's application object. Saves of entity lists are
     /// BaseDALC.InsertNew / UpdateNew (the entities name their tables).

@@ -6,7 +6,7 @@ using GSTUtility;
 namespace GSTDALC
 {
     /// <summary>
-    /// The DALC objects GetRemotClassObject.11.cs builds through factory names (DB_RatewiseReport,
+    /// The DALC objects GetRemotClassObject.ReportsAndAnnualAudit.cs builds through factory names (DB_RatewiseReport,
     /// _GST_9AddDetails_DALC, objGST_CertificateB1Master_DALC ...). Each returns the DALC class that
     /// holds the data, extended with the method names the facade calls, joined to that class's own
     /// methods.

@@ -16,7 +16,7 @@ namespace GSTDALC
     /// </summary>
     public partial class GetRemotClassObject
     {
-        /// <summary>The application object the unbound DALC calls of GetRemotClassObject.6.cs take.</summary>
+        /// <summary>The application object the unbound DALC calls of GetRemotClassObject.Masters.cs take.</summary>
         private GSTApplicatationClass get_connection_GST()
         {
             return obj_GSTApplicatationClass;

@@ -1,6 +1,6 @@
 namespace GSTDALC
 {
-    /// <summary>The name GetRemotClassObject.10.cs builds updatevehicle__DALC under: the vehicle list entities are saved in one transaction (BaseDALC.InsertNew).</summary>
+    /// <summary>The name GetRemotClassObject.EwayBillAndAnnexure.cs builds updatevehicle__DALC under: the vehicle list entities are saved in one transaction (BaseDALC.InsertNew).</summary>
     public class InsertupdatevehicleList_DALC : updatevehicle__DALC
     {
         public InsertupdatevehicleList_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -5,7 +5,7 @@ using GSTUtility;
 
 namespace GSTDALC
 {
-    /// <summary>The method names GetRemotClassObject.7.cs calls on InwsupfromISD_DALC, joined to its own methods.</summary>
+    /// <summary>The method names GetRemotClassObject.Gstr3BAndRegistration.cs calls on InwsupfromISD_DALC, joined to its own methods.</summary>
     public partial class InwsupfromISD_DALC
     {
         public bool InwsupfromISD_DALC_InsertInwsupfromISD(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)

@@ -6,7 +6,7 @@ using MySql.Data.MySqlClient;
 namespace GSTDALC
 {
     /// <summary>
-    /// The business vertical details GetRemotClassObject.7.cs saves and reads: rows of
+    /// The business vertical details GetRemotClassObject.Gstr3BAndRegistration.cs saves and reads: rows of
     /// GST_BusinessVerticalDetails (the entity's table) in the organisation database, saved as entity
     /// lists (InsertNew) and read for one assessee, premise and financial year (the fk_assesseeid,
     /// fk_premiseid and FinanacialYear columns, as the other period tables name them).

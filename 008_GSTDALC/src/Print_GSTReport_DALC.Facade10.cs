@@ -8,7 +8,7 @@ using System;
 
 namespace GSTDALC
 {
-    /// <summary>The calls GetRemotClassObject.10.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
+    /// <summary>The calls GetRemotClassObject.EwayBillAndAnnexure.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
     public partial class Print_GSTReport_DALC
     {
         public bool UpdateGSTR6Data(GSTApplicatationClass connection, long GSTAsseessId, long GSTPremiseId, int Fyear, int StartMonth, string TxnId, String ProcName, ref BrasatiaException.BrasatiaException webexception)

@@ -5,7 +5,7 @@ namespace GSTDALC
     public partial class PurchageRegisterMaster_DALC
     {
         /// <summary>
-        /// The GSTR-2 invoice list for approval (GetRemotClassObject.2.cs, form type 0). The query stands
+        /// The GSTR-2 invoice list for approval (GetRemotClassObject.OnlineGstr1Gstr2.cs, form type 0). The query stands
         /// in PurchageRegisterMaster2B_DALC, which carries the same register methods; it runs on this
         /// object's company database.
         /// </summary>

@@ -6,8 +6,8 @@ using GSTEntity;
 namespace GSTDALC
 {
     /// <summary>
-    /// The imported-goods (IMPG) and SEZ purchase data access that GetRemotClassObject.12.cs and
-    /// GetRemotClassObject.Part13.cs reach as PurchaseIMPG_DALC. Its entries are written by BaseDALC.InsertNew
+    /// The imported-goods (IMPG) and SEZ purchase data access that GetRemotClassObject.ImpgAndGstr2A.cs and
+    /// GetRemotClassObject.Gstr2BAndEinvoice.cs reach as PurchaseIMPG_DALC. Its entries are written by BaseDALC.InsertNew
     /// and UpdateNew (GST_PurchaseIMPG rows) and read back by their key, for a month and for a range of
     /// months; the queries that compare and settle them and the SEZ reads are not part of this source, like
     /// those of GST_PurchaseIMPG2B_DALC, so those reads stop with NotSupportedException.

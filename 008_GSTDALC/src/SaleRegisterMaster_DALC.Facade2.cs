@@ -5,7 +5,7 @@ using GSTEntity;
 namespace GSTDALC
 {
     /// <summary>
-    /// The sale-register calls of GetRemotClassObject.2.cs, made as SaleRegisterMaster_DALC.X(register, ...)
+    /// The sale-register calls of GetRemotClassObject.OnlineGstr1Gstr2.cs, made as SaleRegisterMaster_DALC.X(register, ...)
     /// on the register that RemoteMobileClass.GetGSTApplication gives, joined to the register's own methods
     /// (GSTR1GetInvoiceList = GetInvoicelist, GetUploaded = GetUploadedData ...).
     /// </summary>

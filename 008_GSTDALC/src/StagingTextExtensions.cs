@@ -3,7 +3,7 @@ using System;
 namespace GSTDALC
 {
     /// <summary>
-    /// The two extension forms GST_StagingErrorList_DALC.13 calls: an exception as log text, and a
+    /// The two extension forms GST_StagingErrorList_DALC.PartyAndSaleRegister calls: an exception as log text, and a
     /// comma-separated list of party codes with their save status ("P1=Success,P2=Success").
     /// </summary>
     internal static class StagingTextExtensions

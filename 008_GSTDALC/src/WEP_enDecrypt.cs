@@ -5,7 +5,7 @@ using GSTEntity;
 namespace GSTDALC
 {
     /// <summary>
-    /// The form GetRemotClassObject.5.cs reads the clients' entity lists in and writes its DataSets
+    /// The form GetRemotClassObject.CreditsAndTally.cs reads the clients' entity lists in and writes its DataSets
     /// in. The clients send List&lt;EntityPChild&gt; serialised with BinaryFormatter and nothing more,
     /// so these read and write that form (no cipher of the maker's is part of this source).
     /// </summary>

@@ -1,6 +1,6 @@
 namespace GSTDALC
 {
-    /// <summary>The name GetRemotClassObject.10.cs builds GST_AdvadjBulk_DALC under (advance adjustment bulk): save through BaseDALC.InsertNew, month read through GetCurrentMonthData.</summary>
+    /// <summary>The name GetRemotClassObject.EwayBillAndAnnexure.cs builds GST_AdvadjBulk_DALC under (advance adjustment bulk): save through BaseDALC.InsertNew, month read through GetCurrentMonthData.</summary>
     public class adjadvbulk_DALC : GST_AdvadjBulk_DALC
     {
         public adjadvbulk_DALC(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -1,7 +1,7 @@
 namespace GSTDALC
 {
     /// <summary>
-    /// The connection source GetRemotClassObject.10.cs hands its DALC calls: the application object
+    /// The connection source GetRemotClassObject.EwayBillAndAnnexure.cs hands its DALC calls: the application object
     /// the DALC classes open their databases from.
     /// </summary>
     public class ataobase

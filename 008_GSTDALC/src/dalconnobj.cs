@@ -1,7 +1,7 @@
 namespace GSTDALC
 {
     /// <summary>
-    /// The data-access connection GetRemotClassObject.9.cs hands to its DALC calls
+    /// The data-access connection GetRemotClassObject.StagingAndGstr4.cs hands to its DALC calls
     /// (new dalconnobj(obj_GSTApplicatationClass)): the caller's application object, whose company
     /// database each DALC the call reaches is built on.
     /// </summary>

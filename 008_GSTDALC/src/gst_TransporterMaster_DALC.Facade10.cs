@@ -8,7 +8,7 @@ using System;
 
 namespace GSTDALC
 {
-    /// <summary>The calls GetRemotClassObject.10.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
+    /// <summary>The calls GetRemotClassObject.EwayBillAndAnnexure.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
     public partial class gst_TransporterMaster_DALC
     {
         public DataSet GetInvNo_TransporterMaster(GSTApplicatationClass connection, long AssesseeId, long PremiseId, ref BrasatiaException.BrasatiaException webexception)

@@ -6,7 +6,7 @@ using WebtelException;
 
 namespace GSTDALC
 {
-    /// <summary>The calls GetRemotClassObject.10.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
+    /// <summary>The calls GetRemotClassObject.EwayBillAndAnnexure.cs makes with the connection (ataobase.GetConnection, the application object this DALC was built with) first, joined to this class's own methods.</summary>
     public partial class gst_jobwork_to_mfgmaster_DALC
     {
         public DataSet GetDatagst_jobwork_to_mfgmaster(GSTApplicatationClass connection, Int64 AssesseeId, Int64 PremiseId, Int32 Fyear, Int32 MonthId, Int32 Newold, Int32 ITC04FillingPrd, ref BrasatiaException.BrasatiaException webexception)

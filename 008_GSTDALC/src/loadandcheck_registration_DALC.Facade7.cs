@@ -2,7 +2,7 @@ using System.Data;
 
 namespace GSTDALC
 {
-    /// <summary>The calls GetRemotClassObject.7.cs makes with a BrasatiaException, joined to the WebtelException forms.</summary>
+    /// <summary>The calls GetRemotClassObject.Gstr3BAndRegistration.cs makes with a BrasatiaException, joined to the WebtelException forms.</summary>
     public partial class loadandcheck_registration_DALC
     {
         public DataSet DALC_loadandcheck_registration_GetDataSet(string ProcName, long AssesseeId, long PremiseId, ref BrasatiaException.BrasatiaException webexception)

@@ -7,7 +7,7 @@ using GSTEntity;
 namespace GSTDAL
 {
     /// <summary>
-    /// The Tally company list and export GetRemotClassObject.11.cs reads for the EICT client. The
+    /// The Tally company list and export GetRemotClassObject.ReportsAndAnnualAudit.cs reads for the EICT client. The
     /// company list comes from the saved Tally company list (GST_TallyCompList_DALC.GetComplist).
     /// The B2B export reads Tally itself, which is not part of this source (006 TBUtility talks to
     /// Tally's XML port); it stops with NotSupportedException.

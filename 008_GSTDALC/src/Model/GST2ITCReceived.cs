@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds GST_2ITCReceived_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds GST_2ITCReceived_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class GST2ITCReceived : GSTDALC.GST_2ITCReceived_DALC
     {
         public GST2ITCReceived(GSTDALC.GSTApplicatationClass app) : base(app) { }

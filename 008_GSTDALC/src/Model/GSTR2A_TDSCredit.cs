@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds GSTR2A_TDSCredit_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds GSTR2A_TDSCredit_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class GSTR2A_TDSCredit : GSTDALC.GSTR2A_TDSCredit_DALC
     {
         public GSTR2A_TDSCredit(GSTDALC.GSTApplicatationClass app) : base(app) { }

@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds GST_1B2CSA_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds GST_1B2CSA_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class GST_B2CSA : GSTDALC.GST_1B2CSA_DALC
     {
         public GST_B2CSA(GSTDALC.GSTApplicatationClass app) : base(app) { }

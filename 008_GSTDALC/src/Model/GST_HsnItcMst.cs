@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds GST_HSNITCMaster_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds GST_HSNITCMaster_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class GST_HsnItcMst : GSTDALC.GST_HSNITCMaster_DALC
     {
         public GST_HsnItcMst(GSTDALC.GSTApplicatationClass app) : base(app) { }

@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds GST_4OutwardSupplies_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds GST_4OutwardSupplies_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class GST_OutwardSuppliesRegister : GSTDALC.GST_4OutwardSupplies_DALC
     {
         public GST_OutwardSuppliesRegister(GSTDALC.GSTApplicatationClass app) : base(app) { }

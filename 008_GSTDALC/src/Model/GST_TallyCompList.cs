@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds GST_TallyCompList_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds GST_TallyCompList_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class GST_TallyCompList : GSTDALC.GST_TallyCompList_DALC
     {
         public GST_TallyCompList(GSTDALC.GSTApplicatationClass app) : base(app) { }

@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds GST_4PurchaseRegisterMaster_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds GST_4PurchaseRegisterMaster_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class PurchageRegisterMaster : GSTDALC.GST_4PurchaseRegisterMaster_DALC
     {
         public PurchageRegisterMaster(GSTDALC.GSTApplicatationClass app) : base(app) { }

@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds GSTR1A_SaleRegisterMaster_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds GSTR1A_SaleRegisterMaster_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class SaleRegisterMaster : GSTDALC.GSTR1A_SaleRegisterMaster_DALC
     {
         public SaleRegisterMaster(GSTDALC.GSTApplicatationClass app) : base(app) { }

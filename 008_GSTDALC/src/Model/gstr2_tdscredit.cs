@@ -4,7 +4,7 @@ using GSTEntity;
 
 namespace GSTDALC.Model
 {
-    /// <summary>The name GetRemotClassObject.5.cs builds gstr2_tdscredit_DALC under, with the method names it calls, joined to that class's own methods.</summary>
+    /// <summary>The name GetRemotClassObject.CreditsAndTally.cs builds gstr2_tdscredit_DALC under, with the method names it calls, joined to that class's own methods.</summary>
     public class gstr2_tdscredit : GSTDALC.gstr2_tdscredit_DALC
     {
         public gstr2_tdscredit(GSTDALC.GSTApplicatationClass app) : base(app) { }

@@ -4,7 +4,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The month's GSTR-2X TDS/TCS credit rows (GST_TdsTcs2x_DALC_GetCurrentMonthData of GetRemotClassObject.12.cs):
+    /// The month's GSTR-2X TDS/TCS credit rows (GST_TdsTcs2x_DALC_GetCurrentMonthData of GetRemotClassObject.ImpgAndGstr2A.cs):
     /// the GST_TdsTcs2x rows BaseDALC.InsertNew writes, read back for an assessee's premise and month.
     /// </summary>
     internal sealed partial class AvailabilityDataAccess

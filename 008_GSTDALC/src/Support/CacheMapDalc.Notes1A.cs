@@ -7,7 +7,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The GSTR-1A credit/debit note calls of GetRemotClassObject.5.cs. The insert is BaseDALC.InsertNew.
+    /// The GSTR-1A credit/debit note calls of GetRemotClassObject.CreditsAndTally.cs. The insert is BaseDALC.InsertNew.
     /// The delete, note lines and note-number check read the 1A note tables through query texts and a
     /// data-access method that, like those of the 1A sale register (GSTR1A_SaleRegisterMaster_DALC), are
     /// not part of this source; they stop with NotSupportedException.

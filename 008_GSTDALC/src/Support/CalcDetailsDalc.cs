@@ -4,7 +4,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>
-    /// The cash-payable data access of GetRemotClassObject.12.cs (GST_CashPayable_DALC): the rows are
+    /// The cash-payable data access of GetRemotClassObject.ImpgAndGstr2A.cs (GST_CashPayable_DALC): the rows are
     /// written by BaseDALC.InsertNew; the premises list of the assessee is GST_PremiseMaster_DALC.GetAllPremiseList,
     /// which takes no period (Fyear and MonthId are not used).
     /// </summary>

@@ -8,7 +8,7 @@ using GSTUtility;
 namespace Support
 {
     /// <summary>
-    /// The template-utility reads of GetRemotClassObject.3.cs (video help, template masters, computation
+    /// The template-utility reads of GetRemotClassObject.ComputationDrCrAdvance.cs (video help, template masters, computation
     /// structures, return and state lists ...). DatabaseInitializer registers the template database
     /// (GSTApplicatationClass.Accessdbcomp) as an OLE DB connection; each read runs one SELECT on that
     /// connection (clsOledbDatabaseUtil), with the filter values as OLE DB parameters, and returns the rows

@@ -3,7 +3,7 @@ using GSTDALC;
 
 namespace Support
 {
-    /// <summary>The GSTR-6 print read of GetRemotClassObject.10.cs: the named procedure run through Print_GSTReport_DALC.GetDataPrint_GSTReport_GetDataSet_ByUSPName.</summary>
+    /// <summary>The GSTR-6 print read of GetRemotClassObject.EwayBillAndAnnexure.cs: the named procedure run through Print_GSTReport_DALC.GetDataPrint_GSTReport_GetDataSet_ByUSPName.</summary>
     internal sealed class DefaultDalc : Print_GSTReport_DALC
     {
         public DefaultDalc(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -8,7 +8,7 @@ using GSTUtility;
 namespace Support
 {
     /// <summary>
-    /// The names GetRemotClassObject.2.cs calls its GSTR-1 reports and GSTR-2 purchase-register jobs under,
+    /// The names GetRemotClassObject.OnlineGstr1Gstr2.cs calls its GSTR-1 reports and GSTR-2 purchase-register jobs under,
     /// each as Name.Method(dataLayer, ...) on the object RemoteMobileClass / Gstr2ConnectionFactory /
     /// Gstr2BConnectionFactory gives, joined to the method of that data layer that does the job.
     /// </summary>
@@ -129,7 +129,7 @@ namespace Support
     }
 
     /// <summary>
-    /// The GSTR-4 annual 2A summary; GetRemotClassObject.2.cs reaches it through its field
+    /// The GSTR-4 annual 2A summary; GetRemotClassObject.OnlineGstr1Gstr2.cs reaches it through its field
     /// GetGSTR_4ADataAnnualy2A (GetRemotClassObject.Calls2.cs).
     /// </summary>
     public sealed class Gstr4AAnnualQuery
@@ -140,7 +140,7 @@ namespace Support
         }
     }
 
-    /// <summary>The purchase-register jobs of GetRemotClassObject.2.cs, joined to PurchageRegisterMaster_DALC's methods.</summary>
+    /// <summary>The purchase-register jobs of GetRemotClassObject.OnlineGstr1Gstr2.cs, joined to PurchageRegisterMaster_DALC's methods.</summary>
     public static class PurchaseRegisterMaster_DALC
     {
         public static DataSet CheckGSTR2ATrans(PurchageRegisterMaster_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception) { return dalc.CheckGSTR2ATransMonthly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception); }

@@ -5,7 +5,7 @@ using GSTEntity;
 
 namespace Support
 {
-    /// <summary>The GSTR-2A ISD credit received calls of GetRemotClassObject.5.cs, joined to BaseDALC.InsertNew/UpdateNew and GST_ISDCredit_DALC.GetGSTRISDList.</summary>
+    /// <summary>The GSTR-2A ISD credit received calls of GetRemotClassObject.CreditsAndTally.cs, joined to BaseDALC.InsertNew/UpdateNew and GST_ISDCredit_DALC.GetGSTRISDList.</summary>
     internal sealed class GstAuxDalc : BaseDALC
     {
         private readonly GSTApplicatationClass application;

@@ -5,7 +5,7 @@ using MySql.Data.MySqlClient;
 
 namespace Support
 {
-    /// <summary>The GSTR-4 calls of GetRemotClassObject.5.cs and .9.cs: the named procedure run with the period keys (BaseDALC.ExecuteProcedure).</summary>
+    /// <summary>The GSTR-4 calls of GetRemotClassObject.CreditsAndTally.cs and .StagingAndGstr4.cs: the named procedure run with the period keys (BaseDALC.ExecuteProcedure).</summary>
     internal sealed partial class GstDalcExtras : BaseDALC
     {
         public GstDalcExtras(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -6,7 +6,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The application settings calls of GetRemotClassObject.9.cs (GST_AppSettings_DALC there): the
+    /// The application settings calls of GetRemotClassObject.StagingAndGstr4.cs (GST_AppSettings_DALC there): the
     /// rows of GST_AppSettings, saved with BaseDALC.InsertNew.
     /// </summary>
     internal sealed class GstDalcPlaceholder : BaseDALC

@@ -6,7 +6,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The uploaded documents GetRemotClassObject.11.cs keeps: their rows are the GSTR-9 file upload
+    /// The uploaded documents GetRemotClassObject.ReportsAndAnnualAudit.cs keeps: their rows are the GSTR-9 file upload
     /// master (GST_9AddDetails_DALC) and their content the file of the given name
     /// (GST_9AddDetails_DALC.WriteFile/ReadFile/RemoveFile).
     /// </summary>

@@ -4,7 +4,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>
-    /// The premises lists of the GSTR-2A single-click download (GetRemotClassObject.12.cs), joined to
+    /// The premises lists of the GSTR-2A single-click download (GetRemotClassObject.ImpgAndGstr2A.cs), joined to
     /// GST_PremiseMaster_DALC's lists of premises with their assessee: all premises, or those assigned to
     /// the user. Those lists take no return form or period; formType, Fyear and MonthId are not used.
     /// </summary>

@@ -3,7 +3,7 @@ using GSTDALC;
 
 namespace Support
 {
-    /// <summary>The GSTR-2 return data of GetRemotClassObject.4.cs: the month's GSTR-2 summary of GST_Returns_DALC.</summary>
+    /// <summary>The GSTR-2 return data of GetRemotClassObject.ReturnsAndGstr2.cs: the month's GSTR-2 summary of GST_Returns_DALC.</summary>
     internal sealed class GstTdsDalcHelper : GST_Returns_DALC
     {
         public GstTdsDalcHelper(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -6,7 +6,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The GSTR-4 debit/credit note register calls of GetRemotClassObject.9.cs
+    /// The GSTR-4 debit/credit note register calls of GetRemotClassObject.StagingAndGstr4.cs
     /// (GST4_DebitCreditNoteRegister there): the notes of GST_4DbCrPurchaseRegister with their
     /// lines in GST_4DbCrPurchaseDetails, the tables GSTR_4DebitCreditNoteRegister_BLL saves.
     /// Saves are BaseDALC.InsertNew / UpdateNew.

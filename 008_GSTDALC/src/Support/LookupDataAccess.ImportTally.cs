@@ -3,7 +3,7 @@ using GSTDALC;
 
 namespace Support
 {
-    /// <summary>The Tally import master data of GetRemotClassObject.5.cs, joined to GST_TallyImportSettingMas_DALC.GetImprotFromTallyData.</summary>
+    /// <summary>The Tally import master data of GetRemotClassObject.CreditsAndTally.cs, joined to GST_TallyImportSettingMas_DALC.GetImprotFromTallyData.</summary>
     internal sealed partial class LookupDataAccess
     {
         public DataSet GetMasterData(double AssesseeId, double PremiseId, ref WebtelException.WebtelException webexception)

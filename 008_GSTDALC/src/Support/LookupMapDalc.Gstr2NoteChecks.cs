@@ -4,7 +4,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>
-    /// The GSTR-2 debit/credit note calls of GetRemotClassObject.3.cs (GSTR2_DbCr / GSTR2_DebitCreditNoteRegister
+    /// The GSTR-2 debit/credit note calls of GetRemotClassObject.ComputationDrCrAdvance.cs (GSTR2_DbCr / GSTR2_DebitCreditNoteRegister
     /// there), on the register LookupMapDalc.Gstr2Notes.cs reads (GST2_DbCrPurchaseRegister with its lines in
     /// GST2_DbCrPurchaseDetails): the number check, the month and year lists and the summaries (sums of the
     /// lines by note type, by rate and by ITC eligibility). The settled notes are the settlement

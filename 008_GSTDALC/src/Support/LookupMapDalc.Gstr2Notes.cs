@@ -4,7 +4,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>
-    /// The GSTR-2 debit/credit note register calls of GetRemotClassObject.4.cs
+    /// The GSTR-2 debit/credit note register calls of GetRemotClassObject.ReturnsAndGstr2.cs
     /// (GSTR2_DebitCreditNoteRegister_DALC there): the notes of GST2_DbCrPurchaseRegister with their
     /// lines in GST2_DbCrPurchaseDetails, and the copies of GST2_DbCrPurchaseRegister_dup /
     /// GST2_DbCrPurchaseDetails_dup, the tables GSTR2_DebitCreditNoteRegister_BLL saves.

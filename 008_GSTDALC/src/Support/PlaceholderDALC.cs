@@ -6,7 +6,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The return-profile data access of GetRemotClassObject.12.cs (GST_ManageReturnProfile_DALC): the
+    /// The return-profile data access of GetRemotClassObject.ImpgAndGstr2A.cs (GST_ManageReturnProfile_DALC): the
     /// profile rows are written by BaseDALC.InsertNew to GST_ManageReturnProfile and read back for an
     /// assessee's premise and financial year.
     /// </summary>

@@ -3,7 +3,7 @@ using GSTDALC;
 
 namespace Support
 {
-    /// <summary>The GSTR-4 print call of GetRemotClassObject.9.cs (Print_GSTReportR4 there): Print_GSTR4Report_DALC's procedure report.</summary>
+    /// <summary>The GSTR-4 print call of GetRemotClassObject.StagingAndGstr4.cs (Print_GSTReportR4 there): Print_GSTR4Report_DALC's procedure report.</summary>
     internal sealed class PrintGSTR4 : Print_GSTR4Report_DALC
     {
         public PrintGSTR4(GSTApplicatationClass obj_GSTApplicatationClass)

@@ -6,7 +6,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The sale debit/credit note calls of GetRemotClassObject.3.cs (CreditDebitMaster / GST_DbCr /
+    /// The sale debit/credit note calls of GetRemotClassObject.ComputationDrCrAdvance.cs (CreditDebitMaster / GST_DbCr /
     /// GST_DebitCreditNoteMaster there): saves go through BaseDALC (InsertNew, UpdateNew); the note lists
     /// are GST_DebitCreditNoteMasterEinv_DALC's; the other reads, checks and deletes run on the note table
     /// GST_DebitCreditNoteMaster with its lines in GST_DebitCreditNoteDetails (copies: the _dup tables)

@@ -7,7 +7,7 @@ using MySql.Data.MySqlClient;
 namespace Support
 {
     /// <summary>
-    /// The computation, dashboard and invalid-data calls of GetRemotClassObject.2.cs and .3.cs. Invoice
+    /// The computation, dashboard and invalid-data calls of GetRemotClassObject.OnlineGstr1Gstr2.cs and .ComputationDrCrAdvance.cs. Invoice
     /// and business-unit lookups go to the data layers that hold them (SaleRegisterMaster_DALC,
     /// GST_BusinessPlace_DALC); the computations run the stored procedure of their job with the period
     /// keys as parameters (BaseDALC.ExecuteProcedure, as GstDalcExtras does). A check reports true when

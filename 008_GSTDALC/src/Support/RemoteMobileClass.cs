@@ -5,7 +5,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>
-    /// The data-layer objects the GSTR-1 / GSTR-1A calls of GetRemotClassObject.2.cs work on, made on
+    /// The data-layer objects the GSTR-1 / GSTR-1A calls of GetRemotClassObject.OnlineGstr1Gstr2.cs work on, made on
     /// the caller's application object (its company database): the sale register and the e-commerce
     /// sale register.
     /// </summary>

@@ -6,7 +6,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The GSTR-3B questions calls of GetRemotClassObject.9.cs (GST_3B_Questions there): the month's
+    /// The GSTR-3B questions calls of GetRemotClassObject.StagingAndGstr4.cs (GST_3B_Questions there): the month's
     /// answers in GST_3B_Questions (AssesseeId, PremiseId, Fyear, MonthId), saved with BaseDALC.InsertNew.
     /// </summary>
     internal sealed partial class ReportCacheDalc

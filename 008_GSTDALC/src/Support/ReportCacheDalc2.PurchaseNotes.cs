@@ -6,7 +6,7 @@ using GSTEntity;
 namespace Support
 {
     /// <summary>
-    /// The purchase debit/credit note calls of GetRemotClassObject.3.cs (CrDbPurchase / PurchaseDrCrNote
+    /// The purchase debit/credit note calls of GetRemotClassObject.ComputationDrCrAdvance.cs (CrDbPurchase / PurchaseDrCrNote
     /// there): saves go through BaseDALC (InsertNew, UpdateNew); one note is read from the note table
     /// GST_DbCrPurchaseMaster with its lines in GST_DbCrPurchaseDetails (the 2B ones: GST_DbCrPurchaseMaster2B /
     /// GST_DbCrPurchaseDetails2B) through NoteRegisterQueries; the GSTR-2A note lists and the settled notes

@@ -8,7 +8,7 @@ namespace Support
 {
     /// <summary>
     /// The "new action" GSTR-2A/2B monthly comparison lists (the GST_2ADbCrNotes_DALC and
-    /// GSTR2_DbCr_DALC calls of GetRemotClassObject.12.cs and GetRemotClassObject.Part13.cs). The lists
+    /// GSTR2_DbCr_DALC calls of GetRemotClassObject.ImpgAndGstr2A.cs and GetRemotClassObject.Gstr2BAndEinvoice.cs). The lists
     /// read the 2A note and monthly comparison tables through query texts and data-access methods that
     /// are not part of this source; they stop with NotSupportedException. The generic insert runs the
     /// client's insert queries through PurchageRegisterMaster2B_DALC.Get2BInsertPurchaseDynamicQrydata.

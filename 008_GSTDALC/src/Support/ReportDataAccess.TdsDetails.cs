@@ -6,7 +6,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>
-    /// The TDS details calls of GetRemotClassObject.4.cs (GST_TDSDetails_DALC there): the rows of
+    /// The TDS details calls of GetRemotClassObject.ReturnsAndGstr2.cs (GST_TDSDetails_DALC there): the rows of
     /// GST_TdsDetails, the table GST_TdsDetails_BLL saves, for a month (AssesseeId, PremiseId,
     /// Fyear, MonthId), and the party's purchase invoices (GST_PurchageRegisterMaster) the details
     /// are entered against. InvList is a comma-separated list of invoice ids.

@@ -5,7 +5,7 @@ using GSTEntity;
 
 namespace Support
 {
-    /// <summary>The GSTR-2 ISD credit received calls of GetRemotClassObject.5.cs, joined to BaseDALC.UpdateNew and GST_ISDCredit_DALC.GetGSTRISDList.</summary>
+    /// <summary>The GSTR-2 ISD credit received calls of GetRemotClassObject.CreditsAndTally.cs, joined to BaseDALC.UpdateNew and GST_ISDCredit_DALC.GetGSTRISDList.</summary>
     internal sealed partial class SecondaryDalc
     {
         public bool Update(List<EntityPChild> entities, ref WebtelException.WebtelException webexception)

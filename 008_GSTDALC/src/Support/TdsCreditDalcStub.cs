@@ -3,7 +3,7 @@ using GSTDALC;
 
 namespace Support
 {
-    /// <summary>The GSTR-1 return data of GetRemotClassObject.4.cs: the month's GSTR-1 summary of GST_Returns_DALC.</summary>
+    /// <summary>The GSTR-1 return data of GetRemotClassObject.ReturnsAndGstr2.cs: the month's GSTR-1 summary of GST_Returns_DALC.</summary>
     internal sealed class TdsCreditDalcStub : GST_Returns_DALC
     {
         public TdsCreditDalcStub(GSTApplicatationClass obj_GSTApplicatationClass)
