@@ -3,7 +3,7 @@ Imports Ionic.Zip
 
 ''' <summary>
 ''' The steps of DownloadForm that its other parts call: the log, the worker that reads the update
-''' information and checks the version, and the update itself (the copy steps of DownloadForm.2.vb
+''' information and checks the version, and the update itself (the copy steps of DownloadForm.CopySteps.vb
 ''' in their order).
 ''' </summary>
 Partial Public NotInheritable Class DownloadForm

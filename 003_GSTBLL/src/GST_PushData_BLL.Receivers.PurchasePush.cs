@@ -7,7 +7,7 @@ using Services;
 namespace GSTBLL
 {
     /// <summary>
-    /// The helpers GST_PushData_BLL.4.cs calls (sale and purchase register push, the vendor masters
+    /// The helpers GST_PushData_BLL.PurchasePush.cs calls (sale and purchase register push, the vendor masters
     /// made for a new purchase party): readers of the pushed record, writers of the register rows,
     /// the value conversions, the steps of the class itself they stand for, and the server object's
     /// members that save the rows.

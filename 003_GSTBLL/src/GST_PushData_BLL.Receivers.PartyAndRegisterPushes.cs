@@ -11,7 +11,7 @@ using GSTEntity;
 namespace GSTBLL
 {
 	/// <summary>
-	/// Fields and receivers the pieces GST_PushData_BLL.cs, .2, .3, .5, .6 and .10 use and no file
+	/// Fields and receivers the pieces GST_PushData_BLL.cs, .SalePush, .SaleRecords, .PurchaseRecords, .DebitCreditNotePush and .AdvanceTaxPurchaseRecords use and no file
 	/// held (the fields dns, dom, doc and dot are shared with the other pieces). Each receiver is
 	/// joined to the member of this class, of bll_UtilFunction or of the server object that does
 	/// the job it names.
@@ -146,7 +146,7 @@ namespace GSTBLL
 
 		#endregion
 
-		#region Sale register push (GST_PushData_BLL.2.cs)
+		#region Sale register push (GST_PushData_BLL.SalePush.cs)
 
 		private static class ExportInLog
 		{
@@ -209,7 +209,7 @@ namespace GSTBLL
 
 		#endregion
 
-		#region Party and state reads (GST_PushData_BLL.3.cs)
+		#region Party and state reads (GST_PushData_BLL.SaleRecords.cs)
 
 		private static class PartyMasterBAL
 		{
@@ -251,7 +251,7 @@ namespace GSTBLL
 
 		#endregion
 
-		#region Purchase register push (GST_PushData_BLL.5.cs)
+		#region Purchase register push (GST_PushData_BLL.PurchaseRecords.cs)
 
 		/// <summary>A yyyyMMdd number as a date text Convert.ToDateTime reads.</summary>
 		private static string Format_Date(long yyyymmdd)
@@ -278,7 +278,7 @@ namespace GSTBLL
 
 		#endregion
 
-		#region Debit/credit note push (GST_PushData_BLL.6.cs)
+		#region Debit/credit note push (GST_PushData_BLL.DebitCreditNotePush.cs)
 
 		/// <summary>Loads the state table the push's checks read, as the other pushes do first.</summary>
 		private void getCompanyMasterDetails() { LoadStateTable(); }
@@ -310,7 +310,7 @@ namespace GSTBLL
 
 		#endregion
 
-		#region Advance tax push (GST_PushData_BLL.10.cs)
+		#region Advance tax push (GST_PushData_BLL.AdvanceTaxPurchaseRecords.cs)
 
 		private static class DalCommon
 		{

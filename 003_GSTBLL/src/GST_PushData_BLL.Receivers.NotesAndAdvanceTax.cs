@@ -9,7 +9,7 @@ using GSTEntity;
 namespace GSTBLL
 {
 	/// <summary>
-	/// The fields, helpers and server receivers the pieces GST_PushData_BLL.7.cs, .8 and .9 use and
+	/// The fields, helpers and server receivers the pieces GST_PushData_BLL.DebitCreditNotePurchasePush.cs, .AdvanceTaxPush and .AdvanceTaxPurchasePush use and
 	/// no file held: the purchase debit/credit note push, the advance tax (import) push and the
 	/// advance tax purchase push. Each receiver forwards to the server object's member doing its job.
 	/// </summary>
@@ -231,7 +231,7 @@ namespace GSTBLL
 
 		/// <summary>
 		/// The flags, separators and names the purchase note push builds its registers and filters
-		/// with: the Y/YES/N flags and the "!" key separator of the sale note push (.6), and the
+		/// with: the Y/YES/N flags and the "!" key separator of the sale note push (.DebitCreditNotePush), and the
 		/// columns of the pushed register GST2_DbCrPurchaseRegister (its entity's members).
 		/// </summary>
 		private static class PushCommonPurSalVouValiables
@@ -256,7 +256,7 @@ namespace GSTBLL
 
 		/// <summary>
 		/// The limits and steps of the purchase note push: the batch limit of the sale note push
-		/// (.6), the steps that close a master (.8's AddGST_DebitCreditNotePurchase*) and the
+		/// (.DebitCreditNotePush), the steps that close a master (.AdvanceTaxPush's AddGST_DebitCreditNotePurchase*) and the
 		/// bill-series check against the series master.
 		/// </summary>
 		private static class PushCommonValiables
@@ -324,9 +324,9 @@ namespace GSTBLL
 
 		#endregion
 
-		#region receivers of the sale note details (.7) and the purchase note push
+		#region receivers of the sale note details (.DebitCreditNotePurchasePush) and the purchase note push
 
-		/// <summary>The sale note detail just filled goes into the current note (.6's AddGST_DebitCreditNoteDetails).</summary>
+		/// <summary>The sale note detail just filled goes into the current note (.DebitCreditNotePush's AddGST_DebitCreditNoteDetails).</summary>
 		private static class bobdlc_common
 		{
 			public static readonly SaleNoteDetailAdder bl_HomeBLL = new SaleNoteDetailAdder(false);
@@ -351,7 +351,7 @@ namespace GSTBLL
 			}
 		}
 
-		/// <summary>Sends the queued purchase notes (.8's InsertDebitCreaditNotePurchaseRegister and _Rep).</summary>
+		/// <summary>Sends the queued purchase notes (.AdvanceTaxPush's InsertDebitCreaditNotePurchaseRegister and _Rep).</summary>
 		private static class bol_PushPending
 		{
 			public static bool GetPendingPurchase(GST_PushData_BLL owner, out WebtelException.WebtelException webexception)
