@@ -370,7 +370,7 @@ namespace GSTDALC
             January = 1, February, March, April, May, June, July, August, September, October, November, December
         }
 
-        /// <summary>The database types the .6 piece switches on, numbered as DatabaseType (1 SQL Server, 2 MySQL, 3 Oracle).</summary>
+        /// <summary>The database types the .ConsolidatedReports piece switches on, numbered as DatabaseType (1 SQL Server, 2 MySQL, 3 Oracle).</summary>
         private static class Constants
         {
             public enum AppDataType

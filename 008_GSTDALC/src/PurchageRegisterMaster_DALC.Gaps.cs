@@ -198,7 +198,7 @@ namespace GSTDALC
             }
         }
 
-        // ---- names of PurchageRegisterMaster_DALC.6 ----
+        // ---- names of PurchageRegisterMaster_DALC.ConsolidatedReports ----
 
         private DataSet ExecuteSelectQuery<T>(IDictionary queries, ref T error) where T : WebtelException.WebtelException
         {
@@ -293,14 +293,14 @@ namespace GSTDALC
             public static string StringifyException(Exception ex) { return DalcLog.Format(ex); }
         }
 
-        /// <summary>The log the .6 piece writes to (a namespace named Log would otherwise be found).</summary>
+        /// <summary>The log the .ConsolidatedReports piece writes to (a namespace named Log would otherwise be found).</summary>
         private static class Log
         {
             public static void writeLog(WebtelException.WebtelException error, string text) { DalcLog.Info(error, text); }
             public static void writeError(WebtelException.WebtelException error, string text) { DalcLog.Error(error, text); }
         }
 
-        // ---- names of PurchageRegisterMaster_DALC.2, .3 and .9 ----
+        // ---- names of PurchageRegisterMaster_DALC.SettledInvoices, .InvoiceList and .Anx2AndGstr4A ----
 
         private string getClassName
         {
