@@ -97,7 +97,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if(msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -138,7 +138,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if(msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -260,7 +260,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if(msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -300,7 +300,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if(msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
@@ -341,7 +341,7 @@ namespace GSTBLL
                     msgRes = ShowSocketError();
                     if(msgRes == System.Windows.Forms.DialogResult.Retry)
                     {
-                        msgRes = System.Windows.Forms.DialogResult.None;
+                        msgRes = System.Windows.Forms.DialogResult.Retry;
                         continue;
                     }
                     else
