@@ -75,6 +75,10 @@ namespace GSTBLL
           // returns.
           CheckAssesseeExitOnlineClientDB(ClientDBName);
           boolreturn = ReturnRegisterData.InsertReturnRegister(remoteClient, t, out webexception);
+          if (boolreturn)
+          {
+            listGenerateOutward.Clear();
+          }
           DisConnectClientConnectionString(remoteClient);
           break;
         }
@@ -94,9 +98,9 @@ namespace GSTBLL
         }
         catch (System.Exception ex)
         {
-          // Other exceptions are passed to the shared handler. The loop condition is not changed
-          // here.
+          // Other exceptions are passed to the shared handler, and the loop ends.
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -134,6 +138,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -170,6 +175,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -207,6 +213,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -244,6 +251,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -277,6 +285,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -310,6 +319,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -343,6 +353,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -381,6 +392,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "CheckInvalidData");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;     
@@ -418,6 +430,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "CheckInvalidData");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -480,6 +493,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "AddRecievePaymentBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return DS;
@@ -514,6 +528,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "gstgstdownload Binding");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return _List;
@@ -598,6 +613,8 @@ namespace GSTBLL
     {
       bool boolreturn = false;
       webexception = new BrasatiaException.BrasatiaException();
+      // ai is kept outside the retry loop so a retry resumes after the blocks already sent.
+      int ai = 0;
       do
       {
         try
@@ -605,14 +622,13 @@ namespace GSTBLL
           if (utilconfig.OnlineDatabase == ConfigurationSettings.AppSettings[""])
           {
             CheckAssesseeExitOnlineClientDB(ClientDBName);
-            int ai = 0;
             int b = 0;
             // Block size used by the loop. For example, 2500 records give (2500 / 1000) + 1 = 3
             // passes.
             int reccound = 1000;
-            for (int i = 1; i <= (listGenerateOutward.Count() / reccound) + 1; i++)
+            for (int i = (ai + reccound - 1) / reccound + 1; i <= (listGenerateOutward.Count() / reccound) + 1; i++)
             {
-              if (listGenerateOutward.Count() - ((i) * reccound) > reccound)
+              if (listGenerateOutward.Count() - ((i - 1) * reccound) > reccound)
               {
                 b = reccound;
               }
@@ -620,16 +636,18 @@ namespace GSTBLL
               {
                 break;
               }
-              else if (listGenerateOutward.Count() - ((i) * reccound) <= 0)
+              else if (listGenerateOutward.Count() - ((i - 1) * reccound) <= 0)
               {
                 break;
               }
               else
               {
-                b = listGenerateOutward.Count() - ((i) * reccound);
+                b = listGenerateOutward.Count() - ((i - 1) * reccound);
               }
-              byte[] t = listGenerateOutward.GetXML();            
+              byte[] t = listGenerateOutward.Skip(ai).Take(b).ToList().GetXML();
               boolreturn = SaleRegisterEinv_Data.Gst_SaveSalesRegisterEinv(remoteClient, t, out webexception);      
+              if (!boolreturn)
+                break;
               ai = ai + b;
             }
             DisConnectClientConnectionString(remoteClient);
@@ -664,6 +682,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "SaveSaleRegisterEinvMasterSBll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return boolreturn;
@@ -704,6 +723,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "GetProduct_Bll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return dss;
@@ -742,6 +762,7 @@ namespace GSTBLL
         catch (System.Exception ex)
         {
           DialogResult win = FormHandleException(this, ex, "GetProduct_Bll");
+          break;
         }
       } while (funMessageResult == DialogResult.Retry);
       return dss;
