@@ -24,7 +24,8 @@ namespace GSTBLL
        private DialogResult dr;
        /// <summary>
        /// Holds every finished record added by AddDebitCreditNoteRegisterRecord1A;
-       /// InsertDebitCreditRegister1A sends all of them together.
+       /// InsertDebitCreditRegister1A sends all of them together and empties the list once the
+       /// insert succeeds, so a later insert sends only records added after it.
        /// </summary>
        private List<EntityPChild> lstDebitCreditNoteRegister;
        /// <summary>
@@ -77,7 +78,7 @@ namespace GSTBLL
        {
            bool retval = false;
            webexception = new BrasatiaException.BrasatiaException();
-           // The loop only repeats while dr is Retry, and dr is set only in the socket handler, so
+           // The loop only repeats while dr is Retry, and the general handler clears dr, so
            // a general exception ends the loop with retval false.
            do
            {
@@ -90,13 +91,17 @@ namespace GSTBLL
                    // again; if the call throws, the close is skipped.
                    bool Open = objDalc.OpenWithClientDBName(remoteClient, ClientDBName);
                    retval = objDalc.GSTR1A_InsertDebitCreditRegisterMaster(remoteClient, s, out webexception);
+                   if (retval)
+                   {
+                       lstDebitCreditNoteRegister.Clear();
+                   }
                    objDalc.GSTR1A_Close(remoteClient); 
                    break;
                }
                catch (System.Net.Sockets.SocketException exSOCK)
                {
-                   // dr is a field, so a Retry left over from an earlier call carries into the
-                   // loop condition of the next method that reuses this object.
+                   // dr is a field, so it may still hold an earlier call's answer; the general
+                   // handler below clears it, so only this handler's Retry repeats the loop.
                    dr = BrasatiaException.BrasatiaException.SocketErrorMessage(this);
                    if (dr == DialogResult.Retry)
                    {
@@ -110,6 +115,7 @@ namespace GSTBLL
                catch (Exception exSOCK)
                {
                    DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                   dr = DialogResult.None;
                }
            }
            while (dr == DialogResult.Retry);
@@ -151,6 +157,7 @@ namespace GSTBLL
                catch (Exception exSOCK)
                {
                    DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                   dr = DialogResult.None;
                }
            }
            while (dr == DialogResult.Retry);
@@ -191,6 +198,7 @@ namespace GSTBLL
                catch (Exception exSOCK)
                {
                    DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                   dr = DialogResult.None;
                }
            }
            while (dr == DialogResult.Retry);
@@ -237,6 +245,7 @@ namespace GSTBLL
                catch (Exception exSOCK)
                {
                    DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                   dr = DialogResult.None;
                }
            }
            while (dr == DialogResult.Retry);
