@@ -84,6 +84,7 @@ namespace GSTBLL
                try
                {
                    
+                   dr = DialogResult.None;
                    //Step 6
                    byte[] s = lstSaleRegister.EnToByte();
                    bool Open = objDalc.OpenWithClientDBName(remoteClient, ClientDBName);
@@ -127,6 +128,7 @@ namespace GSTBLL
            {
                try
                {
+                   dr = DialogResult.None;
                    // Sets the id and the flag on the pending master, so any values already put
                    // there go out with the delete.
                    DataGSTR1A_SaleRegisterMaster.Id= Id;
@@ -178,6 +180,7 @@ namespace GSTBLL
            {
                try
                {
+                   dr = DialogResult.None;
                    bool open = objDalc.OpenWithClientDBName(remoteClient, ClientDBName);
                    ds = objDalc.GSTR1A_GetInvoiceData(remoteClient, InvoiceId, out webexception);
                    objDalc.GSTR1A_Close(remoteClient); 
@@ -219,6 +222,7 @@ namespace GSTBLL
            {
                try
                {
+                   dr = DialogResult.None;
                    bool open = objDalc.OpenWithClientDBName(remoteClient, ClientDBName);
                    retval = objDalc.GSTR1A_CheckIfInvoiceNoExist(remoteClient, InvoiceId, InvoiceNo, out webexception);
                    objDalc.GSTR1A_Close(remoteClient); 
@@ -262,6 +266,7 @@ namespace GSTBLL
            {
                try
                {
+                   dr = DialogResult.None;
                    bool open = objDalc.OpenWithClientDBName(remoteClient, ClientDBName);
                    ds = objDalc.GST1A_GetInvoiceListForCompare(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
                    objDalc.GSTR1A_Close(remoteClient); 
@@ -303,6 +308,7 @@ namespace GSTBLL
            {
                try
                {
+                   dr = DialogResult.None;
             
                    //Step 6
                    byte[] s = lstSaleRegister.EnToByte();
