@@ -57,9 +57,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // A non-network error ends the loop unless an earlier retry had already set
-                    // the field to OK.
+                    // A non-network error ends the loop.
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, "GSTR 1 Return");
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
