@@ -86,6 +86,7 @@ namespace GSTBLL
                 catch (Exception exSOCK)
                 {
                     DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Retry);
@@ -125,6 +126,7 @@ namespace GSTBLL
                 catch (Exception exSOCK)
                 {
                     DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Retry);
@@ -165,6 +167,7 @@ namespace GSTBLL
                 catch (Exception exSOCK)
                 {
                     DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Retry);
@@ -205,6 +208,7 @@ namespace GSTBLL
                 catch (Exception exSOCK)
                 {
                     DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Retry);
