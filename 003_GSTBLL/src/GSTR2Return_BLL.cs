@@ -59,6 +59,7 @@ namespace GSTBLL
                 catch (Exception exSOCK)
                 {
                     DialogResult result = BrasatiaException.BrasatiaException.UnhandledException(this, exSOCK, this.RequestId);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Retry);
