@@ -172,10 +172,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // A non-network error leaves the field unchanged. The field starts as None, so
-                    // the first such error ends the loop. If an earlier retry in this object had
-                    // set OK, the call repeats instead.
+                    // A non-network error sets the field to None, so any such error ends the loop,
+                    // even if an earlier retry in this object had set OK.
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    this.result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -216,6 +216,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -267,6 +268,7 @@ namespace GSTBLL
                     // This error title is fixed, unlike the task text that most other methods in
                     // the class use.
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, "Purchase Debit Notes");
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -308,6 +310,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -349,6 +352,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, "Purchase Debit/Credit Notes");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -390,6 +394,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, "Purchase Debit/Credit Notes");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -431,6 +436,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -471,6 +477,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -509,6 +516,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -550,6 +558,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, "Purchase Debit Notes");
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -591,6 +600,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    this.result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -632,6 +642,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    this.result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -670,6 +681,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -710,6 +722,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -748,6 +761,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -786,6 +800,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -824,6 +839,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
