@@ -56,7 +56,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, "GSTR 4 Return");
-                    continue;
+                    break;
                 }
                 // Break or Continue Statement
                 // Break - If No Errors Occured During Connection
@@ -99,10 +99,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // A non-network error repeats the call only if an earlier retry left the field
-                    // at OK. Otherwise the loop ends here.
+                    // A non-network error ends the loop here.
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, "GSTR4 Json");
-                    continue;
+                    break;
                 }
                 // Break or Continue Statement
                 // Break - If No Errors Occured During Connection
