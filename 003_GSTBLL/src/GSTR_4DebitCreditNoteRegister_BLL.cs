@@ -150,11 +150,11 @@ namespace GSTBLL
                 }
                 catch (System.Exception ex)
                 {
-                    // A non-network error shows a message but does not change dialogResult.
-                    // Whether the loop runs again then depends on the value dialogResult already
-                    // holds.
+                    // A non-network error shows a message and clears dialogResult, so the loop
+                    // does not run again.
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormLoadException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -199,6 +199,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormLoadException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -243,6 +244,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -291,6 +293,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormLoadException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -335,6 +338,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -379,6 +383,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -423,6 +428,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -467,6 +473,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormLoadException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -512,6 +519,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormLoadException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -555,6 +563,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -599,6 +608,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -699,6 +709,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -743,6 +754,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -787,6 +799,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -831,6 +844,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
