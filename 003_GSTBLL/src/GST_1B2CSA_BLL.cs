@@ -102,6 +102,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -138,6 +139,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
             } while (_result == DialogResult.Retry);
 
