@@ -98,6 +98,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -139,6 +140,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -176,6 +178,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
