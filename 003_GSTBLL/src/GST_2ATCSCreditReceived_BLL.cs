@@ -102,6 +102,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -143,6 +144,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -183,6 +185,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -222,6 +225,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
