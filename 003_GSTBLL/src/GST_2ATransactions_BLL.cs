@@ -55,8 +55,8 @@ namespace GSTBLL
         }
        
         /// <summary>
-        /// Serializes all rows added since construction, because the list is never cleared here.
-        /// Returns false unless the send completes.
+        /// Serializes all rows added since the last successful insert; the list is cleared once the
+        /// insert succeeds. Returns false unless the send completes.
         /// </summary>
         public bool InsertGST_2ATransactions(out WebtelException.WebtelException webexception)
         {
@@ -67,10 +67,15 @@ namespace GSTBLL
             {
                 try
                 {
+                    _result = DialogResult.None;
                     byte[] ByteData;                    
                     binaryformat.DesirializeObjectToByteArray(Lst_GSTTRANSACTIONS2A, out ByteData);
                     setProperties(remoteClient, ClientDBName);
                     b = db.DA_InsertGST_2ATransactions(remoteClient, ByteData, out webexception);
+                    if (b)
+                    {
+                        Lst_GSTTRANSACTIONS2A.Clear();
+                    }
                     DisposeData(remoteClient);
                     break;
                 }
@@ -107,6 +112,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    _result = DialogResult.None;
                     setProperties(remoteClient, ClientDBName);
                     OutDS = db.DA_GetCurrentMonthData2ATrans(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, obj_ReturnType, obj_ReturnModule, out webexception);
                     DisposeData(remoteClient);
@@ -145,6 +151,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    _result = DialogResult.None;
                     setProperties(remoteClient, ClientDBName);
                     OutDS = db.DA_GetCurrentMonthData2BTrans(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, obj_ReturnType, obj_ReturnModule, out webexception);
                     DisposeData(remoteClient);
