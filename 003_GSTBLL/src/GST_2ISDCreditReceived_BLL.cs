@@ -78,7 +78,7 @@ namespace GSTBLL
                     else { NetworkErrorHandler.ShowError(this); }
                     continue;
                 }
-                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(3811)); continue; }
+                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(3811)); break; }
                 // Reached only when the remote call did not throw, so success always leaves the
                 // loop.
                 break;
@@ -112,7 +112,7 @@ namespace GSTBLL
                     else { NetworkErrorHandler.ShowError(this); }
                     continue;
                 }
-                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(3858)); continue; }
+                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(3858)); break; }
                 break;
             }
             while ((int)ErrorMessageResult == ConfigValues.GetInt(1548));
@@ -143,7 +143,7 @@ namespace GSTBLL
                     else { NetworkErrorHandler.ShowError(this); }
                     continue;
                 }
-                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(4373)); continue; }
+                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(4373)); break; }
                 break;
             }
             while ((int)ErrorMessageResult == ConfigValues.GetInt(1560));
@@ -174,7 +174,7 @@ namespace GSTBLL
                     else { NetworkErrorHandler.ShowError(this); }
                     continue;
                 }
-                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(4406)); continue; }
+                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(4406)); break; }
                 break;
             }
             while ((int)ErrorMessageResult == ConfigValues.GetInt(1572));
