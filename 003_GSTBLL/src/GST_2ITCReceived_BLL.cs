@@ -72,7 +72,7 @@ namespace GSTBLL
                     else { NetworkErrorHandler.ShowError(this); }
                     continue;
                 }
-                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(4459)); continue; }
+                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(4459)); break; }
                 break;
             }
             while ((int)ErrorMessageResult == ConfigValues.GetInt(1588));
@@ -103,7 +103,7 @@ namespace GSTBLL
                     else { NetworkErrorHandler.ShowError(this); }
                     continue;
                 }
-                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(4494)); continue; }
+                catch (Exception rethis) { ExceptionDialog.ExceptionThrow(this, rethis, MessageCatalog.GetString(4494)); break; }
                 break;
             }
             while ((int)ErrorMessageResult == ConfigValues.GetInt(1600));
