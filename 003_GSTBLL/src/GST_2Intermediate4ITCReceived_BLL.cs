@@ -95,6 +95,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -133,6 +134,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
