@@ -123,6 +123,7 @@ namespace GSTBLL
 
             bool status = false;
             webexception = objBrasatiaException.getException();
+            int iRecordsTransfered = 0;
             do
             {
                 try
@@ -130,11 +131,10 @@ namespace GSTBLL
                     if (objProviderSelection.dataProviderName.Equals(GSTUtility.dataprovidername.MSSQLconf))
                     {
                         bool boolNonQuerySetting = objSessionManager.setNonQuerySetting(remoteClient, bll_UtilFunction.ClientDBName);
-                        int iRecordsTransfered = 0;
                         int iStep = 1000;
                         int iStepSize = 1000;
                        
-                        for (int iIndex = 0; iIndex < 100; iIndex += 1)
+                        for (int iIndex = (iRecordsTransfered + iStepSize - 1) / iStepSize; iIndex < 100; iIndex += 1)
                         {
                             if ((ilstEntityPChildren.Count - (iIndex * iStepSize) > iStepSize))
                             {
@@ -149,6 +149,8 @@ namespace GSTBLL
                                 iStep = ilstEntityPChildren.Count - (iIndex * iStepSize);
                             }
                             status = objGST2PurchageRegisterMaster_DALC.InsertGST2PurchageRegisterMSSQLConf(remoteClient, objListPool.getSubList(ilstEntityPChildren, iRecordsTransfered, iStep), out webexception);
+                            if (!status)
+                                break;
                             iRecordsTransfered = iRecordsTransfered + iStep;
                         }
 
@@ -185,6 +187,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -230,6 +233,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -275,6 +279,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -317,6 +322,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -375,6 +381,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -417,6 +424,7 @@ namespace GSTBLL
                 }
                 catch (Exception ext)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(ext, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -461,6 +469,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -505,6 +514,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageC2);
                 }
             }
@@ -548,6 +558,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -591,6 +602,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -634,6 +646,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -682,6 +695,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -730,6 +744,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -778,6 +793,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -823,6 +839,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -870,6 +887,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -918,6 +936,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -965,6 +984,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -1012,6 +1032,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -1058,6 +1079,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
@@ -1103,6 +1125,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
+                    Response = DialogResult.Ignore;
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
