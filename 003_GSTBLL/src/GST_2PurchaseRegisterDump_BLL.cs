@@ -136,6 +136,7 @@ namespace GSTBLL
             bool blnReturn = (false);
 
             webexception = new BrasatiaException.BrasatiaException();
+            int index = 0;
             do
             {
                 try
@@ -150,12 +151,11 @@ namespace GSTBLL
                         {
                             bool dbSelected = remoteClient.ClientDBPasskey(ClientDBName);
 
-                            int index = 0;
                             int chunk = 0;
                             // The loop stops after 1000 passes, which caps a chunked send at
                             // 10,000,000 entries. The else-branch break ends it earlier, once no
                             // entries are left.
-                            for (int i = 0; i < 1000; i++)
+                            for (int i = (index + chunkSize - 1) / chunkSize; i < 1000; i++)
                             {
                                 if (lstEPC.Count - (i * chunkSize) > chunkSize)
                                 {
@@ -169,14 +169,17 @@ namespace GSTBLL
                                 else
                                     break;
 
-                                // Each chunk overwrites blnReturn and webexception, so an earlier
-                                // failed chunk is hidden when a later one succeeds.
+                                // Each chunk sets blnReturn and webexception, and the loop stops
+                                // at the first chunk that fails.
                                 blnReturn = (remoteClient.Insert(lstEPC.GetRange(index, chunk), out webexception));
                                 index = index + chunk;
+                                if (!blnReturn)
+                                    break;
                             }
 
-                            // A single commit follows all the chunks.
-                            remoteClient.CommitTransaction();
+                            // A single commit follows all the chunks, made only when every chunk succeeded.
+                            if (blnReturn)
+                                remoteClient.CommitTransaction();
 
 
                         }
@@ -201,8 +204,7 @@ namespace GSTBLL
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
-                    // TryAgain is a field, so an answer left over from an earlier call in this
-                    // instance also controls whether the loop repeats after a general exception.
+                    // TryAgain is a field; a general exception resets it so the loop does not repeat.
                     TryAgain = msg.AskToTryAgain(this);
                     if (TryAgain == DialogResult.Cancel)
                         TryAgain = DialogResult.No;
@@ -214,8 +216,9 @@ namespace GSTBLL
                 {
 
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - Update PChild");
-                    // After a general error, continue jumps to the while test. The send is
-                    // repeated only if TryAgain still holds Yes from an earlier socket prompt.
+                    // After a general error, continue jumps to the while test and the send is
+                    // not repeated.
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
@@ -254,6 +257,7 @@ namespace GSTBLL
                 {
 
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - Update PChild");
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
@@ -289,6 +293,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - Get Invoice");
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
@@ -334,6 +339,7 @@ namespace GSTBLL
                 {
 
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - Update PChild");
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
