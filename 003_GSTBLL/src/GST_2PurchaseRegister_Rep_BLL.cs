@@ -107,6 +107,10 @@ namespace GSTBLL
                     byte[] data = clsObjSeriLZW.Compress(lstEPC);
                     bool dbSelected = remoteClient.ClientDBPasskey(ClientDBName);
                     blnReturn = (remoteClient.InsertPurchaseRegister(data, out webexception));
+                    if (blnReturn)
+                    {
+                        lstEPC.Clear();
+                    }
                     remoteClient.CommitTransaction();
                 }
                 catch (System.Net.Sockets.SocketException)
@@ -121,6 +125,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - Insert");
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
@@ -156,6 +161,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - Get Invoice");
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
@@ -192,6 +198,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - GetPurchaseSummary_BLL");
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
