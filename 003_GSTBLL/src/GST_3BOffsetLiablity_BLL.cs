@@ -60,6 +60,10 @@ namespace GSTBLL
                     byte[] data = clsObjSeriLZW.Compress(lstEPC);
                     bool dbSelected = remoteClient.ClientDBPasskey(ClientDBName);
                     blnReturn = (remoteClient.Insert3BOffSet(data, out webexception));
+                    if (blnReturn)
+                    {
+                        lstEPC.Clear();
+                    }
                     remoteClient.CommitTransaction();
                 }
                 catch (System.Net.Sockets.SocketException)
@@ -75,6 +79,7 @@ namespace GSTBLL
                 {
 
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - save data");
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
@@ -115,6 +120,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - fetch data in 3b OffSt");
+                    TryAgain = DialogResult.No;
                     continue;
                 }
                 break;
