@@ -22,8 +22,8 @@ namespace GSTBLL
         BrasatiaException.BrasatiaException objGstException;
         /// <summary>
         /// Kept as a field so the answer from the connection-refused prompt survives between catch
-        /// blocks. The retry loop in selectgst_3balldetail reads it. Because it is never reset, an
-        /// earlier call's answer is still here when the next method starts.
+        /// blocks. The retry loop in selectgst_3balldetail reads it. Because it is not reset on entry,
+        /// an earlier call's answer is still here when the next method starts.
         /// </summary>
         private DialogResult dialogResult;
         private string prm_USProcName;
@@ -113,6 +113,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
+                    dialogResult = System.Windows.Forms.DialogResult.Abort;
 
                     // Appends this exception's text to any message the data layer already put on
                     // webexception. The caller then sees both.
