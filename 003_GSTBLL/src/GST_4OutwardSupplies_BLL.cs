@@ -100,6 +100,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormLoadException);
+                    dialogResult = DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
@@ -144,6 +145,7 @@ namespace GSTBLL
                 {
                     DialogResult dr;
                     dr = clsException.HandleExcForm_Msg(this, ex, clsMessage.FormLayerExceptionMessages.FormOpenException);
+                    dialogResult = DialogResult.None;
                 }
             }
             while (dialogResult == DialogResult.Retry);
