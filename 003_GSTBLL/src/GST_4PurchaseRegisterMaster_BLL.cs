@@ -21,7 +21,8 @@ namespace GSTBLL
         WebtelException.WebtelException objWebTelException;
         /// <summary>
         /// This field is shared by every method of this instance and is not reset at the start of a
-        /// call. The loop condition in each method reads whatever value the last dialog left here.
+        /// call. Each catch sets it before the loop condition reads it: the socket catch from the
+        /// dialog, the general catch to None.
         /// </summary>
         DialogResult resultDialog;
 
@@ -141,9 +142,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // A non-socket exception shows a message and then falls to the loop condition
-                    // without changing resultDialog. booret then keeps its initial false.
+                    // A non-socket exception shows a message and then clears resultDialog so the
+                    // loop condition ends the loop. booret then keeps its initial false.
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
 
                 }
             } while (resultDialog == DialogResult.Retry);
@@ -182,6 +184,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return ds;
@@ -218,6 +221,7 @@ namespace GSTBLL
                   catch (Exception ex)
                   {
                       DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                      resultDialog = DialogResult.None;
                   }
               } while (resultDialog == DialogResult.Retry);
               return ds;
@@ -254,6 +258,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return booret;
@@ -292,6 +297,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return booret;
@@ -329,6 +335,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return ds;
@@ -368,6 +375,7 @@ namespace GSTBLL
                     // This method alone passes Format.ErroMsgAct() as the message. The other
                     // methods use Format.ErroMsg().
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsgAct());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return booret;
@@ -404,6 +412,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return ds;
@@ -448,6 +457,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return ds;
@@ -484,6 +494,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return ds;
@@ -520,6 +531,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return ds;
@@ -556,6 +568,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult messageResult = WebTelBase.ShowhidexceptionMess(this, ex, Format.ErroMsg());
+                    resultDialog = DialogResult.None;
                 }
             } while (resultDialog == DialogResult.Retry);
             return ds;
