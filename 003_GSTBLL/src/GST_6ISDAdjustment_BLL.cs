@@ -24,7 +24,7 @@ namespace GSTBLL
         private DialogResult DR;
 
         /// <summary>
-        /// The batch grows with each AddRecord call and is not cleared after Insert.
+        /// The batch grows with each AddRecord call and is cleared after a successful Insert.
         /// </summary>
         List<EntityPChild> lstEntity = new List<EntityPChild>();
 
@@ -73,6 +73,10 @@ namespace GSTBLL
                     byte[] data = GSTEntity.bll_GSTclsOLEHandler.ConvertObjectToBytes(lstEntity);
                     open_Connection(remoteClient, bll_UtilFunction.ClientDBName);
                     flag = GSTdalc_6IsdAdjustment.Insert6ISdADJ(remoteClient, data, out webexception);
+                    if (flag)
+                    {
+                        lstEntity.Clear();
+                    }
                     close_Connection(remoteClient);
 
                 }
@@ -81,7 +85,7 @@ namespace GSTBLL
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return flag; } else { routine_Log(this); } continue; }
 
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = System.Windows.Forms.DialogResult.None; continue; }
 
                 break;
             }
@@ -116,7 +120,7 @@ namespace GSTBLL
 
 
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = System.Windows.Forms.DialogResult.None; continue; }
 
                 break;
             }
