@@ -98,7 +98,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9492));
-					continue;
+					break;
 				}
 				break;
 			}
@@ -112,7 +112,7 @@ namespace GSTBLL
 		/// </summary>
 		public bool InsertApiLoginMaster(out BrasatiaException.BrasatiaException webex)
 		{
-			bool flag = true;
+			bool flag = false;
 			webex = Ex.IntializeCurrentRecord();
 			do
 			{
@@ -139,7 +139,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9523));
-					continue;
+					break;
 				}
 				break;
 			}
@@ -179,7 +179,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9552));
-					continue;
+					break;
 				}
 				break;
 			}
@@ -193,8 +193,8 @@ namespace GSTBLL
         /// </summary>
         public bool Update_user_pwd_Data(string username, string pwd, long ROWID, out BrasatiaException.BrasatiaException webexception)
 		{
-			bool flag = true;
-			// If the user declines a retry, the returned flag keeps its starting value of true.
+			bool flag = false;
+			// If the user declines a retry, the returned flag keeps its starting value of false.
 			do
 			{
 				webexception = Ex.IntializeCurrentRecord();
@@ -220,7 +220,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9595));
-					continue;
+					break;
 				}
 				break;
 			}
@@ -234,7 +234,7 @@ namespace GSTBLL
 		/// </summary>
 		public bool Update_mobnoData(string mobno, long  ROWID, out BrasatiaException.BrasatiaException webexception)
 		{
-			bool flag = true;
+			bool flag = false;
 			do
 			{
 				webexception = Ex.IntializeCurrentRecord();
@@ -260,7 +260,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9636));
-					continue;
+					break;
 				}
 				break;
 			}
@@ -273,7 +273,7 @@ namespace GSTBLL
 		/// </summary>
 		public bool Update_EmailIDData(string EmailID, long ROWID, out BrasatiaException.BrasatiaException webexception)
 		{
-			bool flag = true;
+			bool flag = false;
 			do
 			{
 				webexception = Ex.IntializeCurrentRecord();
@@ -299,7 +299,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9677));
-					continue;
+					break;
 				}
 				break;
 			}
@@ -313,7 +313,7 @@ namespace GSTBLL
 		/// </summary>
 		public bool update_cdkey_Data(string CDKEY, long ROWID, out BrasatiaException.BrasatiaException webexception)
 		{
-			bool flag = true;
+			bool flag = false;
 			do
 			{
 				webexception = Ex.IntializeCurrentRecord();
@@ -339,7 +339,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9677));
-					continue;
+					break;
 				}
 				break;
 			}
@@ -379,7 +379,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9716));
-					continue;
+					break;
 				}
 				break;
 			}
