@@ -51,12 +51,12 @@ namespace GSTBLL
 		}
 
 		/// <summary>
-		/// Encodes the whole list as one payload and inserts it. The result stays true if no
+		/// Encodes the whole list as one payload and inserts it. The result stays false if no
 		/// attempt completes.
 		/// </summary>
 		public bool InsertAPI_AuthenticationRegister(out BrasatiaException.BrasatiaException webexception)
 		{
-			bool flag = true;
+			bool flag = false;
 			webexception = Ex.IntializeCurrentRecord();
 			do
 			{
@@ -85,6 +85,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9767));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
@@ -125,6 +126,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9832));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
