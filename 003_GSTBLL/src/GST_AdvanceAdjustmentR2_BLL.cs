@@ -118,9 +118,9 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    // The dialog result is kept in a local here, so whether the loop repeats
-                    // depends on the Check value already stored, not on this answer.
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvance"); continue;
+                    // The answer of the OK-only error box is stored in Check, so the read is not
+                    // repeated.
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvance"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -159,7 +159,7 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataSaleRegister"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataSaleRegister"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -182,9 +182,9 @@ namespace GSTBLL
                     // by the general handler without a connection being opened.
                     byte[] EntityByteObjectOCPChild = CollectionOfEntityPChild.GetAllEntityPChildByte(lstEPC);
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
-                    // The error detail goes into the Webexception field, not the out parameter.
-                    // Callers therefore always receive the freshly created empty exception object.
-                    response = GST_AdvanceAdjustmentR2_DALC.InsertAdvanceTaxAdjustmentR2(remoteClient, EntityByteObjectOCPChild, out Webexception);
+                    // The error detail goes into the out parameter.
+                    // Callers therefore receive the exception reported by the data layer.
+                    response = GST_AdvanceAdjustmentR2_DALC.InsertAdvanceTaxAdjustmentR2(remoteClient, EntityByteObjectOCPChild, out webexception);
                     this.CloseConnection(remoteClient);
                     break;
                 }
@@ -205,8 +205,8 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    // Unlike the getters, the dialog answer is stored in Check, so choosing Retry
-                    // repeats the save.
+                    // The answer of the OK-only error box is stored in Check, so the save is not
+                    // repeated.
                     Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--InsertAdvanceTaxAdjustment"); continue;
                 }
             }
@@ -247,7 +247,7 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvanceTaxAdjustment"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvanceTaxAdjustment"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -288,7 +288,7 @@ namespace GSTBLL
                 {
                     // The label repeats the GetDataAdvanceTaxAdjustment name, so the error text
                     // does not tell the two methods apart.
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvanceTaxAdjustment"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvanceTaxAdjustment"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -309,7 +309,7 @@ namespace GSTBLL
                 {
                     byte[] EntityByteObjectOCPChild = CollectionOfEntityPChild.GetAllEntityPChildByte(lstEPC);
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
-                    response = GST_AdvanceAdjustmentR2_DALC.UpdateAdvanceTaxAdjustmentR2(remoteClient, EntityByteObjectOCPChild, out Webexception);
+                    response = GST_AdvanceAdjustmentR2_DALC.UpdateAdvanceTaxAdjustmentR2(remoteClient, EntityByteObjectOCPChild, out webexception);
                     this.CloseConnection(remoteClient);
                     break;
                 }
@@ -370,7 +370,7 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataPurchaseRegisterByPartyList"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataPurchaseRegisterByPartyList"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
