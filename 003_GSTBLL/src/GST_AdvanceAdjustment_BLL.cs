@@ -103,9 +103,9 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    // The answer goes into a local, so repeating depends on the existing Check
-                    // value.
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvance"); continue;
+                    // The answer of the OK-only error box is stored in Check, so the read is not
+                    // repeated.
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvance"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -144,7 +144,7 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataSaleRegister"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataSaleRegister"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -184,7 +184,7 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataSaleRegisterByPartyList"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataSaleRegisterByPartyList"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -205,9 +205,8 @@ namespace GSTBLL
                 {
                     byte[] EntityByteObjectOCPChild = CollectionOfEntityPChild.GetAllEntityPChildByte(lstEPC);
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
-                    // The error detail lands in the Webexception field. The out parameter stays
-                    // the empty instance created above.
-                    response = GST_AdvanceAdjustment_DALC.InsertAdvanceTaxAdjustment(remoteClient, EntityByteObjectOCPChild, out Webexception);
+                    // The error detail is returned through the out parameter.
+                    response = GST_AdvanceAdjustment_DALC.InsertAdvanceTaxAdjustment(remoteClient, EntityByteObjectOCPChild, out webexception);
                     this.CloseConnection(remoteClient);
                     break;
                 }
@@ -226,8 +225,8 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    // Storing the dialog answer in Check lets Retry repeat the whole save,
-                    // including serializing lstEPC again.
+                    // The answer of the OK-only error box is stored in Check, so the save is not
+                    // repeated.
                     Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--InsertAdvanceTaxAdjustment"); continue;
                 }
             }
@@ -267,7 +266,7 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvanceTaxAdjustment"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvanceTaxAdjustment"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -307,7 +306,7 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvanceTaxAdjustment"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdvanceTaxAdjustment"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -327,7 +326,7 @@ namespace GSTBLL
                 try
                 {
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
-                    response = GST_AdvanceAdjustment_DALC.DeleteAdjustmentsById(remoteClient, AdjustId, out Webexception);
+                    response = GST_AdvanceAdjustment_DALC.DeleteAdjustmentsById(remoteClient, AdjustId, out webexception);
                     this.CloseConnection(remoteClient);
                     break;
                 }
@@ -367,7 +366,7 @@ namespace GSTBLL
                 {
                     byte[] EntityByteObjectOCPChild = CollectionOfEntityPChild.GetAllEntityPChildByte(lstEPC);
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
-                    response = GST_AdvanceAdjustment_DALC.UpdateAdvanceAdjustmentRegister(remoteClient, EntityByteObjectOCPChild, out Webexception);
+                    response = GST_AdvanceAdjustment_DALC.UpdateAdvanceAdjustmentRegister(remoteClient, EntityByteObjectOCPChild, out webexception);
                     this.CloseConnection(remoteClient);
                     break;
                 }
@@ -426,7 +425,7 @@ namespace GSTBLL
                 }
                 catch (Exception Eobj)
                 {
-                    DialogResult errorResult = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdjustmentbyAdvanceId"); continue;
+                    Check = Execption(Eobj, "GST_AdvanceAdjustment_BLL--GetDataAdjustmentbyAdvanceId"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
@@ -451,7 +450,7 @@ namespace GSTBLL
                     byte[] EntityByteObjectOCPChild = CollectionOfEntityPChild.GetAllEntityPChildByte(lstEPC);
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
 
-                    return_value = GST_AdvanceAdjustment_DALC.IsDocumentAdjusted(remoteClient, Assesseeid, PremiseId, DocumentNo , out Webexception);
+                    return_value = GST_AdvanceAdjustment_DALC.IsDocumentAdjusted(remoteClient, Assesseeid, PremiseId, DocumentNo , out webexception);
                   
                     this.CloseConnection(remoteClient);
                     if (return_value != null)
@@ -500,8 +499,8 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Has no SocketException branch, so connection errors go to the general handler. The loop
-        /// repeats only if Check already holds Retry.
+        /// Has no SocketException branch, so connection errors go to the general handler, which
+        /// ends the loop.
         /// </summary>
         public DataSet GetAdvanceTaxSaleProcBLL(Int64 Assesseeid, Int64 PremiseId, Int32 Fyear, Int32 MonthId, Int32 masterType,
             out BrasatiaException.BrasatiaException webexception)
@@ -521,7 +520,7 @@ namespace GSTBLL
                 }
                 catch (Exception ecs)
                 {
-                    DialogResult errorResult = Execption(ecs, "GST_AdvanceAdjustment_BLL--GetAdvanceTaxSaleProcBLL"); continue;
+                    Check = Execption(ecs, "GST_AdvanceAdjustment_BLL--GetAdvanceTaxSaleProcBLL"); continue;
                 }
             }
             while (Check == DialogResult.Retry);
