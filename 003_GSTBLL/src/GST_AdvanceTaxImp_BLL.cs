@@ -77,7 +77,7 @@ namespace GSTBLL
             webexception = new WebtelException.WebtelException();
             // Retry loop shared by every method here. A successful call breaks out at once. A
             // socket error shows a retry prompt. Any other exception shows an error dialog and
-            // ends the loop, unless intRetVal still holds a retry value from an earlier failure.
+            // ends the loop.
             do
             {
                 try
@@ -97,8 +97,9 @@ namespace GSTBLL
                 } //end try   
                 catch (System.Net.Sockets.SocketException sockexcp)
                 {
-                    // intRetVal is an instance field, so a prompt answer from one method carries
-                    // over into the next method called on the same object.
+                    // intRetVal is an instance field, so a prompt answer from one method is still
+                    // there in the next call; every other path leaves the loop with break, so that
+                    // value is not tested again.
                     intRetVal = RetryPromptService.CallExceptionHandler(this);
                     // The user's answer is compared with a configured button value. A match is
                     // turned into the value that the while condition tests, so the call is tried
@@ -120,6 +121,7 @@ namespace GSTBLL
                     // Non-network errors are reported but not retried, and the result of the
                     // dialog is ignored.
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(7853));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3416));//end do..while
             return bRetVal;
@@ -156,6 +158,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(7939));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3452));//end do..while
             return bRetVal;
@@ -204,6 +207,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(7902));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3436));//end do..while
             return bRetVal;
@@ -242,6 +246,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8000));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3468));//end do..while
             return bRetVal;
@@ -278,6 +283,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(1401));
+                    break;
                 } // catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3480));//end do..while
             return objds;
@@ -314,6 +320,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8021));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3496));//end do..while
             return bRetVal;
@@ -350,6 +357,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8078));
+                    break;
                 } // catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3508));//end do..while
             return objds;
@@ -387,6 +395,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8107));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3524));//end do..while
             return bRetVal;
@@ -423,6 +432,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8156));
+                    break;
                 } // catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3536));//end do..while
             return objds;
@@ -459,6 +469,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(3145));
+                    break;
                 } // catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3548));//end do..while
             return objds;
@@ -495,6 +506,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8185));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3560));//end do..while
             return objds;
@@ -531,6 +543,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8222));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3576));//end do..while
             return bRetVal;
