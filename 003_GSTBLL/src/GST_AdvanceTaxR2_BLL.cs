@@ -82,8 +82,8 @@ namespace GSTBLL
                 } //end try   
                 catch (System.Net.Sockets.SocketException sockexcp)
                 {
-                    // The answer is stored in the shared intRetVal field, where it can affect the
-                    // loop of a later method call on this instance.
+                    // The answer is stored in the shared intRetVal field. Every other path leaves
+                    // the loop with break, so a value left there does not affect a later call.
                     intRetVal = RetryPromptService.CallExceptionHandler(this);
                     if (intRetVal == (DialogResult)ConfigValues.GetValue(3584))
                     {
@@ -97,6 +97,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(7853));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3592));//end do..while
             return bRetVal;
@@ -132,6 +133,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(7939));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3608));//end do..while
             return bRetVal;
@@ -168,6 +170,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(1401));
+                    break;
                 } // catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3620));//end do..while
             return objds;
@@ -205,6 +208,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8107));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3636));//end do..while
             return bRetVal;
@@ -240,6 +244,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8249));
+                    break;
                 } // catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3648));//end do..while
             return objds;
@@ -275,6 +280,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8278));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3664));//end do..while
             return bRetVal;
@@ -311,6 +317,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(3145));
+                    break;
                 } // catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3676));//end do..while
             return objds;
@@ -346,6 +353,7 @@ namespace GSTBLL
                 catch (System.Exception exp)
                 {
                     DialogResult rslt = ExceptionDialog.HandleRuntimeErrors(this, exp, MessageCatalog.GetString(8185));
+                    break;
                 } //end catch (System.Exception exp)
             } while (intRetVal == (DialogResult)ConfigValues.GetValue(3688));//end do..while
             return objds;
