@@ -163,9 +163,10 @@ namespace GSTBLL
                 }
                 catch (Exception Ex)
                 {
-                    // Other exceptions are shown with this method's own message key. Result is not
-                    // changed here, so the loop condition uses whatever value it already held.
+                    // Other exceptions are shown with this method's own message key. Result is
+                    // cleared here, so the loop ends after the message.
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.eBrasatia());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -203,6 +204,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4bll());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -238,6 +240,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4bll());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -275,6 +278,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea5GST512());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -312,6 +316,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea5GST520());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -347,6 +352,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST45());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -382,6 +388,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST45());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -417,6 +424,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST51());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -452,6 +460,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST59());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -486,6 +495,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST477());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -521,6 +531,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST45());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -557,6 +568,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST468());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -592,6 +604,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST469());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -626,6 +639,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST470());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -661,6 +675,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST52());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -695,6 +710,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST53());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -729,6 +745,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST530());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -763,6 +780,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST487());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -797,6 +815,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST54());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -832,6 +851,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST55());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -866,6 +886,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST56());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -900,6 +921,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST57());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -934,6 +956,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST58());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -968,6 +991,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST459());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1002,6 +1026,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST460());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1038,6 +1063,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST461());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1073,6 +1099,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST462());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1108,6 +1135,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST63());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1143,6 +1171,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST64());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1178,6 +1207,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST496());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1212,6 +1242,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST497());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1246,6 +1277,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GST507());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1280,6 +1312,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GSTR50());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1315,6 +1348,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4ea59());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1349,6 +1383,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4ea60());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1384,6 +1419,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea5GST1A());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1418,6 +1454,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea5GST1B());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1452,6 +1489,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4GHSG1());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1487,6 +1525,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4ea59());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
@@ -1521,6 +1560,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     DialogResult res = bll_UtilFunction.Show_ErrorMessage(this, Ex, ConfigurationManager.ea4ea60());
+                    Result = DialogResult.None;
                 }
             } while (Result == DialogResult.Retry);
 
