@@ -86,12 +86,12 @@ namespace GSTBLL
 		}
 
 		/// <summary>
-		/// Sends everything gathered in Lst as one encoded payload. The result stays true if no
+		/// Sends everything gathered in Lst as one encoded payload. The result stays false if no
 		/// attempt completes.
 		/// </summary>
 		public bool Insert_Data(out BrasatiaException.BrasatiaException webexception) 
 		{
-			bool flag = true;
+			bool flag = false;
 			webexception = Ex.IntializeCurrentRecord();
 			do
 			{
@@ -122,6 +122,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(6788));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
