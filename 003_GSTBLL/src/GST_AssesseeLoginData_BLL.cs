@@ -51,12 +51,12 @@ namespace GSTBLL
 		}
 
 		/// <summary>
-		/// Encodes every collected entry and inserts them together. The result stays true if no
+		/// Encodes every collected entry and inserts them together. The result is false if no
 		/// attempt completes.
 		/// </summary>
 		public bool Insert(out BrasatiaException.BrasatiaException webexception)
 		{
-			bool flag = true;
+			bool flag = false;
 			webexception = Ex.IntializeCurrentRecord();
 			do
 			{
@@ -65,6 +65,10 @@ namespace GSTBLL
 					byte[] numArray = bll_UtilFunction.objMasterDBEncrytpion.EncodeToByte(this.lstEPC);
 					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_GST_AssesseeLoginData.Insert(base.remoteClient, numArray, out webexception);
+					if (flag)
+					{
+						this.lstEPC.Clear();
+					}
 					base.Close_Connection(base.remoteClient);
 				}
 				catch (SocketException)
@@ -84,6 +88,7 @@ namespace GSTBLL
 				}
 				catch (Exception Exception1)
 				{
+					result = DialogResult.None;
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(7245));
 					continue;
 				}
@@ -124,6 +129,7 @@ namespace GSTBLL
 				}
 				catch (Exception Exception1)
 				{
+					result = DialogResult.None;
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(7245));
 					continue;
 				}
