@@ -50,11 +50,11 @@ namespace GSTBLL
 
 		/// <summary>
 		/// webexception is reset on every pass, so only the last attempt's error reaches the
-		/// caller. The result stays true if no attempt completes.
+		/// caller. The result stays false if no attempt completes.
 		/// </summary>
 		public bool Insert(out BrasatiaException.BrasatiaException webexception) 
 		{
-			bool flag = true;
+			bool flag = false;
 			do
 			{
 				webexception = Ex.IntializeCurrentRecord();
@@ -63,6 +63,10 @@ namespace GSTBLL
 					byte[] numArray = bll_UtilFunction.objMasterDBEncrytpion.EncodeToByte(this.lstEPC);
 					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_GST_AssignEwaybillUnit_ToUser.Insert(base.remoteClient, numArray, out webexception);
+					if (flag)
+					{
+						this.lstEPC.Clear();
+					}
 					base.Close_Connection(base.remoteClient);
 				}
 				catch (SocketException)
@@ -83,6 +87,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9885));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
@@ -123,6 +128,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9922));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
@@ -162,6 +168,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9922));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
@@ -203,6 +210,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9945));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
