@@ -62,11 +62,11 @@ namespace GSTBLL
 
 		/// <summary>
 		/// The mixed list of auditors and mappings is encoded and sent in one call. The result
-		/// stays true if no attempt completes.
+		/// stays false if no attempt completes.
 		/// </summary>
 		public bool InsertData(out BrasatiaException.BrasatiaException webexception)
 		{
-			bool flag = true;
+			bool flag = false;
 			webexception = Ex.IntializeCurrentRecord();
 			do
 			{
@@ -95,6 +95,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(6788));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
@@ -134,6 +135,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(2858));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
@@ -174,6 +176,7 @@ namespace GSTBLL
 				catch (Exception Exception1)
 				{
 					ExceptionDialog.ShowException(this, Exception1, MessageCatalog.GetMessage(9992));
+					result = DialogResult.None;
 					continue;
 				}
 				break;
