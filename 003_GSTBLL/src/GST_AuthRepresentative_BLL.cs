@@ -60,6 +60,10 @@ namespace GSTBLL
                     byte[] byteArray = bll_Util.ObjectToByteArray(lstEPC);
                     Boolean flag = remoteClient.Connect(ClientDBName);
                     Result1 = objDACGST_AuthRepresentative.InsertGST_AuthRepresentative(remoteClient, byteArray, out webexception);
+                    if (Result1)
+                    {
+                        lstEPC.Clear();
+                    }
                     remoteClient.Disconnect();
                 }
                 catch (System.Net.Sockets.SocketException ex1)
@@ -78,6 +82,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -121,6 +126,7 @@ namespace GSTBLL
                     // Load errors are shown to the user here and not rethrown; callers can detect
                     // them only through webexception or an empty result.
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -158,6 +164,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DeleteMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
