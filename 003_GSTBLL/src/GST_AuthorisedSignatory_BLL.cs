@@ -62,6 +62,10 @@ namespace GSTBLL
                     byte[] byteArray = bll_Util.ObjectToByteArray(lstEPC);
                     Boolean flag = remoteClient.Connect(ClientDBName);
                     Result1 = objDACGST_AuthorisedSignatory.Insert(remoteClient, byteArray, out webexception);
+                    if (Result1)
+                    {
+                        lstEPC.Clear();
+                    }
                     remoteClient.Disconnect();
                 }
                 catch (System.Net.Sockets.SocketException ex1)
@@ -81,9 +85,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // A non-socket error shows a message and then runs the loop condition again;
-                    // it repeats only if Result already holds Retry.
+                    // A non-socket error shows a message and resets Result, so the loop ends.
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -120,6 +124,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DeleteMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -159,6 +164,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DeleteMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -169,8 +175,8 @@ namespace GSTBLL
 
         /// <summary>
         /// Has no retry loop and no exception handling, so a socket or server error reaches the
-        /// caller. It also sets remoteClient to null rather than disconnecting, and later calls on
-        /// this instance depend on that field.
+        /// caller. It disconnects remoteClient before returning, so later calls on this instance
+        /// can connect again.
         /// </summary>
         public DataSet GetDataGST_AuthorisedSignatoryList(double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
@@ -178,7 +184,7 @@ namespace GSTBLL
             Boolean flag = remoteClient.Connect(ClientDBName);
 
             DataSet Result1 = objDACGST_AuthorisedSignatory.GetDataGST_AuthorisedSignatoryList(remoteClient, AssesseeId, PremiseId, out webexception);
-            remoteClient = null;
+            remoteClient.Disconnect();
             return Result1;
         }
     }

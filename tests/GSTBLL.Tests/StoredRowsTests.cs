@@ -91,6 +91,20 @@ namespace GSTBLL.Tests
         }
 
         [Fact]
+        public void Signatory_list_reads_again_on_the_same_object()
+        {
+            long assessee = DateTime.Now.Ticks % 1000000000;
+            OnTestDatabase("insert into GST_AuthorisedSignatory (ASSESSEEID, PREMISEID, KMP_ID) values (@p0, 7, 1)", assessee);
+            OnTestDatabase("insert into GST_AuthorisedSignatory (ASSESSEEID, PREMISEID, KMP_ID) values (@p0, 8, 2)", assessee);
+            BrasatiaException.BrasatiaException error = null;
+            GST_AuthorisedSignatory_BLL signatories = new GST_AuthorisedSignatory_BLL();
+
+            Assert.Equal(1, Within(() => signatories.GetDataGST_AuthorisedSignatoryList(assessee, 7, ref error)).Tables[0].Rows.Count);
+            DataSet second = Within(() => signatories.GetDataGST_AuthorisedSignatoryList(assessee, 8, ref error));
+            Assert.Equal(2L, Convert.ToInt64(second.Tables[0].Rows.Cast<DataRow>().Single()["KMP_ID"]));
+        }
+
+        [Fact]
         public void Challan_tax_paid_delete_removes_that_row()
         {
             long paid = OnTestDatabase("insert into gst_challantaxpaid (challanId) values (1)");
