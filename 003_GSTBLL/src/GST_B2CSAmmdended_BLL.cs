@@ -44,8 +44,8 @@ namespace GSTBLL
             ObjEPC = new EntityPChild();
         }
         /// <summary>
-        /// The batch is never cleared after a successful insert, so a second call on the same
-        /// instance sends the earlier records again.
+        /// The batch is cleared after a successful insert, so a second call on the same instance
+        /// does not send the earlier records again.
         /// </summary>
         public Boolean InsertB2CSA(out BrasatiaException.BrasatiaException webexception)
         {
@@ -58,6 +58,10 @@ namespace GSTBLL
                     byte[] byteArray = bll_Util.ObjectToByteArray(lstEPC);
                     Boolean flag = remoteClient.Connect(ClientDBName);
                     Result1 = objDAC_B2CSA.Insert(remoteClient, byteArray, out webexception);
+                    if (Result1)
+                    {
+                        lstEPC.Clear();
+                    }
                     remoteClient.Disconnect();
                 }
                 catch (System.Net.Sockets.SocketException ex1)
@@ -75,7 +79,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
+                    Result = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
                     continue;
                 }
                 break;
@@ -113,7 +117,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
+                    Result = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
                     continue;
                 }
                 break;
