@@ -43,8 +43,8 @@ namespace GSTBLL
             ObjEPC = new EntityPChild();
         }
         /// <summary>
-        /// Nothing here clears lstEPC after the insert, so a repeated insert on this instance sends
-        /// every earlier record again.
+        /// lstEPC is cleared after a successful insert, so a repeated insert on this instance does
+        /// not send the earlier records again.
         /// </summary>
         public Boolean InsertB2CS(out BrasatiaException.BrasatiaException webexception)
         {
@@ -57,6 +57,10 @@ namespace GSTBLL
                     byte[] byteArray = bll_Util.ObjectToByteArray(lstEPC);
                     Boolean flag = remoteClient.Connect(ClientDBName);
                     Result1 = objDAC_B2CS.Insert(remoteClient, byteArray, out webexception);
+                    if (Result1)
+                    {
+                        lstEPC.Clear();
+                    }
                     remoteClient.Disconnect();
                 }
                 catch (System.Net.Sockets.SocketException ex1)
@@ -75,6 +79,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
+                    Result = diares;
                     continue;
                 }
                 break;
@@ -112,6 +117,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
+                    Result = diares;
                     continue;
                 }
                 break;
