@@ -51,6 +51,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -89,6 +90,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -157,6 +159,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -197,6 +200,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -235,6 +239,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
