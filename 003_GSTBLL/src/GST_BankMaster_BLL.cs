@@ -81,6 +81,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
+                    Result = diares;
                     continue;
                 }
                 break;
@@ -120,6 +121,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
+                    Result = diares;
                     continue;
                 }
                 break;
@@ -158,6 +160,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DeleteMsg);
+                    Result = diares;
                     continue;
                 }
                 break;
