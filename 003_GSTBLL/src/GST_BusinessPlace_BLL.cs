@@ -89,6 +89,10 @@ namespace GSTBLL
                     bool flag2 = this.Connect(ClientDBName);
                     // The out parameter is replaced here with the data layer's own object.
                     flag = new BusinessPlace_DALC().AddBusinessPlace(this.remoteClient, XmlController, out webexception);
+                    if (flag)
+                    {
+                        this.lstEPC.Clear();
+                    }
                     this.CloseConnection(this.remoteClient);
                     // Success leaves the loop at once, whatever dialog_result holds.
                     break;
@@ -110,9 +114,9 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    // The returned choice is kept only in a local. dialog_result keeps its earlier
-                    // value, and that value decides whether the call is tried again.
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x28f6));
+                    // The returned choice is stored in dialog_result, and that value decides
+                    // whether the call is tried again.
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x28f6));
                     continue;
                 }
             }
@@ -152,7 +156,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x290d));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x290d));
                     continue;
                 }
             }
@@ -191,7 +195,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2954));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2954));
                     continue;
                 }
             }
@@ -229,7 +233,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x291d));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x291d));
                     continue;
                 }
             }
@@ -267,7 +271,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x28f6));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x28f6));
                     continue;
                 }
             }
@@ -279,8 +283,8 @@ namespace GSTBLL
         private DialogResult dialog_result;
         public EntityPChild ObjEPC;
         /// <summary>
-        /// The batch is never cleared in this class, so a second insert on the same instance sends
-        /// the earlier entries again.
+        /// The batch is cleared after a successful insert, so a second insert on the same instance
+        /// does not send the earlier entries again.
         /// </summary>
         private List<EntityPChild> lstEPC;
 
