@@ -71,11 +71,15 @@ namespace GSTBLL
                 try
                 {
                     byte[] ByteArray;
-                    // Everything added since construction is sent; the list is never cleared here,
-                    // so calling Insert twice sends the same records twice.
+                    // Everything added since the last successful insert is sent; the list is
+                    // cleared below once the insert succeeds, so no record is sent twice.
                     ByteArray = utl.GetByteArrayFromObject(this.llEntityPChild_List);
                     bool openStatus = DataBase.SetConnection(remoteClient, bll_UtilFunction.ClientDBName);
                     result = dlObj.InsertGST_CMP08(remoteClient, ByteArray, out webexception);
+                    if (result)
+                    {
+                        this.llEntityPChild_List.Clear();
+                    }
                     DataBase.ReleaseConnection(remoteClient);
                     break;
                 }
@@ -94,7 +98,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.InsertChallan);
+                    dr = utl.ShowExceptionBox(this, ex, StringAlreadyUse.InsertChallan);
                 }
             } while (dr == DialogResult.Retry);
             return result;
@@ -139,7 +143,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
                 }
             } while (dr == DialogResult.Retry);
             return result;
