@@ -64,6 +64,10 @@ namespace GSTBLL
                     this.Connect(bll_UtilFunction.ClientDBName);
                     GST_ChallanDetails_DALC objdalc = new GST_ChallanDetails_DALC();
                     flag = objdalc.InsertChallan(remoteClient,XmlController,out webexception);
+                    if (flag)
+                    {
+                        Listchallan.Clear();
+                    }
 
                     this.CloseConnection(remoteClient);
                     break;
@@ -128,8 +132,8 @@ namespace GSTBLL
             return flag;
         }
         /// <summary>
-        /// Returns null if no attempt completes. Here the exception branch keeps the answer only in
-        /// a local, so dialog_result decides whether the call is tried again.
+        /// Returns null if no attempt completes. Here the exception branch stores the dialog's answer
+        /// in dialog_result, so an OK answer runs the call again.
         /// </summary>
         public DataSet GetChallanData(out BrasatiaException webexception)
         {
@@ -160,7 +164,7 @@ namespace GSTBLL
                 }
                 catch (Exception e)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(e, Get_Local_Resource(13707));
+                    dialog_result = this.Standard_Exception_Exit_Retry(e, Get_Local_Resource(13707));
                 }
             } while (dialog_result == DialogResult.OK);
             return ds;
