@@ -82,6 +82,10 @@ namespace GSTBLL
                     // The connection is released only on this success path; when the call throws,
                     // ReleaseConnection is not reached.
                     result = dlObj.AddUpdateChallanTaxPaid(remoteClient, ByteArray, out webexception);
+                    if (result)
+                    {
+                        entPChild_List.Clear();
+                    }
                     DataBase.ReleaseConnection(remoteClient);
                     break;
                 }
@@ -103,9 +107,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Other exceptions are shown to the user; dr keeps the value from an earlier
-                    // socket failure, so the loop repeats only if that value was Retry.
+                    // Other exceptions are shown to the user and end the loop without a retry.
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.InsertSarvice);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return result;
@@ -142,6 +146,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.InsertSarvice);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return result;
@@ -178,6 +183,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
