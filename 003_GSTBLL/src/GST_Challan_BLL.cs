@@ -103,9 +103,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Non-socket errors are shown and not retried unless dr is still Retry from an
-                    // earlier socket failure.
+                    // Non-socket errors are shown and not retried.
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.InsertChallan);
+                    dr = DialogResult.Ignore;
                 }
 
             } while (dr == DialogResult.Retry);
@@ -150,6 +150,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.AdjustmentUpDateService);
+                    dr = DialogResult.Ignore;
                 }
 
             } while (dr == DialogResult.Retry);
@@ -203,6 +204,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.DeleteService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return result;
@@ -242,6 +244,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
@@ -284,6 +287,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
@@ -321,6 +325,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
@@ -357,6 +362,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
