@@ -142,6 +142,10 @@ namespace GSTBLL
                     // The same call serves both insert and update; the data layer decides which
                     // one applies.
                     result = dlObj.AddUpdateCompany(remoteClient, ByteArray, out webexception);
+                    if (result)
+                    {
+                        llEntityPChild_List.Clear();
+                    }
                     DataBase.ReleaseConnection(remoteClient);
                     break;
                 }
@@ -163,6 +167,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.InsertSarvice);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return result;
@@ -204,6 +209,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return result;
@@ -243,6 +249,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return result;
@@ -283,6 +290,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
@@ -321,6 +329,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
@@ -359,6 +368,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
@@ -400,6 +410,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
@@ -440,6 +451,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return asseseeused;
@@ -480,6 +492,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return result;
