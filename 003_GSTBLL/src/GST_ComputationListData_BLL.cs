@@ -91,6 +91,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.InsertAssignService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return result;
@@ -137,6 +138,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult d = utl.ShowExceptionBox(this, ex, StringAlreadyUse.SelectService);
+                    dr = DialogResult.Ignore;
                 }
             } while (dr == DialogResult.Retry);
             return dt;
