@@ -93,10 +93,15 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     byte[] viewStateByteArray = MethodUtil.GetRequestParam<List<EntityPChild>>(ParentList_GST_CreditDestributionRegister);
 
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                     result = GST_CreditDistributionMaster_DALC.InsertCreditDistributionRegister(remoteClient, viewStateByteArray, out webexception);
+                    if (result)
+                    {
+                        ParentList_GST_CreditDestributionRegister.Clear();
+                    }
                     DataBaseConnectionManager.CloseConnection(remoteClient);
                 }
                 catch (SocketException socketException)
@@ -133,6 +138,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_CreditDistributionMaster_DALC.GetCreditDistributionData(remoteClient, CrDistributionMasterId, AssesseeId, PremiseId, out webexception);
@@ -168,6 +174,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_CreditDistributionMaster_DALC.DeleteCreditDistributionChildData(remoteClient, CrDistributionMasterId, out webexception);
@@ -203,6 +210,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                     result = GST_CreditDistributionMaster_DALC.IsISDMasterUsed(remoteClient, MasterId, out webexception);
                     DataBaseConnectionManager.CloseConnection(remoteClient);
