@@ -23,8 +23,8 @@ namespace GSTBLL
         /// </summary>
         private List<EntityPChild> lstLines;
         /// <summary>
-        /// Kept between calls; a Retry left over from an earlier failure can make a later general
-        /// error loop again.
+        /// Kept between calls; a general error sets it to Abort, so a Retry left over from an
+        /// earlier failure does not make that error loop again.
         /// </summary>
         private DialogResult myresult;
         private EntityPChild objParRow;
@@ -108,6 +108,7 @@ namespace GSTBLL
                 {
                     // Its return value is dropped, so this path never asks for a retry by itself.
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: DeleteCreditDebitNoteRegister | Row no : 186");
+                    this.myresult = DialogResult.Abort;
                     continue;
                 }
                 // Only a clean pass through the try block gets here.
@@ -148,6 +149,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetCFSData | Row no : 447");
+                    this.myresult = DialogResult.Abort;
                     continue;
                 }
                 break;
@@ -188,6 +190,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetGSTR2ADbCrList | Row no : 403");
+                    this.myresult = DialogResult.Abort;
                     continue;
                 }
                 break;
@@ -227,6 +230,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetGSTR2ADbCrListForApproval | Row no : 377");
+                    this.myresult = DialogResult.Abort;
                     continue;
                 }
                 break;
@@ -263,6 +267,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetGSTR2ASettledNotes | Row no : 426");
+                    this.myresult = DialogResult.Abort;
                     continue;
                 }
                 break;
@@ -303,6 +308,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetPurchageDrCrData | Row no : 364");
+                    this.myresult = DialogResult.Abort;
                     continue;
                 }
                 break;
@@ -344,6 +350,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: InsertDbCrPurchaseRegister | Row no : 176");
+                    this.myresult = DialogResult.Abort;
                     continue;
                 }
                 break;
@@ -384,6 +391,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: UpdateDbCrPurchaseRegister | Row no : 376");
+                    this.myresult = DialogResult.Abort;
                     continue;
                 }
                 break;
