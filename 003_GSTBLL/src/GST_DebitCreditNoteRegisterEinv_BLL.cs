@@ -74,13 +74,15 @@ namespace GSTBLL
 
 
         /// <summary>
-        /// Returns true unless the service reports otherwise. If every attempt ends in a non-socket
-        /// exception, the default true is still what gets returned.
+        /// Returns true unless the service reports otherwise. A non-socket exception, or a socket
+        /// failure that is not retried, makes it return false.
         /// </summary>
         public bool InsertDrCrNoteEinv(out WebtelException.WebtelException webexception)
         {
             bool blSaved = true;//default true
             webexception = new  WebtelException.WebtelException();
+            // startIndex is kept outside the retry loop so a retry resumes after the batches already sent.
+            int startIndex = 0;
             do
             {
                 try
@@ -92,15 +94,14 @@ namespace GSTBLL
                 if (ApplicationContext.DalcType == EnumDALCType.GM_WCF)
                 {
                     bool resutlConStat = GM_Remoting_Connection(remoteClient, ClientDBName);
-                    int startIndex = 0;
                     int recCount = 0;
                     int maxRecb = ApplicationContext.BatchSize;
 
                     // Batches hold at most ApplicationContext.BatchSize records. For example, with
                     // 25 records and a batch size of 10, the calls take 10, 10 and 5 records from
-                    // start indexes 0, 10 and 20, and the fourth pass breaks out. Only the result
-                    // of the last batch is kept in blSaved.
-                    for (int I = 0; I < GST_DebitCreditNoteRegisterEinv_List.Count; I++)
+                    // start indexes 0, 10 and 20, and the fourth pass breaks out. A failed batch
+                    // ends the loop, so blSaved and webexception describe the last batch sent.
+                    for (int I = (startIndex + maxRecb - 1) / maxRecb; I < GST_DebitCreditNoteRegisterEinv_List.Count; I++)
                     {
                         // The loop variable counts batches, not records, so I * maxRecb is the
                         // number of records already sent.
@@ -118,6 +119,8 @@ namespace GSTBLL
 
                         }
                         blSaved = remoteClient.InsertDrCrEinv(CdParam.GetRecs(GST_DebitCreditNoteRegisterEinv_List, startIndex, recCount), out webexception);
+                        if (!blSaved)
+                            break;
 
                         startIndex = startIndex + recCount;
 
@@ -137,6 +140,10 @@ namespace GSTBLL
                     bool resutlConStat = GM_Remoting_Connection(remoteClient, ClientDBName);
                     blSaved = remoteClient.InsertDrCrEinv(execParam, out webexception);
                 }
+                    if (blSaved)
+                    {
+                        GST_DebitCreditNoteRegisterEinv_List.Clear();
+                    }
                     // The break ends the retry loop after a successful call. Without it, a Retry
                     // value left over in dlgResult would run the save again.
                     remoteClient.Disconnect();
@@ -158,14 +165,17 @@ namespace GSTBLL
                 }
                 else
                 {
+                    blSaved = false;
                     base.CloseWindow(this); //Close current window
                 }
             }
             #endregion
             catch (Exception exc)
             {
-                // A non-socket exception is shown to the user and not rethrown. The loop repeats
-                // only if dlgResult still holds Retry from an earlier socket failure.
+                // A non-socket exception is shown to the user and not rethrown. The save is
+                // reported as failed and the loop ends.
+                blSaved = false;
+                dlgResult = System.Windows.Forms.DialogResult.None;
                 System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_DebitCreditNoteRegisterEinv_BLL [InsertDebitCreditNoteAmt]");
             }
             }
@@ -210,6 +220,7 @@ namespace GSTBLL
             #endregion
             catch (Exception exc)
             {
+                dlgResult = System.Windows.Forms.DialogResult.None;
                 System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_DebitCreditNoteRegisterEinv_BLL [GetInvoiceList]");
             }
             }
@@ -256,6 +267,7 @@ namespace GSTBLL
             #endregion
             catch (Exception exc)
             {
+                dlgResult = System.Windows.Forms.DialogResult.None;
                 System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_DebitCreditNoteRegisterEinv_BLL [GetDebitCreditNoteMaster]");
             }
             }
