@@ -128,6 +128,8 @@ namespace GSTBLL
         {
             bool result = false;
             webexception = BrasatiaException.BrasatiaException.GetInitObject();
+            // index is kept outside the retry loop so a retry resumes after the batches already sent.
+            int index = 0;
 
             // The loop runs again only when the error dialog returned Retry. Any other answer, or
             // success, ends it after one pass.
@@ -135,19 +137,19 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     // Async path: the list is sent in slices of at most 500 records, so no single
                     // call carries the whole register.
                     if (StringUtil.EqulsIgnoreType(RequestSourceType, ApplicationConstant.REQUEST_TYPE_ASYNC))
                     {
                         bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
-                        int index = 0;
                         int segment = 0;
                         int range = 500;
                         // The loop variable counts batches, not records. Once the remaining count
                         // reaches zero or less, the loop breaks. With 1200 records the batches are
                         // 500, 500 and 200, and then i=3 leaves -300 and the loop stops.
-                        for (int i = 0; i < ParentList_GST_DebitCreditNoteRegister.Count; i++)
+                        for (int i = (index + range - 1) / range; i < ParentList_GST_DebitCreditNoteRegister.Count; i++)
                         {
                             // Remaining records = Count - i*500. A full batch is sent while more
                             // than 500 remain; otherwise only the remainder is sent.
@@ -159,10 +161,12 @@ namespace GSTBLL
                                 else
                                     break;
 
-                            // The batch starts at index and holds segment records. result is
-                            // overwritten on each pass, so after the loop it holds the outcome of
-                            // the last batch.
+                            // The batch starts at index and holds segment records. The loop stops
+                            // at the first batch that fails, so result and webexception describe
+                            // that batch.
                             result = GST_DebitCreditNoteRegister_DALC.InsertDebitCreditRegister(remoteClient, SerializationUtil.GetList(ParentList_GST_DebitCreditNoteRegister, index, segment), out webexception);
+                            if (!result)
+                                break;
                             // Moves the start of the next slice past the records already sent.
                             index += segment;
                         }
@@ -227,6 +231,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
 
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
@@ -266,6 +271,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDrCrData(remoteClient, InvoiceId, out webexception);
@@ -302,6 +308,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     result = GST_DebitCreditNoteRegister_DALC.IfNoteExist(remoteClient, NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, noteFyear, out webexception);
@@ -338,6 +345,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     result = GST_DebitCreditNoteRegister_DALC.DeleteNoteById(remoteClient, NoteId, out webexception);
@@ -374,6 +382,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDrCrList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
@@ -409,6 +418,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDrCrListByNoteNum(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, NoteNum, out webexception);
@@ -444,6 +454,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDrCrListYearly(remoteClient, AssesseeId, PremiseId, Fyear, out webexception);
@@ -480,6 +491,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDbCrList(remoteClient, AssesseeId, PremiseId, Fyear, out webexception);
@@ -516,6 +528,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     byte[] viewStateByteArray = MethodUtil.GetRequestParam<List<EntityPChild>>(ParentList_GST_DebitCreditNoteRegister);
 
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
@@ -554,6 +567,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDrCrData_dup(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
@@ -589,6 +603,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
@@ -625,6 +640,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     // If the data-layer call throws, source stays null and no conversion runs.
@@ -662,6 +678,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDataByNoteNum(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, InvFyear, InvMonth, out webexception, noteid);                  
@@ -698,6 +715,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     result = GST_DebitCreditNoteRegister_DALC.IsNoteNumExistAmmended(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, NtType, noteId, out webexception);
@@ -735,6 +753,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = DataSetConversion.GetDataSet(GST_DebitCreditNoteRegister_DALC.GetInvoiceListConsolidateAmended(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception));
@@ -770,6 +789,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDataByNoteNumAmended(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, InvFyear, InvMonth, out webexception, noteid, Org_noteid);
@@ -805,6 +825,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    DialogResult = System.Windows.Forms.DialogResult.None;
                     bool isConnect = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     source = GST_DebitCreditNoteRegister_DALC.GetDataAmmendedListYearly(remoteClient, AssesseeId, PremiseId, Fyear, out webexception);
