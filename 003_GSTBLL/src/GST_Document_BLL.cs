@@ -70,6 +70,10 @@ namespace GSTBLL
 
                 bool resutlConStat = GM_Remoting_Connection(remoteClient, ClientDBName);
                 blSaved = remoteClient.InsertDocument(execParam, out webexception);
+                if (blSaved)
+                {
+                    GST_Document_List.Clear();
+                }
                 remoteClient.Disconnect();
                 break;
             }
@@ -87,6 +91,7 @@ namespace GSTBLL
                 }
                 else
                 {
+                    blSaved = false;
                     base.CloseWindow(this);
 
                 }
@@ -94,6 +99,8 @@ namespace GSTBLL
             #endregion  
             catch (Exception exc)
             {
+                blSaved = false;
+                dlgResult = System.Windows.Forms.DialogResult.None;
                 System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_Document_BLL [InsertDocument]");
             }
             }
@@ -137,6 +144,7 @@ namespace GSTBLL
             #endregion  
             catch (Exception exc)
             {
+                dlgResult = System.Windows.Forms.DialogResult.None;
                 System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_Document_BLL [GetDocumentByDocId]");
             }
             }
@@ -180,6 +188,7 @@ namespace GSTBLL
             #endregion  
             catch (Exception exc)
             {
+                dlgResult = System.Windows.Forms.DialogResult.None;
                 System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_Document_BLL [GetDocumentByDocId]");
             }
             }
@@ -200,7 +209,7 @@ namespace GSTBLL
             
             bool resutlConStat = GM_Remoting_Connection(remoteClient, ClientDBName);
             bool Status = remoteClient.Document_DeleteDocumentById(DocId, out webexception);
-            remoteClient = null;
+            remoteClient.Disconnect();
             return Status;
 
 
