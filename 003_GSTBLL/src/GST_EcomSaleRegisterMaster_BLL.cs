@@ -85,6 +85,10 @@ namespace GSTBLL
 
                     bool resutlConStat = GM_Remoting_Connection(remoteClient, ClientDBName);
                     blSaved = remoteClient.InsertEcomSaleRegister(execParam, out webexception);
+                    if (blSaved)
+                    {
+                        GST_EcomSaleRegister_List.Clear();
+                    }
                     remoteClient.Disconnect();
                     break;
                 }
@@ -102,6 +106,7 @@ namespace GSTBLL
                     }
                     else
                     {
+                        blSaved = false;
                         base.CloseWindow(this);
 
                     }
@@ -109,6 +114,8 @@ namespace GSTBLL
                 #endregion  
                 catch (Exception exc)
                 {
+                    blSaved = false;
+                    dlgResult = System.Windows.Forms.DialogResult.None;
                     System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_EcomSaleRegisterMaster_BLL [InsertEcomSaleRegister]");
                 }
             }
@@ -152,6 +159,7 @@ namespace GSTBLL
                 #endregion  
                 catch (Exception exc)
                 {
+                    dlgResult = System.Windows.Forms.DialogResult.None;
                     System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_EcomSaleRegisterMaster_BLL [GetEcomSaleData]");
                 }
             }
