@@ -24,7 +24,8 @@ namespace GSTBLL
 
         /// <summary>
         /// Completes a whole record in one call: copy the data, queue the parent, then reset both
-        /// objects. The list grows with each call, so a save sends every design added so far.
+        /// objects. The list grows with each call until a save succeeds, so a save sends every
+        /// design added since the last successful save.
         /// </summary>
         public void Add_EwayConsMaster()
         {
@@ -35,8 +36,8 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Returns true unless the service reports a failure. A non-socket exception leaves the
-        /// result true.
+        /// Returns true unless the service reports a failure, a connection error ends the save or a
+        /// non-socket exception stops it.
         /// </summary>
         public bool Insert_EmailDesign_BLL(ref WebtelException.WebtelException webex)
         {
@@ -50,6 +51,10 @@ namespace GSTBLL
 
                     bool resutlConStat = GM_Remoting_Connection(remoteClient, ClientDBName);
                     blSaved = remoteClient.Insert_EmailDesign_DAL(execParam, out webex);
+                    if (blSaved)
+                    {
+                        Child_List.Clear();
+                    }
                     remoteClient.Disconnect();
                     break;
                 }
@@ -58,6 +63,7 @@ namespace GSTBLL
             {
 
                 dlgResult = base.GetGetDialogResult(this);
+                blSaved = false;
                 if (dlgResult == System.Windows.Forms.DialogResult.No)
                 {
                     dlgResult = System.Windows.Forms.DialogResult.Retry;
@@ -72,7 +78,9 @@ namespace GSTBLL
             #endregion  
                 catch (Exception exc)
                 {
+                    blSaved = false;
                     System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_EmailDesign_BLL [Insert_EmailDesign_BLL]");
+                    dlgResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dlgResult == System.Windows.Forms.DialogResult.Retry);
@@ -122,6 +130,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_EmailDesign_BLL [Get_EmailDoc]");
+                    dlgResult = System.Windows.Forms.DialogResult.None;
                 }
             }
             while (dlgResult == System.Windows.Forms.DialogResult.Retry);
