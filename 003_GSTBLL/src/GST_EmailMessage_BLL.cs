@@ -65,6 +65,7 @@ namespace GSTBLL
                     }
                     else
                     {
+                        blSaved = false;
                         base.CloseWindow(this);
 
                     }
@@ -73,6 +74,8 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
 
+                    blSaved = false;
+                    dlgResult = System.Windows.Forms.DialogResult.None;
                     System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_EmailMessage_BLL [Insert_EmailMessage_BLL]");
                     
                 }
@@ -112,6 +115,7 @@ namespace GSTBLL
                     }
                     else
                     {
+                        Status = false;
                         base.CloseWindow(this);
 
                     }
@@ -120,6 +124,8 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
 
+                    Status = false;
+                    dlgResult = System.Windows.Forms.DialogResult.None;
                     System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_EmailMessage_BLL [Insert_EmailMessage_BLL]");
 
                 }
