@@ -59,6 +59,10 @@ namespace GSTBLL
 
                     bool resutlConStat = GM_Remoting_Connection(remoteClient, ClientDBName);
                     blSaved = remoteClient.Insert_ErpComapny(execParam, out webexception);
+                    if (blSaved)
+                    {
+                        GST_ErpCompany_List.Clear();
+                    }
                     remoteClient.Disconnect();
                     break;
                 }
@@ -75,6 +79,7 @@ namespace GSTBLL
                     }
                     else
                     {
+                        blSaved = false;
                         base.CloseWindow(this);
 
                     }
@@ -82,6 +87,8 @@ namespace GSTBLL
                 #endregion
                 catch (Exception exc)
                 {
+                    blSaved = false;
+                    dlgResult = System.Windows.Forms.DialogResult.None;
                     System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_ErpCompany_BLL [Insert]");
                 }
             }
@@ -131,6 +138,7 @@ namespace GSTBLL
                 #endregion
                 catch (Exception exc)
                 {
+                    dlgResult = System.Windows.Forms.DialogResult.None;
                     System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_ErpCompany_BLL [GetAllErpCompanyList]");
 
                 }
@@ -180,6 +188,7 @@ namespace GSTBLL
             #endregion
             catch (Exception exc)
             {
+                dlgResult = System.Windows.Forms.DialogResult.None;
                 System.Windows.Forms.DialogResult msgResult = GSTUtility.ZetaMessageBox.Show(this, exc, "GST_ErpCompany_BLL [GetAllErpCompanyListByPremiseID]");
                 
 

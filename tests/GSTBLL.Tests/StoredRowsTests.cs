@@ -105,6 +105,29 @@ namespace GSTBLL.Tests
         }
 
         [Fact]
+        public void ERP_company_save_that_the_server_does_not_make_answers_false()
+        {
+            GST_ErpCompany_BLL companies = new GST_ErpCompany_BLL();
+            companies.AddDataToErpCompany_List();
+            WebtelException.WebtelException failure;
+
+            // The server's entity save stops at BaseDALC's write path (hidden strings); the client shows the
+            // error, which is closed as it opens.
+            Assert.False(Within(() =>
+            {
+                Application.Idle += CloseMessages;
+                try
+                {
+                    return companies.Insert(out failure);
+                }
+                finally
+                {
+                    Application.Idle -= CloseMessages;
+                }
+            }));
+        }
+
+        [Fact]
         public void Challan_tax_paid_delete_removes_that_row()
         {
             long paid = OnTestDatabase("insert into gst_challantaxpaid (challanId) values (1)");
