@@ -127,9 +127,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Other exceptions are logged here. The loop then tests dg_error, which only a
-                    // socket failure sets, and res stays false.
+                    // Other exceptions are logged here. dg_error is then cleared, so the loop ends
+                    // and res stays false.
                     DialogResult dr = Utility.UtilFunctions.LogException(this, ex, "Exception in Insert");
+                    dg_error = DialogResult.None;
 
                 }
             } while (dg_error == DialogResult.Retry);
@@ -167,6 +168,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.LogException(this, ex, "Exception in Insert");
+                    dg_error = DialogResult.None;
 
                 }
             } while (dg_error == DialogResult.Retry);
@@ -209,6 +211,7 @@ namespace GSTBLL
                     // BLLexHandler is used here instead of LogException. The returned DataSet
                     // stays empty.
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -248,13 +251,14 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
         }
         /// <summary>
         /// Reads the saved portal login for a premise. There is no retry loop here: if the user
-        /// picks OK, dg_error becomes Retry but the method still returns.
+        /// picks OK, the method still returns.
         /// </summary>
         public DataSet CheckUseridAndPasswordOFEwayBill(long AssesseeId, long PremiseId, out WebtelException.WebtelException webexception)
         {
@@ -274,9 +278,9 @@ namespace GSTBLL
                 dg_error = Utility.UtilFunctions.BLLerrReport(this);
                 if (dg_error == DialogResult.OK)
                 {
-                    // The Retry value left in dg_error is still set when the next looping method
-                    // on this instance tests its condition.
-                    dg_error = DialogResult.Retry;
+                    // No loop runs here, so no Retry value is left for the next looping method
+                    // on this instance to test.
+                    dg_error = DialogResult.None;
                 }
                 else
                 {
@@ -324,6 +328,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -363,6 +368,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -401,6 +407,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -436,6 +443,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -472,6 +480,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.LogException(this, ex, "Exception in Delete");
+                    dg_error = DialogResult.None;
 
                 }
             } while (dg_error == DialogResult.Retry);
@@ -549,6 +558,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.LogException(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
 
                 }
             } while (dg_error == DialogResult.Retry);
