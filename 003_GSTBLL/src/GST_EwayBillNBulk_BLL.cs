@@ -87,8 +87,7 @@ namespace GSTBLL
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
-                    // OK means retry. Any other answer closes this object, and the loop ends
-                    // unless dg_error already held Retry.
+                    // OK means retry. Any other answer closes this object and ends the loop.
                     dg_error = Utility.UtilFunctions.BLLerrReport(this);
                     if (dg_error == DialogResult.OK)
                     {
@@ -101,9 +100,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Logged exceptions leave res false. The loop condition then depends on the
-                    // current value of dg_error.
+                    // Logged exceptions leave res false and end the loop.
                     DialogResult dr = Utility.UtilFunctions.LogException(this, ex, "Exception in Insert");
+                    dg_error = DialogResult.None;
 
                 }
             } while (dg_error == DialogResult.Retry);
@@ -141,6 +140,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.LogException(this, ex, "Exception in Insert");
+                    dg_error = DialogResult.None;
 
                 }
             } while (dg_error == DialogResult.Retry);
@@ -181,6 +181,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -220,14 +221,15 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
         }
 
         /// <summary>
-        /// Runs once, with no retry loop. A socket failure only sets dg_error and the method
-        /// returns the empty DataSet.
+        /// Runs once, with no retry loop. A socket failure returns the empty DataSet and leaves no
+        /// Retry value in dg_error.
         /// </summary>
         public DataSet CheckUseridAndPasswordOFEwayBill(long AssesseeId, long PremiseId, out WebtelException.WebtelException webexception)
         {
@@ -247,7 +249,7 @@ namespace GSTBLL
                 dg_error = Utility.UtilFunctions.BLLerrReport(this);
                 if (dg_error == DialogResult.OK)
                 {
-                    dg_error = DialogResult.Retry;
+                    dg_error = DialogResult.None;
                 }
                 else
                 {
@@ -295,6 +297,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -335,6 +338,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -375,6 +379,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -413,6 +418,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -451,6 +457,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -486,6 +493,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.BLLexHandler(this, ex, "Exception in Searching Details");
+                    dg_error = DialogResult.None;
                 }
             } while (dg_error == DialogResult.Retry);
             return ds;
@@ -521,6 +529,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = Utility.UtilFunctions.LogException(this, ex, "Exception in Delete");
+                    dg_error = DialogResult.None;
 
                 }
             } while (dg_error == DialogResult.Retry);
@@ -588,9 +597,9 @@ namespace GSTBLL
                 dg_error = Utility.UtilFunctions.BLLerrReport(this);
                 if (dg_error == DialogResult.OK)
                 {
-                    // This Retry value stays in dg_error and is seen by the next looping call on
+                    // This method does not loop, so no Retry value is kept for later calls on
                     // the same instance.
-                    dg_error = DialogResult.Retry;
+                    dg_error = DialogResult.None;
                 }
                 else
                 {
