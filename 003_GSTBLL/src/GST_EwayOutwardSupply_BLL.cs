@@ -179,6 +179,7 @@ namespace GSTBLL
                     // Other exceptions are shown to the user and are not retried by this branch.
                     // The returned dialog result is not used.
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
+                    retException = DialogResult.None;
                 }
             } while (retException == DialogResult.Retry);
             // False when no call completed.
@@ -197,6 +198,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    retException = DialogResult.None;
                     byte[] param = objmemstream.ConvertToByteArray(ptlist);
                     bool result = f.ConnectDataBase(remoteClient, ClientDBName);
                     blnSuccess = objBLmobj.ExecuteMethod(remoteClient, param, ref webexception);
@@ -239,6 +241,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    retException = DialogResult.None;
                     bool result = f.ConnectDataBase(remoteClient, ClientDBName);
 
                     ds = GBLobj.ExecuteMethod(remoteClient, _AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
@@ -282,6 +285,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    retException = DialogResult.None;
                     bool result = f.ConnectDataBase(remoteClient, ClientDBName);
 
                     ds = GBLMonthlyobj.ExecuteMethod(remoteClient, _AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
