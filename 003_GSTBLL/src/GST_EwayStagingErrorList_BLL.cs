@@ -23,8 +23,8 @@ namespace GSTBLL
         /// </summary>
         private DialogResult retException;
         /// <summary>
-        /// Batch of staged e-way bill children that UpdateEwaybill sends as a whole. Nothing here
-        /// removes entries after a send.
+        /// Batch of staged e-way bill children that UpdateEwaybill sends as a whole. A successful
+        /// send clears it.
         /// </summary>
         List<EntityPChild> ptlist;
         EntityPChild ptchild;
@@ -112,6 +112,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -152,6 +153,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -219,6 +221,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -260,6 +263,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -316,6 +320,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -358,6 +363,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -414,6 +420,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -464,6 +471,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -488,6 +496,10 @@ namespace GSTBLL
                     bool result = f.ConnectDataBase(remoteClient, ClientDBName);
 
                     blnSuccess = upd_ewaystgtempobj.ExecuteMethod(remoteClient, ref webexception, param);
+                    if (blnSuccess)
+                    {
+                        ptlist.Clear();
+                    }
 
                     objDAL.DisposeConnection(remoteClient);
 
@@ -507,6 +519,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -550,6 +563,7 @@ namespace GSTBLL
             }
             catch (Exception exp)
             {
+                retException = DialogResult.None;
                 DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
             }
 
