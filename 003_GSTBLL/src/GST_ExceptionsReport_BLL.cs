@@ -91,6 +91,10 @@ namespace GSTBLL
                 byte[] param = objmemstream.ConvertToByteArray(ptlist);
                 bool result = f.ConnectDataBase(remoteClient, ClientDBName);
                 blnSuccess = objExcepReportDALC.SaveData(remoteClient, param, ref webexception);
+                if (blnSuccess)
+                {
+                    ptlist.Clear();
+                }
 
                 objDAL.DisposeConnection(remoteClient);
 
@@ -110,6 +114,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
@@ -153,6 +158,7 @@ namespace GSTBLL
                 }
                 catch (Exception exp)
                 {
+                    retException = DialogResult.None;
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
                 }
 
