@@ -92,6 +92,10 @@ namespace GSTBLL
                     bool result = f.ConnectDataBase(remoteClient, ClientDBName);
 
                     blnSuccess = expensereportdallc.UpdateStoreProc(remoteClient, param, ref webexception);
+                    if (blnSuccess)
+                    {
+                        ptlist.Clear();
+                    }
 
                     objDAL.DisposeConnection(remoteClient);
                     break;
@@ -111,6 +115,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
+                    retException = DialogResult.None;
                 }
             } while (retException == DialogResult.Retry);
             return blnSuccess;
@@ -153,6 +158,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult result = genericException.ShowException(this, exp, CommonData.ApplicationName);
+                    retException = DialogResult.None;
                 }
             } while (retException == DialogResult.Retry);
             return ds;
