@@ -49,8 +49,8 @@ namespace GSTBLL
         public void AddGst_GSTR8Record()
         {
             this.lstEPC.Add(this.ObjEPC);
-            // The list is not cleared after an insert, so records queued earlier are sent again by
-            // the next InsertGSTR8.
+            // The list is cleared after a successful insert, so records queued earlier are not sent
+            // again by the next InsertGSTR8.
             this.ObjEPC = EntityPChild_Factory.CreateEntityPChild();
         }
         /// <summary>
@@ -69,6 +69,10 @@ namespace GSTBLL
                     byte[] b64Xml = Util.SerializeEntityPChild(this.lstEPC);
                     bool BaseConnection = SetBaseConnectompen(remoteClient, ClientDBName);
                     Status = clsGst_GSTR8.InsertGST_GSTR8(remoteClient, b64Xml, out webexception);
+                    if (Status)
+                    {
+                        this.lstEPC.Clear();
+                    }
                     OpenBaseConn(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException e)
@@ -87,9 +91,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Leaves result unchanged, so the loop repeats only if an earlier socket
-                    // dialog left it at Retry.
+                    // Sets result to No, so the loop does not repeat after a non-socket exception.
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.No;
                     continue;
                 }
                 break;
@@ -129,6 +133,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.No;
                     continue;
                 }
                 break;
