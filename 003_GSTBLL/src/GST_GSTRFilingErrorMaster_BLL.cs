@@ -58,8 +58,9 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Call after the master and all its error entries are attached. The list is never cleared,
-        /// so each insert sends every record queued so far.
+        /// Call after the master and all its error entries are attached. The list is cleared after
+        /// a successful insert, so each insert sends every record queued since the last successful
+        /// one.
         /// </summary>
         public void AddObjEPC_TolstEPC()
         {
@@ -83,6 +84,10 @@ namespace GSTBLL
                     byte[] b64Xml = Util.SerializeEntityPChild(this.lstEPC);
                     bool BaseConnection = SetBaseConnectompen(remoteClient, ClientDBName);
                     Status = clsGst_GSTRFilingErrorMaster.InsertGST_GSTRFilingErrorMaster(remoteClient, b64Xml, out webexception);
+                    if (Status)
+                    {
+                        this.lstEPC.Clear();
+                    }
                     OpenBaseConn(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException e)
@@ -101,9 +106,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Result is not changed here, so this path loops again only if it still holds
-                    // Retry.
+                    // The message has only an OK button; its answer is kept in result, so this path
+                    // ends the loop.
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = ret_result;
                     continue;
                 }
                 break;
@@ -143,6 +149,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = ret_result;
                     continue;
                 }
                 break;
