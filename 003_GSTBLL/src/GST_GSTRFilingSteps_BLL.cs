@@ -93,6 +93,10 @@ namespace GSTBLL
                     byte[] buffer = Multiplicites.GetByteWith1PlusNchildMultiple(lstEPC);
                     bool createconn = Databaseprocess.checktransactionDB(remoteClient, ClientDBName);
                     status = GST_GSTRFilingSteps_DAL.InsertGST_GSTRFilingSteps(remoteClient, buffer, out webexception);
+                    if (status)
+                    {
+                        lstEPC.Clear();
+                    }
                     // Commits only after the insert returns. An exception from the insert skips
                     // the commit and goes to the handlers below.
                     Databaseprocess.commitAllDB(remoteClient);
@@ -111,7 +115,7 @@ namespace GSTBLL
                     else
                     {
                         // Any answer other than Retry goes to the transaction handler, and the
-                        // loop ends unless dr is still Yes.
+                        // loop ends.
                         Databaseprocess.ShowTransactionBll(this);
                     }
                 }
@@ -120,6 +124,7 @@ namespace GSTBLL
                     // Errors other than socket failures are reported but not retried here. The
                     // string only labels the report.
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_GSTRFilingSteps_BLL.cs-InsertGST_GSTRFilingSteps-L-95");
+                    break;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
             return status;
@@ -157,6 +162,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_GSTRFilingSteps_BLL.cs-GetGST_GSTFillingStep-L-137");
+                    break;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -195,6 +201,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_GSTRFilingSteps_BLL.cs-GetGST_GSTFillingStepALL-L-137");
+                    break;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -259,6 +266,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_GSTRFilingSteps_BLL.cs-GetGST_GSTFillingStepall-L-247");
+                    break;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -298,6 +306,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_GSTRFilingSteps_BLL.cs-GetGST_GSTFillingStepallQtrly-L-291");
+                    break;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -336,6 +345,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_GSTRFilingSteps_BLL.cs-GetGST_GSTFillingStepYearly-L-334");
+                    break;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -373,6 +383,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_GSTRFilingSteps_BLL.cs-GetGST_GSTFillingLastFive-L-334");
+                    break;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
