@@ -74,7 +74,7 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Sends every record queued since construction, since the list is never cleared here.
+        /// Sends every record queued since the last successful insert, which clears the list.
         /// Returns false on failure or after a caught exception.
         /// </summary>
         public bool InsertGST_GstRegistration(out WebtelException.WebtelException webexception)
@@ -89,6 +89,10 @@ namespace GSTBLL
                     byte[] b64Xml = Util.SerializeEntityPChild(this.lstEPC);
                     bool BaseConnection = SetBaseConnectompen(remoteClient, ClientDBName);
                     Status = clsGST_GstRegistration.InsertGST_GstRegistration(remoteClient, b64Xml, out webexception);
+                    if (Status)
+                    {
+                        this.lstEPC.Clear();
+                    }
                     OpenBaseConn(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException e)
@@ -107,9 +111,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Does not set result, so this path loops again only when result still holds
-                    // Retry from an earlier dialog.
+                    // Sets result to No so this path ends the loop after the message is shown.
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.No;
                     continue;
                 }
                 break;
@@ -157,6 +161,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.No;
                     continue;
                 }
                 break;
