@@ -52,8 +52,8 @@ namespace GSTBLL
             this.Gstr7Data = Gst_GSTR7_Factory.CreateGst_GSTR7();
         }
         /// <summary>
-        /// Queues the pending record and starts a new one. lstEPC is never cleared in this class,
-        /// so each insert sends every record queued since construction.
+        /// Queues the pending record and starts a new one. lstEPC is cleared after a successful
+        /// insert, so records queued earlier are not sent again by the next InsertGSTR7.
         /// </summary>
         public void AddGst_GSTR7Record()
         {
@@ -80,6 +80,10 @@ namespace GSTBLL
                     byte[] b64Xml = Util.SerializeEntityPChild(this.lstEPC);
                     bool BaseConnection = SetBaseConnectompen(remoteClient, ClientDBName);
                     Status = clsGst_GSTR7.InsertGST_GSTR7(remoteClient, b64Xml, out webexception);
+                    if (Status)
+                    {
+                        this.lstEPC.Clear();
+                    }
                     // Reached only when the insert returns without throwing. Any exception skips
                     // this call.
                     OpenBaseConn(remoteClient);
@@ -103,9 +107,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Shows the error but does not change result, so this path repeats only if
-                    // result is already Retry from an earlier socket dialog on this instance.
+                    // Shows the error and sets result to No, so this path always ends the loop.
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.No;
                     continue;
                 }
                 break;
@@ -145,6 +149,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.No;
                     continue;
                 }
                 break;
@@ -185,6 +190,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.No;
                     continue;
                 }
                 break;
