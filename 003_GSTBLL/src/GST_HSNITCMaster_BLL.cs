@@ -80,6 +80,10 @@ namespace GSTBLL
                     byte[] buffer = Multiplicites.GetByteWith1PlusNchildMultiple(lstEPC);
                     bool createconn = Databaseprocess.checktransactionDB(remoteClient, ClientDBName);
                     status = GST_HSNITCMaster_DAL.InsertHSNITCMaster(remoteClient, buffer, out webexception);
+                    if (status)
+                    {
+                        lstEPC.Clear();
+                    }
                     Databaseprocess.commitAllDB(remoteClient);
                     break;
                 }
@@ -99,6 +103,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_HSNITCMaster_BLL.cs-InsertHSNITCMaster-L-83");
+                    dr = System.Windows.Forms.DialogResult.None;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -138,6 +143,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_HSNITCMaster_BLL.cs-GetOpeningStockDetails-L-74");
+                    dr = System.Windows.Forms.DialogResult.None;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
