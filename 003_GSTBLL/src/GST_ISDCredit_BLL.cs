@@ -101,9 +101,8 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // This local hides the field. The loop continues only if the field is still
-                    // Retry.
-                    DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyISDCreditInsertISDCreditReceived);
+                    // The error box offers only OK, so its answer ends the loop.
+                    dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyISDCreditInsertISDCreditReceived);
                     continue;
                 }
                 break;
@@ -147,7 +146,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyISDCreditGetISDCr);
+                    dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyISDCreditGetISDCr);
                     continue;
                 }
                 break;
@@ -190,7 +189,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyISDCreditGetISDCr);
+                    dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyISDCreditGetISDCr);
                     continue;
                 }
                 break;
