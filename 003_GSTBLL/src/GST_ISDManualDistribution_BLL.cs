@@ -94,7 +94,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesGSTISDManualDistributionInsertData);
+                    dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesGSTISDManualDistributionInsertData);
                     continue;
                 }
                 break;
@@ -140,7 +140,7 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesGSTISDManualDistributionGetCurrentMonthData);
+                    dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesGSTISDManualDistributionGetCurrentMonthData);
                     continue;
                 }
                 break;
