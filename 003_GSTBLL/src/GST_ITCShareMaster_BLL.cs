@@ -92,6 +92,9 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    if (DrExRtry != (DialogResult)CommonConstants.BTN_RETRY)
+                        break;
+                    dResultMcount = (DialogResult)CommonConstants.RETRY;
                     continue;
                 }
                 // Reached only when the read did not throw. This ends the loop whatever value
@@ -126,6 +129,10 @@ namespace GSTBLL
                     byte[] lst = ObjCommon.serialize(lstEPC);
                     bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
                     Result = ObjloadCheckBLL.SaveItcSharemasterDetail(remoteClient, lst, out webexception);
+                    if (Result)
+                    {
+                        lstEPC.Clear();
+                    }
                     ObjCommonDb.CloseConnection(remoteClient);
 
                 }
@@ -143,6 +150,9 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_INSRT_ERR);
+                    if (DrExRtry != (DialogResult)CommonConstants.BTN_RETRY)
+                        break;
+                    dResultMcount = (DialogResult)CommonConstants.RETRY;
                     continue;
                 }
                 break;
