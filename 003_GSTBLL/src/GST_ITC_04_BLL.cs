@@ -76,6 +76,10 @@ namespace GSTBLL
                     byte[] lst = ObjCommon.serialize(lstEPC);
                     bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
                     Result = ObjITC_04_DLC.SaveDataToITC_04(remoteClient, lst, out webexception);
+                    if (Result)
+                    {
+                        lstEPC.Clear();
+                    }
                     ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
@@ -94,6 +98,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_INSRT_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -132,6 +137,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -169,6 +175,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -208,6 +215,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -245,6 +253,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
