@@ -62,6 +62,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://WebTravelsNet/BLL/TRN_TransactionHeader_BLL.cs-CompaniesInDBFile-L-142");
+                    dr = System.Windows.Forms.DialogResult.None;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
             return conn_Status;
@@ -101,6 +102,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://WebTravelsNet/BLL/TRN_TransactionHeader_BLL.cs-CompaniesInDBFile-L-142");
+                    dr = System.Windows.Forms.DialogResult.None;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
             return dsPkgData;
