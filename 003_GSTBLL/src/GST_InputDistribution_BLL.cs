@@ -130,6 +130,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_InputDistribution_BLL.cs-GetInvoiceList-L-121");
+                    dr = System.Windows.Forms.DialogResult.No;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -173,6 +174,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_InputDistribution_BLL.cs-InsertDistributionRegister-L-140");
+                    dr = System.Windows.Forms.DialogResult.No;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -212,6 +214,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_InputDistribution_BLL.cs-GetDistributionList-L-181");
+                    dr = System.Windows.Forms.DialogResult.No;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -250,6 +253,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_InputDistribution_BLL.cs-GetDistributionList-L-140");
+                    dr = System.Windows.Forms.DialogResult.No;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -289,6 +293,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_InputDistribution_BLL.cs-GetDrCrList-L-181");
+                    dr = System.Windows.Forms.DialogResult.No;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -327,6 +332,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_InputDistribution_BLL.cs-GetDistributionSummary-L-186");
+                    dr = System.Windows.Forms.DialogResult.No;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -364,6 +370,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_InputDistribution_BLL.cs-GetDataForISDAdjustment-L-800");
+                    dr = System.Windows.Forms.DialogResult.No;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
@@ -401,6 +408,7 @@ namespace GSTBLL
                 catch (Exception exGenaral)
                 {
                     DialogResult ddrrr = ShowInformation.reportGeneralError(this, exGenaral, "GST-C://ClientGST/GSTBLL/GST_InputDistribution_BLL.cs-InvoiceSummary-L-212");
+                    dr = System.Windows.Forms.DialogResult.No;
                 }
             } while (dr == System.Windows.Forms.DialogResult.Yes);
 
