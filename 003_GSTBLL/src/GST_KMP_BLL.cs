@@ -82,6 +82,10 @@ namespace GSTBLL
                     byte[] lst = ObjCommon.serialize(lstEPC);
                     bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
                     Result = ObjKMPDLC.SaveKMPRegisterDetail(remoteClient, lst, out webexception);
+                    if (Result)
+                    {
+                        lstEPC.Clear();
+                    }
                     ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
@@ -97,6 +101,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_INSRT_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -135,6 +140,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -172,6 +178,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -208,6 +215,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -247,6 +255,7 @@ namespace GSTBLL
                 {
                     // Reported with the SALE_UPDATE_ERR message constant, as the code is written.
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.SALE_UPDATE_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -284,6 +293,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.KMP_PAN_EXIST_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
