@@ -49,6 +49,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.USER_ROLE_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -92,6 +93,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.USER_ROLE_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
