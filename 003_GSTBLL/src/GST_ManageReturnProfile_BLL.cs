@@ -62,6 +62,10 @@ namespace GSTBLL
                     byte[] lst = ObjCommon.serialize(lstEPC);
                     bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
                     Result = ObjManage_DB.SaveDataToManageReturnProfile(remoteClient, lst, out webexception);
+                    if (Result)
+                    {
+                        lstEPC.Clear();
+                    }
                     ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
@@ -76,6 +80,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.GST_MASTER_SAVE_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
@@ -113,6 +118,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.LOAD_DATA_ERR);
+                    dResult = new DialogResult();
                     continue;
                 }
                 break;
