@@ -58,15 +58,15 @@ namespace GSTBLL
 
         /// <summary>
         /// Sends every queued row in one compressed payload inside one transaction. If no attempt
-        /// completes, the initial eGST_Transaction.KOD value is returned. The queue is not cleared,
-        /// so a second call sends the same rows again.
+        /// completes, the initial eGST_Transaction.KOD value is returned. The queue is cleared after
+        /// a successful insert, so a second call does not send the same rows again.
         /// </summary>
         public bool Insert(out BrasatiaException.BrasatiaException webexception)
         {
             bool blnRetVal = Convert.ToBoolean(eGST_Transaction.KOD);
             webexception = new BrasatiaException.BrasatiaException();
             // On a network failure the user is asked whether to retry. Any other error is shown in
-            // a message box. In both cases the loop repeats only while dialogResult is Retry.
+            // a message box and ends the loop. The loop repeats only while dialogResult is Retry.
             do
             {
                 try
@@ -78,6 +78,10 @@ namespace GSTBLL
                     bool blnConOpen = GetTransaction(remoteClient, bll_UtilFunction.ClientDBName);
 
                     blnRetVal = GST_MapState_DALC.Insert(remoteClient, CompValue, ref webexception);
+                    if (blnRetVal)
+                    {
+                        List_MapState.Clear();
+                    }
 
                     CommitTransaction(remoteClient);
 
@@ -103,6 +107,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 // Reached only when the commit succeeds, and it ends the loop whatever
@@ -149,6 +154,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
