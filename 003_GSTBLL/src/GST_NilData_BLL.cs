@@ -19,8 +19,8 @@ namespace GSTBLL
     {
         BrasatiaException.BrasatiaException Webtelexception = null;
         /// <summary>
-        /// Kept as a field, so a Retry left from an earlier failure also applies to later loops on
-        /// this instance.
+        /// Kept as a field. Every catch sets it before the loop test, so a value left by an earlier
+        /// call is never read.
         /// </summary>
         DialogResult dialogResult;
 
@@ -60,7 +60,7 @@ namespace GSTBLL
             bool blnRetVal = Convert.ToBoolean(eGST_Transaction.KOD);
             webexception = new BrasatiaException.BrasatiaException();
             // Retry loop: a socket failure asks the user, Yes becomes Retry, and any other choice
-            // goes to HandleSocketException. A general exception only shows its message.
+            // goes to HandleSocketException. A general exception shows its message and ends the loop.
             do
             {
                 try
@@ -93,6 +93,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -135,6 +136,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -176,9 +178,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Other failures are only shown to the user. Unless an earlier socket prompt
-                    // left Retry set, the empty DataSet is returned.
+                    // Other failures are only shown to the user, and the empty DataSet is
+                    // returned.
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
