@@ -87,7 +87,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
-                    continue;
+                    break;
                 }
                 break;
             } while (dialogResult == DialogResult.Retry);
@@ -134,7 +134,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
-                    continue;
+                    break;
                 }
                 break;
             } while (dialogResult == DialogResult.Retry);
@@ -177,7 +177,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
-                    continue;
+                    break;
                 }
                 // Reached only after a successful commit.
                 break;
