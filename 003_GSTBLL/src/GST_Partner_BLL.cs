@@ -55,7 +55,8 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Sends all queued partners at once. The list is kept after the call.
+        /// Sends all queued partners at once. The list is cleared once the insert succeeds and kept
+        /// after a failed call.
         /// </summary>
         public bool Insert(out BrasatiaException.BrasatiaException webexception)
         {
@@ -70,6 +71,10 @@ namespace GSTBLL
                     bool blnConOpen = GetTransaction(remoteClient, bll_UtilFunction.ClientDBName);
 
                     blnRetVal = GST_Partner_DALC.Insert(remoteClient, CompValue, ref webexception);
+                    if (blnRetVal)
+                    {
+                        lstGST_Partner.Clear();
+                    }
 
                     CommitTransaction(remoteClient);
 
@@ -91,6 +96,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -136,6 +142,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -179,6 +186,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -196,9 +204,7 @@ namespace GSTBLL
             DataSet retDataSet = new DataSet();
             bool blnConOpen = GetTransaction(remoteClient, bll_UtilFunction.ClientDBName);
             retDataSet = GST_Partner_DALC.GetGSTPartnerList(remoteClient, AssesseeId, PremiseId, ref webexception);
-            // Clears remoteClient after the read. The next call on this instance gets whatever
-            // GetTransaction does with a null client.
-            remoteClient = null;
+            CommitTransaction(remoteClient);
             return retDataSet;
 
         }
