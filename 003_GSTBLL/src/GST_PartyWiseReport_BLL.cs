@@ -55,8 +55,8 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Sends the queued rows as one compressed payload in one transaction. The queue stays
-        /// filled after the call.
+        /// Sends the queued rows as one compressed payload in one transaction. The queue is cleared
+        /// once the insert succeeds and stays filled after a failed call.
         /// </summary>
         public bool InsertPartyWiseReport(out BrasatiaException.BrasatiaException webexception)
         {
@@ -70,6 +70,10 @@ namespace GSTBLL
                     byte[] CompValue = GSTEntity.EntityPChild.CompressEntity(lstGST_PartyWiseReport);
                     bool blnConOpen = GetTransaction(remoteClient, bll_UtilFunction.ClientDBName);
                     retVal = GST_PartyWiseReport_DALC.InsertPartyWiseReport(remoteClient, CompValue, ref webexception);
+                    if (retVal)
+                    {
+                        lstGST_PartyWiseReport.Clear();
+                    }
                     CommitTransaction(remoteClient);
                 }
                 catch (SocketException)
@@ -89,6 +93,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -131,6 +136,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 // A successful commit always ends the loop, even when dialogResult still holds
