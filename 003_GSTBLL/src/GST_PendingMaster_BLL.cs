@@ -53,7 +53,8 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Inserts all queued master rows in one transaction. The queue is not cleared.
+        /// Inserts all queued master rows in one transaction. The queue is cleared once the insert
+        /// succeeds.
         /// </summary>
         public bool InsertPendingMaster(out BrasatiaException.BrasatiaException webexception)
         {
@@ -66,6 +67,10 @@ namespace GSTBLL
                     byte[] CompValue = GSTEntity.EntityPChild.CompressEntity(lstGST_PendingMaster);
                     bool blnConOpen = GetTransaction(remoteClient, bll_UtilFunction.ClientDBName);
                     retVal = GST_PendingMaster_DALC.InsertPendingMaster(remoteClient, CompValue, ref webexception);
+                    if (retVal)
+                    {
+                        lstGST_PendingMaster.Clear();
+                    }
                     CommitTransaction(remoteClient);
                 }
                 catch (SocketException)
@@ -85,6 +90,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -127,6 +133,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -170,6 +177,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
