@@ -27,8 +27,8 @@ namespace GSTBLL
 		BrasatiaException webexception = null;
 		/// <summary>
 		/// This holds the last answer to the connection prompt and is shared by all methods of this
-		/// instance. The retry loops test it, and other exceptions do not reset it. So whether a
-		/// loop repeats after a non-socket error depends on the value a previous prompt left here.
+		/// instance. The retry loops test it only after a socket error. Any other exception ends
+		/// the loop at once, whatever value a previous prompt left here.
 		/// </summary>
 		DialogResult res;
         /// <summary>
@@ -91,8 +91,8 @@ namespace GSTBLL
         public bool UpdateAPIFlag(long BusinessVerticalId, string APIFlag, string APIENABLEDATE, out BrasatiaException webexception)
         {
             bool result = false;
-            // In a do-while loop, continue jumps straight to the while test. So each catch block
-            // ends the loop unless res holds Retry.
+            // In a do-while loop, continue jumps straight to the while test. So the socket catch
+            // block ends the loop unless res holds Retry, and the other catch block always ends it.
             do
             {
                 // A fresh error object is created on every attempt, so the value returned belongs
@@ -126,7 +126,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(113));
-                    continue;
+                    break;
                 }
                 // This is reached only when the try block finished without throwing, and it ends
                 // the loop.
@@ -186,7 +186,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(90));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -228,7 +228,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(109));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -268,7 +268,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(91));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -306,7 +306,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(91));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -346,7 +346,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(91));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -388,7 +388,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(91));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -428,7 +428,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(91));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -466,7 +466,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(75));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -504,7 +504,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(116));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -543,7 +543,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(117));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -582,7 +582,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(68));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -622,7 +622,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(68));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -660,7 +660,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(91));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -701,7 +701,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(60));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -740,7 +740,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(51));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -786,7 +786,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(40));
-                    continue;
+                    break;
                 }
                 break;
             } while (this.res == DialogResult.Retry);
@@ -826,7 +826,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(40));
-                    continue;
+                    break;
                 }
                 break;
             } while (this.res == DialogResult.Retry);
@@ -866,7 +866,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(40));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -906,7 +906,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(40));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -946,7 +946,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(40));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -986,7 +986,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(40));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -1026,7 +1026,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(60));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -1064,7 +1064,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(91));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -1104,7 +1104,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(111));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -1144,7 +1144,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(111));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -1182,7 +1182,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(114));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
@@ -1220,7 +1220,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ss = ErrorHandling.ShowErrorMessage(this, ex, GSTMessages.Show_Error_Using_String_Lenth(115));
-                    continue;
+                    break;
                 }
                 break;
             } while (res == DialogResult.Retry);
