@@ -68,6 +68,10 @@ namespace GSTBLL
                     Boolean oDBOpen = ConnOpen(bll_UtilFunction.ClientDBName);
 
                     insupd = DALC.GST_PrimaryAuthorisedSignatory_DALC.Insert(SmartConnStr, lstEPC, out webexception);
+                    if (insupd)
+                    {
+                        lstEPC.Clear();
+                    }
                     ConnClose();
                     // Leaves the loop after one successful pass; without it an OK result left from
                     // an earlier retry would repeat the insert.
@@ -87,9 +91,10 @@ namespace GSTBLL
                 }
                 catch (Exception exCA)
                 {
-                    // dlgResult is not changed here, so whether this repeats depends on the value
-                    // left by an earlier pass.
+                    // dlgResult is reset here so that this error ends the loop regardless of the
+                    // value left by an earlier pass.
                     DialogResult diares = exCA.NonWebtelEx(this, StrECMsg);
+                    dlgResult = DialogResult.Cancel;
 
                 }
 
@@ -134,6 +139,7 @@ namespace GSTBLL
                 catch (Exception exCA)
                 {
                     DialogResult diares = exCA.NonWebtelEx(this, StrECMsg);
+                    dlgResult = DialogResult.Cancel;
 
                 }
 
