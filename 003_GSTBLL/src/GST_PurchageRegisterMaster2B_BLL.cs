@@ -94,7 +94,7 @@ namespace GSTBLL
         /// <summary>
         /// Sends every queued purchase register record to the server. Each queued EntityPChild goes
         /// in order, and the queue itself is not cleared here. Returns the status from the DAL. In
-        /// batched mode that is the status of the last batch only.
+        /// batched mode that is the status of the last batch sent, and sending stops at a failed batch.
         /// </summary>
         public bool InsertPurchageRegister(out BrasatiaException.BrasatiaException webexception)
         {
@@ -102,6 +102,8 @@ namespace GSTBLL
             // webexception is assigned before the loop so the out parameter is always set, even
             // when every attempt throws.
             webexception = new BrasatiaException.BrasatiaException();
+            // offset is kept outside the retry loop so a retry resumes after the batches already sent.
+            int offset = 0;
             // Retry pattern used by most methods here. The body repeats only while the dlg field
             // equals Retry. A successful call leaves via break, and choosing Abort maps dlg to
             // Cancel so the loop ends.
@@ -111,7 +113,6 @@ namespace GSTBLL
                 {
                     if (lIsOutlet(this.remoteClient))
                     {
-                        int offset = 0;
                         int skipCounter = 0;
                         int takeCounter = 100;
                         byte[] result = null;
@@ -122,7 +123,7 @@ namespace GSTBLL
                         // there are full batches. For 250 records that gives 3 passes sending 100,
                         // 100 and 50. For 200 records it also gives 3 passes, and the third finds
                         // nothing left and breaks.
-                        for (int i = 0; i < (_PurchageRegisterHistory.Count / takeCounter) + 1; i++)
+                        for (int i = (offset + takeCounter - 1) / takeCounter; i < (_PurchageRegisterHistory.Count / takeCounter) + 1; i++)
                         {
                             // More than a full batch remains, so this pass takes exactly
                             // takeCounter (100) records.
@@ -150,9 +151,11 @@ namespace GSTBLL
                             // running count already sent, so Skip(offset).Take(skipCounter) never
                             // resends a record.
                             result = Serialize(_PurchageRegisterHistory.Skip(offset).Take(skipCounter).ToList());
-                            // Each batch overwrites status and webexception. Only the last batch's
-                            // outcome survives to the caller.
+                            // Each batch overwrites status and webexception. A failed batch stops the
+                            // loop, so its outcome survives to the caller.
                             status = objPurchageRegister2B_DAL.InsertPurchageRegister(this.remoteClient, result, out webexception);
+                            if (!status)
+                                break;
                             // offset must advance only after the call succeeds. If a
                             // SocketException leaves this pass, offset is not advanced for that
                             // batch.
@@ -184,8 +187,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Any other exception is reported in a message box and does not set dlg.
+                    // Any other exception is reported in a message box and ends the loop.
                     DialogResult result = GSTExceptionMessageBox(this, ex, "DELETE GSTR-3B");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -221,6 +225,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "DELETE GSTR-3B");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -267,6 +272,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "DELETE GSTR-3B");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -301,6 +307,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "SELECT GSTR-3B");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -336,6 +343,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -367,6 +375,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -400,6 +409,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "CHECK 2A DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -430,6 +440,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -465,6 +476,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -500,6 +512,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST FOR Settled");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -530,6 +543,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -562,6 +576,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -593,6 +608,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -633,6 +649,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -663,6 +680,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -694,6 +712,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -725,6 +744,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -766,6 +786,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "Yearly Sales");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -797,6 +818,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "Yearly Sales");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -841,6 +863,7 @@ namespace GSTBLL
                 {
                     // The Module value is appended to the error title through Convert.ToString.
                     DialogResult result = GSTExceptionMessageBox(this, ex, "Error Generating 2C Data For Year: " + Convert.ToString(Module));
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -882,6 +905,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -912,6 +936,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "CHECK 2A DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -973,6 +998,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "CHECK 2A DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1015,6 +1041,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "CHECK 2A DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1056,6 +1083,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "CHECK 2B DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1086,6 +1114,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "CHECK 2A DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1128,6 +1157,7 @@ namespace GSTBLL
                 {
                     // The Module value is appended to the error title through Convert.ToString.
                     DialogResult result = GSTExceptionMessageBox(this, ex, "Error Generating 4ADownload Data For Year: " + Convert.ToString(Module));
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1173,6 +1203,7 @@ namespace GSTBLL
                     // standard GST error box.
                     DialogResult messageResult = MessageBox.Show(ex.GetBaseException().Message);
                     DialogResult result = GSTExceptionMessageBox(this, ex, "Monthwise CDNR");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1220,6 +1251,7 @@ namespace GSTBLL
                 {
                     DialogResult messageResult = MessageBox.Show(ex.GetBaseException().Message);
                     DialogResult result = GSTExceptionMessageBox(this, ex, "Monthwise Purchase Data");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1264,6 +1296,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE LIST");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1304,6 +1337,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "Item Summary");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1450,6 +1484,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "INVOICE DATA");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1493,6 +1528,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "GSTR2B INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1536,6 +1572,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "GSTR2B DRCR INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1577,6 +1614,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "GSTR2B INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
@@ -1618,6 +1656,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = GSTExceptionMessageBox(this, ex, "GSTR2B DRCR INVOICE LIST FOR APPROVAL");
+                    dlg = DialogResult.Cancel;
                 }
             }
             while (dlg == DialogResult.Retry);
