@@ -831,7 +831,7 @@ namespace GSTBLL
                     bool flag = remoteClient.CheckDbExistence(ClientDBName);
                     int length = 0;
                     int len = 0;
-                    int lenRecordInserted = 0;
+                    int lenRecordInserted = Math.Max(plist.Count, 1);
                     for (int k = 0; k < ((plist.Count / lenRecordInserted) + 1); k++)
                     {
                         if (plist.Count - (k * lenRecordInserted) > lenRecordInserted)
