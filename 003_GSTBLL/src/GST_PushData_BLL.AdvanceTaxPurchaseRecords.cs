@@ -215,6 +215,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    break;
                 }
             }
             while (retryResult == DialogResult.Yes);
@@ -256,6 +257,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    break;
                 }
             }
             while (retryResult == DialogResult.Yes);
