@@ -23,11 +23,11 @@ namespace GSTBLL
 
             query.Append(string.Concat(new object[]
             {
-                MessageCatalog.cur(23075), partyData.PARTYNAME,
-                MessageCatalog.cur(23156), partyData.PARTYNAME.Trim(),
-                MessageCatalog.cur(22172), partyData.ADDRESS,
+                MessageCatalog.cur(23075), SqlText(partyData.PARTYNAME),
+                MessageCatalog.cur(23156), SqlText(partyData.PARTYNAME.Trim()),
+                MessageCatalog.cur(22172), SqlText(partyData.ADDRESS),
                 MessageCatalog.cur(23191), partyData.STATECODE,
-                MessageCatalog.cur(23212), partyData.CITY,
+                MessageCatalog.cur(23212), SqlText(partyData.CITY),
                 MessageCatalog.cur(22665)
             }));
             query.Append(string.Format(MessageCatalog.cur(23227), partyId));
@@ -47,10 +47,10 @@ namespace GSTBLL
 
             query.Append(string.Concat(new object[]
             {
-                MessageCatalog.cur(23248), partyData.CONTACTPERSON,
+                MessageCatalog.cur(23248), SqlText(partyData.CONTACTPERSON),
                 MessageCatalog.cur(23337), partyData.PARTYTYPE,
                 MessageCatalog.cur(23356), partyData.CREDITDAYS,
-                MessageCatalog.cur(23371), partyData.PANNO,
+                MessageCatalog.cur(23371), SqlText(partyData.PANNO),
                 MessageCatalog.cur(22665)
             }));
             query.Append(string.Concat(new object[]
@@ -72,21 +72,21 @@ namespace GSTBLL
             StringBuilder query = new StringBuilder();
             PartyMaster_BLL partyMasterBll = new PartyMaster_BLL();
 
-            string gstin = partyData.GSTIN.Trim() == "" ? MessageCatalog.cur(22182) : partyData.GSTIN;
+            string gstin = (partyData.GSTIN ?? "").Trim() == "" ? MessageCatalog.cur(22182) : partyData.GSTIN;
 
             query.Append(string.Concat(new string[]
             {
                 MessageCatalog.cur(23450), gstin,
-                MessageCatalog.cur(23535), partyData.UNITNAME,
+                MessageCatalog.cur(23535), SqlText(partyData.UNITNAME),
                 MessageCatalog.cur(23564), partyData.PHONENO.Replace(MessageCatalog.cur(23587), "").Replace(MessageCatalog.cur(22665), ""),
                 MessageCatalog.cur(22665)
             }));
             query.Append(string.Concat(new string[]
             {
-                MessageCatalog.cur(23590), partyData.EMAIL,
-                MessageCatalog.cur(23609), partyData.UNITADDRESS,
+                MessageCatalog.cur(23590), SqlText(partyData.EMAIL),
+                MessageCatalog.cur(23609), SqlText(partyData.UNITADDRESS),
                 MessageCatalog.cur(23638), partyData.PINCODE,
-                MessageCatalog.cur(23655), partyData.REGISTRATIONTYPE,
+                MessageCatalog.cur(23655), SqlText(partyData.REGISTRATIONTYPE),
                 MessageCatalog.cur(22665)
             }));
             query.Append(string.Concat(new object[]
@@ -101,6 +101,11 @@ namespace GSTBLL
                 isValid = true;
             }
             return isValid;
+        }
+
+        private static string SqlText(object value)
+        {
+            return Convert.ToString(value).Replace("'", "''");
         }
 
         #region AddMasterData
@@ -194,7 +199,7 @@ namespace GSTBLL
             FinancialYear = _Fyear;
             monthId = _MonthId;
 
-            foreach (GST_PushDataSale pushdata in LstData.OrderBy(r => r.MONTH))
+            foreach (GST_PushDataSale pushdata in LstData.OrderBy(r => r.MONTH).ThenBy(r => r.BILLTOGSTIN).ThenBy(r => r.InvoiceNo).ThenBy(r => r.OriginalInvoiceNo))
             {
                 string PartyCode = Convert.ToString(pushdata.PARTYCODE).Trim();
                 string UnitCode = Convert.ToString(pushdata.UNITCODE).Trim();
@@ -371,6 +376,13 @@ namespace GSTBLL
             catch (Exception e)
             {
                 ExportInLog.exportLogData("Error in Convert Date.." + e.Message);
+                GSTEntity.Push_ErrorList ObjErrorData = new GSTEntity.Push_ErrorList();
+                ObjErrorData.VoucherNo = pushdata.MONTH;
+                ObjErrorData.DocumentType = pushdata.DOCTYPE;
+                ObjErrorData.ErrorDescription = "Invalide Bill Date/Month of GST Invoice.";
+
+                dom.Add(ObjErrorData);
+                return false;
             }
 
             return true;
@@ -478,7 +490,7 @@ namespace GSTBLL
                 catch (Exception e)
                 {
                     Utilities.ClientError(this, e, "Error");
-                    continue;
+                    break;
                 }
 
                 break;
