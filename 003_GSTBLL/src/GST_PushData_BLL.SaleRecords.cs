@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.Globalization;
 using System.IO;
 using System.Windows.Forms;
 using System.Xml;
@@ -51,11 +52,11 @@ namespace GSTBLL
 			if ((goodsOrService == MessageCatalog.Get(24674) || goodsOrService == MessageCatalog.Get(24677) ? ConfigValues.Get(11980) : ConfigValues.Get(11984)) == 0)
 				return ConfigValues.Get(11988);
 
-			// Convert.ToDateTime throws on an unparseable date. The empty catch then skips the
+			// DateTime.ParseExact throws on an unparseable date. The empty catch then skips the
 			// month check, and validation carries on.
 			try
 			{
-				DateTime invoiceDate = Convert.ToDateTime(Convert.ToString(Utility.ConvertLong(SeleRc.InvoiceDate)));
+				DateTime invoiceDate = DateTime.ParseExact(Convert.ToString(Utility.ConvertLong(SeleRc.InvoiceDate)), "yyyyMMdd", CultureInfo.InvariantCulture);
 				// An invoice dated in a month after the return's monthId is rejected.
 				if (invoiceDate.Month > monthId)
 					return ConfigValues.Get(11992);
@@ -266,9 +267,8 @@ namespace GSTBLL
 		{
 			bool bool_returnvalue = false;
 			webexception = new BrasatiaException.BrasatiaException();
-			// Only a socket error sets retryResult here. Continue jumps to the while test, so a
-			// general error repeats the upload only if retryResult still holds Retry from an
-			// earlier socket prompt. Abort becomes No so the loop ends.
+			// Only a socket error sets retryResult here, and the upload repeats while it is
+			// Retry. Abort becomes No so the loop ends; a general error ends it too.
 			do
 			{
 				try
@@ -288,7 +288,7 @@ namespace GSTBLL
 				catch (Exception exp)
 				{
 					DialogResult result = GSTBLL.Utility.exception_CatchBLLMessage(this, exp, "InsertPartyMaster");
-					continue;
+					break;
 				}
 				break;
 			} while (retryResult == DialogResult.Retry);
@@ -360,7 +360,7 @@ namespace GSTBLL
 				catch (Exception exp)
 				{
 					DialogResult result = GSTBLL.Utility.exception_CatchBLLMessage(this, exp, "GetStateData");
-					continue;
+					break;
 				}
 				// A successful pass leaves the loop at once, whatever retryResult holds.
 				break;
