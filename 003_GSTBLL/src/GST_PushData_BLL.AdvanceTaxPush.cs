@@ -42,9 +42,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Other errors are shown to the user and then go to the same Retry test as
-                    // socket errors.
+                    // Other errors are shown to the user, and the loop ends.
                     DialogResult rs = ShowExceptionMessageBox(ex, AppMessages.Msg_InsActionFailureMsg);
+                    retryResult = DialogResult.None;
                     continue;
                 }
                 // This point is reached only when the attempt raised no exception. isSuccess then
@@ -82,6 +82,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult rs = ShowExceptionMessageBox(ex, AppMessages.Msg_InsActionFailureMsg);
+                    retryResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -354,10 +355,10 @@ namespace GSTBLL
             FinancialYear = _Fyear;
             monthId = _MonthId;
 
-            // Sorting on Err_Msg groups rows that have the same message. OrderBy is stable, so
+            // Sorting on Invoice_Number groups rows of the same invoice. OrderBy is stable, so
             // rows with equal keys keep their input order, and the lines of one invoice stay next
             // to each other.
-            foreach (GSTEntity.GST_PushAdvanceTaxRegister PushAdvanceTaxRegister in LstData.OrderBy(x => x.Err_Msg))
+            foreach (GSTEntity.GST_PushAdvanceTaxRegister PushAdvanceTaxRegister in LstData.OrderBy(x => x.Invoice_Number))
             {
                 string CompanyGSTINNo = CheckString(PushAdvanceTaxRegister.Company_GSTIN_Number);
                 string CompanyPANNo = CheckString(PushAdvanceTaxRegister.Company_PAN_Number).ToUpper();
@@ -570,7 +571,7 @@ namespace GSTBLL
             AdvanceTaxImportRecord.TaxablValue = PushAdvanceTaxRegister.GrossAdvRecd + PushAdvanceTaxRegister.NilAmt + PushAdvanceTaxRegister.Non_TaxableAmt + PushAdvanceTaxRegister.Inter_State_SuppliestoRegPerson + PushAdvanceTaxRegister.AdjAdv;
             AdvanceTaxImportRecord.ConfigMasterId = 1;
             // A blank party GSTIN falls back to the PAN-derived GstinNumber.
-            AdvanceTaxImportRecord.GSTinNo = PushAdvanceTaxRegister.Party_GSTIN_Number.ToUpper() == "" ? GstinNumber : PushAdvanceTaxRegister.Party_GSTIN_Number.ToUpper();
+            AdvanceTaxImportRecord.GSTinNo = CheckString(PushAdvanceTaxRegister.Party_GSTIN_Number).ToUpper() == "" ? GstinNumber : PushAdvanceTaxRegister.Party_GSTIN_Number.ToUpper();
             AdvanceTaxImportRecord.GstIGSTPer = PushAdvanceTaxRegister.RateOfTax;
             AdvanceTaxImportRecord.EmailId = Convert.ToInt64(PartyEmailText);
             AdvanceTaxImportRecord.PhoneNo = Convert.ToInt64(PartyPhoneText);
@@ -619,7 +620,7 @@ namespace GSTBLL
             AdvanceTaxImportReport.BillNo = PushAdvanceTaxRegister.Invoice_Number;
             AdvanceTaxImportReport.BillDate = Convert.ToInt32(PushAdvanceTaxRegister.Invoice_Date);
             AdvanceTaxImportReport.ConfigMasterId = 1;
-            AdvanceTaxImportReport.GSTinNo = PushAdvanceTaxRegister.Party_GSTIN_Number.ToUpper() == "" ? GstinNumber : PushAdvanceTaxRegister.Party_GSTIN_Number.ToUpper();
+            AdvanceTaxImportReport.GSTinNo = CheckString(PushAdvanceTaxRegister.Party_GSTIN_Number).ToUpper() == "" ? GstinNumber : PushAdvanceTaxRegister.Party_GSTIN_Number.ToUpper();
             AdvanceTaxImportReport.GstIGSTPer = PushAdvanceTaxRegister.RateOfTax;
             AdvanceTaxImportReport.EmailId = Convert.ToInt64(PartyEmailText);
             AdvanceTaxImportReport.PhoneNo = Convert.ToInt64(PartyPhoneText);
