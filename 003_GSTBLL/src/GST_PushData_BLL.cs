@@ -186,6 +186,10 @@ namespace GSTBLL
 			catch (Exception ex)
 			{
 				GSTDALC.Log.getLoginLog7(ex.Message + ex.StackTrace);
+				result = false;
+				Push_ErrorList errEntry = new Push_ErrorList();
+				errEntry.ErrorMsg = ex.Message;
+				lstPushError.Add(errEntry);
 			}
 			// This replaces the list created at the start of the method, so the caller gets the
 			// per-record errors gathered during validation and saving.
@@ -206,7 +210,7 @@ namespace GSTBLL
 			vendorMaster = new gst_VendorMaster();
 			vendorGstinMaster = new gst_vendorGSTINMaster();
 			vendorUnitMaster = new gst_VendorUnitMaster();
-			long VendorMasterId = 0;
+			long VendorMasterId = args_VendorMasterId;
 			PurchaseChild = new EntityPChild();
 			partyChildren = new List<EntityPChild>();
 			PartyMasterBll = new PartyMaster_BLL();
@@ -300,9 +304,14 @@ namespace GSTBLL
 						{
 							result = true;
 						}
+						else
+						{
+							result = false;
+						}
 					}
 					else
 					{
+						result = false;
 						GSTDALC.Log.getLoginLog7(dbException.Message);
 					}
 				}
@@ -321,7 +330,7 @@ namespace GSTBLL
 				else if (StatusCode == 1 && ExistingTypeCode == 0 && ExistingLevelCode == 0)
 				{
 					ValidatePartyMaster(objPartyMaster, VendorMasterId);
-					SaveNewGSTINAndUnitMaster(objPartyMaster, VendorMasterId);
+					result = SaveNewGSTINAndUnitMaster(objPartyMaster, VendorMasterId);
 				}
 				else if (StatusCode == 1 && ExistingTypeCode == 1 && ExistingLevelCode == 0)
 				{
@@ -451,6 +460,10 @@ namespace GSTBLL
 				{
 					result = true;
 				}
+				else
+				{
+					result = false;
+				}
 			}
 			return result;
 		}
@@ -558,9 +571,8 @@ namespace GSTBLL
 			}
 			if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.LevelUnit)
 			{
-				// The GSTIN and unit name are trimmed without a null check at this point, so they
-				// must be non-null for this call.
-				if (!ResolvePartyIds(objParty.VendorCode.Trim(), objParty.GSTIN.Trim(), objParty.UnitName.Trim()))
+				// A null GSTIN or unit name is passed on as an empty string.
+				if (!ResolvePartyIds(objParty.VendorCode.Trim(), strGSTIN, (objParty.UnitName ?? string.Empty).Trim()))
 				{
 					Push_ErrorList obj = new Push_ErrorList();
 					obj.PartyName = objParty.LedgerName;
