@@ -56,6 +56,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);
