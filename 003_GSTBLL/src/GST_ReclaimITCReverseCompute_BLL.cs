@@ -80,6 +80,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    break;
                 }
             }
             while (dr == DialogResult.Yes);
@@ -119,6 +120,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    break;
                 }
             }
             while (dr == DialogResult.Yes);
@@ -167,6 +169,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    break;
                 }
             }
             while (dr == DialogResult.Yes);
