@@ -51,6 +51,7 @@ namespace GSTBLL
         {
             bool result = false;
             webexception = new BrasatiaException.BrasatiaException();
+            int Start = 0;
             do
             {
                 try
@@ -58,8 +59,8 @@ namespace GSTBLL
                     if (GSTCommonMethod.StringCompare(GSTCommonFunctions.GetEncString(CstConstants.DataInsertMode), GSTCommonFunctions.GetDecString(CstConstants.SingleRecordInsert)) == true)
                     {
                         bool flag = Dm_UpdateClientDatabase(remoteClient, ClientDBName);
-                        int Start = 0; int TotalCount = 0; int PageSize = 500;
-                        for (int i = 0; ; i++)
+                        int TotalCount = 0; int PageSize = 500;
+                        for (int i = (Start + PageSize - 1) / PageSize; ; i++)
                         {
                             // Each pass takes up to 500 items from Start. For example, with 1200
                             // items the pages are 0–499, 500–999 and 1000–1199, and the loop stops
@@ -77,9 +78,13 @@ namespace GSTBLL
                             {
                                 TotalCount = lstEntityChildAnx.Count - (i * PageSize);
                             }
-                            // result is overwritten by each page, so only the last page's outcome
-                            // is returned.
+                            // Paging stops at the first page that fails, so its outcome and error
+                            // are returned.
                             result = GST_ReportTemplate_DALC.GST_ReportTemplateInsert(remoteClient, lstEntityChildAnx.GetRange(Start, TotalCount), out webexception);
+                            if (!result)
+                            {
+                                break;
+                            }
                             Start += TotalCount;
                         }
                         GSTCommonMethod.CommitTransaction(remoteClient);
@@ -94,6 +99,10 @@ namespace GSTBLL
                         byte[] bytedata = GSTCommonMethod.ObjectToByteArray(lstEntityChildAnx);
                         bool flag = Dm_UpdateClientDatabase(remoteClient, ClientDBName);
                         result = GST_ReportTemplate_DALC.GST_ReportTemplateInsert(remoteClient, bytedata, out webexception);
+                    }
+                    if (result)
+                    {
+                        lstEntityChildAnx.Clear();
                     }
                     // In single-record mode this commits a second time, right after the commit
                     // inside that branch.
@@ -115,6 +124,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);
@@ -155,6 +165,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);
@@ -194,6 +205,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);
