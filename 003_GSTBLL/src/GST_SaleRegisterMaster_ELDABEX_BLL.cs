@@ -123,7 +123,7 @@ namespace GSTBLL
 				}
 				catch (Exception ex)
 				{
-					ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
+					dlgResult = ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
 					continue;
 				}
 				break;
@@ -209,7 +209,7 @@ namespace GSTBLL
 				}
 				catch (Exception ex)
 				{
-					ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.BusinessLayer);
+					dlgResult = ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.BusinessLayer);
 					continue;
 				}
 				break;
@@ -240,7 +240,7 @@ namespace GSTBLL
 				}
 				catch (Exception ex)
 				{
-					ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
+					dlgResult = ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
 					continue;
 				}
 				break;
@@ -307,7 +307,7 @@ namespace GSTBLL
 				}
 				catch (Exception ex)
 				{
-					ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
+					dlgResult = ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
 					continue;
 				}
 				break;
