@@ -131,7 +131,7 @@ namespace GSTBLL
 				}
 				catch (Exception ex)
 				{
-					ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
+					dlgResult = ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
 					continue;
 				}
 				break;
