@@ -58,6 +58,10 @@ namespace GSTBLL
 							byte[] b = oEntityPChild_list.Serialize();
 						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
                         isExecuted = God.InsertSeriesMaster(remoteClient, b, out webexception);
+						if (isExecuted)
+						{
+							oEntityPChild_list.Clear();
+						}
 						OracleConnection.UnregisterConnection(remoteClient);
 					}
 
@@ -100,7 +104,7 @@ namespace GSTBLL
 					}
 					catch (Exception ex)
 					{
-						ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
+						dlgResult = ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
 						continue;
 					}
                 break;
@@ -197,7 +201,7 @@ namespace GSTBLL
 				}
 				catch (Exception ex)
                 {
-                    ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
+                    dlgResult = ErrorUtility.ShowErrorMessage(this, ex, ExceptionsAt.PresentationLayer);
 					continue;
 				}
 
