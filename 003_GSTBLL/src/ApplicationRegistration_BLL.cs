@@ -120,8 +120,11 @@ namespace GSTBLL
 				{
 					// This retry block repeats in every remote call below. Cancel becomes Abort,
 					// which ends the loop. Any other answer calls ExitApplication, and the loop
-					// repeats only while _dlgResult is Retry. _dlgResult is a field, so a value
-					// left by an earlier call also decides whether the loop runs again.
+					// repeats only while _dlgResult is Retry. _dlgResult is a field. The general
+					// handlers of this method, GetServerPath, GetClientList, Getdbname, SetDBType
+					// and SetMasterAndLavel clear it, and IsConnectedToServer's sets it; in the
+					// seat and registration calls a value left by an earlier call still decides
+					// whether the loop runs again after another error.
 					_dlgResult = ShowMessageSrvConn();
 					if(_dlgResult == DialogResult.Cancel)
 					{
@@ -135,6 +138,7 @@ namespace GSTBLL
 				catch(System.Exception ex)
 				{
 					Instdebug.pgm_throw (webex,"ApplicationRegistration_BLL [ActivateServer] "+Instdebug.Exception_Header(ex));
+					_dlgResult = DialogResult.None;
 				}
 			}
 			while(_dlgResult == DialogResult.Retry);
@@ -264,6 +268,7 @@ namespace GSTBLL
 				catch(System.Exception ex)
 				{
 					Instdebug.pgm_throw (webex,"ApplicationRegistration_BLL [GetServerPath] "+Instdebug.Exception_Header(ex));
+					_dlgResult = DialogResult.None;
 				}
 			}
 			while(_dlgResult == DialogResult.Retry);
@@ -399,6 +404,7 @@ namespace GSTBLL
 					catch(System.Exception ex)
 					{
 						Instdebug.pgm_throw (webex,"ApplicationRegistration_BLL [GetClientList] "+Instdebug.Exception_Header(ex));
+						_dlgResult = DialogResult.None;
 					}
 			}
 			while(_dlgResult == DialogResult.Retry);
@@ -435,6 +441,7 @@ namespace GSTBLL
 				catch(System.Exception ex)
 				{
 					Instdebug.pgm_throw (webex,"ApplicationRegistration_BLL [GetDbname] "+Instdebug.Exception_Header(ex));
+					_dlgResult = DialogResult.None;
 				}
 			}
 			while(_dlgResult == DialogResult.Retry);
@@ -467,6 +474,7 @@ namespace GSTBLL
 				catch(System.Exception ex)
 				{
 					Instdebug.pgm_throw (webex,"ApplicationRegistration_BLL [GetDbname] "+Instdebug.Exception_Header(ex));
+					_dlgResult = DialogResult.None;
 				}
 			}
 			while(_dlgResult == DialogResult.Retry);
@@ -510,6 +518,7 @@ namespace GSTBLL
 				catch(System.Exception ex)
 				{
 					Instdebug.pgm_throw (webex,"ApplicationRegistration_BLL [SetMasterAndLavel] "+Instdebug.Exception_Header(ex));
+					_dlgResult = DialogResult.None;
 				}
 			}
 			while(_dlgResult == DialogResult.Retry);

@@ -23,9 +23,9 @@ namespace GSTBLL
         /// </summary>
         BrasatiaException.BrasatiaException exp;
         /// <summary>
-        /// Shared by every method in this instance, so the value left by one call is what the next
-        /// call's loop condition sees. It starts as DialogResult.None and is only changed in the
-        /// SocketException handlers.
+        /// Shared by every method in this instance. It starts as DialogResult.None and is set in
+        /// both catch handlers of every loop, so no loop repeats on a value left by an earlier
+        /// call.
         /// </summary>
         System.Windows.Forms.DialogResult result;
         public Computation_BLL()
@@ -84,8 +84,9 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     // The class and method names passed here label the error for the handler. The
-                    // returned dialog answer is not used, and result stays as it was.
+                    // returned dialog answer is not used; result is reset, so the loop ends.
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetDataComputation");
+                    result = DialogResult.None;
                     continue;
                 }
                 // Normal exit after a fetch that did not throw.
@@ -132,6 +133,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetDataComputationV2");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -175,6 +177,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetDataComputation_Composition");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -220,6 +223,7 @@ namespace GSTBLL
                     // The handler receives "Billing_BLL" as the class label, so errors from this
                     // method are logged under that name.
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Billing_BLL", "GetInvoiceData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -262,6 +266,7 @@ namespace GSTBLL
                     // The handler labels are "Billing_BLL" and "GetDebitCreditProdData", not this
                     // class and method name.
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Billing_BLL", "GetDebitCreditProdData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -306,6 +311,7 @@ namespace GSTBLL
                 {
                     // Both labels passed to the handler are "IfRecordExist".
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "IfRecordExist", "IfRecordExist");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -346,6 +352,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetGSTR1DataForDashboard");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -387,6 +394,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetGSTR2DataForDashboard");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -428,6 +436,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetInvalidData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -469,6 +478,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetBusinessUnits");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -511,6 +521,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "CheckInvalidData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -551,6 +562,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "CheckInvalidDataQrtly");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -592,6 +604,7 @@ namespace GSTBLL
                 {
                     // Logged as "CheckInvalidData", the same label used by the monthly check.
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "CheckInvalidData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -632,6 +645,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetInvalidSalesData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -674,6 +688,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetInvalidPurchaseData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -715,6 +730,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetInvalidDrCrData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -755,6 +771,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetInvalidAdvanceData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -796,6 +813,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetInvalidGSTR2DrCrData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -836,6 +854,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetInvalidGSTR2AdvanceData");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -876,6 +895,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetGSTR4InvalidDataPurchase");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -918,6 +938,7 @@ namespace GSTBLL
                 {
                     // Logged under the class label "GetdataComputationQtrlyBLL".
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "GetdataComputationQtrlyBLL", "GetDataComputationQtrly");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -958,6 +979,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetDataComputationISD");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1002,6 +1024,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "GetComputationAnnualValue");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1043,6 +1066,7 @@ namespace GSTBLL
                 catch (System.Exception Ex)
                 {
                     System.Windows.Forms.DialogResult errorResult = objErrorHandling.CatchBlock(this, Ex, objClsLoginInfo.UserName.ToString(), "Computation_BLL", "Computation_GetPendingStatusRegSez");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;

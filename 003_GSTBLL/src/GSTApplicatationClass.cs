@@ -18,7 +18,8 @@ namespace GSTBLL
 
         /// <summary>
         /// This is a field, so the last dialog answer carries over between loop passes and between
-        /// calls to any method of this instance.
+        /// calls to any method of this instance. Both catches of every loop set it, so no loop
+        /// repeats on an answer left by an earlier call.
         /// </summary>
         private DialogResult dialogResult;
 
@@ -72,6 +73,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 // A pass without an exception always leaves the loop here, whatever dialogResult
@@ -117,6 +119,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -163,6 +166,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -242,6 +246,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -317,6 +322,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -402,6 +408,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -446,6 +453,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -492,6 +500,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -534,6 +543,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, "wttaxemailconf");
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -580,6 +590,7 @@ namespace GSTBLL
                 {
                     // for other Exception
                     DialogResult errorResult = ShowErrMsg(this, ex, bol_Value.ToString());
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;

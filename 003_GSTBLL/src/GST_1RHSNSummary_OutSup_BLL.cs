@@ -93,6 +93,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -133,6 +134,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
             } while (_result == DialogResult.Retry);
 
@@ -175,6 +177,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -214,6 +217,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
 
             } while (_result == DialogResult.Retry);
@@ -253,6 +257,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
             } while (_result == DialogResult.Retry);
 
@@ -293,6 +298,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
             } while (_result == DialogResult.Retry);
 
@@ -333,6 +339,7 @@ namespace GSTBLL
                 catch (Exception exp1)
                 {
                     DialogResult result = exp.CommonException(this, exp1, consException);
+                    _result = DialogResult.None;
                 }
             } while (_result == DialogResult.Retry);
 

@@ -73,6 +73,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - Insert");
+                    TryAgain = DialogResult.None;
                     continue;
                 }
                 break;
@@ -113,6 +114,7 @@ namespace GSTBLL
 
 
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - Return Table");
+                    TryAgain = DialogResult.None;
                     continue;
                 }
                 break;
@@ -149,6 +151,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - TCS Credit Received Data");
+                    TryAgain = DialogResult.None;
                     continue;
                 }
 
@@ -189,6 +192,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgmsg = msg.ErrorMessage(this, exp, "Microsoft Amplifier - TCS Credit Received Data");
+                    TryAgain = DialogResult.None;
                     continue;
                 }
 

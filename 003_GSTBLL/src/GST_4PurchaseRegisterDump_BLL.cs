@@ -217,7 +217,7 @@ namespace GSTBLL
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { { return flag; } } else { routine_Log(this); } continue; }
 
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 // Reached only when the call did not throw. It leaves the loop whatever DR
                 // currently holds.
@@ -252,7 +252,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return dstmp; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -281,7 +281,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return dstmp; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -313,7 +313,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return flag; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -344,7 +344,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return flag; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -375,7 +375,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return dstmp; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -407,7 +407,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return flag; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -437,7 +437,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return dstmp; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -464,7 +464,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return dstmp; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -482,7 +482,7 @@ namespace GSTBLL
         {
             bool flag = false;
             webexception = BrasatiaException.BrasatiaException.Exception_Ret_Val();
-
+            int SP = 0;
             do
             {
                 try
@@ -498,8 +498,8 @@ namespace GSTBLL
                         {
                             // One connection serves every chunk and is closed only after the loop.
                             open_Connection(remoteClient, bll_UtilFunction.ClientDBName);
-                            int SP = 0, Ep = 0;
-                            for (i = 0; i < 5; i++)
+                            int Ep = 0;
+                            for (i = (SP + Nchild - 1) / Nchild; i < 5; i++)
                             {
                                 // Remaining = total − i × 15000. A full chunk is sent while more
                                 // than 15000 remain, and the rest goes in the last chunk.
@@ -507,9 +507,11 @@ namespace GSTBLL
                                     Ep = Nchild;
                                 else if (GSTEntity.bll_GSTclsOLEHandler.GetClientClassCnt(lstEntityP) - i * Nchild <= Nchild)
                                 { if (GSTEntity.bll_GSTclsOLEHandler.GetClientClassCnt(lstEntityP) - i * Nchild == 0) break; else Ep = GSTEntity.bll_GSTclsOLEHandler.GetClientClassCnt(lstEntityP) - i * Nchild; }
-                                // flag is overwritten on each pass, so it ends up holding the
-                                // result of the last chunk sent.
+                                // The loop stops at the first chunk that fails, so flag and
+                                // webexception tell of it.
                                 flag = GSTDalc_4PurchaseRegister.InsertPurchageRegister(remoteClient, GSTUtility.c_GSTclsCommon.SliceList(lstEntityP, SP, Ep), out webexception);
+                                if (!flag)
+                                    break;
                                 // SP advances by the size of the chunk just sent, so the next
                                 // slice starts where this one ended.
                                 SP = SP + Ep;
@@ -540,7 +542,7 @@ namespace GSTBLL
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { } else { routine_Log(this); } continue; }
 
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -574,7 +576,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return dstmp; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }
@@ -601,7 +603,7 @@ namespace GSTBLL
                 catch (SocketException ex)
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return dstmp; } else { routine_Log(this); } continue; }
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = DialogResult.None; continue; }
 
                 break;
             }

@@ -22,7 +22,7 @@ namespace GSTBLL
         private BrasatiaException.BrasatiaException exception_Class;
         private DialogResult DR;
         /// <summary>
-        /// The batch grows with each AddRecord call and is not cleared after Insert.
+        /// The batch grows with each AddRecord call and is cleared after a successful Insert.
         /// </summary>
         List<EntityPChild> lstEntity = new List<EntityPChild>();
         public GST_6isddocdetails Data;
@@ -68,6 +68,10 @@ namespace GSTBLL
                     // The batch goes through the same adjustment insert call used by
                     // GST_6ISDAdjustment_BLL.
                     flag = GSTdalc_6IsdAdjustment.Insert6ISdADJ(remoteClient, data, out webexception);
+                    if (flag)
+                    {
+                        lstEntity.Clear();
+                    }
                     close_Connection(remoteClient);
 
                 }
@@ -76,7 +80,7 @@ namespace GSTBLL
                 { DR = routine_Ask(this); if (DR == System.Windows.Forms.DialogResult.Ignore) { return flag; } else { routine_Log(this); } continue; }
 
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = System.Windows.Forms.DialogResult.None; continue; }
 
                 break;
             }
@@ -111,7 +115,7 @@ namespace GSTBLL
 
 
                 catch (Exception ex)
-                { DialogResult Dr = routine_AddException(this, ex, "Insert"); continue; }
+                { DialogResult Dr = routine_AddException(this, ex, "Insert"); DR = System.Windows.Forms.DialogResult.None; continue; }
 
                 break;
             }

@@ -96,6 +96,10 @@ namespace GSTBLL
                     bool check;
                     check = gstRef.BLL.BLL_TransactionalDBSetting.IsDBConfigSet(remoteClient, ClientDBName);
                     status = gstRef.DataBll.GST_AddtionReductionMistmatch_DAL.InsertTransactionData(remoteClient, XmlBytesData, out webexception);
+                    if (status)
+                    {
+                        ObjlstEPC.Clear();
+                    }
                     gstRef.DataBll.bll_TransactionalBLLMethods.RollBackTransaction(remoteClient);
                     break;
                 }

@@ -94,6 +94,10 @@ namespace GSTBLL
                     // connection and does not run the configuration check.
                     remoteClient = gstRef.Utility.GetCloneObject.Clone_ConThreadKeeprGet();
                     Status = gstRef.DataBll.GST_AdjustmentofOffsetLiability_DAL.InsertTransactionData(remoteClient, XmlBytes, out webexception);
+                    if (Status)
+                    {
+                        LstEPC.Clear();
+                    }
                     gstRef.DataBll.bll_TransactionalBLLMethods.RollBackTransaction(remoteClient);
                     break;
                 }

@@ -96,6 +96,10 @@ namespace GSTBLL
                     check = gstRef.BLL.BLL_TransactionalDBSetting.IsDBConfigSet(remoteClient, ClientDBName);
 
                     status = gstRef.DataBll.GST_AdvAdjBulk_DAL.InsertTransactionData(remoteClient,XmlBytes, out webexception);
+                    if (status)
+                    {
+                        lstEPC.Clear();
+                    }
                     gstRef.DataBll.bll_TransactionalBLLMethods.RollBackTransaction(remoteClient);
                     break;
                 }

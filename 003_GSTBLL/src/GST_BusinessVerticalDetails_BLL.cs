@@ -56,6 +56,10 @@ namespace GSTBLL
                     bool flag2 = this.Connect(ClientDBName);
                     byte[] XmlController = GlobalFun.XMLSerialization(this.lstEPC);
                     flag = new GST_BusinessVerticalDetails_DALC().InsertBusinessVerticalDetails(this.remoteClient, XmlController, out webexception);
+                    if (flag)
+                    {
+                        this.lstEPC.Clear();
+                    }
                     this.CloseConnection(this.remoteClient);
                     break;
                 }
@@ -73,7 +77,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2a2a));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2a2a));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -110,7 +114,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b39));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b39));
                 }
             }
             while (this.dialog_result == DialogResult.OK);

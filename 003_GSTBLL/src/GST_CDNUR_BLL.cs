@@ -52,6 +52,10 @@ namespace GSTBLL
                     byte[] XmlController = GlobalFun.XMLSerialization(this.lstEPC);
                     bool flag2 = this.Connect(ClientDBName);
                     flag = new GST_CDNUR_DALC().InsertData(this.remoteClient, XmlController, out webexception);
+                    if (flag)
+                    {
+                        this.lstEPC.Clear();
+                    }
                     this.CloseConnection(this.remoteClient);
                     break;
                 }
@@ -69,7 +73,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2bf3));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2bf3));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -106,7 +110,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0xc41));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0xc41));
                 }
             }
             while (this.dialog_result == DialogResult.OK);

@@ -50,7 +50,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b48));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b48));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -100,7 +100,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x1a44));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x1a44));
                 }
             }
             while (this.dialog_result == DialogResult.OK);

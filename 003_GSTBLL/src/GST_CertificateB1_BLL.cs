@@ -92,7 +92,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2c62));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2c62));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -129,7 +129,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x290d));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x290d));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -166,7 +166,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2d37));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2d37));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -204,7 +204,7 @@ namespace GSTBLL
                 }
                 catch (Exception exception1)
                 {
-                    DialogResult result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b39));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b39));
                     continue;
                 }
             }

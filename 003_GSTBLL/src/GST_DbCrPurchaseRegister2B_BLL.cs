@@ -23,8 +23,8 @@ namespace GSTBLL
         /// </summary>
         private List<EntityPChild> lstLines;
         /// <summary>
-        /// This is a field, so the answer from the last connection prompt stays set across calls
-        /// and decides whether the next failure loops again.
+        /// This is a field, so the answer from the last connection prompt stays set across calls;
+        /// any other error clears it, so only a connection failure can loop again.
         /// </summary>
         private DialogResult myresult;
         /// <summary>
@@ -122,9 +122,10 @@ namespace GSTBLL
                 }
                 catch (Exception exception)
                 {
-                    // The result is not used. The loop repeats here only if myresult still holds
-                    // Retry from an earlier connection failure.
+                    // The result is not used. myresult is cleared, so the loop ends even if an
+                    // earlier connection failure left it at Retry.
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: DeleteCreditDebitNoteRegister | Row no : 186");
+                    this.myresult = DialogResult.None;
                     continue;
                 }
                 // Reached only when the data-layer call and closing the connection both succeed.
@@ -166,6 +167,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetCFSData | Row no : 433");
+                    this.myresult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -206,6 +208,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetGSTR2ADbCrList | Row no : 389");
+                    this.myresult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -242,6 +245,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetGSTR2ADbCrListForApproval | Row no : 364");
+                    this.myresult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -282,6 +286,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetGSTR2ASettledNotes | Row no : 413");
+                    this.myresult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -321,6 +326,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: GetPurchageDrCrData | Row no : 338");
+                    this.myresult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -364,6 +370,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: InsertDbCrPurchaseRegister | Row no : 176");
+                    this.myresult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -405,6 +412,7 @@ namespace GSTBLL
                 catch (Exception exception)
                 {
                     DialogResult result = base.ExceptionOccoured(this, exception, "Function name: UpdateDbCrPurchaseRegister | Row no : 388");
+                    this.myresult = DialogResult.None;
                     continue;
                 }
                 break;

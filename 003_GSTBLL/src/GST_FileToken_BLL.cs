@@ -109,6 +109,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -150,6 +151,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -191,6 +193,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -231,6 +234,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -272,6 +276,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -312,6 +317,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -353,6 +359,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;

@@ -76,6 +76,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -116,6 +117,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -157,6 +159,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;

@@ -57,6 +57,10 @@ namespace GSTBLL
                     byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(lstEPC);
                     bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
                     retValue = GST_GSTINStatus_DALC.Insert_GST_GSTINStatus(remoteClient, arrBytes, out webexception);
+                    if (retValue)
+                    {
+                        lstEPC.Clear();
+                    }
                     WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
@@ -76,6 +80,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -117,6 +122,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -154,6 +160,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -195,6 +202,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -232,6 +240,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -273,6 +282,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -314,6 +324,7 @@ namespace GSTBLL
                 {
 
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;

@@ -58,6 +58,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -98,6 +99,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -152,6 +154,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;

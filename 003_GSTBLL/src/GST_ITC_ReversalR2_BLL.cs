@@ -76,6 +76,10 @@ namespace GSTBLL
                     bool bConnectionFlag = dalc.ConnectToDB(remoteClient, bll_UtilFunction.ClientDBName);
 
                     bResult = DALC_GST_ITC_ReversalR2.Insert(remoteClient, byBufferObjects, ref webexception);
+                    if (bResult)
+                    {
+                        lstEPC.Clear();
+                    }
 
                     dalc.CloseConnection(remoteClient);
                 }
@@ -93,6 +97,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "Insert" + MessageConstants.ERROR_CLASSNAME + "GST_ITC_ReversalR2" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;

@@ -108,6 +108,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "InsertImportFromTallyRegister" + MessageConstants.ERROR_CLASSNAME + "GST_ImportFromTally" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -153,6 +154,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "GetImportFromTallyData" + MessageConstants.ERROR_CLASSNAME + "GST_ImportFromTally" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -200,6 +202,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "DeleteImportdata" + MessageConstants.ERROR_CLASSNAME + "GST_ImportFromTally" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;

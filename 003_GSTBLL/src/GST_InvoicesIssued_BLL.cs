@@ -102,6 +102,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "Insert" + MessageConstants.ERROR_CLASSNAME + "GST_InvoicesIssued" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -141,6 +142,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "GetInvoicedDataForPrint" + MessageConstants.ERROR_CLASSNAME + "GST_InvoicesIssued" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -180,6 +182,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "GetInvoiceIssuedData" + MessageConstants.ERROR_CLASSNAME + "GST_InvoicesIssued" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -219,6 +222,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "DeleteInvoiceIssued" + MessageConstants.ERROR_CLASSNAME + "GST_InvoicesIssued" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -258,6 +262,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "UpdateInvoiceIssued" + MessageConstants.ERROR_CLASSNAME + "GST_InvoicesIssued" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -297,6 +302,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "IsSavedQtrly" + MessageConstants.ERROR_CLASSNAME + "GST_InvoicesIssued" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -336,6 +342,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "GetDataQtrly" + MessageConstants.ERROR_CLASSNAME + "GST_InvoicesIssued" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -374,6 +381,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "GetGSTR1Data" + MessageConstants.ERROR_CLASSNAME + "GST_InvoicesIssued" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;

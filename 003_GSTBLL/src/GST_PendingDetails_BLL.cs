@@ -70,6 +70,10 @@ namespace GSTBLL
                     byte[] CompValue = GSTEntity.EntityPChild.CompressEntity(lstGST_PendingDetails);
                     bool blnConOpen = GetTransaction(remoteClient, bll_UtilFunction.ClientDBName);
                     retVal = GST_PendingMaster_DALC.InsertPendingMaster(remoteClient, CompValue, ref webexception);
+                    if (retVal)
+                    {
+                        lstGST_PendingDetails.Clear();
+                    }
                     CommitTransaction(remoteClient);
                 }
                 catch (SocketException)
@@ -89,6 +93,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -131,6 +136,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -174,6 +180,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -216,6 +223,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlr = MessageBox.Show(ex.Message, StringConstant.ErrorMsg);
+                    dialogResult = DialogResult.None;
                     continue;
                 }
                 // Reached only after a successful commit, and it ends the loop.

@@ -114,6 +114,8 @@ namespace GSTBLL
         {
             bool rlbrow = false;
             webexception = new WebtelException.WebtelException();
+            // j is kept outside the retry loop so a retry resumes after the batches already sent.
+            int j = 0;
             // Network failures can be retried. The do/while reruns the whole try block, including
             // the attach, each time result holds Retry when the while test is reached.
             do
@@ -128,14 +130,14 @@ namespace GSTBLL
                         bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                         const int noofTimesloop = 1;
                         const int noofRecordtoInsert = 400;
-                        int j = 0;
 
-                        for (int i = 0; i < noofTimesloop; i++)
+                        for (int i = (j + noofRecordtoInsert - 1) / noofRecordtoInsert; i < noofTimesloop; i++)
                         {
                             int count;
                             // The batch size is whatever is left after i full batches, capped at
                             // noofRecordtoInsert. With noofTimesloop at 1, only the pass with i =
-                            // 0 runs, so j starts at 0.
+                            // 0 runs, so j starts at 0; once that batch is sent, a retry
+                            // runs no pass.
                             if ((getPurchaseRegisterRecordR2().ToArray().Count() - i * noofRecordtoInsert) > noofRecordtoInsert)
                             {
                                 count = noofRecordtoInsert;
@@ -199,8 +201,9 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLNativeErrorMgs);
-                    // This also goes to the while test. Whether it repeats depends on the value
-                    // result already holds, since this branch does not assign it.
+                    result = DialogResult.None;
+                    // result is reset, so the while test ends the loop even if an earlier retry
+                    // had left Retry in it.
                     continue;
                 }
                 // Reached only when the try block finished without an exception. It ends the loop
@@ -246,6 +249,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.consql51Mgs);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -284,6 +288,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.consql51Mgs);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -321,6 +326,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLAddInvToSet);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -364,6 +370,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLPurchsaeUpdate);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -403,6 +410,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLPurchaseDelete);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -466,6 +474,8 @@ namespace GSTBLL
         {
             bool rlbrow = false;
             webexception = new WebtelException.WebtelException();
+            // j is kept outside the retry loop so a retry resumes after the batches already sent.
+            int j = 0;
             do
             {
                 try
@@ -478,9 +488,8 @@ namespace GSTBLL
                         // 950 / 400 + 1 = 3 passes sending 400, 400 and 150. For 800 records it is
                         // also 3 passes, but the third finds nothing left and stops early.
                         int noofTimesloop = getPurchaseRegisterRecordR2().Count / noofRecordtoInsert + 1;
-                        int j = 0;
 
-                        for (int i = 0; i < noofTimesloop; i++)
+                        for (int i = (j + noofRecordtoInsert - 1) / noofRecordtoInsert; i < noofTimesloop; i++)
                         {
                             // How many records are still unsent before this pass. An empty list
                             // gives 0 on the first pass, so nothing is sent and rlbrow stays
@@ -499,9 +508,11 @@ namespace GSTBLL
                             {
                                 count = remaining;
                             }
-                            // Each call overwrites rlbrow, so the method returns the result of the
-                            // last batch sent.
+                            // Each call overwrites rlbrow, and a failed batch ends the loop, so the
+                            // method returns the result of the last batch sent.
                             rlbrow = PurchaseRegisterSaver.InsertRecord(remoteClient, ListPager.GetRange(_GSTPurchageRegisterRecordlistR2, j, count), ref webexception);
+                            if (!rlbrow)
+                                break;
                             // j is the start index of the next batch. It runs 0, 400, 800 in the
                             // 950-record example.
                             j = j + count;
@@ -535,6 +546,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLNativeErrorMgs);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -586,6 +598,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLDeletePurchase);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -626,6 +639,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLDEPurchase);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -664,6 +678,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLPComdb);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -701,6 +716,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLPComdb);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -738,6 +754,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLPComdb);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -774,6 +791,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLAddInvToSet);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -851,6 +869,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CheckMasterTables);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -891,6 +910,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CheckMasterTables);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -927,6 +947,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CheckMasterTables);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -964,6 +985,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLGetInvAppr);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1000,6 +1022,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {                  
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLGetInvAppr);                    
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1036,6 +1059,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLGetInvAppr);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1078,6 +1102,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CheckMasterTables);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1114,6 +1139,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, ".");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1154,6 +1180,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, ".");
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1251,6 +1278,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CheckMasterTables);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1289,6 +1317,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLDrCrComp);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1327,6 +1356,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLDrCrComp);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1367,6 +1397,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLAddInvToSet);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1440,6 +1471,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLPComdb);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -1476,6 +1508,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult choice = ExceptionDialog.DisplayErrorMessage(this, ex, MessageConstants.CONSQLGetInvAppr);
+                    result = DialogResult.None;
                     continue;
                 }
                 break;

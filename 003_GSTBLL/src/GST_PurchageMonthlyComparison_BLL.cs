@@ -227,10 +227,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Any other error is shown to the user, and the loop ends unless an earlier
-                    // socket prompt left _dialogResult at Retry. In that case returnValue stays
+                    // Any other error is shown to the user and ends the loop; returnValue stays
                     // false.
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "TransactionBLL->PurchageRegister->Insert");
+                    _dialogResult = DialogResult.None;
                 }
             }
             while (_dialogResult == DialogResult.Retry);
@@ -251,6 +251,7 @@ namespace GSTBLL
             {
                 try
                 {
+                    _dialogResult = DialogResult.None;
                     // The outcome of the connect call is not checked. A failed connection shows up
                     // through the DALC call or webexception.
                     bool isDBConnected = bllContext.ConnectDatabase(remoteClient, ClientDBName);
@@ -321,6 +322,7 @@ namespace GSTBLL
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "TransactionBLL->PurchageRegister->GetPurchageSettledInvoices");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -364,6 +366,7 @@ namespace GSTBLL
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "TransactionBLL->PurchageRegister->UpdatePurchageRegister");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -404,6 +407,7 @@ namespace GSTBLL
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "TransactionBLL->PurchageRegister->DeleteGSTPurchageRegisteredInvoiceById");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -471,10 +475,14 @@ public void AddPurchageRegisterRecord2()
             bool returnValue = false;
 
             webexception = new BrasatiaException.BrasatiaException();
+            // batchCount is kept outside the retry loop so a retry resumes after the slices
+            // already sent.
+            int batchCount = Constant.NumericZero;
             do
             {
                 try
                 {
+                    _dialogResult = DialogResult.None;
                     // Only the Oracle branch is batched here. Note that this is the reverse of
                     // InsertGST2PurchageRegister.
                     if (Constant.DatabaseType.ToLower().Equals(Constant.ORACLEDESC.ToLower()))
@@ -484,14 +492,13 @@ public void AddPurchageRegisterRecord2()
 
                         // batchCount is the start index of the next slice, and groupCount is the
                         // size of that slice. num is the maximum size of a slice.
-                        int batchCount = Constant.NumericZero;
                         int groupCount = Constant.NumZero;
                         int num = Constant.NumeOne500;
 
                         // Makes count/num + 1 passes. Example: with count = 2*num + 7 there are 3
                         // passes, sending slices of num, num and 7 records. With count = 2*num the
                         // third pass finds 0 remaining and breaks.
-                        for (int recordCount = Constant.NumeZero; recordCount < (Obj_Common.CountList(PurchageRegisterMasterR2) / num) + Constant.NumeOne; recordCount = recordCount + Constant.NumeOne)
+                        for (int recordCount = (batchCount + num - 1) / num; recordCount < (Obj_Common.CountList(PurchageRegisterMasterR2) / num) + Constant.NumeOne; recordCount = recordCount + Constant.NumeOne)
                         {
                             // When more than num records remain, a full slice is sent. When
                             // exactly num remain, the else branch sends them as the final slice.
@@ -514,13 +521,15 @@ public void AddPurchageRegisterRecord2()
                                 // The final, partial slice takes everything that is left.
                                 groupCount = Obj_Common.CountList(PurchageRegisterMasterR2) - recordCount * num;
                             }
-                            // Each slice is its own insert call. returnValue holds only the result
-                            // of the last slice.
+                            // Each slice is its own insert call, and a failed slice ends the loop,
+                            // so returnValue and webexception tell of it.
                             returnValue = PurchageDALC.InsertGSTPurchaseRegisteredInvoice(remoteClient, GeneralFunction.GetRangeList(PurchageRegisterMasterR2, batchCount, groupCount), ref webexception);
+                            if (!returnValue)
+                                break;
                             batchCount = batchCount + groupCount;
                         }
                         // The Oracle branch has no break. After the connection closes, the loop
-                        // condition is checked again against _dialogResult.
+                        // condition reads _dialogResult, which the start of this pass cleared.
                         bllContext.CloseConnection(remoteClient);
                     }
                     else
@@ -602,6 +611,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxUI.TransactionBLL->PurchageRegister->DeletePurchageRegisteredInvoice");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -641,6 +651,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_PurchageRegisterMaster_BLL->DeletePurchageData");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -680,6 +691,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_PurchageRegisterMaster_BLL->GetGSTPurchageRegisteredInvoice");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -718,6 +730,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_PurchageRegisterMaster_BLL->GetGSTPurchageRegisteredInvoice");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -802,6 +815,7 @@ public void AddPurchageRegisterRecord2()
                 catch (Exception ex)
                 {
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_DebitCreditNoteRegister->InsertDrCrData");
+                    _dialogResult = DialogResult.None;
                 }
             }
             while (_dialogResult == DialogResult.Retry);
@@ -842,6 +856,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_DebitCreditNoteRegister->DeleteDebitCreditNoteMasterDetails");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -881,6 +896,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_DebitCreditNoteRegister->GetGSTPurchageDrCrData");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -923,6 +939,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_PurchageRegisterMaster_BLL->GetGSTR2ADbCrList");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -964,6 +981,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_PurchageRegisterMaster_BLL->GetGSTR2ADbCrListForApproval");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -1005,6 +1023,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->TransactionBLL->PurchageRegister->UpdateDbCrPurchaseRegisteredInvoice");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -1042,6 +1061,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_PurchageRegisterMaster_BLL->GetGSTR2ASettledInvoices");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -1081,6 +1101,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->TransactionBLL->PurchaseRegister->GetCFSData");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -1183,6 +1204,7 @@ public void AddPurchageRegisterRecord2()
                 catch (Exception ex)
                 {
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST2_DebitCreditNoteRegister->InsertDrCrData");
+                    _dialogResult = DialogResult.None;
                 }
             }
             while (_dialogResult == DialogResult.Retry);
@@ -1223,6 +1245,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "TransactionBLL->PurchageRegister->GetDrCrListForCompare");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -1260,6 +1283,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "TransactionBLL->PurchageRegister->GetGSTR2SettledNotes");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -1333,6 +1357,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_PurchageRegisterMaster_BLL->GetGSTPurchageRegisteredInvoice");
+                    _dialogResult = DialogResult.None;
 
                 }
             }
@@ -1376,6 +1401,7 @@ public void AddPurchageRegisterRecord2()
                 {
 
                     DialogResult dialogResult1 = Constant.ShowErrorMSG(this, ex, "BrasatiaTaxMain->GST_PurchageRegisterMaster_BLL->GetGSTR2ADbCrListForApproval");
+                    _dialogResult = DialogResult.None;
 
                 }
             }

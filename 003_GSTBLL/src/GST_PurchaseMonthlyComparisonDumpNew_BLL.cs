@@ -107,6 +107,8 @@ namespace GSTBLL
             // Starts each call with a fresh error holder, so errors from a previous call are not
             // reported again.
             webexception = new BrasatiaException.BrasatiaException();
+            // InvNo is kept outside the retry loop so a retry resumes after the slices already sent.
+            int InvNo = 0;
             do
             {
                 try
@@ -123,13 +125,11 @@ namespace GSTBLL
 
                             Boolean Con = dMasterDal.OpenConnection(ctk, bll_UtilFunction.ClientDBName);
 
-                            int InvNo = 0;
-
                             int InvCount = 0;
 
                             // The upper bound of 10000 slices caps the loop at 6,000,000 records.
                             // The loop normally ends at the break once no records remain.
-                            for (int RecordStart = 0; RecordStart < 10000; RecordStart = RecordStart + 1)
+                            for (int RecordStart = (InvNo + MAX_RECORD_INSERT - 1) / MAX_RECORD_INSERT; RecordStart < 10000; RecordStart = RecordStart + 1)
                             {
 
                                 if ((PurchageRegisterRecord.Count - RecordStart * MAX_RECORD_INSERT) > MAX_RECORD_INSERT)
@@ -146,9 +146,11 @@ namespace GSTBLL
                                         InvCount = PurchageRegisterRecord.Count - RecordStart * MAX_RECORD_INSERT;
                                 }
 
-                                // The result is overwritten by each slice, so it holds the outcome
-                                // of the last slice only.
+                                // The result is overwritten by each slice, and a failed slice ends
+                                // the loop, so it holds the outcome of the last slice sent.
                                 result = pcDal.AddPurchaseData2(ctk, PurchageRegisterRecord.GetRange(InvNo, InvCount), ref webexception);
+                                if (!result)
+                                    break;
 
                                 // Advances the start index past the slice just sent, so GetRange
                                 // never overlaps or skips records.
@@ -231,9 +233,9 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     //Error Logger codes covers Exception class
-                    cExceptionLog.LogError(ex, this, MessageString.ViewFailed);
-                    // Retries only if an earlier socket failure left diagResult as Retry.
-                    // Otherwise the loop ends and an empty DataSet is returned.
+                    diagResult = cExceptionLog.LogError(ex, this, MessageString.ViewFailed);
+                    // The box's only answer, OK, replaces diagResult, so the loop ends and an
+                    // empty DataSet is returned.
                     continue;
                 }
                 break;

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// <summary>The server receivers and dialogs of GST_PurchaseMonthlyComparisonDump_BLL, joined to the server object's members.</summary>
     public partial class GST_PurchaseMonthlyComparisonDump_BLL
     {
-        /// <summary>The server could not be reached: Abort tries again, Retry and Ignore give up the call.</summary>
+        /// <summary>The server could not be reached: Retry tries again, Abort and Ignore give up the call.</summary>
         static DialogResult ShowSocketErrorMsg(bll_UtilFunction owner) { return owner.ConnectionErrFound(); }
 
         static DialogResult catui(bll_UtilFunction owner, Exception ex, string caption) { return owner.ShowMessageError(ex, caption); }

@@ -105,14 +105,16 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Returns the result of the save call that ran last. webexception is always reset before
-        /// the first attempt.
+        /// Returns the result of the save call that ran last, or false when none completed.
+        /// webexception is always reset before the first attempt.
         /// </summary>
         public bool Insert(out BrasatiaException.BrasatiaException webexception)
         {
-            Boolean booSaved = true;
+            Boolean booSaved = false;
 
             webexception = new BrasatiaException.BrasatiaException();
+            // skip is kept outside the retry loop so a retry resumes after the chunks already saved.
+            int skip = 0;
             do
             {
                 try
@@ -130,13 +132,12 @@ namespace GSTBLL
                         {
                             remoteClient.SelectDatabase(ClientDBName);
 
-                            int skip = 0;
                             int take = 0;
 
                             // Each pass saves one chunk of 400. With 1000 records the passes take
                             // 400, 400 and 200, and the fourth pass stops because nothing remains.
                             // The cap of 500 passes allows up to 200,000 records.
-                            for (int idx = 0; (idx < 500); idx++)
+                            for (int idx = (skip + intSplitCnt - 1) / intSplitCnt; (idx < 500); idx++)
                             {
                                 if ((lstpchild.Count - (idx * intSplitCnt)) > intSplitCnt)
                                 {
@@ -155,6 +156,9 @@ namespace GSTBLL
                                     take = (lstpchild.Count - (idx * intSplitCnt));
                                 }
                                 booSaved = Global.CheckDataTable(remoteClient, Global.GetLimitRecords(lstpchild, skip, take), ref webexception);
+                                // A chunk that fails ends the loop, so its result and error are returned.
+                                if (!booSaved)
+                                    break;
                                 // skip advances by the size of the chunk just saved, so the next
                                 // chunk starts right after it.
                                 skip += take;
@@ -165,9 +169,9 @@ namespace GSTBLL
                             remoteClient.SelectDatabase(ClientDBName);
                             booSaved = Global.CheckDataTable(remoteClient, lstpchild, ref webexception);
                         }
-                        // Commit runs once, after every chunk has been sent, so the chunks are
-                        // committed together.
-                        remoteClient.Commit();
+                        // Commit runs once, after the chunks, and only when every save succeeded.
+                        if (booSaved)
+                            remoteClient.Commit();
                     }
                     else
                     {
@@ -197,6 +201,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     DialogResult exceptionResult = catui(this, ex, Constant.DBName);
+                    dResult = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -237,6 +242,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     DialogResult exceptionResult = catui(this, ex, Constant.MessageBoxFailedSelecting);
+                    dResult = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;

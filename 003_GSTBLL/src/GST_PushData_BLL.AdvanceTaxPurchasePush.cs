@@ -229,9 +229,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Other exceptions are shown, and the loop repeats only if retryResult still
-                    // holds Retry from an earlier socket prompt.
+                    // Other exceptions are shown, and retryResult is cleared, so the loop ends
+                    // even if an earlier socket prompt left it at Retry.
                     DialogResult rs = ShowExceptionMessage(this, ex, CommonMessage.CommonMessageStartUp());
+                    retryResult = DialogResult.None;
                     continue;
                 }
 
@@ -280,6 +281,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult rs = ShowExceptionMessage(this, ex, CommonMessage.CommonMessageStartUp());
+                    retryResult = DialogResult.None;
                     continue;
                 }
 
@@ -360,8 +362,9 @@ namespace GSTBLL
             FinancialYear = _Fyear;
             monthId = _MonthId;
 
-            // Entries are processed in states_code order, and masters are grouped in that order.
-            using (IEnumerator<GST_PushAdvanceTaxRegisterPurchase> enummm_object = LstData.OrderBy(x => x.states_code).GetEnumerator())
+            // Entries are ordered by supply type, the key of their master, so the entries of one
+            // master are next to each other; within a type they keep states_code order.
+            using (IEnumerator<GST_PushAdvanceTaxRegisterPurchase> enummm_object = LstData.OrderBy(x => x.adv_tax_sup_type).ThenBy(x => x.states_code).GetEnumerator())
             {
                 while (enummm_object.MoveNext())
                 {

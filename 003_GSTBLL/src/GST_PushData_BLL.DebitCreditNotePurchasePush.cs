@@ -155,9 +155,10 @@ namespace GSTBLL
             EndPeriod = PushCommonValiables.FirmId;
             FinancialYear = _Fyear;
             monthId = _MonthId;
-            // Rows are processed in InvDate order. A master is flushed only when a new key
-            // appears, so this order decides which rows are grouped and saved together.
-            foreach (GST_PushCreditDebitNoteRegisterPurchase rec in LstData.OrderBy(e => e.InvDate).ToList())
+            // Rows are processed in InvDate order. A repeated key adds to the master that is open,
+            // so within a date the rows are ordered by the key's parts, SeqNo, TchName and
+            // PartyCode, which keeps the lines of one note together.
+            foreach (GST_PushCreditDebitNoteRegisterPurchase rec in LstData.OrderBy(e => e.InvDate).ThenBy(e => e.SeqNo, StringComparer.OrdinalIgnoreCase).ThenBy(e => e.TchName, StringComparer.OrdinalIgnoreCase).ThenBy(e => e.PartyCode).ToList())
             {
                 string _PartyCode = Convert.ToString(rec.PartyCode);
                 string _TchName = Convert.ToString(rec.TchName).Trim();

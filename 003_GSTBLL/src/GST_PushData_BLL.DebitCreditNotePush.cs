@@ -628,8 +628,8 @@ namespace GSTBLL
             bool result = false;
             webexception = new BrasatiaException.BrasatiaException();
             // The loop repeats only while retryResult is Retry. Cancel is turned into Abort so the
-            // loop ends. A non-socket failure also continues to the loop condition, so it retries
-            // only if an earlier socket failure left retryResult at Retry.
+            // loop ends. A non-socket failure resets retryResult, so it ends the loop even if an
+            // earlier socket failure left retryResult at Retry.
             do
             {
                 try
@@ -657,6 +657,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     ReturnMessage(ex, "Web Service Invoice Failure");
+                    retryResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -697,6 +698,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     ReturnMessage(ex, "Web Service Invoice Retail Failure");
+                    retryResult = DialogResult.None;
                     continue;
                 }
                 break;

@@ -98,8 +98,8 @@ namespace GSTBLL
             bool isOk = ConfigValues.cum(12540) != 0;
             webexception = new BrasatiaException.BrasatiaException();
 
-            // In a do-while, continue jumps to the while condition, not to the top. A handled
-            // failure therefore retries only when retryResult already holds the retry value.
+            // In a do-while, continue jumps to the while condition, not to the top. A socket
+            // failure therefore retries only when the user's answer set the retry value.
             do
             {
                 try
@@ -130,11 +130,9 @@ namespace GSTBLL
                 }
                 catch (Exception exs)
                 {
-                    // Errors other than socket errors are shown with a dialog, and retryResult is
-                    // left unchanged, so whether the loop runs again depends on the previous
-                    // value.
+                    // Errors other than socket errors are shown with a dialog, and the loop ends.
                     DialogResult msgrlt4 = ExceptionDialog.ffz(this, exs, MessageCatalog.cur(7902));
-                    continue;
+                    break;
                 }
                 // Success leaves the loop at once, whatever retryResult holds.
                 break;

@@ -23,9 +23,8 @@ namespace GSTBLL
         /// </summary>
         BrasatiaException.BrasatiaException webexception;
         /// <summary>
-        /// Last answer from the connection-failure dialog. It is stored on the instance, so every
-        /// method's loop reads whatever the most recent call left here. A method whose loop is
-        /// never reached still sees the value left by an earlier call.
+        /// Last answer from the connection-failure dialog, stored on the instance. Every catch in a
+        /// loop sets it, so no loop repeats on a value left by an earlier call.
         /// </summary>
         DialogResult result;
 
@@ -133,6 +132,8 @@ namespace GSTBLL
         {
             bool retval = false;
             webexception = BrasatiaException.BrasatiaException.CreateNewException();
+            // StartLimit is kept outside the retry loop so a retry resumes after the slices already sent.
+            int StartLimit = 0;
             do
             {
                 try
@@ -143,14 +144,13 @@ namespace GSTBLL
                     {
                         bool blnclient = remoteClient.SelectItaxClient(bll_UtilFunction.ClientDBName);
 
-                        int StartLimit = 0;
                         int lstcount = 0;
                         int ListSize = 500;
                         // The loop bound is only a ceiling; the break below ends it. Example with
                         // 1234 records: i=0 sends 500 records (0..499), i=1 sends 500 (500..999),
                         // i=2 sends 234 (1000..1233), and at i=3 nothing remains (1234-1500 <= 0),
                         // so the loop breaks.
-                        for (int i = 0; i <= lstRecord.Count; i++)
+                        for (int i = (StartLimit + ListSize - 1) / ListSize; i <= lstRecord.Count; i++)
                         {
                             if (lstRecord.Count - (i * ListSize) > ListSize)
                             {
@@ -165,9 +165,11 @@ namespace GSTBLL
                                 else { break; }
                             }
 
-                            // retval is overwritten on each slice, so after the loop it holds only
-                            // the last slice's result.
+                            // retval is overwritten on each slice, and a failed slice ends the
+                            // loop, so after the loop it holds the result of the last slice sent.
                             retval = remoteClient.fnSaveSaleRegisterRecordPart(lstRecord.GetRange(StartLimit, lstcount), out webexception);
+                            if (!retval)
+                                break;
                             // StartLimit moves forward by the size just sent, so GetRange never
                             // overlaps or skips records.
                             StartLimit = StartLimit + lstcount;
@@ -212,9 +214,10 @@ namespace GSTBLL
                 }
                 catch (Exception exc)
                 {
-                    // Any other exception is shown to the user and does not change result, so the
-                    // loop continues only if result was already OK.
+                    // Any other exception is shown to the user and resets result, so the loop
+                    // ends even if an earlier retry had left OK.
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -264,6 +267,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -302,6 +306,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, ResourceConstants.ServerResourceConstants.UnExpectedException);
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -341,6 +346,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -382,6 +388,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -422,6 +429,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, ResourceConstants.ServerResourceConstants.UnExpectedException);
+                    result = DialogResult.None;
                 }
             }
             while (result == DialogResult.OK);
@@ -458,6 +466,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, ResourceConstants.ServerResourceConstants.UnExpectedException);
+                    result = DialogResult.None;
                 }
             }
             while (result == DialogResult.OK);
@@ -492,6 +501,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -531,6 +541,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
         }
@@ -566,6 +577,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -600,6 +612,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -634,6 +647,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -670,6 +684,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -706,6 +721,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -742,6 +758,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -778,6 +795,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -817,6 +835,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -852,6 +871,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, ResourceConstants.ServerResourceConstants.UnExpectedException);
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -901,6 +921,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -936,6 +957,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -973,6 +995,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1010,6 +1033,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1048,6 +1072,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1084,6 +1109,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1111,8 +1137,8 @@ namespace GSTBLL
             }
             catch (System.Net.Sockets.SocketException socketExc)
             {
-                // result is updated here even though nothing loops on it. A later call on this
-                // instance will still see this value.
+                // result is updated here even though nothing loops on it. A later call's loop sets
+                // it again before reading it.
                 result = Common.DBNotFoundException(this);
                 if (result == DialogResult.Retry)
                 {
@@ -1202,6 +1228,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1237,6 +1264,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1270,6 +1298,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1304,6 +1333,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1338,6 +1368,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1381,6 +1412,7 @@ namespace GSTBLL
                     // fnShowException dialog.
                     System.Windows.Forms.MessageBox.Show(ExceptionHelper.GetExceptionMessage(exc));
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1419,6 +1451,7 @@ namespace GSTBLL
                 {
                     System.Windows.Forms.MessageBox.Show(ExceptionHelper.GetExceptionMessage(exc));
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1457,6 +1490,7 @@ namespace GSTBLL
                 {
                     System.Windows.Forms.MessageBox.Show(ExceptionHelper.GetExceptionMessage(exc));
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1495,6 +1529,7 @@ namespace GSTBLL
                 {
                     System.Windows.Forms.MessageBox.Show(ExceptionHelper.GetExceptionMessage(exc));
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1532,6 +1567,7 @@ namespace GSTBLL
                 {
                     System.Windows.Forms.MessageBox.Show(ExceptionHelper.GetExceptionMessage(exc));
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1566,6 +1602,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1600,6 +1637,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1633,6 +1671,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1667,6 +1706,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1701,6 +1741,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1740,6 +1781,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1778,6 +1820,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1811,6 +1854,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1849,6 +1893,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1884,6 +1929,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1918,6 +1964,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1952,6 +1999,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -1987,6 +2035,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 
@@ -2025,6 +2074,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult msgresult = Common.fnShowException(this, exc, "Error");
+                    result = DialogResult.None;
                 }
             } while (result == DialogResult.OK);
 

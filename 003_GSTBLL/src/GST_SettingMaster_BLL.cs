@@ -18,15 +18,15 @@ namespace GSTBLL
     {
         WebtelException.WebtelException webexception = null;
         /// <summary>
-        /// Shared by every method below. A SocketException handler sets it, and the do/while loops
-        /// keep repeating only while it equals DialogResult.Retry.
+        /// Shared by every method below. Both exception handlers of a loop set it, and the do/while
+        /// loops keep repeating only while it equals DialogResult.Retry.
         /// </summary>
         DialogResult result = new DialogResult();
 
         public GSTEntity.EntityPChild ObjEPC;
         /// <summary>
-        /// Entries are only ever added and never removed, so each insert resends everything staged
-        /// since this instance was created.
+        /// Entries are removed only by a successful insert, so each insert sends everything staged
+        /// since the last successful one.
         /// </summary>
         List<EntityPChild> lstEPC;
         
@@ -103,6 +103,10 @@ namespace GSTBLL
                     // from an exception it throws.
                     bool bConnection = DBConnection.CheckConnection(remoteClient, ClientDBName);
                     bResult = GST_SettingMaster_DALC.Insert(remoteClient, bSettingMaster, out webexception);
+                    if (bResult)
+                    {
+                        lstEPC.Clear();
+                    }
                     // Runs only after the DALC call returns without throwing. An exception skips
                     // it and moves to the handlers.
                     TransactionContext.Evaluate(remoteClient);
@@ -128,9 +132,10 @@ namespace GSTBLL
                 }
                 catch (Exception dbexception)
                 {
-                    // The error is reported, but the shared result is left as it is. The loop
-                    // repeats only if an earlier connection prompt left it at Retry.
+                    // The error is reported and the shared result is reset, so the loop ends even
+                    // if an earlier connection prompt left it at Retry.
                     DialogResult errResult = this.ReportErr(dbexception, "E002");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);
@@ -181,6 +186,7 @@ namespace GSTBLL
                 catch (Exception dbexception)
                 {
                     DialogResult errResult = this.ReportErr(dbexception, "E014");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);
@@ -231,6 +237,7 @@ namespace GSTBLL
                 catch (Exception dbexception)
                 {
                     DialogResult errResult = this.ReportErr(dbexception, "E024");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);
@@ -277,6 +284,7 @@ namespace GSTBLL
                 catch (Exception dbexception)
                 {
                     DialogResult errResult = this.ReportErr(dbexception, "E014");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);
@@ -322,6 +330,7 @@ namespace GSTBLL
                 catch (Exception dbexception)
                 {
                     DialogResult errResult = this.ReportErr(dbexception, "E014");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);
@@ -368,6 +377,7 @@ namespace GSTBLL
                 catch (Exception dbexception)
                 {
                     DialogResult errResult = this.ReportErr(dbexception, "E021");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);
@@ -411,6 +421,7 @@ namespace GSTBLL
                 catch (Exception dbexception)
                 {
                     DialogResult errResult = ReportErr(dbexception, "E021");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);
@@ -454,6 +465,7 @@ namespace GSTBLL
                 catch (Exception dbexception)
                 {
                     DialogResult errResult = ReportErr(dbexception, "E021");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);
@@ -498,6 +510,7 @@ namespace GSTBLL
                 catch (Exception dbexception)
                 {
                     DialogResult errResult = ReportErr(dbexception, "E012");
+                    result = DialogResult.None;
                 }
 
             } while (result == DialogResult.Retry);

@@ -22,8 +22,9 @@ namespace GSTBLL
     {
         BrasatiaException.BrasatiaException webexception;
         /// <summary>
-        /// Shared by every method as the loop condition. It is only assigned in the SocketException
-        /// handlers, so a call that succeeds first time leaves it as it was.
+        /// Shared by every method as the loop condition. The SocketException handlers set it to the
+        /// user's answer and the other exception handlers clear it, so a call that succeeds first
+        /// time leaves it as it was.
         /// </summary>
         DialogResult dialogResult;
 
@@ -131,6 +132,10 @@ namespace GSTBLL
                     // partycode is passed on as out, so the DALC decides its final value. Whatever
                     // the caller passed is not read here.
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForPartyMaster(remoteClient, FormType, out webexception, retVal, out partycode);
+                    if (blResult)
+                    {
+                        lstPChildPartyMaster.Clear();
+                    }
                     // Closed only on the success path. A throwing call skips this line.
                     sbClient.Close(remoteClient);
                     // Leaves the loop at once; dialogResult is not consulted after a success.
@@ -162,8 +167,9 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     // Other exceptions are shown to the user with this object's Name. This handler
-                    // does not change dialogResult.
+                    // clears dialogResult, so the loop ends.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             // False means the send failed or was abandoned. Otherwise it is whatever the DALC
@@ -222,10 +228,14 @@ namespace GSTBLL
                     #region H O S T - W C F
 
                     byte[] retVal;
-                    // Serialized at send time, so the payload holds exactly the rows appended so
-                    // far.
+                    // Serialized at send time, so the payload holds exactly the rows appended
+                    // since the last successful send.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildSaleRegister);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForSaleRegister(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildSaleRegister.Clear();
+                    }
                     // Reached only when the DALC call returns without throwing.
                     sbClient.Close(remoteClient);
                     break;
@@ -253,6 +263,7 @@ namespace GSTBLL
                 {
                     // Non-network errors are reported here and not rethrown.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -308,6 +319,10 @@ namespace GSTBLL
                     // An empty list still makes a remote call.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildGSTR7);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForGSTR7(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildGSTR7.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -334,6 +349,7 @@ namespace GSTBLL
                 {
                     // Other failures are displayed and swallowed.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -385,9 +401,13 @@ namespace GSTBLL
                     #region H O S T - W C F
 
                     byte[] retVal;
-                    // The list is read, not cleared, here.
+                    // The list is read here and cleared below once the send succeeds.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildPurchaseRegister);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForPurchaseRegister(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildPurchaseRegister.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -414,6 +434,7 @@ namespace GSTBLL
                 {
                     // Non-network exceptions are displayed and not rethrown.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -466,6 +487,10 @@ namespace GSTBLL
                     // The whole list is sent as one serialized array.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildAdvanceTaxRegister);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForAdvanceTaxSale(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildAdvanceTaxRegister.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -492,6 +517,7 @@ namespace GSTBLL
                 {
                     // Other errors are shown to the user only.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -546,6 +572,10 @@ namespace GSTBLL
                     // The list is serialized at send time.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildAdvanceTaxRegisterPurchase);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForAdvanceTaxPurchase(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildAdvanceTaxRegisterPurchase.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -572,6 +602,7 @@ namespace GSTBLL
                 {
                     // Other errors are displayed and swallowed.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -626,6 +657,10 @@ namespace GSTBLL
                     // One payload carries every staged note row.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildDebitCreditSale);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForDebitCreditSale(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildDebitCreditSale.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -652,6 +687,7 @@ namespace GSTBLL
                 {
                     // Other exceptions are shown to the user, not rethrown.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -706,6 +742,10 @@ namespace GSTBLL
                     // The list is serialized whole.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildDebitCreditPurchase);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForDebitCreditPurchase(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildDebitCreditPurchase.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -732,6 +772,7 @@ namespace GSTBLL
                 {
                     // Other errors are displayed only.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -787,6 +828,10 @@ namespace GSTBLL
                     // The whole list goes in one call.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildAdvanceAdjustmentMaster);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForAdvanceAdjustSale(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildAdvanceAdjustmentMaster.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -813,6 +858,7 @@ namespace GSTBLL
                 {
                     // Other exceptions are shown, not rethrown.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -868,6 +914,10 @@ namespace GSTBLL
                     // The list is serialized whole.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildAdvanceAdjustmentPurchaseMaster);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForAdvanceAdjustPurchase(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildAdvanceAdjustmentPurchaseMaster.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -894,6 +944,7 @@ namespace GSTBLL
                 {
                     // Other errors are displayed only.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -948,6 +999,10 @@ namespace GSTBLL
                     // One payload carries all staged rows.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildHSNSummaryMaster);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForHSNSummarySale(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildHSNSummaryMaster.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -974,6 +1029,7 @@ namespace GSTBLL
                 {
                     // Other exceptions are shown, not rethrown.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -1028,6 +1084,10 @@ namespace GSTBLL
                     // The list is serialized whole.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildHSNSummaryPurchaseMaster);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForHSNSummaryPurchase(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildHSNSummaryPurchaseMaster.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -1054,6 +1114,7 @@ namespace GSTBLL
                 {
                     // Other errors are displayed only.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -1111,6 +1172,10 @@ namespace GSTBLL
                     // One payload carries every staged invoice row.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildInvoiceDetailMaster);
                     blResult = GST_SchemaSwitchingDALC.UpdateStagingDataForInvoiceIssued(remoteClient, FormType, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildInvoiceDetailMaster.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -1137,6 +1202,7 @@ namespace GSTBLL
                 {
                     // Other exceptions are shown, not rethrown.
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -1187,6 +1253,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return configFileData;
@@ -1234,6 +1301,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -1286,6 +1354,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return ds;
@@ -1331,6 +1400,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return ds;
@@ -1375,6 +1445,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return ds;
@@ -1420,6 +1491,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return ds;
@@ -1465,6 +1537,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return ds;
@@ -1509,6 +1582,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return ds;
@@ -1560,6 +1634,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
 
             } while (dialogResult == DialogResult.Retry);
@@ -1611,6 +1686,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
 
@@ -1658,6 +1734,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -1703,6 +1780,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return result;
@@ -1750,6 +1828,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return result;
@@ -1782,9 +1861,14 @@ namespace GSTBLL
                     #region H O S T - W C F
 
                     byte[] retVal;
-                    // Serialized at send time, so every row appended so far goes.
+                    // Serialized at send time, so every row appended since the last successful
+                    // send goes.
                     retVal = objBinarySerializer.gJMethod_Serialize(lstPChildServiceLog);
                     blResult = GST_SchemaSwitchingDALC.InsertWindowServiceLog(remoteClient,out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildServiceLog.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
 
@@ -1809,6 +1893,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -1857,6 +1942,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -1907,6 +1993,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
 
@@ -1943,6 +2030,10 @@ namespace GSTBLL
                     // Opened after serialization. A Retry repeats both steps.
                     bool blResultC = sbClient.Open(remoteClient, ClientDBName);
                     blResult = GST_SchemaSwitchingDALC.InsertStagingEditingDetails(remoteClient, out webexception, retVal);
+                    if (blResult)
+                    {
+                        lstPChildStagingHistorySummaryMaster.Clear();
+                    }
                     sbClient.Close(remoteClient);
                     break;
                     #endregion H O S T - W C F
@@ -1967,6 +2058,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return blResult;
@@ -2011,6 +2103,7 @@ namespace GSTBLL
                 catch (Exception exp)
                 {
                     DialogResult dlgExpResult = gJMethodClass.gJMethod_ShowStackExecptiontoUser(exp, this.Name);
+                    dialogResult = DialogResult.None;
                 }
             } while (dialogResult == DialogResult.Retry);
             return ds;

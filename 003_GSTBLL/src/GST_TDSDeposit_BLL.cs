@@ -75,6 +75,10 @@ namespace GSTBLL
                     byte[] btCOMMAND_DATA = SerializeObject(lstEPC); //convert client entity data to byte stream
                     SetDataBase(remoteClient, ClientDBName);
                     status = objGST_TDSDeposit_DALC.InsertTDSDeposit(remoteClient, btCOMMAND_DATA, out webexception); //perform insert operation.
+                    if (status)
+                    {
+                        lstEPC.Clear();
+                    }
                     objClientService.dispose(remoteClient);                    
                     // Success exits here. Only a SocketException followed by a retry answer goes
                     // around again.

@@ -90,6 +90,10 @@ namespace GSTBLL
 
                     #region Call to the InsertGST_TallyCompList function
                     IsInserted = DALC_GST_TallyCompList.InsertGST_TallyCompList(remoteClient, byBufferObjects, ref webexception);
+                    if (IsInserted)
+                    {
+                        lstEPC.Clear();
+                    }
                     #endregion
 
                     dalc.CloseConnection(remoteClient);
@@ -114,6 +118,7 @@ namespace GSTBLL
                     // Other errors are only shown to the user. The caller receives false and
                     // cannot tell an error from a failed insert.
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "InsertGST_TallyCompList" + MessageConstants.ERROR_CLASSNAME + "GST_TallyCompList" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -158,6 +163,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "GetTallyCompList" + MessageConstants.ERROR_CLASSNAME + "GST_TallyCompList" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -204,6 +210,7 @@ namespace GSTBLL
                 catch (Exception exc)
                 {
                     DialogResult dbExceptionResult = FormUtils.ExceptionMessage(this, exc, MessageConstants.ERROR_FUNCMETHOD + "RemoveGST_TallyCompList" + MessageConstants.ERROR_CLASSNAME + "GST_TallyCompList" + MessageConstants.ERROR_PROJECT + "GST");
+                    dbDialogResult = DialogResult.None;
                     continue;
                 }
                 break;

@@ -68,11 +68,15 @@ namespace GSTBLL
                 try
                 {
                     // The whole batch is serialized on each attempt, so a retry resends every
-                    // record collected so far.
+                    // record collected since the last successful insert.
                     byte[] btCOMMAND_DATA = SerializeObject(lstLedgerMaster);
                      // The database is selected before every call, including retries.
                      SetDataBase(remoteClient, ClientDBName);
                     status = obGST_TallyLedgerMaster_DALC.Insert_LedgerMaster(remoteClient, btCOMMAND_DATA, out webexception);
+                    if (status)
+                    {
+                        lstLedgerMaster.Clear();
+                    }
                     objClientService.dispose(remoteClient);                    
                     // Leaves the loop on success, so a DR value left over from an earlier retry
                     // cannot cause a second insert.

@@ -72,6 +72,10 @@ namespace GSTBLL
                     SetDataBase(remoteClient, ClientDBName);
                     
                     status = objGST_TdsTcs2x_DALC.InsertGST_TdsTcs2x(remoteClient, objByte, out webexception); //perform insert operation.
+                    if (status)
+                    {
+                        this.lstEPC.Clear();
+                    }
                     objClientService.dispose(remoteClient);
                     break;
                 }

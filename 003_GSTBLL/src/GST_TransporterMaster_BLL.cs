@@ -96,6 +96,10 @@ namespace GSTBLL
                     // one-argument call afterwards runs only when the DAL call returns normally.
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     result = TransporterMaster_DAL.Insert(remoteClient, Bytes_XMlObjeEPCList, out webexception);
+                    if (result)
+                    {
+                        LstEPC.Clear();
+                    }
                     GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)

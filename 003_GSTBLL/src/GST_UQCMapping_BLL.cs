@@ -68,6 +68,10 @@ namespace GSTBLL
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(LstEPC);
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     result = GST_UQCMapping_DAL.Insert(remoteClient, Bytes_XMlObjeEPCList, out webexception);
+                    if (result)
+                    {
+                        LstEPC.Clear();
+                    }
                     GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)

@@ -61,6 +61,10 @@ namespace GSTBLL
                     byte[] Bytes_XMlObjeEPCList = ObjClassArrayList_DAL.SerializedObject(lstEPC);
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     result = GST_UserLogin_DAL.Insert(remoteClient, Bytes_XMlObjeEPCList, out webexception);
+                    if (result)
+                    {
+                        lstEPC.Clear();
+                    }
                     GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)

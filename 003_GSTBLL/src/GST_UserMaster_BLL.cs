@@ -114,10 +114,11 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Other exceptions are shown in a dialog and not rethrown; the loop then tests
-                    // Response, which may still hold Retry from an earlier socket error in this
-                    // instance and repeat the call.
+                    // Other exceptions are shown in a dialog and not rethrown; Response is then
+                    // cleared, so the loop ends even if an earlier socket error in this instance
+                    // left it at Retry.
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return Flag;
@@ -154,6 +155,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return ds;
@@ -191,6 +193,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return ds;
@@ -230,6 +233,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return Flag;
@@ -286,6 +290,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return Flag;            
@@ -332,6 +337,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return ds;
@@ -371,6 +377,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return Flag;
@@ -405,6 +412,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return ds;

@@ -51,9 +51,10 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     // Instead of a dialog, the error is folded into webexception via Marker101, so
-                    // callers must inspect it.
+                    // callers must inspect it. Response is cleared, so the loop ends.
                     global::BrasatiaException.BrasatiaException ex1 = webexception;
                     Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return ds;

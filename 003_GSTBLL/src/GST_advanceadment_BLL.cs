@@ -23,7 +23,7 @@ namespace GSTBLL
         DialogResult Check;
         /// <summary>
         /// Pending records for Insertadvanceadment. They are appended by AddadvanceadmentRecord and
-        /// never cleared here.
+        /// cleared after a successful insert.
         /// </summary>
         List<EntityPChild> lstEPC ;
         EntityPChild ObjEPC ;
@@ -74,9 +74,12 @@ namespace GSTBLL
                 {
                     byte[] EntityByteObjectOCPChild = CollectionOfEntityPChild.GetAllEntityPChildByte(lstEPC);
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
-                    // The error detail goes to the Webexception field. The out parameter is left
-                    // as the empty instance.
-                    response = GST_advanceadment_DALC.Insertadvanceadment_DALC(remoteClient, EntityByteObjectOCPChild, out Webexception);
+                    // The error detail is returned through the out parameter.
+                    response = GST_advanceadment_DALC.Insertadvanceadment_DALC(remoteClient, EntityByteObjectOCPChild, out webexception);
+                    if (response)
+                    {
+                        lstEPC.Clear();
+                    }
                     this.CloseConnection(remoteClient);
 
                     break;
@@ -143,9 +146,9 @@ namespace GSTBLL
                 }
                 catch (Exception ecs)
                 {
-                    // The error label comes from bllStrings. The answer is kept in a local, so
-                    // repeating depends on the stored Check.
-                    DialogResult errorResult = Execption(ecs, bllStrings.GST_advanceadment_BLL);   continue;
+                    // The error label comes from bllStrings. The answer, OK, is kept in Check,
+                    // as in Insertadvanceadment, so the loop ends.
+                    Check = Execption(ecs, bllStrings.GST_advanceadment_BLL);   continue;
                 }
             }
             while (Check == DialogResult.Retry);

@@ -78,6 +78,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.LC_PREMISE_FILL_ERR);
+                    dResult = DialogResult.None;
                     continue;
                 }
                 break;

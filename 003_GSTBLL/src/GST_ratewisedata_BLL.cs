@@ -40,8 +40,8 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Queues the pending child and replaces it with a new one. The queue is never cleared, so
-        /// every record added on this instance is sent again on each later insert.
+        /// Queues the pending child and replaces it with a new one. The queue is cleared after a
+        /// successful insert, so records queued earlier are not sent again by a later insert.
         /// </summary>
         public void AddRatewiseRecord()
         {
@@ -67,6 +67,10 @@ namespace GSTBLL
                     byte[] bytedata = GSTCommonMethod.ObjectToByteArray(lstEntityChildAnx);
                     bool flag = Dm_UpdateClientDatabase(remoteClient, ClientDBName);
                     result = GST_ratewisedata_DALC.InsertRateWiseData(remoteClient, bytedata, out webexception);
+                    if (result)
+                    {
+                        lstEntityChildAnx.Clear();
+                    }
                     GSTCommonMethod.CommitTransaction(remoteClient);
                     break;
                 }
@@ -87,6 +91,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);
@@ -128,6 +133,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);
@@ -168,6 +174,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);
@@ -208,6 +215,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);
@@ -248,6 +256,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult resb = ExceptionHandlerMethod(this, ex, Exceptionstr);
+                    dr = DialogResult.None;
                 }
             }
             while (dr == DialogResult.Yes);

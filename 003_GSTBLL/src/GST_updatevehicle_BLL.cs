@@ -73,6 +73,10 @@ namespace GSTBLL
                     // runs only on success.
                     bool flag = GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient, ClientDBName);
                     result = dal_updatevehicle.Insertupdatevehicle(remoteClient, Bytes_XMlObjeEPCList, out webexception);
+                    if (result)
+                    {
+                        LstEPC.Clear();
+                    }
                     GST_InformationWindsor.GST_WebCnctn_WebConfigDB(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)

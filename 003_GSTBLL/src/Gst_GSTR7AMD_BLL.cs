@@ -45,7 +45,8 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Sends every queued amendment record in one call. The list is not cleared afterwards.
+        /// Sends every queued amendment record in one call. The list is cleared after a successful
+        /// insert.
         /// </summary>
         public bool GSTR7AMD_Insert(out BrasatiaException.BrasatiaException webexception)
         {
@@ -58,6 +59,10 @@ namespace GSTBLL
                     byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
                     bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
                     retValue = GSTR7AMD_DALC.GSTR7AMD_Insert(remoteClient, arrBytes, out webexception);
+                    if (retValue)
+                    {
+                        Lst_EP_Child.Clear();
+                    }
                     WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
@@ -77,6 +82,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -116,6 +122,7 @@ namespace GSTBLL
                 catch (System.Exception ex)
                 {
                     System.Windows.Forms.DialogResult result = ShowException(ex, System.Reflection.MethodInfo.GetCurrentMethod().Name);
+                    msgRes = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;

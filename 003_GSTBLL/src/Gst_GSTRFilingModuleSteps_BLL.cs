@@ -92,9 +92,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // The message path leaves result as it is. It loops only if result is still
-                    // Retry from an earlier socket dialog.
+                    // The message path clears result, so the loop ends even if an earlier socket
+                    // dialog left it at Retry.
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -134,6 +135,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -174,6 +176,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -215,6 +218,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -256,6 +260,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -298,6 +303,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -337,6 +343,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
 
                     continue;
                 }
@@ -377,6 +384,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
 
                     continue;
                 }
@@ -423,6 +431,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;

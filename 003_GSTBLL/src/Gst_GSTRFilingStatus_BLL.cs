@@ -92,6 +92,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -134,8 +135,9 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Result is left untouched, so this path loops only if it was already Retry.
+                    // Result is reset, so this path ends the loop even if it was already Retry.
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -181,6 +183,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -226,6 +229,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult ret_result = Util.ExceptionMessageShow(this, ex, MethodInfo.GetCurrentMethod().Name);
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;

@@ -96,8 +96,9 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     // Errors are reported under the ISD credit D3b entry message key. The local
-                    // hides the loop's field.
+                    // hides the loop's field, which is cleared, so the loop ends.
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyISDCreditGetD3bEntryGetD3bEntry);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;
@@ -138,6 +139,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesGSTReversalGetDataGetData);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;

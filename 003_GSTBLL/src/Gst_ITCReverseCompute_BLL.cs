@@ -91,6 +91,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyGSTITCReverseCompute);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;
@@ -130,6 +131,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyGSTITCReverseCompute);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;
@@ -171,6 +173,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSupplyGSTITCReverseComputeGetGST_ITCReverseCompute);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;

@@ -52,6 +52,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaGST");
+                    Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
             return ds;

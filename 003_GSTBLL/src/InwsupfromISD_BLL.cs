@@ -23,12 +23,12 @@ namespace GSTBLL
         /// <summary>
         /// The retry loops test this field, not the locals declared in the general catch blocks. It
         /// keeps its value between calls, so an earlier Retry answer can still be set when a later
-        /// call starts.
+        /// call starts; the general catch blocks of the loops clear it.
         /// </summary>
         private DialogResult dlg;
         /// <summary>
-        /// Records queued by AddInwsupfromISDRecord. Nothing here clears the list, so each insert
-        /// sends everything queued since construction.
+        /// Records queued by AddInwsupfromISDRecord. A successful insert clears the list, so each
+        /// insert sends everything queued since the last successful one.
         /// </summary>
         private List<EntityPChild> InwsupfromISDList;
         /// <summary>
@@ -98,6 +98,10 @@ namespace GSTBLL
                     // Whatever the data layer reports through webexception replaces the default
                     // set above.
                     result = objGST_InwsupfromISD.InsertInwsupfromISD(remoteClient, xml, out  webexception);
+                    if (result)
+                    {
+                        InwsupfromISDList.Clear();
+                    }
                     objDALC_Util.END_CONN(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
@@ -120,8 +124,9 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     // This local hides the field, so the answer here does not decide the loop. The
-                    // continue goes to the while test, which reads the field's older value.
+                    // field is cleared, so the continue ends the loop.
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesISDUpdationInwsupfromISD);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 // Reached only when the data-layer call returned without throwing.
@@ -442,6 +447,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesISDUpdationGetDataISD);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;
@@ -484,6 +490,7 @@ namespace GSTBLL
                 {
                     // Shares the GetDataISD message key with the monthly version.
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesISDUpdationGetDataISD);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;
@@ -523,6 +530,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesISDUpdationGetDataParty_ById);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;
@@ -566,6 +574,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesISDUpdationDeleteInwsupfromISD);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;
@@ -614,6 +623,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesISDUpdationGSTR3BAmmendment);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;
@@ -660,6 +670,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dlg = BrasatiaUtility.ShowException(this, ex, cur.InwardSuppliesISDUpdationGSTR3BAmmendmentQuarterly);
+                    this.dlg = DialogResult.None;
                     continue;
                 }
                 break;

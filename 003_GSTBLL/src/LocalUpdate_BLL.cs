@@ -215,10 +215,7 @@ namespace GSTBLL
             }
 
             retval2 = null;
-            // The proxy is set to null after closing. Any later remote call on this instance needs
-            // remoteClient to be recreated first.
             DALClosecnn(remoteClient);
-            remoteClient = null;
             return bSucces;
         }
 
@@ -399,6 +396,7 @@ namespace GSTBLL
                 {
                     webex.ErrorMessage = "Failed";
                     webex.ErrorDescription = "FUNCTION Get_ServerVersion IN Bll is failed " + ex.ToString();
+                    dialogresult = DialogResult.None;
                 }
             }
             while (dialogresult == DialogResult.Retry);
@@ -435,6 +433,7 @@ namespace GSTBLL
                 {
                     webex.ErrorMessage = "Failed";
                     webex.ErrorDescription = "FUNCTION Get_ServerLocalUpdateVersion IN Bll is failed " + ex.ToString();
+                    dialogresult = DialogResult.None;
                 }
             }
             while (dialogresult == DialogResult.Retry);
@@ -471,6 +470,7 @@ namespace GSTBLL
                 {
                     webex.ErrorMessage = "Failed";
                     webex.ErrorDescription = "FUNCTION Get_ServerConfigXML IN Bll is failed " + ex.ToString();
+                    dialogresult = DialogResult.None;
                 }
             }
             while (dialogresult == DialogResult.Retry);
@@ -507,6 +507,7 @@ namespace GSTBLL
                 {
                     webex.ErrorMessage = "Failed";
                     webex.ErrorDescription = "FUNCTION CreateServerTempFolder IN Bll is failed " + ex.ToString();
+                    dialogresult = DialogResult.None;
                 }
             }
             while (dialogresult == DialogResult.Retry);
@@ -598,6 +599,7 @@ namespace GSTBLL
                 {
                     webex.ErrorMessage = "Failed";
                     webex.ErrorDescription = "FUNCTION TransferZipFileFromClientToServer IN Bll is failed " + ex.ToString();
+                    dialogresult = DialogResult.None;
                 }
             }
             while (dialogresult == DialogResult.Retry);
@@ -633,6 +635,7 @@ namespace GSTBLL
                 {
                     webex.ErrorMessage = "Failed";
                     webex.ErrorDescription = "FUNCTION SetTempFolderOnlyReadAccess IN Bll is failed " + ex.ToString();
+                    dialogresult = DialogResult.None;
                 }
             }
             while (dialogresult == DialogResult.Retry);
@@ -668,6 +671,7 @@ namespace GSTBLL
                 {
                     webex.ErrorMessage = "Failed";
                     webex.ErrorDescription = "FUNCTION CheckLocalUpdateDisabled IN Bll is failed " + ex.ToString();
+                    dialogresult = DialogResult.None;
                 }
             }
             while (dialogresult == DialogResult.Retry);

@@ -85,6 +85,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgr = ClientInformation.ClsCommon.DALException(this, ex, "InsertOrganisation");
+                    retval = DialogResult.None;
                 }
             }
             while (retval == DialogResult.Retry);
@@ -124,6 +125,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgr = ClientInformation.ClsCommon.DALException(this, ex, "InsertOrganisationMaster");
+                    retval = DialogResult.None;
                 }
             }
             while (retval == DialogResult.Retry);

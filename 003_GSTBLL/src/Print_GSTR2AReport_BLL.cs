@@ -60,6 +60,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgr = ClientInformation.ClsCommon.DALException(this, ex, "GetDataSet_ByUSPName");
+                    retval = DialogResult.None;
                 }
             }
             while (retval == DialogResult.Retry);
@@ -99,6 +100,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgr = ClientInformation.ClsCommon.DALException(this, ex, "GetData_GSTR1");
+                    retval = DialogResult.None;
                 }
             }
             while (retval == DialogResult.Retry);

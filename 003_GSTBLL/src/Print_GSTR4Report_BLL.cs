@@ -59,6 +59,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgr = ClientInformation.ClsCommon.DALException(this, ex, "GetData_GSTR4");
+                    retval = DialogResult.None;
                 }
             }
             while (retval == DialogResult.Retry);

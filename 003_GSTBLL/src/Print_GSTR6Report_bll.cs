@@ -100,9 +100,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Other exceptions are reported but leave _Diagrsult as it was, so they do not
-                    // trigger a retry on their own.
+                    // Other exceptions are reported and reset _Diagrsult, so they end the loop even
+                    // if an earlier socket error left Retry.
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, USProcName);
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);

@@ -22,9 +22,9 @@ namespace GSTBLL
         #region Data Members
         BrasatiaException _VatBrasatiaException;
         /// <summary>
-        /// The user's answer to the last socket error dialog. Every retry loop reads it. As an
-        /// instance field it is shared by all methods on the same object and keeps its value
-        /// between calls.
+        /// The user's answer to the last socket error dialog; any other error clears it. Every
+        /// retry loop reads it. As an instance field it is shared by all methods on the same
+        /// object and keeps its value between calls.
         /// </summary>
         DialogResult _Diagrsult;
         #endregion
@@ -98,9 +98,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Non-network errors are reported under USProcName and do not themselves set
-                    // Retry.
+                    // Non-network errors are reported under USProcName and clear _Diagrsult, so
+                    // the loop ends.
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, USProcName);
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -154,6 +155,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, USProcName);
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -205,6 +207,7 @@ namespace GSTBLL
                 {
                     // Reported under a fixed label rather than ProcName.
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.GetDataSet_ByInvoiceNoYearMonth");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -249,6 +252,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.GetDataSet_ByInvoiceNoYearMonth");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -302,6 +306,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_BLL.GetData_GSTR1FileJson");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -353,6 +358,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.UpdateIsField");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -402,6 +408,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.UpdateIsField");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -449,6 +456,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.UpdateIsField");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -496,6 +504,7 @@ namespace GSTBLL
                     catch (Exception ex)
                     {
                         DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, USProcName);
+                        _Diagrsult = DialogResult.None;
                     }
                 }
             while (_Diagrsult == DialogResult.Retry);
@@ -544,6 +553,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, USProcName);
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -599,6 +609,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.GetData_GSTR1Reconcile");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -646,6 +657,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.TxnTypeID");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -687,6 +699,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.GetDataSet_ByInvoiceNoYearMonth");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -736,6 +749,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.TxnTypeID");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -777,6 +791,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.GetDataSet_ByInvoiceNoYearMonth");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -823,6 +838,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.TxnTypeID");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -865,6 +881,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.GetDataSet_ByInvoiceNoYearMonth");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -907,6 +924,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC.GetDataSet_ByInvoiceNoYearMonth");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -961,6 +979,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, " Print_GSTReport_DALC_GetANX1JsonData");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -1010,6 +1029,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "ANX1_GetSummaryData");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);
@@ -1060,6 +1080,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dgrslt = _ExceptionHandling.ErrorHandling_Exception_DALC(this, ex, "Print_GSTReport_DALC_GetANX2JsonData");
+                    _Diagrsult = DialogResult.None;
                 }
             }
             while (_Diagrsult == DialogResult.Retry);

@@ -16,9 +16,9 @@ namespace GSTBLL
     {
 
         /// <summary>
-        /// This is shared by every method on this instance and is never reset on entry. A Retry
-        /// left here by an earlier call can make a later call's loop repeat after a non-socket
-        /// exception.
+        /// This is shared by every method on this instance. Every catch of a loop sets it, and
+        /// GetExceptionHSN resets it before its loop, so a Retry left here by an earlier call does
+        /// not make a later call's loop repeat.
         /// </summary>
         DialogResult result;
         BrasatiaException.BrasatiaException excep;
@@ -66,10 +66,11 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                   // This declares a new local that hides the field. The loop condition still
-                   // reads the field, so the logger's answer does not decide whether the loop
-                   // repeats.
+                   // This declares a new local that hides the field, so the logger's answer does
+                   // not decide whether the loop repeats. The field is reset below, so the loop
+                   // ends.
                    DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                   this.result = DialogResult.None;
                     continue;
                 }
                 // This is reached only when the fetch and Close both complete, and it ends the
@@ -111,6 +112,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -156,6 +158,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -198,6 +201,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -240,6 +244,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -278,6 +283,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                    DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                   this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -317,6 +323,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -360,6 +367,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -398,6 +406,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -438,6 +447,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -477,6 +487,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -519,6 +530,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -558,6 +570,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -603,6 +616,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -646,6 +660,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -692,6 +707,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                    DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                   this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -735,6 +751,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                    DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                   this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -779,6 +796,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -822,6 +840,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
  
                     continue;
                 }
@@ -840,6 +859,7 @@ namespace GSTBLL
 
             DataSet OutwardExceptionHsn = new DataSet();
 
+            result = DialogResult.None;
             do
             {
                 try
@@ -853,9 +873,8 @@ namespace GSTBLL
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    // No prompt is shown here, so the shared field is not changed. The loop
-                    // repeats only if an earlier call left Retry in it, and repeats again on each
-                    // later failure while that stays true.
+                    // No prompt is shown here, so the shared field is not changed. It was reset
+                    // before the loop, so the loop ends.
                     continue;
                 }
                 catch (Exception ex)
@@ -905,6 +924,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;
@@ -948,8 +968,9 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     // As elsewhere, this local hides the field, so the logger's result does not
-                    // control the loop.
+                    // control the loop; the field is reset below, so the loop ends.
                     DialogResult result = ExceptionLogger.LogError(this, ex, "");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 break;

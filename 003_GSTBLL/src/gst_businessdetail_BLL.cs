@@ -76,6 +76,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.InsertMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -114,6 +115,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DataLoadMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;
@@ -153,6 +155,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     System.Windows.Forms.DialogResult diares = bll_UtilFunction.ShowMessageNew(this, ex, GSTMessages.DeleteMsg);
+                    Result = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
                 break;

@@ -63,6 +63,10 @@ namespace GSTBLL
                     // All queued records go to the data layer in one call. Records are not sent
                     // one by one.
                     Result = ObjJW_to_MfgDLC.SaveDataToJW_to_Mfg(remoteClient, lst, out webexception);
+                    if (Result)
+                    {
+                        lstEPC.Clear();
+                    }
                     ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
@@ -79,6 +83,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_INSRT_ERR);
+                    dResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -114,6 +119,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_RTRV_ERR);
+                    dResult = DialogResult.None;
                     continue;
                 }
                 break;
@@ -154,9 +160,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // A non-socket error is reported with the delete message, and the loop test
-                    // then decides whether to try again.
+                    // A non-socket error is reported with the delete message, and dResult is reset,
+                    // so the loop ends.
                     DialogResult DrExRtry = ObjError.ExceptionCall(this, ex, BusinessMessageConstants.DATA_DELETE_ERR);
+                    dResult = DialogResult.None;
                     continue;
                 }
                 break;

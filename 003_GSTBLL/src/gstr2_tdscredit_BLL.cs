@@ -88,6 +88,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, CommonOperation.TasksToBeDone());
+                    this.result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
@@ -129,6 +130,7 @@ namespace GSTBLL
                 catch (Exception ex)
                 {
                     DialogResult dr = ExceptionDialog.ShowErrorOccured(this, ex, "GSTR2_TdsCredit");
+                    this.result = DialogResult.None;
                     continue;
                 }
                 // Break or Continue Statement
