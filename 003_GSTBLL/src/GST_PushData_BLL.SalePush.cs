@@ -358,34 +358,24 @@ namespace GSTBLL
                        Convert.ToDateTime(pushdata.INVOICEDATE) != DateTime.MinValue
                      )
                 {
-
-                }
-                else
-                {
-                    GSTEntity.Push_ErrorList ObjErrorData = new GSTEntity.Push_ErrorList();
-                    ObjErrorData.VoucherNo = pushdata.MONTH;
-                    ObjErrorData.DocumentType = pushdata.DOCTYPE;
-                    ObjErrorData.ErrorDescription = "Invalide Bill Date/Month of GST Invoice.";
-
-                    dom.Add(ObjErrorData);
-
-                    return false;
+                    return true;
                 }
             }
 
             catch (Exception e)
             {
                 ExportInLog.exportLogData("Error in Convert Date.." + e.Message);
-                GSTEntity.Push_ErrorList ObjErrorData = new GSTEntity.Push_ErrorList();
-                ObjErrorData.VoucherNo = pushdata.MONTH;
-                ObjErrorData.DocumentType = pushdata.DOCTYPE;
-                ObjErrorData.ErrorDescription = "Invalide Bill Date/Month of GST Invoice.";
-
-                dom.Add(ObjErrorData);
-                return false;
             }
 
-            return true;
+            // A date outside the period, or one that can't be read, gets this error entry.
+            GSTEntity.Push_ErrorList ObjErrorData = new GSTEntity.Push_ErrorList();
+            ObjErrorData.VoucherNo = pushdata.MONTH;
+            ObjErrorData.DocumentType = pushdata.DOCTYPE;
+            ObjErrorData.ErrorDescription = "Invalide Bill Date/Month of GST Invoice.";
+
+            dom.Add(ObjErrorData);
+
+            return false;
         }
 
         bool LookupPartyByGstin(GSTEntity.GST_PushDataSale pushdata)
