@@ -101,6 +101,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TDSDeposit_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return status;
@@ -138,6 +139,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TDSDeposit_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
 
@@ -178,6 +180,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TDSDeposit_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
 
