@@ -97,6 +97,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "ColorMaster_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return status;
@@ -145,6 +146,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "ColorMaster_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return DT;
