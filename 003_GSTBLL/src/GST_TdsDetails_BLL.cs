@@ -82,6 +82,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsDetails_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return status;
@@ -121,6 +122,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsDetails_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return status;
@@ -156,6 +158,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsDetails_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return DS;
@@ -195,6 +198,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsDetails_BLL");
+                    break;
                 }
             }
             while (DR == resAbortNRetryConnecToserverMode);
@@ -233,6 +237,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsDetails_BLL");
+                    break;
                 }
             }
             while (DR == resAbortNRetryConnecToserverMode);
@@ -270,6 +275,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsDetails_BLL");
+                    break;
                 }
             }
             while (DR == resAbortNRetryConnecToserverMode);
@@ -307,6 +313,7 @@ namespace GSTBLL
                 catch (Exception Ex)
                 {
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsDetails_BLL");
+                    break;
                 }
             }
             while (DR == resAbortNRetryConnecToserverMode);
