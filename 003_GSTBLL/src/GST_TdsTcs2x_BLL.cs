@@ -94,6 +94,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsTcs2x_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return status;
@@ -130,6 +131,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TdsTcs2x_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             
