@@ -108,6 +108,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TransferLog_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return status;
@@ -145,6 +146,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TransferLog_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return status;
@@ -181,6 +183,7 @@ namespace GSTBLL
                 {
 
                     globleWebtelException.CatchErrorMessage(this, Ex, "GST_TransferLog_BLL");
+                    break;
                 }
             } while (DR == resAbortNRetryConnecToserverMode);
             return DS;
