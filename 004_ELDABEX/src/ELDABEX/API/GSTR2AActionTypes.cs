@@ -4,6 +4,7 @@ namespace ELDABEX.API
     public static class GSTR2AActionTypes
     {
         public static readonly string B2B = ELDABEXSettings.Get("B2B", "B2B");
+        public static readonly string CDN = ELDABEXSettings.Get("CDN", "CDN");
         public static readonly string CDNA = ELDABEXSettings.Get("CDNA", "CDNA");
         public static readonly string ISD = ELDABEXSettings.Get("ISD", "ISD");
     }

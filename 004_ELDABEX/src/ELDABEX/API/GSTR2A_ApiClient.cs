@@ -116,7 +116,7 @@ namespace ELDABEX.API
             ReqDataLength = GSTR2AConstants.ReqDataLength1;
             ResDataLength = GSTR2AConstants.ResDataLength1;
             var queryParams = new Dictionary<string, string>();
-            queryParams.Add(ELDABEXConstants.ACTION, GSTR2AActionTypes.CDNA);
+            queryParams.Add(ELDABEXConstants.ACTION, GSTR2AActionTypes.CDN);
             queryParams.Add(ELDABEXConstants.GSTIN, GetGSTIN());
             queryParams.Add(ELDABEXConstants.RET_PERIOD, ret_period);
             //only add party tin if it is not NULL or EMPTTY
