@@ -40,14 +40,14 @@ namespace ELDABEX.API.GSTR4
 
 
         /// <summary>
-        /// Note type accepts exactly "C", "D" or "RNV". The Validator length range of 2 to 3 sits
+        /// Note type accepts exactly "C", "D" or "RNV". The Validator length range of 1 to 3 sits
         /// alongside a pattern that also admits the one-letter forms, so keep both in step when
         /// changing either.
         /// </summary>
         private string _noteType;
         [Output(OutputEnums.Flat)]
         [Json(true, JsonEnums.Optional, false, false)]
-        [Validator(false, 2, 3, "^([CD]{1}|RNV)$", false)]
+        [Validator(false, 1, 3, "^([CD]{1}|RNV)$", false)]
         [Join(JoinEnums.InnerJoin)]
         [MapN("ntty")]
         [CpCsv("Note Type")]
@@ -146,12 +146,12 @@ namespace ELDABEX.API.GSTR4
 
         /// <summary>
         /// Reason accepts one upper-case letter or the literal "PRE-GST". The Validator length
-        /// range is 5 to 8, so a change to either rule must be checked against the other.
+        /// range is 1 to 8, so a change to either rule must be checked against the other.
         /// </summary>
         private string _reason;
         [Output(OutputEnums.Flat)]
         [Json(true, JsonEnums.Optional, false, false)]
-        [Validator(false, 5, 8, "^([A-Z]{1}|PRE-GST)$", false)]
+        [Validator(false, 1, 8, "^([A-Z]{1}|PRE-GST)$", false)]
         [Join(JoinEnums.InnerJoin)]
         [MapN("rsn")]
         [CpCsv("Reason")]
