@@ -154,7 +154,7 @@ namespace ELDABEX.API.GSTR6
         private int _ttlVal;
         private double _ttlIgst;
         private double _ttlSgst;
-        private int _ttlCgst;
+        private double _ttlCgst;
         private int _ttlCess;
         private string _checksum;
         /// <summary>
@@ -231,7 +231,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cgst {
+        public double ttl_cgst {
             get {
                 return _ttlCgst;
             }
@@ -290,7 +290,7 @@ namespace ELDABEX.API.GSTR6
         private int _ttlVal;
         private double _ttlIgst;
         private double _ttlSgst;
-        private int _ttlCgst;
+        private double _ttlCgst;
         private int _ttlCess;
 
         public GSTR6_CptySum2() { }
@@ -357,7 +357,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cgst {
+        public double ttl_cgst {
             get {
                 return _ttlCgst;
             }
@@ -385,7 +385,7 @@ namespace ELDABEX.API.GSTR6
     {
         private double _ttlIgst;
         private double _ttlSgst;
-        private int _ttlCgst;
+        private double _ttlCgst;
         private int _ttlCess;
         private int _rc;
         private double _val;
@@ -411,7 +411,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cgst {
+        public double ttl_cgst {
             get {
                 return _ttlCgst;
             }
@@ -483,7 +483,7 @@ namespace ELDABEX.API.GSTR6
         private int _ttlVal;
         private double _ttlIgst;
         private double _ttlSgst;
-        private int _ttlCgst;
+        private double _ttlCgst;
         private int _ttlCess;
 
         public GSTR6_CptySum3() { }
@@ -550,7 +550,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cgst {
+        public double ttl_cgst {
             get {
                 return _ttlCgst;
             }
@@ -577,7 +577,7 @@ namespace ELDABEX.API.GSTR6
     {
         private double _ttlIgst;
         private double _ttlSgst;
-        private int _ttlCgst;
+        private double _ttlCgst;
         private int _ttlCess;
         private int _rc;
         private double _val;
@@ -603,7 +603,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cgst {
+        public double ttl_cgst {
             get {
                 return _ttlCgst;
             }
@@ -674,7 +674,7 @@ namespace ELDABEX.API.GSTR6
         private int _ttlVal;
         private double _ttlIgst;
         private double _ttlSgst;
-        private int _ttlCgst;
+        private double _ttlCgst;
         private int _ttlCess;
         /// <summary>
         /// The per-counterparty breakdown uses the full GSTR6_CptySum row, unlike the eligible and
@@ -774,7 +774,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cgst {
+        public double ttl_cgst {
             get {
                 return _ttlCgst;
             }
