@@ -1,6 +1,7 @@
 namespace ELDABEX.API.GSTR8
 {
     using System.Collections.Generic;
+    using Newtonsoft.Json;
 
     /// <summary>
     /// Groups the credit and debit notes raised for one counterparty; the counterparty is
@@ -46,6 +47,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("ctin")]
         public string CounterpartyGstin
         {
             get
@@ -58,6 +60,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("nt")]
         public List<UnregisteredNote> Notes
         {
             get
