@@ -1,3 +1,5 @@
+using Newtonsoft.Json;
+
 namespace ELDABEX.API.GSTR8
 {
     /// <summary>
@@ -32,24 +34,22 @@ namespace ELDABEX.API.GSTR8
         private string sply_natField;
 
         /// <summary>
-        /// The IGST rate is a double but the CGST and SGST rates are int, so a fractional CGST or
-        /// SGST rate such as 0.5 would be truncated to 0.
+        /// The IGST, CGST and SGST rates are doubles, so a fractional rate such as 0.5 is kept.
         /// </summary>
         private double tcs_irtField;
 
         /// <summary>
-        /// The IGST, CGST and SGST amounts are int, so any paise are lost; only the cess amount
-        /// keeps its fraction as a double.
+        /// The IGST, CGST, SGST and cess amounts are doubles, so paise are kept.
         /// </summary>
-        private int tcs_iamtField;
+        private double tcs_iamtField;
 
-        private int tcs_crtField;
+        private double tcs_crtField;
 
-        private int tcs_camtField;
+        private double tcs_camtField;
 
-        private int tcs_srtField;
+        private double tcs_srtField;
 
-        private int tcs_samtField;
+        private double tcs_samtField;
 
         /// <summary>
         /// The cess rate and cess amount are the only cess fields, and both are doubles.
@@ -83,6 +83,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("num")]
         public int Number
         {
             get
@@ -95,6 +96,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("txprd")]
         public string TaxPeriod
         {
             get
@@ -107,6 +109,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("mid")]
         public string MessageId
         {
             get
@@ -119,6 +122,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("ctin")]
         public string CounterpartyGstin
         {
             get
@@ -131,6 +135,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("val")]
         public double Value
         {
             get
@@ -171,6 +176,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("tcs_irt")]
         public double TcsIgstRate
         {
             get
@@ -183,7 +189,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int tcs_iamt
+        public double tcs_iamt
         {
             get
             {
@@ -199,7 +205,8 @@ namespace ELDABEX.API.GSTR8
         /// Keep TcsCgstRate and TcsSgstRate the same type as the rate fields they wrap; changing
         /// only one breaks the pairing between the two heads.
         /// </summary>
-        public int TcsCgstRate
+        [JsonProperty("tcs_crt")]
+        public double TcsCgstRate
         {
             get
             {
@@ -211,7 +218,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int tcs_camt
+        public double tcs_camt
         {
             get
             {
@@ -223,7 +230,8 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int TcsSgstRate
+        [JsonProperty("tcs_srt")]
+        public double TcsSgstRate
         {
             get
             {
@@ -235,7 +243,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int tcs_samt
+        public double tcs_samt
         {
             get
             {
@@ -247,6 +255,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("tcs_csrt")]
         public double TcsCessRate
         {
             get
@@ -259,6 +268,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("tcs_csamt")]
         public double TcsCessAmount
         {
             get
@@ -309,24 +319,19 @@ namespace ELDABEX.API.GSTR8
         private string sply_natField;
 
         /// <summary>
-        /// The type mix matches TcsDetail: the IGST rate is a double, the CGST and SGST rates and
-        /// amounts are int, and the cess fields are doubles.
+        /// The IGST, CGST and SGST rates and amounts are doubles, and so are the cess fields.
         /// </summary>
         private double tcs_irtField;
 
-        /// <summary>
-        /// The int amounts drop fractions, so an amendment cannot carry a paise-level correction in
-        /// IGST, CGST or SGST.
-        /// </summary>
-        private int tcs_iamtField;
+        private double tcs_iamtField;
 
-        private int tcs_crtField;
+        private double tcs_crtField;
 
-        private int tcs_camtField;
+        private double tcs_camtField;
 
-        private int tcs_srtField;
+        private double tcs_srtField;
 
-        private int tcs_samtField;
+        private double tcs_samtField;
 
         private double tcs_csrtField;
 
@@ -356,6 +361,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("num")]
         public int Number
         {
             get
@@ -368,6 +374,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("omon")]
         public string OriginalMonth
         {
             get
@@ -404,6 +411,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("ctin")]
         public string CounterpartyGstin
         {
             get
@@ -416,6 +424,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("val")]
         public double Value
         {
             get
@@ -428,6 +437,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("mid")]
         public string MessageId
         {
             get
@@ -464,6 +474,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("tcs_irt")]
         public double TcsIgstRate
         {
             get
@@ -476,7 +487,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int tcs_iamt
+        public double tcs_iamt
         {
             get
             {
@@ -488,7 +499,8 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int TcsCgstRate
+        [JsonProperty("tcs_crt")]
+        public double TcsCgstRate
         {
             get
             {
@@ -500,7 +512,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int tcs_camt
+        public double tcs_camt
         {
             get
             {
@@ -512,7 +524,8 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int TcsSgstRate
+        [JsonProperty("tcs_srt")]
+        public double TcsSgstRate
         {
             get
             {
@@ -524,7 +537,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
-        public int tcs_samt
+        public double tcs_samt
         {
             get
             {
@@ -536,6 +549,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("tcs_csrt")]
         public double TcsCessRate
         {
             get
@@ -548,6 +562,7 @@ namespace ELDABEX.API.GSTR8
             }
         }
 
+        [JsonProperty("tcs_csamt")]
         public double TcsCessAmount
         {
             get
