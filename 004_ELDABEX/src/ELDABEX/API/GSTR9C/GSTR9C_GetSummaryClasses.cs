@@ -205,12 +205,12 @@ namespace ELDABEX.API.GSTR9C
         /// Whole-number field like itc_avail_audited. Keep the type in step with
         /// GSTR9C_GetSumm_ItcClaim.itc_avail, which carries a claim amount as long.
         /// </summary>
-        int Gitc_claim;
+        long Gitc_claim;
         /// <summary>
-        /// Whole-number field. GSTR9C_GetSumm_UnrecItc.itc_avail uses the same int type, so widen
-        /// both together.
+        /// A double like itc_avail, so paise are kept. GSTR9C_GetSumm_UnrecItc.itc_avail uses the
+        /// same double type, so change both together.
         /// </summary>
-        int Gunrec_itc;
+        double Gunrec_itc;
         public double itc_avail { get => Gitc_avail; set => Gitc_avail = value; }
 
         public double itc_book_earl { get => Gitc_book_earl; set => Gitc_book_earl = value; }
@@ -219,9 +219,9 @@ namespace ELDABEX.API.GSTR9C
 
         public long itc_avail_audited { get => Gitc_avail_audited; set => Gitc_avail_audited = value; }
 
-        public int itc_claim { get => Gitc_claim; set => Gitc_claim = value; }
+        public long itc_claim { get => Gitc_claim; set => Gitc_claim = value; }
 
-        public int unrec_itc { get => Gunrec_itc; set => Gunrec_itc = value; }
+        public double unrec_itc { get => Gunrec_itc; set => Gunrec_itc = value; }
 
 
     }
@@ -290,11 +290,11 @@ namespace ELDABEX.API.GSTR9C
     {
 
         /// <summary>
-        /// int, narrower than the long used by the sibling totals in Table14.
+        /// double, the same type as GSTR9C_GetSumm_Table12.unrec_itc, so paise are kept.
         /// </summary>
-        int Gitc_avail;
+        double Gitc_avail;
 
-        public int itc_avail { get => Gitc_avail; set => Gitc_avail = value; }
+        public double itc_avail { get => Gitc_avail; set => Gitc_avail = value; }
 
     }
     /// <summary>
