@@ -241,7 +241,7 @@ namespace GSTAPIUtility
 		/// </summary>
 		public static bool VerifySignatureLanrorio(byte[] hashOfDataToSign, byte[] signature, X509Certificate2 cert)
 		{
-			RSAPKCS1SignatureDeformatter RSADeformatter = new RSAPKCS1SignatureDeformatter((RSACryptoServiceProvider) cert.PrivateKey);
+			RSAPKCS1SignatureDeformatter RSADeformatter = new RSAPKCS1SignatureDeformatter((RSACryptoServiceProvider) cert.PublicKey.Key);
 			RSADeformatter.SetHashAlgorithm("SHA256");
 			return RSADeformatter.VerifySignature(hashOfDataToSign,signature);                       
 		}
