@@ -29,7 +29,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 19)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=1477929339&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
           return;
         }
       }
@@ -39,7 +39,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 22)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=1478015739&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
           return;
         }
       }
@@ -49,7 +49,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 24)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=1478015739&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
           return;
         }
       }
@@ -59,7 +59,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 2)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=1478028239&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
           return;
         }
       }
@@ -69,11 +69,11 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 5)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=1478040740&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
           return;
         }
       }
-      this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=955436439", (object) origin, (object) destination);
+      this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now", (object) origin, (object) destination);
     }
 
     private HttpClient getHttpClient()
