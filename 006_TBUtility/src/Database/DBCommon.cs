@@ -204,6 +204,11 @@ namespace TBUtility.Database
                         mySqlCommand.CommandText = text;
                         mySqlCommand.Connection = mySqlConnection;
                         mySqlCommand.Connection.Open();
+                        for (int i = 0; i < arraySqlCommands.Count; i++)
+                        {
+                            int parameterNumber = i + 1;
+                            MySqlParameter mySqlParameter = mySqlCommand.Parameters.AddWithValue("@p" + parameterNumber.ToString(), arraySqlCommands[i]);
+                        }
                         result = mySqlCommand.ExecuteScalar();
                         mySqlCommand.Connection.Close();
                     }
@@ -215,6 +220,14 @@ namespace TBUtility.Database
                         oracleCommand.CommandText = text;
                         oracleCommand.Connection = oracleConnection;
                         oracleCommand.Connection.Open();
+                        for (int i = 0; i < arraySqlCommands.Count; i++)
+                        {
+                            int parameterNumber = i + 1;
+                            DbParameter oracleParameter = oracleCommand.CreateParameter();
+                            oracleParameter.ParameterName = "p" + parameterNumber.ToString();
+                            oracleParameter.Value = arraySqlCommands[i];
+                            int parameterIndex = oracleCommand.Parameters.Add(oracleParameter);
+                        }
                         result = oracleCommand.ExecuteScalar();
                         oracleCommand.Connection.Close();
                     }
@@ -226,6 +239,11 @@ namespace TBUtility.Database
                         oleDbCommand.CommandText = text;
                         oleDbCommand.Connection = oleDbConnection;
                         oleDbCommand.Connection.Open();
+                        for (int i = 0; i < arraySqlCommands.Count; i++)
+                        {
+                            int parameterNumber = i + 1;
+                            OleDbParameter oleDbParameter = oleDbCommand.Parameters.AddWithValue("@p" + parameterNumber.ToString(), arraySqlCommands[i]);
+                        }
                         result = oleDbCommand.ExecuteScalar();
                         oleDbCommand.Connection.Close();
                     }
@@ -342,7 +360,7 @@ namespace TBUtility.Database
                 {
                     foreach (DataRow dataRow in dataSet.Tables[0].Rows)
                     {
-                        text = dataRow["AcctPkgPath"].ToString().Replace("<#PERIOD_FROM#>", PeriodFrom).Replace("<#PERIOD_TO#>", PeriodTo).Replace("<#GSTIN#>", gstin).Replace("<#COMPANY#>", company).Replace("<#DOC_NUMBER_FROM>", docNumberFrom).Replace("<#DOC_NUMBER_TO#>", docNumberTo).Replace("<#UnitCode#>", UnitCode);
+                        text = dataRow["AcctPkgPath"].ToString().Replace("<#PERIOD_FROM#>", PeriodFrom).Replace("<#PERIOD_TO#>", PeriodTo).Replace("<#GSTIN#>", gstin).Replace("<#COMPANY#>", company).Replace("<#DOC_NUMBER_FROM#>", docNumberFrom).Replace("<#DOC_NUMBER_FROM>", docNumberFrom).Replace("<#DOC_NUMBER_TO#>", docNumberTo).Replace("<#UnitCode#>", UnitCode);
                         return text;
                     }
                 }
@@ -487,7 +505,7 @@ namespace TBUtility.Database
                             " : ",
                             ReadCommon.GetExceptionError(exception)
                         }));
-                        result = 2;
+                        result = 0;
                     }
                 }
                 else
