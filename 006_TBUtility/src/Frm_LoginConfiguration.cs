@@ -179,7 +179,7 @@ namespace TBUtility
                 strSQLQuery.Append(" config.iUserID = " + userID.ToString() + "");
                 strSQLQuery.Append(" AND config.iPremiseID = " + premiseID.ToString() + " ");
                 strSQLQuery.Append("  union");
-                strSQLQuery.Append(" select ora.cReserved1 AS cValue,ora.cReserved1 AS cText, ora.iSeqNo ");
+                strSQLQuery.Append(" select oracle.cReserved1 AS cValue,oracle.cReserved1 AS cText, oracle.iSeqNo ");
                 strSQLQuery.Append(" FROM config ");
                 strSQLQuery.Append(" JOIN oracle ON config.nLoginAcctPkgRegKey = Oracle.nRegKey ");
                 strSQLQuery.Append(" AND config.nLoginAcctPkgDataType = Oracle.iType ");
@@ -644,7 +644,7 @@ namespace TBUtility
                 }
                 else
                 {
-                    value = string.Format("Data Source={0}" + Constants.COMMA + "{1};Database=" + Constants.ACCT_MASTER_DB + ";User ID= {2};Password= {3};" + Constants.TRUSTED_CONNECTION,
+                    value = string.Format("Data Source={0}" + Constants.COMMA + "{1};Database=" + Constants.ACCT_MASTER_DB + ";User ID= {2};Password= {3};",
                                           txtDBServer.Text, txtDBPort.Text, txtServerUser.Text, txtServerPwd.Text);
                 }
             }
@@ -657,7 +657,7 @@ namespace TBUtility
                 }
                 else
                 {
-                    value = string.Format("Data Source={0}" + Constants.COMMA + "{1};Database=" + Constants.ACCT_MASTER_DB + ";User ID= {2};Password= {3};" + Constants.TRUSTED_CONNECTION,
+                    value = string.Format("Data Source={0}" + Constants.COMMA + "{1};Database=" + Constants.ACCT_MASTER_DB + ";User ID= {2};Password= {3};",
                                           txtDBServer.Text, txtDBPort.Text, txtServerUser.Text, txtServerPwd.Text);
                 }
             }
