@@ -245,6 +245,7 @@ namespace TBUtility
                     return;
                 }
                 MessageBox.Show(ResourceInstance.WebGetMessage(webtelEx), this.Text, MessageBoxButtons.OK, MessageBoxIcon.Error);
+                this.DialogResult = DialogResult.None;
                 return;
             }
             this.DialogResult = DialogResult.None;
