@@ -121,9 +121,9 @@ namespace TBUtility
         }
 
         /// <summary>
-        /// Saves in two batches. The first statement for the premise always runs. The per-item
-        /// statements run only when at least one row is ticked. With nothing ticked, the method
-        /// returns without a second call.
+        /// Saves in two batches. The first statement for the premise always runs; when it fails,
+        /// the method fails. The per-item statements run only when at least one row is ticked.
+        /// With nothing ticked, the method returns without a second call.
         /// </summary>
         private bool UpdatePlayByPlay()
         {
@@ -132,6 +132,10 @@ namespace TBUtility
             {
                 CONDITION.Add(string.Format(EmbeddedResources.GetString(9821), Convert.ToInt32(this.cb_List.SelectedValue)));
                 bool ok = SettingMasterExecutor.Execute(new GST_SettingMaster_BLL(), CONDITION, ref this.wex);
+                if (ExceptionCode.Of(this.wex) != EmbeddedResources.GetString(1614))
+                {
+                    return (ResourceHolder.GetInt32(3752) != 0);
+                }
                 CONDITION = new ArrayList();
                 if (this.lstAssignList.CheckedItems.Count > ResourceHolder.GetInt32(3728))
                 {
@@ -142,7 +146,7 @@ namespace TBUtility
                         CONDITION.Add(string.Format(EmbeddedResources.GetString(9940), Convert.ToInt32(this.cb_List.SelectedValue), lstItem.Text, lstItem.SubItems[this.ch_Desc.Index].Text));
                     }
                     ok = SettingMasterExecutor.Execute(new GST_SettingMaster_BLL(), CONDITION, ref this.wex);
-                    // Only the second batch's error code decides the result. The ok values are not
+                    // Here the second batch's error code decides the result. The ok values are not
                     // consulted.
                     if (ExceptionCode.Of(this.wex) == EmbeddedResources.GetString(1614))
                     {
