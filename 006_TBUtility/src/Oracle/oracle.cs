@@ -145,8 +145,9 @@ namespace TBUtility.Oracle
                 // back. Any exception leaves objDataSet empty, not null.
                 int rterrow = functions.fillDatainDataSet(functions.ExecuteOleDbReader(ConvertCommatoAndPeriodString(functions1.retnormalquery(typ)).Replace("#PERIODFROM#", QuoteSafe(PeriodFrom)).Replace("#PERIODTO#", QuoteSafe(PeriodTo)).Replace("#GSTIN#", QuoteSafe(gstin)), functions1.retgstorbisstring()), objDataSet, typ);
             }
-            catch (Exception)
+            catch (Exception ee)
             {
+                DialogResult o = clslog4net.trapmsg(errorControl.findexception(ee));
             }
 
             return objDataSet;
