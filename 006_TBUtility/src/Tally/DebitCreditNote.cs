@@ -119,7 +119,7 @@ namespace TBUtility.Tally
             {
                 _Master.State = Convert.ToString(drParty[0]["State Code"]);
                 _Master.ELDABEX = Convert.ToString(drParty[0]["GST Registration No_"]);
-                string _RegNo = Convert.ToString(drParty[0]["GST Registration No."]);
+                string _RegNo = Convert.ToString(drParty[0]["GST Registration No_"]);
                 string _RegType;
                 if (_RegNo.Length <= 0)
                 {
@@ -784,7 +784,7 @@ namespace TBUtility.Tally
                         DataRow[] drItem = ds_Busy.Tables["Item"].Select("[No_] = '" + FilterValue(Convert.ToString(dr_Line["No_"])) + "'");
                         if (drItem.Length != 0)
                         {
-                            _ObjItemData.HSNNo = Convert.ToString(drItem[0]["State Code"]);
+                            _ObjItemData.HSNNo = Convert.ToString(drItem[0]["HSN/SAC Code"]);
                         }
                     }
                     _ObjItemData.TaxAmount.Originalvalue = Convert.ToDecimal(dr_Line["Line Amount"]);
@@ -1211,7 +1211,7 @@ namespace TBUtility.Tally
         private List<DebitCreditNoteItemDetail> UpdateReturnSaleDetail(string _Dbt_Cdt_NoteNumber, ref GSTEntity.Tally.DebitCreditNote lstDebitCreditNote)
         {
             List<DebitCreditNoteItemDetail> lst_Item = new List<DebitCreditNoteItemDetail>();
-            DataRow[] drReturnSaleDetail = ds_Busy.Tables["Debit Credit Note Header"].Select("RETURNSALEREGISTERENTITY.RETURNSALENUMBER = " + FilterValue(_Dbt_Cdt_NoteNumber));
+            DataRow[] drReturnSaleDetail = ds_Busy.Tables["Debit Credit Note Header"].Select("RETURNSALEREGISTERENTITY.RETURNSALENUMBER = '" + FilterValue(_Dbt_Cdt_NoteNumber) + "'");
             foreach (DataRow dr_Brr in drReturnSaleDetail)
             {
                 DebitCreditNoteItemDetail _ObjItemData = new DebitCreditNoteItemDetail();
@@ -1381,12 +1381,19 @@ namespace TBUtility.Tally
                         lstDebitCreditNote.DebitCreditNoteMaster.State = Convert.ToString(dr_Line["State Code"]);
                         lstDebitCreditNote.DebitCreditNoteMaster.ELDABEX = Convert.ToString(dr_Line["GST Registration No_"]);
                         lstDebitCreditNote.DebitCreditNoteMaster.GSTRegistrationType = Convert.ToString(dr_Line["GST Customer Type"]);
-                        // The party name is built as "Name - DocumentNo_" from the first line with
+                        // The party name is built as "Name - Document No_" from the first line with
                         // a non-zero amount.
-                        lstDebitCreditNote.DebitCreditNoteMaster.PartyName = string.Concat(dr_Line["Name"], " - ", dr_Line["DocumentNo_"]);
+                        lstDebitCreditNote.DebitCreditNoteMaster.PartyName = string.Concat(dr_Line["Name"], " - ", dr_Line["Document No_"]);
                     }
                     lstDebitCreditNote.DebitCreditNoteMaster.DebitCreditNoteNumber = Convert.ToString(dr_Line["External Document No_"]).Trim();
-                    lstDebitCreditNote.DebitCreditNoteMaster.OriginalInvoiceDate = FormatDate(dr_Line["Document Date"]);
+                    try
+                    {
+                        lstDebitCreditNote.DebitCreditNoteMaster.OriginalInvoiceDate = FormatDate(dr_Line["Document Date"]);
+                    }
+                    catch (Exception)
+                    {
+                        lstDebitCreditNote.DebitCreditNoteMaster.OriginalInvoiceDate = "";
+                    }
                     lst_Item.Add(_ObjItemData);
                 }
             }
