@@ -64,9 +64,8 @@ namespace TBUtility.Tally
         protected HttpWebRequest GetHttpWebRequest()
         {
             HttpWebRequest httpRequest = (HttpWebRequest)WebRequest.Create(_httpurl);
-            // Timeout is in milliseconds, so the 3600 set in initValue gives 3.6 seconds, not an
-            // hour.
-            httpRequest.Timeout = _TimeOutSeconds;
+            // Timeout is in milliseconds, so the seconds set in initValue are converted here.
+            httpRequest.Timeout = _TimeOutSeconds * 1000;
             httpRequest.UserAgent = "Code Sample Web Client";
             httpRequest.AllowAutoRedirect = false;
             if (_ProxyServer.Length > 0)
@@ -199,7 +198,7 @@ namespace TBUtility.Tally
 
             try
             {
-                // After the first attempt, success or failure, CheckTally stays true, so later
+                // Once a connection has opened, CheckTally stays true, so later
                 // calls never reconnect and reuse whatever TCPconnect holds.
                 if (CheckTally == false)
                 {
@@ -233,9 +232,8 @@ namespace TBUtility.Tally
                 }
                 frmMessageBox.ShowMessage("There is a problem in Conecting Tally ERP,\n" +
                    "Due to Incorrect Server Port of Tally ERP\n\n\n" + connEx.Message);
-                // Set even when both connection attempts failed, so ConnectTally reports true and
-                // ExecuteQuery runs against an unopened connection.
-                CheckTally = true;
+                // Set only when one of the connection attempts opened, so a later call retries.
+                CheckTally = TCPconnect != null && TCPconnect.State == ConnectionState.Open;
             }
         }
 
@@ -340,7 +338,7 @@ namespace TBUtility.Tally
 
         /// <summary>
         /// Builds the export envelope for the MdVchEdit collection scoped to CompanyName; the
-        /// values go in unescaped, so markup characters in them would break the XML.
+        /// company name is escaped, while object and field values go in as given.
         /// </summary>
         private string ___RequestLongRawData(string sObject = "", string sField = "")
         {
@@ -355,7 +353,7 @@ namespace TBUtility.Tally
             strXMLData = strXMLData + "<BODY>";
             strXMLData = strXMLData + "<DESC>";
             strXMLData = strXMLData + "<STATICVARIABLES>";
-            strXMLData = strXMLData + "<SVCURRENTCOMPANY>" + CompanyName + "</SVCURRENTCOMPANY>";
+            strXMLData = strXMLData + "<SVCURRENTCOMPANY>" + System.Security.SecurityElement.Escape(CompanyName) + "</SVCURRENTCOMPANY>";
             strXMLData = strXMLData + "</STATICVARIABLES>";
             strXMLData = strXMLData + "<TDL>";
             strXMLData = strXMLData + "<TDLMESSAGE>";
@@ -476,9 +474,9 @@ namespace TBUtility.Tally
                                             detailNode = gstDetailList[lastIndex].SelectSingleNode("GSTRATE");
                                             if (detailNode != null)
                                             {
-                                                // Convert.ToInt32 rejects a fractional rate such as
-                                                // "2.5", which throws and drops the whole ledger.
-                                                taxrate = Convert.ToInt32(detailNode.InnerText);
+                                                // Parsed as decimal so a fractional rate such as
+                                                // "2.5" is kept.
+                                                taxrate = Convert.ToDecimal(detailNode.InnerText, System.Globalization.CultureInfo.InvariantCulture);
                                             }
                                             else if (sClassifyName.Trim() != "")
                                             {
@@ -815,8 +813,7 @@ namespace TBUtility.Tally
         /// </example>
         public Tuple<List<GST_PartyMaster>, List<TaxClassification>> GetAllMasterList(XmlDocument ListOfAcc = null, DataSet ds_Busy = null)
         {
-            // The classification list is reset but never filled here, so the tuple always carries
-            // an empty classification list.
+            // Both lists are reset and then filled from the same envelope.
             classifyList = new List<TaxClassification>();
             partyList = new List<GST_PartyMaster>();
             string strEnvelope = "";
@@ -833,6 +830,7 @@ namespace TBUtility.Tally
                     strEnvelope = TallyMessageParser.GetClearResponse(ListOfAcc);
                 }
             }
+            XmlBindingClassificationList(strEnvelope);
             XmlBindingPartyMasterList(strEnvelope, ds_Busy);
             return Tuple.Create<List<GST_PartyMaster>, List<TaxClassification>>(partyList, classifyList);
 
