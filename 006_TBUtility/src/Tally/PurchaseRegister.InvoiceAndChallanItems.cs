@@ -44,6 +44,7 @@ namespace TBUtility.Tally
                 DataRow drv = dr[i];
                 if (!lstRegNumber.Contains(drv["INV_NO"].ToString()))
                 {
+                    lstRegNumber.Add(drv["INV_NO"].ToString());
                     int SrNo_Rim = 0;
                     PurchaseItemDetail objPID = new PurchaseItemDetail();
 
@@ -166,6 +167,7 @@ namespace TBUtility.Tally
             for (int i = 0; i < drs.Length; i++) {
                 DataRow dr = drs[i];
                 if (!lstChallanNumber.Contains(dr["INV_NO"].ToString())) {
+                    lstChallanNumber.Add(dr["INV_NO"].ToString());
                     int SrNo = 0;
                     PurchaseItemDetail objPID = new PurchaseItemDetail();
                     objPID.SupplierName = Convert.ToString(dr["SUPPLIER_NAME"]);
