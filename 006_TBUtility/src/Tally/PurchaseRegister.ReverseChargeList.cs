@@ -81,7 +81,7 @@ namespace TBUtility.Tally
 
                         // The caller reads four positions: rate and amount for CGST at 0 and 1,
                         // then IGST at 2 and 3.
-                        List<decimal> taxAmounts = GetTaxAmounts(VRow["ItemCode"].ToString());
+                        List<decimal> taxAmounts = GetTaxAmounts(VoucherNumber);
                         POIDObj.TaxRates.CGSTRate = taxAmounts[0];
                         // The sign is flipped so that the tax is positive on a positive taxable
                         // value. For example, a value of 1000 with 9 at position 1 gives -90.
@@ -138,12 +138,14 @@ namespace TBUtility.Tally
 
         /// <summary>
         /// Returns a list whose positions 0 and 1 hold the first tax row's rate and the amount from
-        /// the third tax row. The two starting zeros are pushed to positions 2 and 3. When no
-        /// voucher or tax row matches, only the two zeros are returned.
+        /// the same tax row. The four starting zeros are pushed to positions 2 to 5. When no
+        /// voucher or tax row matches, only the four zeros are returned.
         /// </summary>
         private List<decimal> GetTaxAmounts(string VoucherNumber)
         {
             List<decimal> prShort = new List<decimal>();
+            prShort.Add(0);
+            prShort.Add(0);
             prShort.Add(0);
             prShort.Add(0);
             System.Data.DataRow[] vchRow = this.BusyDataSet.Tables["Vouchers"].Select("VoucherId = " + VoucherNumber);
@@ -153,11 +155,10 @@ namespace TBUtility.Tally
                 if (vchRow.Length > 0)
                 {
                     // Insert shifts the existing zeros rightward rather than overwriting them, so
-                    // the list grows to four entries.
+                    // the list grows to six entries.
                     prShort.Insert(0, Convert.ToDecimal(vchRow[0]["TaxRate"]));
-                    // This reads the third matching tax row, so it throws unless at least three
-                    // tax rows exist.
-                    prShort.Insert(1, Convert.ToDecimal(vchRow[2]["TaxAmount"]));
+                    // This reads the amount from the same tax row as the rate.
+                    prShort.Insert(1, Convert.ToDecimal(vchRow[0]["TaxAmount"]));
                 }
             }
             return prShort;
@@ -566,7 +567,7 @@ namespace TBUtility.Tally
 
         /// <summary>
         /// The first ledger entry with a positive IT_TAXABLEAMOUNT wins; otherwise the "2397 - RCM"
-        /// entry is used; otherwise the result is 0. The value is parsed from the LEDGERNAME text.
+        /// entry is used; otherwise the result is 0. The value is parsed from the AMOUNT text.
         /// </summary>
         public decimal GetInvoiceTotalValue(XmlNode XN)
         {
@@ -576,7 +577,7 @@ namespace TBUtility.Tally
             {
                 if (tImportData.Count > 0)
                 {
-                    ret = Convert.ToDecimal(TryGetNodeInnerText(tImportData[0], "LEDGERNAME", null));
+                    ret = Convert.ToDecimal(TryGetNodeInnerText(tImportData[0], "AMOUNT", null));
                     return ret;
                 }
             }
@@ -584,7 +585,7 @@ namespace TBUtility.Tally
             if (tImportData != null)
             {
                 if (tImportData.Count > 0)
-                    ret = Convert.ToDecimal(TryGetNodeInnerText(tImportData[0], "LEDGERNAME", null));
+                    ret = Convert.ToDecimal(TryGetNodeInnerText(tImportData[0], "AMOUNT", null));
             }
 
             return ret;
