@@ -736,10 +736,8 @@ namespace TBUtility.Tally
         }
 
         /// <summary>
-        /// One item per batch allocation. Inventory entries are read from index 0 up to, but not
-        /// including, the last, and batches within each entry are read the same way. An entry with
-        /// a single batch allocation yields no item, and neither does a voucher with one inventory
-        /// entry.
+        /// One item per batch allocation. Every inventory entry and every batch within each entry
+        /// is read.
         /// </summary>
         private List<GSTEntity.Tally.PurchaseItemDetail> ReadItemDetails(XmlNode Node)
         {
@@ -748,7 +746,7 @@ namespace TBUtility.Tally
             List<PurchaseItemDetail> lst = new List<PurchaseItemDetail>();
             PurchaseItemDetail objItemDetail = new PurchaseItemDetail();
             XmlNodeList xmlnodeInventory = Node.SelectNodes(Tally.NODE_INVENTORYENTRIES_LIST);
-            for (int i = 0; i <= xmlnodeInventory.Count - 2; i++)
+            for (int i = 0; i <= xmlnodeInventory.Count - 1; i++)
             {
                 XmlNode xmlnodeInvRow = xmlnodeInventory[i];
                 if (xmlnodeInvRow != null)
@@ -757,7 +755,7 @@ namespace TBUtility.Tally
 
                     if (xmlnodeBatchAllocation.Count > 0)
                     {
-                        for (int j = 0; j <= xmlnodeBatchAllocation.Count - 2; j++)
+                        for (int j = 0; j <= xmlnodeBatchAllocation.Count - 1; j++)
                         {
                             batchNode = xmlnodeBatchAllocation[j];
                             if (batchNode != null)
