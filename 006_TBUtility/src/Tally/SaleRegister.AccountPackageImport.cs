@@ -176,9 +176,8 @@ namespace TBUtility.Tally
                     saleTable = LedgerDataSet.Tables[EmbeddedResources.asa(39443)].Copy();
                     foreach (DataRow dr in saleTable.Rows)
                     {
-                        // A row that throws is silently skipped and its id is not recorded, so a
-                        // later row with the same id is tried again. Other branches stop at the
-                        // first bad row instead.
+                        // A row that throws ends the whole load, as the other branches do at the
+                        // first bad row.
                         try
                         {
                             string tallymasterid = dr[EmbeddedResources.asa(17975)].ToString();
@@ -199,7 +198,7 @@ namespace TBUtility.Tally
                             childRegisters.Add(saletMaster);
                         }
                         catch
-                        { }
+                        { throw; }
                     }
                 }
                 catch (Exception)
