@@ -110,22 +110,20 @@ namespace TBUtility.Tally
                         InstanceHolder164.bqb(item, EmbeddedResources.asa(32451));
                     }
                 }
-                else
+                // Then this flag tests the tax-class field against a fixed label and checks that a
+                // second field converts to 0, for a row at that same zero amount. Either this flag
+                // or the fallback test with both fields at 0 sets the second label in place of the
+                // first.
+                bool byStandardValue =
+                    InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
+                    InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
+                    InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0;
+                if (byStandardValue ||
+                    (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
+                     InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(13572)))) == 0 &&
+                     InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0))
                 {
-                    // This flag tests the tax-class field against a fixed label and checks that a
-                    // second field converts to 0. Either this flag or the fallback test with both
-                    // fields at 0 sets the second label.
-                    bool byStandardValue =
-                        InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                        InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
-                        InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0;
-                    if (byStandardValue ||
-                        (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                         InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(13572)))) == 0 &&
-                         InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0))
-                    {
-                        InstanceHolder164.bqb(item, EmbeddedResources.asa(32470));
-                    }
+                    InstanceHolder164.bqb(item, EmbeddedResources.asa(32470));
                 }
                 // The item is added even when neither label branch assigned anything.
                 InstanceHolder143.bol(items, item);
@@ -214,19 +212,16 @@ namespace TBUtility.Tally
                         InstanceHolder164.bqb(item, EmbeddedResources.asa(32451));
                     }
                 }
-                else
+                bool byStandardValue =
+                    InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
+                    InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
+                    InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0;
+                if (byStandardValue ||
+                    (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
+                     InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(13572)))) == 0 &&
+                     InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0))
                 {
-                    bool byStandardValue =
-                        InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                        InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
-                        InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0;
-                    if (byStandardValue ||
-                        (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                         InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(13572)))) == 0 &&
-                         InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0))
-                    {
-                        InstanceHolder164.bqb(item, EmbeddedResources.asa(32470));
-                    }
+                    InstanceHolder164.bqb(item, EmbeddedResources.asa(32470));
                 }
                 InstanceHolder143.bol(items, item);
             }
