@@ -443,7 +443,7 @@ namespace TBUtility.Tally
 
                 // A row with a zero rate is classed by how many rows of the bill share that rate.
                 // If they all do, it gets the given value; if any row differs, it gets an empty
-                // string.
+                // string. The two checks below may then replace it with the marker value.
                 if (InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero))
                 {
                     // CopyToDataTable throws on an empty sequence. rowSRDetail cannot be empty
@@ -460,13 +460,13 @@ namespace TBUtility.Tally
                         InstanceHolder164.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32451));
                     }
                 }
-                else if (InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
+                if (InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
                          InstanceHolder148.AreEqual(InstanceHolder446.ToText(InstanceHolder113.Transform(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(14915)) &&
                          InstanceHolder451.GetLength(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
                 {
                     InstanceHolder164.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
                 }
-                else if (InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
+                if (InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
                          InstanceHolder451.GetLength(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))) == 0 &&
                          InstanceHolder451.GetLength(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
                 {
