@@ -29,19 +29,20 @@ namespace TBUtility.Tally
             for (int sI = 0; sI < dtSale.Length; sI++)
             {
                 DataRow item = dtSale[sI];
-                // arLIst never gets an entry, so an item name that repeats within the voucher is
-                // looked up again and its rows are added again.
+                // arLIst records each item name once handled, so an item name that repeats within
+                // the voucher is not looked up again.
                 if (!arLIst.Contains(item["stockitemname"].Str()))
                 {
+                    arLIst.Add(item["stockitemname"].Str());
                     int iA = 0;
                     // Ledger rows are preferred. When no ledger row matches this voucher and item,
                     // the sale table rows are used instead, and the fallback is recorded in
                     // UnitId.
-                    DataRow[] dtItem = LedgerDataSet.Tables["Ledger"].Select("VchKey=" + ofNumberForKay + " and stockitemname=" + item["stockitemname"].Str());
+                    DataRow[] dtItem = LedgerDataSet.Tables["Ledger"].Select("VchKey=" + ofNumberForKay + " and stockitemname='" + item["stockitemname"].Str().Replace("'", "''") + "'");
                     if (dtItem.Length == 0)
                     {
                         iA = 1;
-                        dtItem = saleTable.Select("VchKey=" + ofNumberForKay + " and stockitemname=" + item["stockitemname"].Str());
+                        dtItem = saleTable.Select("VchKey=" + ofNumberForKay + " and stockitemname='" + item["stockitemname"].Str().Replace("'", "''") + "'");
                     }
                     foreach (DataRow drItm in dtItem)
                     {
@@ -186,10 +187,11 @@ namespace TBUtility.Tally
                             foreach (XmlNode item2 in Xn)
                             {
                                 string vKey = getNodeValue(item2, "VCHKEY");
-                                // arList is never filled, so a voucher that matches several ledger
-                                // names is added once for each of them.
+                                // arList records each voucher key once handled, so a voucher that
+                                // matches several ledger names is added only once.
                                 if (!arList.Contains(vKey))
                                 {
+                                    arList.Add(vKey);
                                     string myOwnId = "VOUCHER/VOUCHERNUMBER";
                                     XmlNodeList dtList = null;
                                     try
@@ -254,10 +256,8 @@ namespace TBUtility.Tally
                     doc.SaleInvoice.Qty = getNodeValue(XN, "BASICQUANTITY").GetDecimal();
                     doc.SaleInvoice.AltQty = getNodeValue(XN, "ALTERNATEQUANTITY").GetDecimal();
                     doc.SaleInvoice.QtyType = doc.SaleInvoice.AltQty;
+                    // The service check below compares the CATEGORY value.
                     doc.ItemType = getNodeValue(XN, "CATEGORY");
-                    // The CATEGORY value is overwritten here, so the service check below compares
-                    // MASTERID.
-                    doc.ItemType = getNodeValue(XN, "MASTERID");
                     // An ISSERIALNO of "No" gets the non-serial code. Any other value, including
                     // empty, gets the serial code.
                     if (getNodeValue(XN, "ISSERIALNO").RemoveSpecialCharacters() == "No")
