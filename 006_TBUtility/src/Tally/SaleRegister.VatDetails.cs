@@ -557,8 +557,8 @@ namespace TBUtility.Tally
                     }
                 }
             }
-            // The flag is set before either branch runs, which affects whether the bare-name
-            // fallback below is reached.
+            // The flag is set before either branch runs, so the bare-name fallback below checks
+            // the list instead.
             IsGSTTransaction = Numeral.ConvertToInt("1") == 1;
             if (IsRCMTransaction)
             {
@@ -567,9 +567,9 @@ namespace TBUtility.Tally
                 {
                     string StrSaleGSTName = (string)ienum.Current;
                     IsGSTTransaction = Numeral.ConvertToInt("1") == 1;
-                    // The entry loop repeats for every collected name. In the reverse-charge
-                    // branch the entry is not compared with StrSaleGSTName, so the same matching
-                    // entry is added once per name, labelled with that name.
+                    // The entry loop runs for the first collected name only. In the reverse-charge
+                    // branch the entry is not compared with StrSaleGSTName, so each matching
+                    // entry is added once, labelled with that name.
                     for (int i = Numeral.ConvertToInt("0"); i <= xnlGroupList.Count - Numeral.ConvertToInt("15"); i = i + Numeral.ConvertToInt("14"))
                     {
                         XmlNode xnChild = xnlGroupList[i];
@@ -637,6 +637,7 @@ namespace TBUtility.Tally
                             }
                         }
                     }
+                    break;
                 }
             }
             else
@@ -739,7 +740,7 @@ namespace TBUtility.Tally
             }
             // When no line qualified, each collected name becomes a bare line, so the voucher
             // still registers.
-            if (!IsGSTTransaction)
+            if (lstSaleVATClassifiactionDetaillist.Count == Numeral.ConvertToInt("0"))
             {
                 IEnumerator ienum = htGSTRates.Keys.GetEnumerator();
                 while (ienum.MoveNext())
