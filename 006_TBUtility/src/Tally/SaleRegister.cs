@@ -38,9 +38,9 @@ namespace TBUtility.Tally
             {
                 CompanyName = GetCompanyName();
             }
-            // Requests are sent only when the trimmed company name is longer than 50 characters.
+            // Requests are sent only when the trimmed company name is not empty.
             // Otherwise an empty list is returned and nothing is loaded.
-            if (CompanyName.Trim().Length > 50)
+            if (CompanyName.Trim().Length > 0)
             {
                 foreach (String Sales in voucherTypes)
                 {
@@ -229,15 +229,12 @@ namespace TBUtility.Tally
                                             if (!ht_ExcludeItem.Contains(GUID))
                                             {
                                                 SaleVoucherMaster item = rows.SaleVoucher;
-                                                // The DSPCLVCHNO attribute must be at least 8
-                                                // characters long. A shorter value makes Substring
-                                                // throw ArgumentOutOfRangeException, which the
-                                                // rethrowing catch below passes up to the caller and
-                                                // which ends the whole load.
+                                                // The DSPCLVCHNO attribute value is used whole as
+                                                // part of the voucher key.
                                                 string[] key = {
                                                     ParseValue(node, "DSPVCHPREFIX", null),
                                                     "",
-                                                    node.Attributes["DSPCLVCHNO"].Value.Substring(0, 8),
+                                                    node.Attributes["DSPCLVCHNO"].Value,
                                                     "",
                                                     ParseValue(node, "DSPVCHGUID", null) };
                                                 item.VoucherKey = string.Concat(key);
@@ -254,12 +251,12 @@ namespace TBUtility.Tally
                                                         item.State = ParseValue(node, "CONSIGNEESTATENAME", null);
                                                         item.PartyName = ParseValue(node, "BASICBASEPARTYNAME", null);
                                                         // A non-empty party name from the response is
-                                                        // replaced by the empty string, and an empty one is
+                                                        // kept in trimmed form, and an empty one is
                                                         // read again from the node. The fallbacks below then
                                                         // fill it from bill allocations or the ledger name.
                                                         if (item.PartyName.Trim().ToLower() != "" && item.PartyName.Trim() != "")
                                                         {
-                                                            item.PartyName = "";
+                                                            item.PartyName = item.PartyName.Trim();
                                                         }
                                                         else
                                                         {
@@ -411,10 +408,10 @@ namespace TBUtility.Tally
         {
             try
             {
-                DataRow[] dr = LedgerDataSet.Tables["Sheet3"].Select(string.Concat("SerNo='", LedgerName), "' and Type_='Ledger Details C'");
+                DataRow[] dr = LedgerDataSet.Tables["Sheet3"].Select(string.Concat("SerNo='", EscapeFilterValue(LedgerName), "' and Type_='Ledger Details C'"));
                 if (dr.Length != 0)
                 {
-                    dr = LedgerDataSet.Tables["Sheet36"].Select(string.Concat("Code='", dr[0]["ExtVal1"].ToString()));
+                    dr = LedgerDataSet.Tables["Sheet36"].Select(string.Concat("Code='", EscapeFilterValue(dr[0]["ExtVal1"].ToString()), "'"));
                     if (dr.Length != 0)
                     {
                         return dr[0]["Name"].ToString();
