@@ -31,6 +31,8 @@ namespace TBUtility
 
 		private string configFileName = "";
 
+		private int packageCount;
+
 		private IContainer components;
 
 		private Label titleLabel;
@@ -166,6 +168,7 @@ namespace TBUtility
 				databaseCombo.ItemData1.Remove("0");
 				databaseCombo.ItemData2.Remove("0");
 			}
+			packageCount = databaseCombo.Items.Count;
 
 			ar = new Frm_LoginConfiguration().LoadData(userId, premiseId);
 			// Database rows are read from table 1, but only when the set has more than four tables
@@ -214,12 +217,12 @@ namespace TBUtility
 
 		/// <summary>
 		/// Indexes past the package block are database entries and map to NONE. For example, with
-		/// 12 enum names, index 11 parses ItemData[11] and index 12 returns NONE. The packageName
+		/// 12 package entries, index 11 parses ItemData[11] and index 12 returns NONE. The packageName
 		/// argument is not read.
 		/// </summary>
 		private AcctPackgType GetPackageType(string packageName)
 		{
-			if (databaseCombo.SelectedIndex > Enum.GetNames(typeof(AcctPackgType)).Length - 1)
+			if (databaseCombo.SelectedIndex > packageCount - 1)
 			{
 				return AcctPackgType.NONE;
 			}
@@ -243,9 +246,9 @@ namespace TBUtility
 			try
 			{
 				// Creates the folder on first use, then rechecks it before writing.
-				if (!Directory.Exists(settingFolderPath))
+				if (!Directory.Exists(settingFolderPath + "\\Settings"))
 				{
-					DirectoryInfo directoryInfo = Directory.CreateDirectory(settingFolderPath);
+					DirectoryInfo directoryInfo = Directory.CreateDirectory(settingFolderPath + "\\Settings");
 				}
 				if (Directory.Exists(settingFolderPath))
 				{
@@ -253,7 +256,15 @@ namespace TBUtility
 					{
 						File.Delete(settingFolderPath + "\\Settings\\" + configFileName);
 					}
-					File.WriteAllText(settingFolderPath + "\\Settings\\" + configFileName, query.ToString());
+					XmlDocument settingsDocument = new XmlDocument();
+					XmlElement rootElement = settingsDocument.CreateElement("DatabaseInfo");
+					XmlElement databaseElement = settingsDocument.CreateElement("database");
+					XmlElement connectionElement = settingsDocument.CreateElement("connectionstring");
+					connectionElement.InnerText = databaseCombo.Text;
+					databaseElement.AppendChild(connectionElement);
+					rootElement.AppendChild(databaseElement);
+					settingsDocument.AppendChild(rootElement);
+					settingsDocument.Save(settingFolderPath + "\\Settings\\" + configFileName);
 					// The dialog closes only after the file is written. Any failure is swallowed
 					// and leaves the form open.
 					DialogResult = DialogResult.OK;
@@ -302,7 +313,7 @@ namespace TBUtility
 		{
 			// Package entries only swap the logo. Past the package block, ItemData1 and ItemData2
 			// are read as integers for the ID and database type.
-			if (databaseCombo.SelectedIndex <= Enum.GetNames(typeof(AcctPackgType)).Length - 1)
+			if (databaseCombo.SelectedIndex <= packageCount - 1)
 			{
 				if (databaseCombo.SelectedIndex >= 0)
 				{
@@ -426,8 +437,8 @@ namespace TBUtility
 			try
 			{
 				// Walks backward from the end so each RemoveAt leaves the lower indexes valid. It
-				// stops at the enum name count so the package entries survive.
-				for (int num = databaseCombo.Items.Count - 1; num >= Enum.GetNames(typeof(AcctPackgType)).Length; num += -1)
+				// stops at the package entry count so the package entries survive.
+				for (int num = databaseCombo.Items.Count - 1; num >= packageCount; num += -1)
 				{
 					databaseCombo.Items.RemoveAt(num);
 					databaseCombo.ItemData.RemoveAt(num);
