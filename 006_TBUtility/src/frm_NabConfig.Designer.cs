@@ -90,8 +90,9 @@ namespace TBUtility
 				MessageBox.Show(EmbeddedResources.asa(11158), TBUtility.Tally.GlobalVeriable.ApplicationName, (MessageBoxButtons)ResourceHolder.are(4336), (MessageBoxIcon)ResourceHolder.are(4340));
 				this.ClearFields();
 			}
-			catch
+			catch (Exception ex)
 			{
+				MessageBox.Show(ex.Message, TBUtility.Tally.GlobalVeriable.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error);
 			}
 		}
 
