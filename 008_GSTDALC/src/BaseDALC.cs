@@ -190,7 +190,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = mysqlcon.CommitTransaction();
+                        blnStatus = mysqlcon.CommitTransaction();
                     }
                     else
                     {
@@ -253,7 +253,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = SqlDbUtil.CommitTransaction();
+                        blnStatus = SqlDbUtil.CommitTransaction();
                     }
                     else
                     {
@@ -434,7 +434,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = mysqlcon.CommitTransaction();
+                        blnStatus = mysqlcon.CommitTransaction();
                     }
                     else
                     {
@@ -449,6 +449,78 @@ namespace GSTDALC
                     //clean up connections
                     mysqlcon = null;
                     MySqlCmd = null;
+                }
+            }
+            //********** MSSQL Queries ********************
+            if (AppDatabasetype == DatabaseType.MsSql)
+            {
+                try
+                {
+                    WebtelError = webexception;
+                    if (SqlDbUtil.SetConnection())
+                    {
+                        if (SqlDbUtil.StartTransaction())
+                        {
+                            WebtelError.LogInfo("START TRANSACTION");
+                            foreach (var obj in objEntity)
+                            {
+                                cmd = new SqlCommand();
+                                if (SetupDALC.SetObjInsert(obj, ref cmd))
+                                {
+                                    bool oo = long.TryParse(Convert.ToString(SqlDbUtil.GetReturnValue(SqlDbUtil.ExecuteScalarSP(ref cmd))), out MaxId);
+
+                                    if (MaxId > 0)
+                                    {
+                                        WebtelError.LogInfo(MessageManager.getMessage(1100));
+                                        WebtelError.LogInfo(MaxId);
+                                    }
+                                    else
+                                    {
+                                        WebtelError.LogInfo(MessageManager.getMessage(1009));
+                                        break;
+                                    }
+                                }
+                                else
+                                {
+                                    WebtelError.LogInfo(MessageManager.getMessage(1009));
+                                    break;
+                                }
+                            }
+                        }
+                        else
+                        {
+                            WebtelError.LogInfo(MessageManager.getMessage(1009));
+                        }
+                    }
+                    else
+                    {
+                        WebtelError.LogInfo(MessageManager.getMessage(1009));
+                    }
+                }
+                catch (Exception ex)
+                {
+                    WebtelError.LogInfo(ex.Message);
+                    WebtelError.LogInfo(MessageManager.getMessage(1009));
+                }
+                finally
+                {
+                    if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
+                    {
+                        blnStatus = SqlDbUtil.CommitTransaction();
+                    }
+                    else
+                    {
+                        WebtelError.LogInfo("ROLLBACK TRANSACTION");
+                        bool ooa = SqlDbUtil.RollBackTransaction();
+                        blnStatus = false;
+                    }
+                    //clean up connection
+
+                    bool oo = SqlDbUtil.CloseConnection();
+
+                    //clean up connections
+                    SqlDbUtil = null;
+                    cmd = null;
                 }
             }
             return blnStatus;
@@ -533,7 +605,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = mysqlcon.CommitTransaction();
+                        blnStatus = mysqlcon.CommitTransaction();
                     }
                     else
                     {
@@ -624,7 +696,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = SqlDbUtil.CommitTransaction();
+                        blnStatus = SqlDbUtil.CommitTransaction();
                     }
                     else
                     {
@@ -912,7 +984,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = mysqlcon.CommitTransaction();
+                        blnStatus = mysqlcon.CommitTransaction();
                     }
                     else
                     {
@@ -1003,7 +1075,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = SqlDbUtil.CommitTransaction();
+                        blnStatus = SqlDbUtil.CommitTransaction();
                     }
                     else
                     {
@@ -1104,7 +1176,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = mysqlcon.CommitTransaction();
+                        blnStatus = mysqlcon.CommitTransaction();
                     }
                     else
                     {
@@ -1197,7 +1269,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = SqlDbUtil.CommitTransaction();
+                        blnStatus = SqlDbUtil.CommitTransaction();
                     }
                     else
                     {
@@ -1749,6 +1821,7 @@ namespace GSTDALC
                     {
                         MySqlCmd = new MySqlCommand();
                         MySqlCmd.CommandType = CommandType.StoredProcedure;
+                        MySqlCmd.CommandText = ProcName;
                         tempds = MySqlDatabaseSetup.GetDataSet(mysqlcon, MySqlCmd);
                         WebtelError.LogInfo(MessageManager.getMessage(1100));
                     }
@@ -1777,6 +1850,7 @@ namespace GSTDALC
                     {
                         cmd = new SqlCommand();
                         cmd.CommandType = CommandType.StoredProcedure;
+                        cmd.CommandText = ProcName;
                         tempds = SetupDALC.GetDataSet(SqlDbUtil, cmd);
                         WebtelError.LogInfo(MessageManager.getMessage(1100));
                     }
@@ -1846,7 +1920,7 @@ namespace GSTDALC
             //********** MYSQL Queries ********************
             try
             {
-                if (mysqlcon.SetConnection())
+                if (mysqlcon.SetConnection() && mysqlcon.StartTransaction())
                 {
                     int i = 0;
                     while (i < MERGEPARTY.Count)
@@ -2007,7 +2081,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = mysqlcon.CommitTransaction();
+                        blnStatus = mysqlcon.CommitTransaction();
                     }
                     else
                     {
@@ -2096,7 +2170,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = SqlDbUtil.CommitTransaction();
+                        blnStatus = SqlDbUtil.CommitTransaction();
                     }
                     else
                     {
@@ -2762,6 +2836,7 @@ namespace GSTDALC
                                         PartyList.Add(strConnectionString.Replace("_Id", ""), MaxId);
                                     }
                                 }
+                                success = true;
                             }
                         }
                     }
@@ -2772,7 +2847,14 @@ namespace GSTDALC
                     }
                     finally
                     {
-                        bool oo4 = mysqlcon.CommitTransaction();
+                        if (success)
+                        {
+                            bool oo4 = mysqlcon.CommitTransaction();
+                        }
+                        else
+                        {
+                            bool oo3 = mysqlcon.RollBackTransaction();
+                        }
                         bool oo2 = mysqlcon.CloseConnection();
 
                         //clean up connections
@@ -2788,13 +2870,31 @@ namespace GSTDALC
                     {
                         if (SqlDbUtil.SetConnection())
                         {
-                            cmd = new SqlCommand();
-                            cmd.CommandType = CommandType.Text;
-                            cmd.CommandText = Query;
-                            if (SqlDbUtil.ExecuteNonQuery(cmd) > 0)
+                            if (SqlDbUtil.StartTransaction())
                             {
-                                WebtelError.LogInfo(MessageManager.getMessage(1100));
-                                MaxId = 1;
+                                foreach (XmlNode nnode in nodelist)
+                                {
+                                    foreach (XmlNode node in nnode)
+                                    {
+                                        strConnectionString = node.Name;
+                                        MaxId = 0;
+                                        String strTag = node.InnerText;
+
+                                        foreach (String key in AssesseeList.Keys)
+                                        {
+                                            strTag = strTag.Replace(Convert.ToString(key), Convert.ToString(AssesseeList[key]));
+                                        }
+
+                                        Query = strTag;
+
+                                        cmd = new SqlCommand();
+                                        cmd.CommandType = CommandType.Text;
+                                        cmd.CommandText = Query;
+                                        bool oo = long.TryParse(Convert.ToString(SqlDbUtil.GetReturnValue(SqlDbUtil.ExecuteScalarSP(ref cmd))), out MaxId);
+                                        PartyList.Add(strConnectionString.Replace("_Id", ""), MaxId);
+                                    }
+                                }
+                                success = true;
                             }
                         }
                     }
@@ -2805,6 +2905,14 @@ namespace GSTDALC
                     }
                     finally
                     {
+                        if (success)
+                        {
+                            bool oo4 = SqlDbUtil.CommitTransaction();
+                        }
+                        else
+                        {
+                            bool oo3 = SqlDbUtil.RollBackTransaction();
+                        }
                         bool oo = SqlDbUtil.CloseConnection();
 
                         //clean up connections
