@@ -281,10 +281,10 @@ namespace GSTDALC
                 // Rows of gstr2a whose ID equals InvoiceId.
                 cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + InvoiceId;//get invoices where invoice id
                 cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2aitem WHERE invoiceid=" + InvoiceId;
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2aitems_hsn WHERE invoiceid=" + InvoiceId;
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  dr_cr_note WHERE invoiceid=" + InvoiceId;
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a_haveeligitcredit WHERE invoiceid=" + InvoiceId;
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoice_Video_ImagesList(" + InvoiceId + ");";//get invoices documents
+                AppendSqlDescription("SELECT * FROM  gstr2aitems_hsn WHERE invoiceid=" + InvoiceId);
+                AppendSqlDescription("SELECT * FROM  dr_cr_note WHERE invoiceid=" + InvoiceId);
+                AppendSqlDescription("SELECT * FROM  gstr2a_haveeligitcredit WHERE invoiceid=" + InvoiceId);
+                AppendSqlDescription("CALL GetInvoice_Video_ImagesList(" + InvoiceId + ");");//get invoices documents
                 obj_ds = Packet(cgm, ref webexception);
                 ProcessExit();//close connection
             }
@@ -328,7 +328,7 @@ namespace GSTDALC
                 if (Fyear == 2018 && (Monthid > 6 && Monthid < 9))
                 {
                     cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<=" + Monthid + " and  GSTR2A_Type=166 AND InvoiceId=0";
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<=" + Monthid + " and  Gstr1BInputflag<=1 and GSTR2A_Type=108 AND InvoiceId=0";
+                    AppendSqlDescription("SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<=" + Monthid + " and  Gstr1BInputflag<=1 and GSTR2A_Type=108 AND InvoiceId=0");
                 }
                 else if (Fyear > 2019)
                 {
@@ -338,7 +338,7 @@ namespace GSTDALC
                     if (Monthid >= 1)
                     {
                         cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<" + Monthid + " and loginresult =122 and GSTR2A_Type != 108";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<" + Monthid + " and gstr2a_type=166 AND InvoiceId=0";
+                        AppendSqlDescription("SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<" + Monthid + " and gstr2a_type=166 AND InvoiceId=0");
                         // Monthid 1 or 2 also pulls month 12 of the previous FromYear (Fyear - 1).
                         // For example, Fyear 2021 and Monthid 2 reads FromYear 2020, month 12.
                         if (Monthid > 0 && Monthid < 3)
@@ -347,25 +347,25 @@ namespace GSTDALC
                             // years ToYear must equal Fyear - 1 exactly.
                             if (Fyear == 2020)
                             {
-                                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  dr_cr_note WHERE assesseeid=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + (Fyear - 1) + " and isinvoicelinked=0 and monthid =12 and ToYear >= " + (Fyear - 1) + "";
-                                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + (Fyear - 1) + " and loginresult =122 and GSTR2A_Type != 108 and MonthId<=12 and ToYear >= " + (Fyear - 1) + "";
+                                AppendSqlDescription("SELECT * FROM  dr_cr_note WHERE assesseeid=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + (Fyear - 1) + " and isinvoicelinked=0 and monthid =12 and ToYear >= " + (Fyear - 1) + "");
+                                AppendSqlDescription("SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + (Fyear - 1) + " and loginresult =122 and GSTR2A_Type != 108 and MonthId<=12 and ToYear >= " + (Fyear - 1) + "");
                             }
                             else if (Fyear > 2020)
                             {
-                                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  dr_cr_note WHERE assesseeid=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + (Fyear - 1) + " and isinvoicelinked=0 and monthid =12 and ToYear = " + (Fyear - 1) + "";
-                                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + (Fyear - 1) + " and loginresult =122 and GSTR2A_Type != 108 and MonthId<=12 and ToYear = " + (Fyear - 1) + "";
+                                AppendSqlDescription("SELECT * FROM  dr_cr_note WHERE assesseeid=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + (Fyear - 1) + " and isinvoicelinked=0 and monthid =12 and ToYear = " + (Fyear - 1) + "");
+                                AppendSqlDescription("SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + (Fyear - 1) + " and loginresult =122 and GSTR2A_Type != 108 and MonthId<=12 and ToYear = " + (Fyear - 1) + "");
                             }
                         }
                     }
                     else if (Monthid < 4)
                     {
                         cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId>=" + Monthid + " and loginresult =122 and GSTR2A_Type != 108";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId>=" + Monthid + " and gstr2a_type=166 AND InvoiceId=0";
+                        AppendSqlDescription("SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId>=" + Monthid + " and gstr2a_type=166 AND InvoiceId=0");
                     }
                 }
                 // Debit and credit notes of exactly this month that are not linked to an invoice
                 // (isinvoicelinked=0).
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  dr_cr_note WHERE assesseeid=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + " and isinvoicelinked=0";
+                AppendSqlDescription("SELECT * FROM  dr_cr_note WHERE assesseeid=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + " and isinvoicelinked=0");
                 obj_ds = Packet(cgm, ref webexception);
                 ProcessExit();//close connection
             }
@@ -468,10 +468,10 @@ namespace GSTDALC
                 // product_uqc0 so the result has those column names for its consumer. Only settled
                 // rows with at least one invoice are taken.
                 cgm[GSTPacketService.packet_TAG_SQL] = "SELECT supissettled as product_flag0,assdecgstp as product_cgstp0,assdeigstp as product_igstp0,assamdif as product_uqc0 FROM  rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) AND supissettled = 1 AND invoicecount > 0";
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  dr_cr_note WHERE AssesseeId =" + AsseseeId + " AND PremiseId =" + Premiseid + " AND (FromYear < " + Fyear + " OR (FromYear = " + Fyear + " AND (MonthId <= " + Monthid + " OR 0 = " + Monthid + "))) AND Itctype <> 65 ";
+                AppendSqlDescription("SELECT * FROM  dr_cr_note WHERE AssesseeId =" + AsseseeId + " AND PremiseId =" + Premiseid + " AND (FromYear < " + Fyear + " OR (FromYear = " + Fyear + " AND (MonthId <= " + Monthid + " OR 0 = " + Monthid + "))) AND Itctype <> 65 ");
                 // Unsettled RCM rows for exactly this month. This one uses equality, not the
                 // cumulative period rule.
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + " AND supissettled = 0";
+                AppendSqlDescription("SELECT * FROM rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + " AND supissettled = 0");
 
 
                 obj_ds = Packet(cgm, ref webexception);
@@ -530,7 +530,7 @@ namespace GSTDALC
                 cgm[GSTPacketService.packet_TAG_SQL] = "SELECT supissettled as product_flag0,assdecgstp as product_cgstp0,assdeigstp as product_igstp0,assamdif as product_uqc0 FROM rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) AND supissettled = 1 AND invoicecount > 0";
                 // Notes up to the chosen period, with Monthid 0 meaning the whole year, excluding
                 // one TransactionType value.
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM dr_cr_note WHERE AssesseeId =" + AsseseeId + " AND PremiseId =" + Premiseid + " AND (FromYear < " + Fyear + " OR (FromYear = " + Fyear + " AND (MonthId <= " + Monthid + " OR 0 = " + Monthid + "))) AND TransactionType<> 26";
+                AppendSqlDescription("SELECT * FROM dr_cr_note WHERE AssesseeId =" + AsseseeId + " AND PremiseId =" + Premiseid + " AND (FromYear < " + Fyear + " OR (FromYear = " + Fyear + " AND (MonthId <= " + Monthid + " OR 0 = " + Monthid + "))) AND TransactionType<> 26");
 
                 obj_ds = Packet(cgm, ref webexception);
                 ProcessExit();//close connection
@@ -746,7 +746,7 @@ namespace GSTDALC
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        AppendSqlDescription(strQry);
 
                     }
                     else
@@ -774,7 +774,7 @@ namespace GSTDALC
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        AppendSqlDescription(strQry);
                     }
                 }
                 else
@@ -804,7 +804,7 @@ namespace GSTDALC
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        AppendSqlDescription(strQry);
                     }
                     else
                     {
@@ -831,7 +831,7 @@ namespace GSTDALC
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        AppendSqlDescription(strQry);
                     }
                 }
                 obj_ds = Packet(cgm, ref webexception);
@@ -1120,10 +1120,10 @@ namespace GSTDALC
                     cgm[GSTPacketService.packet_TAG_SQL] = "SELECT gstr2aitems_hsn.ProductUQC as UQC,sum(gstr2aitems_hsn.Quantity)qty,sum(gstr2aitems_hsn.AssistableValue - gstr2aitems_hsn.TuasValue)TxVal,sum(gstr2aitems_hsn.IGSTAmt)tgp,sum((case when IGSTAmt>0 then 0 else  gstr2aitems_hsn.CGSTAmt end)) cgp,sum((case when IGSTAmt>0 then 0 else gstr2aitems_hsn.SGSTAmt end)) sgp,sum(gstr2aitems_hsn.CessAmt) csp from gstr2aitems_hsn ,gstr2a where gstr2aitems_hsn.invoiceid=gstr2a.Id and gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseid=" + Premiseid + " and (gstr2a.Fromyear=" + Fyear + " or gstr2a.Toyear=" + Fyear + ")" + strSingleCond + " and gstr2a.gstr2_type in('B2B','B2BA') group by gstr2aitems_hsn.ProductUQC;";
                     // B2B only, excluding reverse charge and cess-applicable lines. CGST and SGST
                     // are summed as they are stored.
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT gstr2aitems_hsn.ProductUQC as UQC,sum(gstr2aitems_hsn.Quantity)qty,sum(gstr2aitems_hsn.AssistableValue - gstr2aitems_hsn.TuasValue)TxVal,sum(gstr2aitems_hsn.IGSTAmt)tgp,sum(gstr2aitems_hsn.CGSTAmt) cgp,sum(gstr2aitems_hsn.SGSTAmt) sgp,sum(gstr2aitems_hsn.CessAmt) csp from gstr2aitems_hsn ,gstr2a where gstr2aitems_hsn.invoiceid=gstr2a.Id and gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseid=" + Premiseid + " and (gstr2a.Fromyear=" + Fyear + " or gstr2a.Toyear=" + Fyear + ")" + strSingleCond + " and gstr2a.gstr2_type in('B2B') and gstr2a.`isreverseCharge`!=1 and gstr2aitems_hsn.iscessApplicable!=1 group by gstr2aitems_hsn.ProductUQC;";
+                    AppendSqlDescription("SELECT gstr2aitems_hsn.ProductUQC as UQC,sum(gstr2aitems_hsn.Quantity)qty,sum(gstr2aitems_hsn.AssistableValue - gstr2aitems_hsn.TuasValue)TxVal,sum(gstr2aitems_hsn.IGSTAmt)tgp,sum(gstr2aitems_hsn.CGSTAmt) cgp,sum(gstr2aitems_hsn.SGSTAmt) sgp,sum(gstr2aitems_hsn.CessAmt) csp from gstr2aitems_hsn ,gstr2a where gstr2aitems_hsn.invoiceid=gstr2a.Id and gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseid=" + Premiseid + " and (gstr2a.Fromyear=" + Fyear + " or gstr2a.Toyear=" + Fyear + ")" + strSingleCond + " and gstr2a.gstr2_type in('B2B') and gstr2a.`isreverseCharge`!=1 and gstr2aitems_hsn.iscessApplicable!=1 group by gstr2aitems_hsn.ProductUQC;");
                     // Same as above but only for cess-applicable lines, and cess is returned a
                     // second time as cessamt.
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT gstr2aitems_hsn.ProductUQC as UQC,sum(gstr2aitems_hsn.Quantity)qty,sum(gstr2aitems_hsn.AssistableValue - gstr2aitems_hsn.TuasValue)TxVal,sum(gstr2aitems_hsn.IGSTAmt)tgp,sum(gstr2aitems_hsn.CGSTAmt) cgp,sum(gstr2aitems_hsn.SGSTAmt) sgp,sum(gstr2aitems_hsn.CessAmt) csp,sum(gstr2aitems_hsn.CessAmt) cessamt from gstr2aitems_hsn ,gstr2a where gstr2aitems_hsn.invoiceid=gstr2a.Id and gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseid=" + Premiseid + " and (gstr2a.Fromyear=" + Fyear + " or gstr2a.Toyear=" + Fyear + ")" + strSingleCond + " and gstr2a.gstr2_type in('B2B') and gstr2a.`isreverseCharge`!=1 and gstr2aitems_hsn.iscessApplicable=1 group by gstr2aitems_hsn.ProductUQC;";
+                    AppendSqlDescription("SELECT gstr2aitems_hsn.ProductUQC as UQC,sum(gstr2aitems_hsn.Quantity)qty,sum(gstr2aitems_hsn.AssistableValue - gstr2aitems_hsn.TuasValue)TxVal,sum(gstr2aitems_hsn.IGSTAmt)tgp,sum(gstr2aitems_hsn.CGSTAmt) cgp,sum(gstr2aitems_hsn.SGSTAmt) sgp,sum(gstr2aitems_hsn.CessAmt) csp,sum(gstr2aitems_hsn.CessAmt) cessamt from gstr2aitems_hsn ,gstr2a where gstr2aitems_hsn.invoiceid=gstr2a.Id and gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseid=" + Premiseid + " and (gstr2a.Fromyear=" + Fyear + " or gstr2a.Toyear=" + Fyear + ")" + strSingleCond + " and gstr2a.gstr2_type in('B2B') and gstr2a.`isreverseCharge`!=1 and gstr2aitems_hsn.iscessApplicable=1 group by gstr2aitems_hsn.ProductUQC;");
                 }
                 else if (objReturnType == ReturnType.CDNR)
                 {
@@ -1214,12 +1214,12 @@ namespace GSTDALC
                 cgm[GSTPacketService.packet_TAG_SQL] = "SELECT gstr2a.partyName,gstr2a.poscode,gstr2a.partystateType,gstr2a.invoiceNo,gstr2a.invoiceDate,sum(gstr2a.invproducttax) invproducttax,sum(gstr2a.invassesablevalue) invassesablevalue,0 igstp,sum(gstr2a.invcgstprate) invcgstprate,sum(gstr2a.invintrastateprate) invintrastateprate,0 cessp,'' refno,gstr2a.versionno,'0' isreverseCharge,'0' isexportsez,gst2atrn as id,gstr2a.gstr,gstr2a.gstr2_type as gstr2_Type,0 cessnonadvapp ,'B2B' supplytype, '' sezstatus,'0' isot,'' gstinno,'' gsecomsupplierphoneno ,'' GSTECommerceSupplierName,'' entponetimeunqnumber,gstr2a.ActionFlag from gstr2a inner join gstr2aitems_hsn on gstr2a.Id=gstr2aitems_hsn.InvoiceId where gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseId =" + Premiseid + " and gstr2a.FromYear =" + Fyear + " and gstr2a.MonthId =" + Monthid + " and gstr2a.ActionFlag<>0 and gstr2a.isdollarinv=0 and gstr2a.gstr<>'GSTR2c' GROUP BY gstr2aitems_hsn.invoiceid;";
                 // API item lines of the same month and assessee. invoiceid and productflag are
                 // returned as the literal '0', and id comes from invoice_items_hsn_id.
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "select invoice_items_hsn_id id,assesseeId,premiseid,partymasterid,gstr2_type_id,gstr2_type,gstr2_id,gstr2a_type,'0' invoiceid,ActionFlag,fromyear,Monthid,'0' productflag,ProductId"
+                AppendSqlDescription("select invoice_items_hsn_id id,assesseeId,premiseid,partymasterid,gstr2_type_id,gstr2_type,gstr2_id,gstr2a_type,'0' invoiceid,ActionFlag,fromyear,Monthid,'0' productflag,ProductId"
                                                                  + ",productName,ProductUQC,productqty,producttotalvalue,productintraStateTaxable,productintraStateTaxRate,productinterStateTaxable,"
                                                                  + "productinterStateTaxRate,productintrastatetaxamt,productinterstatetaxamt,productcessrateadvalamt,productcessrateperunitamt,productcompcesslevy,'0' productcellsrateothrthantobaccoamt,APIInvoiceLineId,"
                                                                  + "productBasicBillName,productBasicGSTCategory,productBasicHSNSACDesc,productBasicActivityType,productHSN,productBasicHSNCode,productHsLineRef,productactivity,"
                                                                  + "props,productgoodtype,productgstcatname,productgstcode,producthsname,producthsncode,producthslnref,productnbmcat,cessnonadvvalue,productcessnonadvamt,cessnonadvanceleviedate,actualtuasvalue,"
-                                                                 + "IsCessApplicable,settleflag,'' as supplytype,cessqty,producttariffhsncode from  gstr2aitem_api  where assesseeId =" + AsseseeId + " and actionflag<>0 and premiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid;
+                                                                 + "IsCessApplicable,settleflag,'' as supplytype,cessqty,producttariffhsncode from  gstr2aitem_api  where assesseeId =" + AsseseeId + " and actionflag<>0 and premiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid);
                 obj_ds = Packet(cgm, ref webexception);
                 ProcessExit();//close connection
             }
@@ -1256,6 +1256,20 @@ namespace GSTDALC
                 ErrorLogger.ExceptionHandler(BrasatiaError, ExceptionUtility.ExceptionMessage(ex));
             }
             return obj_ds;
+        }
+
+        /// <summary>
+        /// Adds a statement to the description batch in cgm, keeping any statements already there.
+        /// </summary>
+        /// <param name="strQuery">strQuery is the statement to add.</param>
+        private void AppendSqlDescription(string strQuery)
+        {
+            string strExisting;
+            if (cgm.TryGetValue(GSTPacketService.packet_TAG_SQLDESCRIPTION, out strExisting) && !string.IsNullOrEmpty(strExisting))
+            {
+                strQuery = strExisting.TrimEnd().TrimEnd(';') + ";" + strQuery;
+            }
+            cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQuery;
         }
 
     }
