@@ -529,11 +529,10 @@ namespace GSTDALC
         /// Execute Delete Stored Procedure
         /// </summary>
         /// <param name="Command"></param>
-        /// <returns>Number of rows affected</returns>
+        /// <returns>Number of rows affected, or -9 if the operation failed</returns>
         public int ExecuteDeleteQuery(MySqlCommand Command)
         {
-            // Failure returns 0, the same as deleting nothing, so callers cannot detect an error
-            // from the result.
+            // Failure returns -9, as in ExecuteNonQuery, so it stays apart from deleting nothing.
             int Flag = (int)0;
             try
             {
@@ -545,6 +544,7 @@ namespace GSTDALC
             }
             catch (Exception se)
             {
+                Flag = -9;
                 WebtelException.WebtelException we = new WebtelException.WebtelException();
                 we.AddDetailException(Webtel_Session.HandleException(se));
                 we.Message = "Exception when executing dalc";
@@ -819,8 +819,8 @@ namespace GSTDALC
                 Database = xmldoc.GetElementsByTagName("DATABASE")[0].InnerText;
                 usrid = xmldoc.GetElementsByTagName("USERID")[0].InnerText;
                 pwd = xmldoc.GetElementsByTagName("PASSWORD")[0].InnerText;
-                // No Provider keyword is added here, unlike BuildAndRegisterConnection.
-                localcon = "Data Source=" + svrname + "; Initial Catalog=" + Database + ";User ID=" + usrid + ";Password=" + pwd;
+                // The same Provider keyword as BuildAndRegisterConnection is added here.
+                localcon = "Provider=SQLOLEDB.1;Data Source=" + svrname + "; Initial Catalog=" + Database + ";User ID=" + usrid + ";Password=" + pwd;
             }
             return localcon;
         }
