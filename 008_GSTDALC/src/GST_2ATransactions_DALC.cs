@@ -41,15 +41,15 @@ namespace GSTDALC
 	            }
 	            else
 	            {
-	            	 // In this branch both data modes call the same non-demo procedure; only the
-	            	 // month-bearing branch switches to the demo variant.
+	            	 // In this branch, as in the month-bearing branch, demo data mode calls the
+	            	 // demo variant of the procedure.
 	            	 if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 1)
 	                {
 	                    dctparemeter.Add("@na", "#USPGET2ATransaction@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
 	                }
 	                else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 2)
 	                {
-	                    dctparemeter.Add("@na", "#USPGET2ATransaction@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
+	                    dctparemeter.Add("@na", "#USPGET2ATransactionDemoNew@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
 	                }
 	            }
                     // Called even when no request entry was added, so getparameters receives an
