@@ -188,14 +188,14 @@ namespace GSTDALC
         /// <returns>bool</returns>
         public bool RemoveFile(string FilePath, ref BrasatiaException.BrasatiaException webexception)
         {
-            // This flag is never set to true, so the result is always false whether or not a file
-            // was deleted.
+            // This flag is set to true only when an existing file was deleted.
             bool blnReturnValue = false;
             try
             {
                 if (File.Exists(FilePath))
                 {
                     File.Delete(FilePath);
+                    blnReturnValue = true;
                 }
             }
             catch (Exception ex)
