@@ -17,7 +17,7 @@ namespace GSTDALC
 
         private static string EscapeSqlValue(string value)
         {
-            return value == null ? null : value.Replace("'", "''");
+            return value == null ? null : value.Replace("\\", "\\\\").Replace("'", "''");
         }
 
         public DataSet GetData(long AssesseeID, long PremiseID, string GSTIN, string UserID, ref WebtelException.WebtelException webexception)
