@@ -82,9 +82,10 @@ namespace GSTDALC
             {
                 if (Functions.GetErrorDetailText(webexception) > 0)
                 {
-                    // The positive detail value becomes a subfolder under the upload root, so each
-                    // saved file sits under "<root>\<detail>\Attachments\".
-                    string attachmentFolder = Path.Combine(PathHelper.GetUploadRootPath(), Functions.GetErrorDetailText(webexception) + @"\Attachments\");
+                    // Each saved file sits under "<root>\Attachments\", where GetFile and
+                    // DeleteData look for it.
+                    string attachmentFolder = Path.Combine(PathHelper.GetUploadRootPath(), @"Attachments\");
+                    Directory.CreateDirectory(attachmentFolder);
                     // FileMode.Create overwrites an existing file of the same name without
                     // warning. GetAttachmentPath throws if FileName points outside the folder, and
                     // that exception is not caught here.
@@ -538,7 +539,7 @@ and fyear=" + Fyear + " and rowid  in (10,11) and  commntl=1 and comtext=3";
                                                 and FormTypeId=" + (int)objFormType;
 
             strSql["GetAnnexureData4"] = @"Select moid ,columnname,avalue from AN_Information 
-                                            where premiseid=" + PremiseId + " and fyear=" + Fyear + @"and rowid in(5,6)";
+                                            where premiseid=" + PremiseId + " and fyear=" + Fyear + @" and rowid in(5,6)";
 
             return executeSQl(strSql, ref webexception);
         }
