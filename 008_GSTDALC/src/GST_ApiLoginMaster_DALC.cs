@@ -29,6 +29,7 @@ namespace GSTDALC
             try
             {
                 hashReplaceOrAdd(logTable, "TYPE", "SELECT=");
+                hashReplaceOrAdd(logTable, "WHERE", string.Format(" WHERE A.USERNAME='{0}'", EscapeSqlValue(UserName)));
 
                 DataSet ds = select(logTable, ref webexception);
                 log("Message", "Sucessfully..");
@@ -195,8 +196,8 @@ namespace GSTDALC
             try
             {
                 hashReplaceOrAdd(logTable, "TYPE", "SELECT=");
-                hashReplaceOrAdd(logTable, "WHERE", string.Format(" WHERE A.ASSESSEEID={0} AND A.PREMISEID={1}",
-                AssesseeId,PremiseId));
+                hashReplaceOrAdd(logTable, "WHERE", string.Format(" WHERE A.ASSESSEEID={0} AND A.PREMISEID={1}{2}",
+                AssesseeId,PremiseId,id > 0 ? " AND A.ROWID=" + id : ""));
 
                 obj_DataSet = select(logTable, ref webexception);
                 log("Message", "Sucessfully..");
