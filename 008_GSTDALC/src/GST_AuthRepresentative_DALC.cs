@@ -45,7 +45,7 @@ namespace GSTDALC
 
             try
             {
-                hashReplaceOrAdd(logTableById, "WHERE", "WHERE  ASSESSEEID=1 and PREMISEID=0  AND ROWID = " + prmId);
+                hashReplaceOrAdd(logTableById, "WHERE", "WHERE  ROWID = " + prmId);
                 obj_DataSet = select(logTableById, ref webexception);
                 log("Message", "Sucessfully..");
             }
