@@ -42,6 +42,10 @@ namespace GSTDALC
                 {
                     strfilter = strfilter + "=" + BusinessVerticalId;
                 }
+                else
+                {
+                    strfilter = strfilter.Substring(0, strfilter.LastIndexOf(" AND "));
+                }
                 clsparameters.Add("@Filter", strfilter);
 
                 // Places that are neither current nor allotted and whose flag is one of the values
@@ -51,6 +55,10 @@ namespace GSTDALC
                 {
                     strfilter = strfilter + "=" + BusinessVerticalId;
                 }
+                else
+                {
+                    strfilter = strfilter.Substring(0, strfilter.LastIndexOf(" AND "));
+                }
                 clsparameters.Add("@Filter2", strfilter);
                 // Withdrawn places of associate industry 4, selected by industry instead of by
                 // flag.
@@ -59,6 +67,10 @@ namespace GSTDALC
                 {
                     strfilter = strfilter + "=" + BusinessVerticalId;
                 }
+                else
+                {
+                    strfilter = strfilter.Substring(0, strfilter.LastIndexOf(" AND "));
+                }
                 clsparameters.Add("@Filter3", strfilter);
                 // Same as @Filter3 but for industry 2. The extra space before "=" does not change
                 // the SQL.
@@ -66,6 +78,10 @@ namespace GSTDALC
                 if (BusinessVerticalId >= 1)
                 {
                     strfilter = strfilter + " =" + BusinessVerticalId;
+                }
+                else
+                {
+                    strfilter = strfilter.Substring(0, strfilter.LastIndexOf(" AND "));
                 }
                 clsparameters.Add("@Filter4", strfilter);
 
