@@ -36,11 +36,20 @@ namespace GSTDALC
                         // positional arguments keep their places.
                         prmFilePath = Constants.CHAR_BLANK_DOUBLE_QUOTE;
                     }
+                    else
+                    {
+                        prmFilePath = "\"" + prmFilePath + "\"";
+                    }
+
+                    if (!String.IsNullOrEmpty(prmPromptName))
+                    {
+                        prmPromptName = "\"" + prmPromptName + "\"";
+                    }
 
                     string[] saArgument = { prmConferenceId.ToString(), prmPremiseId.ToString(), prmTimeZoneId.ToString(), prmCityId.ToString(), Constants.INT_NEGATIVE_VALUE.ToString(), prmFilePath, prmPromptName };
 
-                    // Arguments are joined with single spaces and not quoted, so a path or prompt
-                    // containing spaces splits into several arguments.
+                    // Arguments are joined with single spaces; the path and prompt are quoted so
+                    // that spaces inside them do not split them into several arguments.
                     string sParameter = String.Join(" ", saArgument);
 
                     oProc.StartInfo.FileName = sProcName;
