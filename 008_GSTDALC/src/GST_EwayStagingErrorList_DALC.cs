@@ -38,7 +38,7 @@ namespace GSTDALC
             }
             else if (strCompressLibrary.ToString().ToUpper().Equals("MSSQL"))
             {
-                mStrPCon = ("Data Source=" + DBServer + ";Initial Catalog=" + DBName + ";User=" + DBUser + ";Password=" + DBPass);
+                mStrPCon = ("Data Source=" + DBServer + (DBPort.Length > 0 ? "," + DBPortNumber : "") + ";Initial Catalog=" + DBName + ";User=" + DBUser + ";Password=" + DBPass);
             }
             else if (strCompressLibrary.ToString().ToUpper().Equals("ORACLE"))
             {
@@ -134,6 +134,7 @@ namespace GSTDALC
                         node1 = objxmldoc.SelectSingleNode("/Configuration/PortNo/MSSQL");
                         if (node1 != null)
                         {
+                            DBPort = Convert.ToString(node1.InnerText.Trim());
                             DBPortNumber = GSTHelper.StringToInt(Convert.ToString(node1.InnerText.Trim()));
                         }
 
