@@ -61,7 +61,7 @@ namespace GSTDALC
             {
                 BuildSqlQuery.SetQuery(param, SPName, StringHelper.Join("  AssesseeId=", AssesseeId, "PremiseId=", PremiseId, "Fyear=", Fyear, "MonthId=", MonthId,"FormType=",FormType));
 
-                BuildSqlQuery.SetQuery(param, SPName, StringHelper.Join("  AssesseeId=", AssesseeId, "PremiseId=", PremiseId, "Fyear=", Fyear, "MonthId=", MonthId));
+                BuildSqlQuery.SetQuery(param, SPName, StringHelper.Join("  AssesseeId=", AssesseeId, "PremiseId=", PremiseId, "Fyear=", Fyear, "MonthId=", MonthId,"FormType=",FormType));
 
 
                 ds = DataRequest.GetDataSet(this, param, ref webexception);
