@@ -196,6 +196,7 @@ namespace GSTDALC
             {
                 LogHelper.WriteInfo(BrasatiaError, "DeleteData");
                 LogHelper.WriteError(BrasatiaError, ex.ToString());
+                success = false;
             }
             return success;
         }
