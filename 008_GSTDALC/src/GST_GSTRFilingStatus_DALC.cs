@@ -71,8 +71,8 @@ namespace GSTDALC
         #endregion
 
         /// <summary>
-        /// Checks the save status. It uses the same procedure as GetDataGST_GSTRFilingStatusById,
-        /// but passes tagged assessee, premises, year, month and return type arguments instead of a
+        /// Checks the save status. It uses the same procedure as GetDataGST_GSTRFilingStatusList,
+        /// passing tagged assessee, premises, year, month and return type arguments rather than a
         /// single ID.
         /// </summary>
         public DataSet CheckGSTRSaveStatus(long AsseesseID, long PremiseID, int MonthId, int Fyear, string objReturnType, ref BrasatiaException.BrasatiaException webexception)
@@ -83,7 +83,7 @@ namespace GSTDALC
             {
                 // The tag order here (AssesseeID, PremiseID, FYear, MonthID, ReturnType) matches
                 // the list read.
-                _selectParams.Add("GST_GSTRFilingStatus", "uspGST_GSTRFilingStatus_List_ById" + "->" + "<AssesseeID>~" + AsseesseID + "<AssesseeID><PremiseID>~" + PremiseID + "<PremiseID><FYear>~" + Fyear + "<FYear><MonthID>~" + MonthId + "<MonthID><ReturnType>~" + objReturnType + "<ReturnType>");
+                _selectParams.Add("GST_GSTRFilingStatus", "uspGST_GSTRFilingStatus_List" + "->" + "<AssesseeID>~" + AsseesseID + "<AssesseeID><PremiseID>~" + PremiseID + "<PremiseID><FYear>~" + Fyear + "<FYear><MonthID>~" + MonthId + "<MonthID><ReturnType>~" + objReturnType + "<ReturnType>");
                 ds = Get_Data(_selectParams, ref webexception);
                 BrasatiaError.Log("0");
             }
