@@ -278,9 +278,8 @@ namespace GSTDALC
 
                 ObjDictGST_GSTRFilingSteps.Add("intKey", ((int)DMLType.Delete).ToString());
                 // The date test is that the start and filing dates differ or the filing date is
-                // before 2017-07-01. A group in which no row passes has no kept id, so all of its
-                // rows are deleted.
-                ObjDictGST_GSTRFilingSteps.Add("chrWhereCondition", "prmId in (select distinct (prmId) FROM tblgstrfilingsteps where prmId not in (Select min (prmId) From tblgstrfilingsteps where (datefilingstart != dateafilling or dateafilling < '2017-07-01')  Group By lnkassesseeid, lnkpremiseid, intfinancialyear, lnktranmonthid, varreturntype, returnversion order by lnktranmonthid))");
+                // before 2017-07-01. A group in which no row passes keeps its lowest prmId.
+                ObjDictGST_GSTRFilingSteps.Add("chrWhereCondition", "prmId in (select distinct (prmId) FROM tblgstrfilingsteps where prmId not in (Select coalesce(min (case when (datefilingstart != dateafilling or dateafilling < '2017-07-01') then prmId end), min (prmId)) From tblgstrfilingsteps Group By lnkassesseeid, lnkpremiseid, intfinancialyear, lnktranmonthid, varreturntype, returnversion order by lnktranmonthid))");
                 
                 GST_ReturnFilingStatusDataSet = this.ObjBaseModule.GetData(this, ObjDictGST_GSTRFilingSteps, ref webexception);
                 ObjLogger.LogTraceInfo(BrasatiaError, "Info3, Executed Successfully");
