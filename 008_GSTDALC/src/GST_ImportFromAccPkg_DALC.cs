@@ -83,6 +83,21 @@ namespace GSTDALC
                     iConnStatus = 1;
                 }
             }
+            else if (sDBType == AcctPkgDatabaseType.ODBC_DSN)
+            {   //For ODBC DSN
+                try
+                {
+                    OdbcConnection cnOdbcConnection = ConnectionManager.GetODBCDatabaseConnection(sConnection);
+                    CommandManager.OpenConnection(cnOdbcConnection);
+                    iConnStatus = 0;
+                    ConnectionManager.CloseConnection(cnOdbcConnection);
+                }
+                catch (Exception ex)
+                {
+                    ObjBrasatiaException.WriteExceptionLog("Database connection check failed : " + SUtils.GetErrorInfo(ex));
+                    iConnStatus = 1;
+                }
+            }
             else
             {   //For MsAccess
                 try
