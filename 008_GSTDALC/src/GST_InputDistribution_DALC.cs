@@ -550,7 +550,7 @@ namespace GSTDALC
                 }
 
                 cmv[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId,dbNames.PendingPremiseid,Premiseid ,dbNames.PendingFyear,Fyear,dbNames.PendingMonthId,Monthid,
-                                                            dbNames.PendingIsActive,IsEligible,dbNames.PendingDocType,DocType,dbNames.ReturnType});
+                                                            dbNames.PendingIsActive,IsEligible,dbNames.PendingDocType,EscapeSqlText(DocType),dbNames.ReturnType});
 
                 cmv[dbNames.DistributionTable] = string.Concat(new object[]{dbNames.Proc_Dr_Distribution_By_monthlyData,AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
@@ -665,6 +665,7 @@ namespace GSTDALC
 
                 }
 
+                DocType = EscapeSqlText(DocType);
                 cmv[dbNames.DistributionTable] = string.Concat(new object[]{dbNames.Proc_Distribution_By_monthlyData,AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.MonthIdFilter,Monthid,dbNames.IsEligibleFilter,IsEligible,
@@ -757,6 +758,11 @@ namespace GSTDALC
                 ErrorLogger.geterrorlog(BrasatiaError, ExceptionFormatter.Formatditstemerror(ex));
             }
             return dsData;
+        }
+
+        private string EscapeSqlText(string value)
+        {
+            return value == null ? null : (AppDatabasetype == DatabaseType.MySql ? value.Replace("\\", "\\\\") : value).Replace("'", "''");
         }
 
         public DataSet GetInvoiceSummary(long AsseseeId, long Premiseid, int Fyear, int Monthid, int IsEligible, int DocType, ref BrasatiaException.BrasatiaException webexception)
