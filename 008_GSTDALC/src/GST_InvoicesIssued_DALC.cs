@@ -234,6 +234,7 @@ namespace GSTDALC
                     + GSTConstants.PREMISEID_FLD + DALConstants.EQUAL_SING + premiseId + DALConstants.TABLE_REALTIONALOP
                     + GSTConstants.FYEAR_FLD + DALConstants.EQUAL_SING + fyear + DALConstants.TABLE_REALTIONALOP
                     + GSTConstants.QRTDTSVDRNOT_FLD + DALConstants.EQUAL_SING + MonthId + DALConstants.TABLE_REALTIONALOP + "m." + GSTConstants.GROUPONCOND + "m." + GSTConstants.GROUPONCOND;
+                BrasatiaError.WriteToLog(GSTConstants.FUN_STRT + ApplicationMsg.msgSuccess);
                 tmps = this.RetrieveData(dic, ref webexception);
 
                 if (BrasatiaError.LastLogMessage == GSTConstants.FUN_ERR + ApplicationMsg.msgFailed)
