@@ -128,8 +128,8 @@ namespace GSTDALC
         }
 
         /// <summary>
-        /// Returns true only when the query gives more than one row for this PAN, excluding rows
-        /// whose typeid2 equals AssesseeId. Zero or one match, a missing table, or an exception all
+        /// Returns true when the query gives at least one row for this PAN, excluding rows
+        /// whose typeid2 equals AssesseeId. No match, a missing table, or an exception all
         /// give false.
         /// </summary>
         public Boolean IsPANExist(double AssesseeId, String PAN, ref WebtelException.WebtelException webexception)
@@ -147,7 +147,7 @@ namespace GSTDALC
                 {
                     if (ds.Tables["Operation"] != null)
                     {
-                        if (Convert.ToInt32(ds.Tables["Operation"].Rows.Count) > 1)
+                        if (Convert.ToInt32(ds.Tables["Operation"].Rows.Count) > 0)
                         {
                             blnRet = true;
                         }

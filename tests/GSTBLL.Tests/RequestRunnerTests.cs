@@ -29,12 +29,12 @@ namespace GSTBLL.Tests
         public void KMP_PAN_check_reads_its_condition_on_the_KMP_table()
         {
             OnTestDatabase("DELETE FROM GST_KMP");
-            OnTestDatabase("INSERT INTO GST_KMP (typeid2, pan) VALUES (7, @p0), (1, @p0)", "ABCDE1234F");
+            OnTestDatabase("INSERT INTO GST_KMP (typeid2, pan) VALUES (1, @p0)", "ABCDE1234F");
             BrasatiaException.BrasatiaException error;
             System.Func<bool> check = () => new GST_KMP_BLL().IsPanExist(1, "ABCDE1234F", out error);
 
             Assert.False(Within(check));
-            OnTestDatabase("INSERT INTO GST_KMP (typeid2, pan) VALUES (8, @p0)", "ABCDE1234F");
+            OnTestDatabase("INSERT INTO GST_KMP (typeid2, pan) VALUES (7, @p0)", "ABCDE1234F");
             Assert.True(Within(check));
         }
 
