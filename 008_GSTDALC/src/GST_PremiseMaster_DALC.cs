@@ -349,7 +349,7 @@ namespace GSTDALC
                     {
                         MySql.Data.MySqlClient.MySqlCommand mySqlCommand = clsMySQLDatabaseUtil.getMySqlCommand();
                         mySqlCommand.CommandType = System.Data.CommandType.Text;
-                        mySqlCommand.CommandText = GSTAPPConstants.GST_ST_VersionChecking_Count_StateMaster_Table;
+                        mySqlCommand.CommandText = GSTAPPConstants.GST_ST_VersionChecking_Count_PremiseMasterTable;
                         int count = Utilities.ConvertStringToInt(_MySQLDbUtility.GetFirstValue(mySqlCommand));
                         bool res1 = _MySQLDbUtility.close();
                         mySqlCommand = null;
