@@ -84,12 +84,12 @@ namespace GSTDALC
             {
                 if (FormType.ToUpper().Equals(GstConstants.EY_CDNR_FORM_TYPE))
                 {
-                    strTableName = "Eldabex_Staging_Sales_B2B";
+                    strTableName = "Eldabex_Staging_Cdnr";
                     IsGstinSearch = true;
                 }
                 else if (FormType.ToUpper().Equals(GstConstants.EY_CDNUR_FORM_TYPE))
                 {
-                    strTableName = "Eldabex_Staging_Pur_B2B";
+                    strTableName = "Eldabex_Staging_Cdnur";
                     IsGstinSearch = true;
                 }
                 else if (FormType.ToUpper().Equals(GstConstants.EY_NIL_FORM_TYPE))
@@ -102,7 +102,7 @@ namespace GSTDALC
             {
                 // The WHERE clause always starts with this base condition, so each later filter
                 // can be appended with "and".
-                strQuery = " where HSN_SD != '' ";
+                strQuery = " where 1 = 1 ";
                 if (Month > 0)
                 {
                     // The export table gets no month or year filter. Its delete then covers every
@@ -163,7 +163,7 @@ namespace GSTDALC
                 }
 
                 // Example: Month 4, Fyear 2023, gstin "abc", flags 1/1 on the CDNR table builds
-                // "Delete from eldabex_staging_cdnr where HSN_SD != '' and month(docdate) = '4' and
+                // "Delete from eldabex_staging_cdnr where 1 = 1 and month(docdate) = '4' and
                 // year = '2023' and gstin = 'ABC' and is_upload = 1 and is_success =  1".
                 strQuery =  "Delete from " + strTableName + strQuery;
 
