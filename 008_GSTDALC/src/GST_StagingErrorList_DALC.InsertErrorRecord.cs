@@ -111,7 +111,7 @@ namespace GSTDALC
                     SetWebErrEx(webex, ex.ToString());
                     // Each failure appends the script, provider name, exception text and database
                     // name to a text file in the application base directory.
-                    File.AppendAllText(AppDomain.CurrentDomain.BaseDirectory + "ErrorlistDtls.txt", string.Concat(new string[] { s, "File Name", providerName, "Destination :", Environment.NewLine, "reqDetails", ex.ToString() }) + logger.Database + Environment.NewLine);
+                    File.AppendAllText(AppDomain.CurrentDomain.BaseDirectory + "ErrorlistDtls.txt", string.Concat(new string[] { s, "File Name", providerName, "Destination :", Environment.NewLine, "reqDetails", ex.ToString() }) + (logger != null ? logger.Database : string.Empty) + Environment.NewLine);
                 }
             }
 
