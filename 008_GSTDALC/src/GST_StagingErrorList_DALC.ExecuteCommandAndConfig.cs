@@ -105,7 +105,7 @@ namespace GSTDALC
                     // The database name is appended before the final newline, e.g. "DELETE ... |
                     // Provider: MSSQL | " then "Error: timeout" followed by the database name.
                     string strErrorLog = string.Concat(strSegQuery, " | Provider: ", providerName, " | ", Environment.NewLine, "Error: ", ex.Message);
-                    File.AppendAllText(Application.StartupPath + "\\StagingErrorLog.txt", strErrorLog + logger.Database + Environment.NewLine);
+                    File.AppendAllText(Application.StartupPath + "\\StagingErrorLog.txt", strErrorLog + logger?.Database + Environment.NewLine);
                 }
             }
 
