@@ -21,10 +21,10 @@ namespace GSTDALC
             try
             {
                 XmlDocument file = new XmlDocument();
-                if (convert.ToString(xml).Length > 1024*15)
+                if (convert.ToString(xml).Length < 1024*15)
                 {
                     
-                    if (convert.ToString(GetConfigFilePath()).Length > 1024 * 3)
+                    if (convert.ToString(GetConfigFilePath()).Length < 1024 * 3)
                     {
                         file.LoadXml(xml);
                         file.Save(GetConfigFilePath());
@@ -58,7 +58,10 @@ namespace GSTDALC
                         result = false;
                     }
                 }
-                result = true;
+                else
+                {
+                    result = true;
+                }
             }
             catch { }
             return result;
@@ -251,7 +254,7 @@ namespace GSTDALC
 
                                         + "'" + convert.ToString(obj.eldabex).Trim() + "','" + convert.ToString(obj.statecode).Trim() + "','" + convert.ToString(obj.sez).Trim() + "','" + convert.ToString(obj.docissuedate).Trim() + "','" + convert.ToString(obj.reversecharge).Trim() + "',\r\n"
 
-                                        + "'" + convert.ToString(obj.ecomgstn).Trim() + "'," + (WebFormsGST.sqllive_conn() ? "" : GetString(convert.ToString(obj.taxbefdisc), false)) + "," + (WebFormsGST.sqllive_conn() ? "" : GetString(convert.ToString(obj.hsn), false)) + "," + (WebFormsGST.sqllive_conn() ? convert.ToString(obj.totalquantity) : GetString(convert.ToString(obj.totalquantity))) + "," + (WebFormsGST.sqllive_conn() ? "" : GetString(convert.ToString(obj.unit), false)) + ",\r\n"
+                                        + "'" + convert.ToString(obj.ecomgstn).Trim() + "'," + (WebFormsGST.sqllive_conn() ? "" : GetString(convert.ToString(obj.taxbefdisc), false) + ",") + (WebFormsGST.sqllive_conn() ? "" : GetString(convert.ToString(obj.hsn), false) + ",") + (WebFormsGST.sqllive_conn() ? "'" + CommonUtil.Escape(convert.ToString(obj.totalquantity)).Trim() + "'" : GetString(convert.ToString(obj.totalquantity))) + (WebFormsGST.sqllive_conn() ? "" : "," + GetString(convert.ToString(obj.unit), false)) + ",\r\n"
 
                                         + "'" + convert.ToString(obj.taxableamount).Trim() + "','" + convert.ToString(obj.rateofigst).Trim() + "','" + convert.ToString(obj.igstamt).Trim() + "','" + convert.ToString(obj.rateofcgst).Trim() + "','" + convert.ToString(obj.cgstamt).Trim() + "',\r\n"
 
@@ -265,7 +268,7 @@ namespace GSTDALC
 
                                         + "'" + convert.ToString(obj.portcode).Trim() + "','0','" + (WebFormsGST.sqllive_conn() ? "5" : "GST") + "','" + convert.ToString(webex.ErrorStatus ? 1 : 0) + "','" + CommonUtil.Replace(convert.ToString(webex.ErrorDescription),"'","''") + "',\r\n"
 
-                                        + "'" + convert.ToString(obj.rcm).Trim() + "','" + CommonUtil.Escape(convert.ToString(webex.FileName)) + "','" + WebFormsGST.wpfd_darwinappmode() + "','" + schemaName + "' from " + (!WebFormsGST.oralive_conn() ? "dual" : "");
+                                        + "'" + convert.ToString(obj.rcm).Trim() + "','" + CommonUtil.Escape(convert.ToString(webex.FileName)) + "','" + WebFormsGST.wpfd_darwinappmode() + "','" + schemaName + "'" + (WebFormsGST.oralive_conn() ? " from dual" : "");
 
                     #endregion INSERT QUERY GENERATION
 
