@@ -163,7 +163,7 @@ namespace GSTDALC
                             TransactionUtils.RollbackTransaction(sqlTransaction);
                         }
                     }
-                    this.logger.Dispose();
+                    if (this.logger != null) this.logger.Dispose();
                     this.logger = null;
                 }
                 return blnStatus;
@@ -180,7 +180,7 @@ namespace GSTDALC
             {
                 TransactionUtils.RollbackTransaction(sqlTransaction);
             }
-            this.logger.Dispose();
+            if (this.logger != null) this.logger.Dispose();
             this.logger = null;
             return blnStatus;
         }
