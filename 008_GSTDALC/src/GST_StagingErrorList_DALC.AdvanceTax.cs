@@ -392,9 +392,9 @@ namespace GSTDALC
                     // A fresh DataSet is created for each group, so rule codes from one group
                     // never carry over to the next.
                     ds = new DataSet();
-                    // The lookup is ordered by ruleNo and limited to one row, so the list joined
-                    // below holds at most one code.
-                    string selectQuery = string.Format("select ruleNo from gst_validation_uie where invno = '{0}' and autobill = '{1}' and autodispatch = '{2}' and gstin = '{3}' order by ruleNo limit 1", EscapeStagingLiteral(objgrp.Key.invno), EscapeStagingLiteral(Convert.ToString(objgrp.Key.autobill)), EscapeStagingLiteral(Convert.ToString(objgrp.Key.autodispatch)), EscapeStagingLiteral(objgrp.Key.erp_gstin));
+                    // The lookup is ordered by ruleNo and returns every matching rule, so the list
+                    // joined below holds all codes for the group.
+                    string selectQuery = string.Format("select ruleNo from gst_validation_uie where invno = '{0}' and autobill = '{1}' and autodispatch = '{2}' and gstin = '{3}' order by ruleNo", EscapeStagingLiteral(objgrp.Key.invno), EscapeStagingLiteral(Convert.ToString(objgrp.Key.autobill)), EscapeStagingLiteral(Convert.ToString(objgrp.Key.autodispatch)), EscapeStagingLiteral(objgrp.Key.erp_gstin));
                     if (TryFillAdapter(selectQuery))
                     {
                         ((dynamic)dataAdapter).Fill(ds);
