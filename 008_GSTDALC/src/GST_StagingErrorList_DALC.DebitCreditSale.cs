@@ -38,7 +38,7 @@ namespace GSTDALC
                     entity.INVOICE_TYPE = (entity.INVOICE_TYPE == null) ? "" : Util.CheckMaxValue(entity.INVOICE_TYPE, 2000, "");
                     entity.INVOICE_NO = (entity.INVOICE_NO == null) ? "" : Util.CheckMaxValue(entity.INVOICE_NO, 2000, "");
 
-                    object[] values = new object[] { "SELECT * FROM (", tblName,
+                    object[] values = new object[] { "SELECT * FROM (SELECT * FROM ", tblName,
                         " Where FILE_NO ='", entity.FILE_NO,
                         "' AND ITEM_NO ='",entity.ITEM_NO,
                         "' AND CLOSING_PERIOD ='",entity.CLOSING_PERIOD,
@@ -82,6 +82,8 @@ namespace GSTDALC
                         "' AND VOUCHER_RECEIPT_NO ='",entity.VOUCHER_RECEIPT_NO,
                         "') TBL Where IN_OUT_WARD ='",entity.IN_OUT_WARD, "'"
                     };
+                    for (int i = 3; i < values.Length; i += 2)
+                        values[i] = Convert.ToString(values[i]).Replace("'", "''");
                     query = String.Concat(values);
                     if (TryInsertErrorRecord(query, ref webex))
                     {
