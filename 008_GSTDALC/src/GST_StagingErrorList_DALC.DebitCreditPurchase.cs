@@ -56,7 +56,7 @@ namespace GSTDALC
                 }
                 finally
                 {
-                    if (webex.Message == ("Error1"))
+                    if (webex.Message == ("Error1") || !result)
                     {
                         if (Convert.ToString(providerName).ToUpper() == ("MYSQL"))
                         {
@@ -118,7 +118,7 @@ namespace GSTDALC
                                 List<string> line = dsChild.Tables[0].Rows.Cast<DataRow>().Select(r => Convert.ToString(r["ID"])).ToList();
                                 string lineId = string.Join("_", line.ToArray());
 
-                                query = string.Format("UPDATE {0} SET SZINM_LINE_ID = '{1}'", strTablenameHdr, EscapeSqlLiteral(lineId));
+                                query = string.Format("UPDATE {0} SET SZINM_LINE_ID = '{1}' where CMPNO = '{2}' and YEAR = {3} and PERIOD = {4} and RDOCNO = '{5}'", strTablenameHdr, EscapeSqlLiteral(lineId), EscapeSqlLiteral(srcGroup.Key.CMPNO), srcGroup.Key.YEAR, srcGroup.Key.PERIOD, EscapeSqlLiteral(srcGroup.Key.RDOCNO));
 
                                 if (TryInsertErrorRecord(query, ref webex))
                                 {
@@ -141,7 +141,7 @@ namespace GSTDALC
                 }
                 finally
                 {
-                    if (webex.Message == ("Error1"))
+                    if (webex.Message == ("Error1") || !result)
                     {
                         if (Convert.ToString(providerName).ToUpper() == ("MYSQL"))
                         {
