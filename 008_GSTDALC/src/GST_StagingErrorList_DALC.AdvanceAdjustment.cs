@@ -35,7 +35,8 @@ namespace GSTDALC
                     _with1.Adv_TDSDate_adv = !string.IsNullOrEmpty(_with1.Adv_TDSDate_adv) ? GlobalVariables.changeDateFormat(_with1.Adv_TDSDate_adv, "dd/mm/yyyy", "yyy-mm-dd") : "";
                     _with1.Adv_Date_adv = !string.IsNullOrEmpty(_with1.Adv_Date_adv) ? GlobalVariables.changeDateFormat(_with1.Adv_Date_adv, "dd/mm/yyyy", "yyy-mm-dd") : "";
 
-                    string convertor = Strings.UCase(providerName) == "ORACLE" ? "TO_DATE(:Adv_TDSDate_adv,'RRRR-MM-DD')" : Strings.UCase(providerName) == "SQLSERVER" ? "CONVERT(datetime,@Adv_TDSDate_adv,103)" : "CONVERT(@Adv_TDSDate_adv,DATETIME)";
+                    string tdsDateLiteral = "'" + EscapeSqlText(_with1.Adv_TDSDate_adv) + "'";
+                    string convertor = Strings.UCase(providerName) == "ORACLE" ? "TO_DATE(" + tdsDateLiteral + ",'RRRR-MM-DD')" : Strings.UCase(providerName) == "SQLSERVER" ? "CONVERT(datetime," + tdsDateLiteral + ",103)" : "CONVERT(" + tdsDateLiteral + ",DATETIME)";
 
                     query = string.Concat(new object[]
                     {
@@ -252,7 +253,8 @@ namespace GSTDALC
                     _with2.InvDocDate_adv = !string.IsNullOrEmpty(_with2.InvDocDate_adv) ? GlobalVariables.changeDateFormat(_with2.InvDocDate_adv, "dd/mm/yyyy", "yyy-mm-dd") : "";
                     _with2.Invdocdateperiod_adv = !string.IsNullOrEmpty(_with2.Invdocdateperiod_adv) ? GlobalVariables.changeDateFormat(_with2.Invdocdateperiod_adv, "dd/mm/yyyy", "yyy-mm-dd") : "";
 
-                    string convertor = Strings.UCase(providerName) == "ORACLE" ? "TO_DATE(:CNDN_DOCDATE_adv,'RRRR-MM-DD')" : Strings.UCase(providerName) == "SQLSERVER" ? "CONVERT(datetime,@CNDN_DOCDATE_adv,103)" : "CONVERT(@CNDN_DOCDATE_adv,DATETIME)";
+                    string cndnDateLiteral = "'" + EscapeSqlText(_with2.CNDN_DOCDATE_adv) + "'";
+                    string convertor = Strings.UCase(providerName) == "ORACLE" ? "TO_DATE(" + cndnDateLiteral + ",'RRRR-MM-DD')" : Strings.UCase(providerName) == "SQLSERVER" ? "CONVERT(datetime," + cndnDateLiteral + ",103)" : "CONVERT(" + cndnDateLiteral + ",DATETIME)";
 
                     query = string.Concat(new object[]
                     {
