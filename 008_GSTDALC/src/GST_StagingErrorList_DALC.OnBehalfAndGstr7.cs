@@ -366,14 +366,15 @@ namespace GSTDALC
                    }
                    else if (ApplicationRegistration_DALC.ApplicationDatatype == GSTUtilityClass.ApplicationType.WebWithExcel)
                    {
-                       parameters.Add("QUERY", "SELECT LOGT_ID, COLUMN_ID, USER_ID, COMPUTER_NAME, LOG_DATETIME, PK_FIELD_CODDING, COLUMN_EXPR, JSON_FIELD_CODDING, OLDDATA"
+                       parameters.Add("QUERY", "SELECT LOG_ID, COLUMN_ID, USER_ID, COMPUTER_NAME, LOG_DATETIME, PK_FIELD_CODDING, COLUMN_EXPR, JSON_FIELD_CODDING, OLDDATA"
                                               + " from gstr1_datamodifylog where MODULE_NAME like '%" + EscapeLiteral(ModuleName.ToUpper()) + "%'"
                                               + " and LOG_DATETIME" + " >= '" + EscapeLiteral(FromDate) + "'" + " and LOG_DATETIME" + " <= '" + EscapeLiteral(ToDate) + "'" + " order by LOG_DATETIME;");
 
                    }
                }
                ds = this.DataSetHandler(parameters, ref webexception);
-               webex.errorMsg = SUCCESSMSG;
+               if (ds != null && (string.IsNullOrEmpty(webexception.errorMsg) || string.Equals(webexception.errorMsg, SUCCESSMSG)))
+                   webex.errorMsg = SUCCESSMSG;
            }
            catch (Exception ex)
            {
