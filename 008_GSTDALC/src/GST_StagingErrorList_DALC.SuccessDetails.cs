@@ -37,7 +37,8 @@ namespace GSTDALC
                         // Only the first table is renamed. Callers look it up by this name.
                         dsData.Tables[0].TableName = "StagingSuccessDetails";
 
-                        ActivityLogger.SetMessage(webexception, "msg_GST_MsgTrans_NotFound");
+                        if (dsData.Tables[0].Rows.Count == 0)
+                            ActivityLogger.SetMessage(webexception, "msg_GST_MsgTrans_NotFound");
                     }
                     else
                     {
