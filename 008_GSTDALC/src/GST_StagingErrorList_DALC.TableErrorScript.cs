@@ -24,7 +24,7 @@ namespace GSTDALC
             return (byte)EncodedResourceLoader.cbe(key) != 0;
         }
 
-        private static string AppendCodeFilter(string filterClause, bool errorFlag, string ErrorCode, string ErrorMsg,
+        private string AppendCodeFilter(string filterClause, bool errorFlag, string ErrorCode, string ErrorMsg,
             int messageLimitKey, int messageOnlyLimitKey, bool appendMessageOnly, int separatorKey, int messagePrefixKey)
         {
             bool codeMatches = Matcher.efr(ClientNameNormalizer.hty(ErrorCode), Text(605451));
@@ -44,7 +44,7 @@ namespace GSTDALC
                             Text(1232784),
                             ClientNameNormalizer.hty(ErrorCode),
                             Text(separatorKey),
-                            ErrorMsg,
+                            EscapeSqlLiteral(ErrorMsg),
                             Text(1232805)
                         });
                     }
@@ -54,7 +54,7 @@ namespace GSTDALC
                 {
                     filterClause = StringConcatenator.fuk(filterClause,
                         StringLength.euj(Converter.gmz(ErrorMsg)) > Number(messageOnlyLimitKey)
-                            ? StringFormatter.fnx(Text(messagePrefixKey), ErrorMsg, Text(1232805))
+                            ? StringFormatter.fnx(Text(messagePrefixKey), EscapeSqlLiteral(ErrorMsg), Text(1232805))
                             : "");
                 }
             }
