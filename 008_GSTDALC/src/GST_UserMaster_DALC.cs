@@ -44,27 +44,27 @@ namespace GSTDALC
                 // CONVERT(Varchar(n), x) is SQL Server syntax. The Oracle and MySQL branches below
                 // change only the condition, so this field list must also work on those databases.
                 this.dctParameters.Add(CONSTANT_DALC.CONST_COL_SELECTION_FIELD, "UserId,UPPER(Name) as  Name,UPPER(Designation) as Designation,CONVERT(Varchar(50),PassWord) as PassWord,CONVERT(Varchar(50),PassWordKey) as PassWordKey,CONVERT(Varchar(500),DomainName) as DomainName ");
-                this.dctParameters.Add(CONSTANT_DALC.CONST_COL_SELECTIONCONDITION, "DelFlag='N' And AccountStatus<>'L' ");
+                this.dctParameters.Add(CONSTANT_DALC.CONST_COL_SELECTIONCONDITION, "DelFlag='N' And AccountStatus<>'L' AND UserName='" + strUserName + "' ");
                 if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.Oracle)
                 {
                     // Matches a user named admin with the Super Admin role. It also matches the
                     // given user name when that user belongs to a non-PROPRIETARY assessee or has
                     // AssesseeId and PremiseId both 0. Only accounts with no DomainName qualify.
-                    this.dctParameters[CONSTANT_DALC.CONST_COL_SELECTIONCONDITION] = "DelFlag='N' And AccountStatus<>'L' AND (UPPER(UserName)='admin' AND RoleId IN"
-                                                                                        + "(Select RoleId From GST_TBRoleMaster Where UPPER(RoleName)='Super Admin' and DelFlag='N')  OR "
+                    this.dctParameters[CONSTANT_DALC.CONST_COL_SELECTIONCONDITION] = "DelFlag='N' And AccountStatus<>'L' AND (UPPER(UserName)='ADMIN' AND RoleId IN"
+                                                                                        + "(Select RoleId From GST_TBRoleMaster Where UPPER(RoleName)='SUPER ADMIN' and DelFlag='N')  OR "
                                                                                         + "  UserId IN"
                                                                                         + " (Select GST_TBUserMaster.UserId From GST_TBUserMaster, GST_TBAssessee Where GST_TBUserMaster.AssesseeId = GST_TBAssessee.AssesseeId And "
-                                                                                        + " GST_TBAssessee.TradeName <> 'PROPRIETARY' And UPPER(GST_TBUserMaster.UserName) = '" + strUserName + "' Union Select GST_TBUserMaster.UserId From GST_TBUserMaster "
-                                                                                        + " Where GST_TBUserMaster.AssesseeId = 0 AND GST_TBUserMaster.PremiseId = 0 And UPPER(GST_TBUserMaster.UserName) = '" + strUserName + "' )) AND DomainName Is Null ";
+                                                                                        + " GST_TBAssessee.TradeName <> 'PROPRIETARY' And UPPER(GST_TBUserMaster.UserName) = '" + strUserName.ToUpperInvariant() + "' Union Select GST_TBUserMaster.UserId From GST_TBUserMaster "
+                                                                                        + " Where GST_TBUserMaster.AssesseeId = 0 AND GST_TBUserMaster.PremiseId = 0 And UPPER(GST_TBUserMaster.UserName) = '" + strUserName.ToUpperInvariant() + "' )) AND DomainName Is Null ";
                 }
                 else if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.MySql)
                 {
-                    this.dctParameters[CONSTANT_DALC.CONST_COL_SELECTIONCONDITION] = "DelFlag='N' And AccountStatus<>'L' AND (UPPER(UserName)='admin' AND RoleId IN"
-                                                                                       + "(Select RoleId From GST_TBRoleMaster Where UPPER(RoleName)='Super Admin' and DelFlag='N')  OR "
+                    this.dctParameters[CONSTANT_DALC.CONST_COL_SELECTIONCONDITION] = "DelFlag='N' And AccountStatus<>'L' AND (UPPER(UserName)='ADMIN' AND RoleId IN"
+                                                                                       + "(Select RoleId From GST_TBRoleMaster Where UPPER(RoleName)='SUPER ADMIN' and DelFlag='N')  OR "
                                                                                        + "  UserId IN"
                                                                                        + " (Select GST_TBUserMaster.UserId From GST_TBUserMaster, GST_TBAssessee Where GST_TBUserMaster.AssesseeId = GST_TBAssessee.AssesseeId And "
-                                                                                       + " GST_TBAssessee.TradeName <> 'PROPRIETARY' And UPPER(GST_TBUserMaster.UserName) = '" + strUserName + "' Union Select GST_TBUserMaster.UserId From GST_TBUserMaster "
-                                                                                       + " Where GST_TBUserMaster.AssesseeId = 0 AND GST_TBUserMaster.PremiseId = 0 And UPPER(GST_TBUserMaster.UserName) = '" + strUserName + "' )) AND DomainName Is Null ";
+                                                                                       + " GST_TBAssessee.TradeName <> 'PROPRIETARY' And UPPER(GST_TBUserMaster.UserName) = '" + strUserName.ToUpperInvariant() + "' Union Select GST_TBUserMaster.UserId From GST_TBUserMaster "
+                                                                                       + " Where GST_TBUserMaster.AssesseeId = 0 AND GST_TBUserMaster.PremiseId = 0 And UPPER(GST_TBUserMaster.UserName) = '" + strUserName.ToUpperInvariant() + "' )) AND DomainName Is Null ";
                 }
                 dsData = base.ExecuteDataSet(this, this.dctParameters, ref webexception);
 
