@@ -695,7 +695,7 @@ namespace GSTDALC
             }
             catch
             {
-
+                throw;
             }
             finally
             {
@@ -776,7 +776,7 @@ namespace GSTDALC
             }
             catch (Exception)
             {
-
+                throw;
             }
             return originalfile;
         }
