@@ -218,7 +218,7 @@ namespace GSTDALC
                     // where the two sides' gstar1d10json differ and the record count is above 1.
                     hstSearchResult["qryRfdReconJson"] = String.Format(@"SELECT rpu.gstar1reconjsondata COL_0 FROM GSTReportStruct rpu,GSTReportStruct rpap1 where 1=1 and rpu.gstasseeid = {0} and rpu.gstbranchid = {1} and rpu.gstreportstruct_code = 'GSTRRFD1' and rpu.GSTr1_curr_yr = {2} and rpu.GSTr1_curr_mnth = {3}+1 
                     and rpap1.gstasseeid = {0} and rpap1.gstbranchid = {1} and rpap1.gstreportstruct_code = 'GSTRRFD1' and rpap1.GSTr1_curr_yr = {2} and rpap1.GSTr1_curr_mnth = {3}+1 
-                    AND rpu.gstar1d10json!  = rpap1.gstar1d10json and rpu.GSTRRFD1_RECORDS > 1 ORDER BY rpu.GSTr1_curr_mnth DESC", AssesseeId, PremiseId, Fyear, MonthId);  //Query specification for data retrieval
+                    AND rpu.gstar1d10json != rpap1.gstar1d10json and rpu.GSTRRFD1_RECORDS > 1 ORDER BY rpu.GSTr1_curr_mnth DESC", AssesseeId, PremiseId, Fyear, MonthId);  //Query specification for data retrieval
                     hstSearchResult["qryRfdHsnB2B"] = String.Format(@"SELECT rpu.gstar1hsncode_b2b COL_0 FROM GSTReportStruct rpu,GSTReportStruct rpap1 where 1=1 and rpu.gstasseeid = {0} and rpu.gstbranchid = {1} and rpu.gstreportstruct_code = 'GSTRRFD1' and rpu.GSTr1_curr_yr = {2} and rpu.GSTr1_curr_mnth = {3}+1 
                     and rpap1.gstasseeid = {0} and rpap1.gstbranchid = {1} and rpap1.gstreportstruct_code = 'GSTRRFD1' and rpap1.GSTr1_curr_yr = {2} and rpap1.GSTr1_curr_mnth = {3}+1 
                     AND rpu.gstar1relatedpartytpenokb2b = 8636 and rpu.GSTRRFD1_RECORDS > 1 ORDER BY rpu.GSTr1_curr_mnth DESC", AssesseeId, PremiseId, Fyear, MonthId);  //Query specification for data retrieval
@@ -260,7 +260,7 @@ namespace GSTDALC
                     // alone would swap branch and assessee.
                     hstSearchResult["qryInwSupMonth"] = String.Format(@"SELECT rpu.gstar1inwsupmnth COL_0 FROM GSTReportStruct rpu,GSTReportStruct rpap1 where 1=1 and rpu.gstasseeid = {1} and rpu.gstbranchid = {0} and rpu.gstreportstruct_code = 'GSTRRFD1' and rpu.GSTr1_curr_yr = {2} 
                     and rpu.GSTr1_curr_mnth = {3}+1 and rpap1.gstasseeid = {1} and rpap1.gstbranchid = {0} and rpap1.gstreportstruct_code = 'GSTRRFD1' and rpap1.GSTr1_curr_yr = {2} and 
-                    rpap1.GSTr1_curr_mnth = {3}+1 AND rpu.gstar1inwsupmnth!  = rpap1.gstar1inwsupmnth and rpu.GSTRRFD1_RECORDS > 1 ORDER BY rpu.GSTr1_curr_mnth DESC", PremiseId, AssesseeId, Fyear, MonthId);  //Query specification for data retrieval
+                    rpap1.GSTr1_curr_mnth = {3}+1 AND rpu.gstar1inwsupmnth != rpap1.gstar1inwsupmnth and rpu.GSTRRFD1_RECORDS > 1 ORDER BY rpu.GSTr1_curr_mnth DESC", PremiseId, AssesseeId, Fyear, MonthId);  //Query specification for data retrieval
                     dsData = obj_GSTSPData.SelectData(this, hstSearchResult, ref webexception);
                 }
                 obj_Log.UpdateLogFile(this.BrasatiaError, "1. Function Executed");
