@@ -2,6 +2,7 @@ using System;
 using System.Linq;
 using System.IO;
 using System.Xml;
+using System.Globalization;
 using System.Diagnostics;
 using WebtelException;
 using GST.GSTRole;
@@ -98,7 +99,7 @@ namespace GSTDALC
             }
             // XmlVersion is converted even when the file was missing or the load failed. In that
             // case it is still "".
-            return Convert.ToDecimal(XmlVersion);
+            return ToVersionNumber(XmlVersion);
         }
 
         /// <summary>
@@ -130,7 +131,17 @@ namespace GSTDALC
             }
             // The same conversion applies as in Get_ServerVersion, using the LocalUpdate file's
             // version.
-            return Convert.ToDecimal(XmlVersion);
+            return ToVersionNumber(XmlVersion);
+        }
+
+        /// <summary>
+        /// Turns "major-minor" text into a decimal such as 3.1. Empty or unreadable text gives 0.
+        /// </summary>
+        private static decimal ToVersionNumber(string version)
+        {
+            decimal value;
+            decimal.TryParse((version ?? "").Replace("-", "."), NumberStyles.Number, CultureInfo.InvariantCulture, out value);
+            return value;
         }
         /// <summary>
         /// Get the Actual Configuration xml file
