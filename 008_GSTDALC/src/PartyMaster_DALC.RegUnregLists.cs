@@ -167,11 +167,11 @@ namespace GSTDALC
                 {
                     // Only the query name key is added, so no update procedure name is sent with
                     // this request.
-                    requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_UNREG_DATA" + "(" + partymasterId);
+                    requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_UNREG_DATA" + "(" + partymasterId + ")");
                 }
                 else
                 {
-                    requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_REG_DATA" + "(" + partymasterId);
+                    requestParams.Add(DbObjectTypes.QUERYOBJECTNAME, "STP_GST_GETREGUNREG_REG_DATA" + "(" + partymasterId + ")");
                 }
 
                 dataSet = DBAccess.SaveData(this, requestParams, out webexception);
