@@ -132,6 +132,10 @@ namespace GSTDALC
                 if (dataSetFY.Tables[ConstVariable.RATE_CODE].Rows.Count > 0)
                 {
                     intResult = ManipulationUtility.iIntEx(dataSetFY.Tables[ConstVariable.RATE_CODE].Rows[0][CommonColumnName.RATE_CODE]);
+                    if (intResult == 0)
+                    {
+                        intResult = 1;
+                    }
 
                 }
 
