@@ -244,18 +244,18 @@ namespace GSTDALC
                 // The fragment begins with "where" without a leading space, so the text it is
                 // appended to must already end in whitespace. Fyear - 1 is computed in int
                 // arithmetic before concatenation, so 2024 yields "2023".
-                requestParams.Add("SSSQuery", "where YEAR("+ Constants.gstr2ATransactionDatecolumn + ") =   " + (Fyear - 1) 
-                +" and  MONTH("+ Constants.gstr2ATransactionDatecolumn + ") between 4 and 12"+ 
-                " and YEAR("+ Constants.gstr2ATransactionDatecolumn + ") =   " + Fyear +
-                " and MONTH("+ Constants.gstr2ATransactionDatecolumn + ") between 1 and 3" +
+                requestParams.Add("SSSQuery", "where ((YEAR("+ Constants.gstr2ATransactionDatecolumn + ") =   " + (Fyear - 1) 
+                +" and  MONTH("+ Constants.gstr2ATransactionDatecolumn + ") between 4 and 12)"+ 
+                " or (YEAR("+ Constants.gstr2ATransactionDatecolumn + ") =   " + Fyear +
+                " and MONTH("+ Constants.gstr2ATransactionDatecolumn + ") between 1 and 3))" +
                 " and PARTY_ID in " +
                 "(select PARTY_ID from party_master_child where ASSESSEE_ID = " + Assesseeid + " and PREMISE_ID = " + PremiseId +")"+
                 " union all"+
                 " select ROW_ID,PARTY_ID,PARTY_NAME,PARTY_GSTIN,PARTY_TYPE from gstr2a_raw_table where" +
-                " YEAR("+ Constants.gstr2ATransactionDatecolumn + ") =   " + (Fyear - 1) +
-                " and  MONTH("+ Constants.gstr2ATransactionDatecolumn + ") between 4 and 12" +
-                " and YEAR("+ Constants.gstr2ATransactionDatecolumn + ") =   " + Fyear +
-                " and MONTH("+ Constants.gstr2ATransactionDatecolumn + ") between 1 and 3" +
+                " ((YEAR("+ Constants.gstr2ATransactionDatecolumn + ") =   " + (Fyear - 1) +
+                " and  MONTH("+ Constants.gstr2ATransactionDatecolumn + ") between 4 and 12)" +
+                " or (YEAR("+ Constants.gstr2ATransactionDatecolumn + ") =   " + Fyear +
+                " and MONTH("+ Constants.gstr2ATransactionDatecolumn + ") between 1 and 3))" +
                 " and PARTY_ID not in " +
                 "(select PARTY_ID from party_master_child where ASSESSEE_ID = " + Assesseeid + " and PREMISE_ID = " + PremiseId + ")");
                 
