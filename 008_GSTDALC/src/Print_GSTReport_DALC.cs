@@ -1291,6 +1291,7 @@ namespace GSTDALC
             {
                 List<SqlParameter> _objSqlParameterCollection = new List<SqlParameter>();
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@Month", StartMonth));
+                this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@ToMonth", EndMonth));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@Fyear", Fyear));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@StateCode", StateCode));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@AssesseeId", GSTAsseessId));
@@ -1776,6 +1777,7 @@ namespace GSTDALC
             {
                 List<SqlParameter> _objSqlParameterCollection = new List<SqlParameter>();
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@Month", StartMonth));
+                this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@ToMonth", EndMonth));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@Fyear", Fyear));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@AssesseeId", GSTAsseessId));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@PremiseId", GSTPremiseId));
@@ -1958,6 +1960,7 @@ namespace GSTDALC
             {
                 List<SqlParameter> _objSqlParameterCollection = new List<SqlParameter>();
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@Month", StartMonth));
+                this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@ToMonth", EndMonth));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@Fyear", Fyear));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@StateCode", StateCode));
                 this._objDBLayer.AddInParameterCollection(_objSqlParameterCollection, new SqlParameter("@AssesseeId", GSTAsseessId));
