@@ -412,7 +412,7 @@ namespace GSTDALC
                             mulErrCode = string.Join(",", ruleList.ToArray());
                             // An empty mulErrCode is never written, because this branch runs only
                             // when the lookup returned at least one row.
-                            sqlCommand = string.Format("update gst_importregister_flat set erpErrorCode = '{0}:M',ERPSyncTime = current_timestamp()", EscapeStagingLiteral(mulErrCode));
+                            sqlCommand = string.Format("update gst_importregister_flat set erpErrorCode = '{0}:M',ERPSyncTime = current_timestamp() where invno = '{1}' and autobill = '{2}' and autodispatch = '{3}' and gstin = '{4}'", EscapeStagingLiteral(mulErrCode), EscapeStagingLiteral(objgrp.Key.invno), EscapeStagingLiteral(Convert.ToString(objgrp.Key.autobill)), EscapeStagingLiteral(Convert.ToString(objgrp.Key.autodispatch)), EscapeStagingLiteral(objgrp.Key.erp_gstin));
                             if (TryInsertErrorRecord(sqlCommand, ref webex))
                             {
                                 ErrFlag = 0;

@@ -158,7 +158,7 @@ namespace GSTDALC
                                                        select (String)dataRow["ERROR_CODE"]).ToList();
                             String strErrorCodes = String.Join(",", ErrorCodes.ToArray());
 
-                            Query = String.Format("UPDATE {0} SET ERROR_STATUS = '{1}' ", _TableName, EscapeLiteral(strErrorCodes));
+                            Query = String.Format("UPDATE {0} SET ERROR_STATUS = '{1}' WHERE GSTIN='{2}' AND FILE_DATAID={3} AND RETURNTYPE={4} AND RETURNPERIOD='{5}' AND VERSION = '{6}'", _TableName, EscapeLiteral(strErrorCodes), EscapeLiteral(m.Key.GSTIN), m.Key.FILE_DATAID, m.Key.RETURNTYPE, EscapeLiteral(m.Key.Returnperiod), EscapeLiteral(m.Key.VERSION));
                             if (TryInsertErrorRecord(Query, ref webex))
                             {
                                 status = true;
@@ -367,7 +367,7 @@ namespace GSTDALC
                                                        select (String)dataRow["ERROR_CODE"]).ToList();
                             String strErrorCodes = String.Join(",", ErrorCodes.ToArray());
 
-                            Query = String.Format("UPDATE {0} SET ERROR_STATUS = '{1}' ", _TableName, EscapeLiteral(strErrorCodes));
+                            Query = String.Format("UPDATE {0} SET ERROR_STATUS = '{1}' WHERE GSTIN='{2}' AND FILE_DATAID={3} AND RETURNTYPE={4} AND RETURNPERIOD='{5}' AND VERSION = '{6}'", _TableName, EscapeLiteral(strErrorCodes), EscapeLiteral(m.Key.GSTIN), m.Key.FILE_DATAID, m.Key.RETURNTYPE, EscapeLiteral(m.Key.Returnperiod), EscapeLiteral(m.Key.VERSION));
                             if (TryInsertErrorRecord(Query, ref webex))
                             {
                                 status = true;
