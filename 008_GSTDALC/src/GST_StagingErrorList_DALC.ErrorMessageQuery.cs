@@ -273,7 +273,7 @@ namespace GSTDALC
             return query;
         }
 
-        private static string AppendIdentifier(string message, bool appendIdentifier, string documentNumber, string identifier, int keyBase, bool appendBareIdentifier, int separatorKey, int bareIdentifierKey)
+        private string AppendIdentifier(string message, bool appendIdentifier, string documentNumber, string identifier, int keyBase, bool appendBareIdentifier, int separatorKey, int bareIdentifierKey)
         {
             string normalizedDocument = ClientNameNormalizer.hty(documentNumber);
             bool hasDocument = Matcher.efr(normalizedDocument, EncodedResourceLoaderSecondary.cbv(605451));
@@ -293,7 +293,7 @@ namespace GSTDALC
                         parts[EncodedResourceLoader.cbe(keyBase + 8)] = EncodedResourceLoaderSecondary.cbv(1232784);
                         parts[EncodedResourceLoader.cbe(keyBase + 12)] = normalizedDocument;
                         parts[EncodedResourceLoader.cbe(keyBase + 16)] = EncodedResourceLoaderSecondary.cbv(separatorKey);
-                        parts[EncodedResourceLoader.cbe(keyBase + 20)] = identifier;
+                        parts[EncodedResourceLoader.cbe(keyBase + 20)] = EscapeSqlLiteral(identifier);
                         parts[EncodedResourceLoader.cbe(keyBase + 24)] = EncodedResourceLoaderSecondary.cbv(1232805);
                         suffix = Joiner.fgf(parts);
                     }
@@ -302,7 +302,7 @@ namespace GSTDALC
 
                 if (appendBareIdentifier)
                 {
-                    return StringConcatenator.fuk(message, StringLength.euj(Converter.gmz(identifier)) > EncodedResourceLoader.cbe(keyBase + 28) ? StringFormatter.fnx(EncodedResourceLoaderSecondary.cbv(bareIdentifierKey), identifier, EncodedResourceLoaderSecondary.cbv(1232805)) : "");
+                    return StringConcatenator.fuk(message, StringLength.euj(Converter.gmz(identifier)) > EncodedResourceLoader.cbe(keyBase + 28) ? StringFormatter.fnx(EncodedResourceLoaderSecondary.cbv(bareIdentifierKey), EscapeSqlLiteral(identifier), EncodedResourceLoaderSecondary.cbv(1232805)) : "");
                 }
 
                 return message;
