@@ -106,7 +106,7 @@ namespace GSTBLL
         /// <summary>
         /// Download flow. The ServerDll folder is wiped, the server config is saved there, and it
         /// is compared against the local config. Returns false when the config could not be saved
-        /// or either XML file is absent.
+        /// or either XML file is absent or does not load.
         /// </summary>
         public bool TransferZipFileFromServerToClient()
         {
@@ -145,9 +145,11 @@ namespace GSTBLL
                         webex.ErrorMessage = "Failed";
                         webex.ErrorDescription = "FUNCTION TransferZipFileFromServerToClient IN Bll is failed " + ex.ToString();
                     }
-                    // This runs even when a Load above failed. In that case the empty document
-                    // makes SelectSingleNode return null inside the comparison.
-                    bSucces = TransferBinaryFileFromClientToServer(Local_XD, Source_XD);
+                    // The comparison runs only when both documents loaded.
+                    if (StringOperation.CompareString(webex.ErrorMessage, SUCCESS_MESSAGE))
+                    {
+                        bSucces = TransferBinaryFileFromClientToServer(Local_XD, Source_XD);
+                    }
                 }
             }
 
@@ -538,6 +540,7 @@ namespace GSTBLL
                     }
                     else
                     {
+                        bSucces = false;
                         break;
                     }
                 }

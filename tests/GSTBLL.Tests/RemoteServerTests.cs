@@ -164,5 +164,29 @@ namespace GSTBLL.Tests
                 Assert.Equal(ServerHost.TestDatabase, remote.GSTApplicatationClass_Getdbname());
             }
         }
+
+        [Fact]
+        public void Local_update_download_with_an_unreadable_server_config_answers_false()
+        {
+            string serverUpdate = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(new Uri(typeof(ServerHost).Assembly.CodeBase).LocalPath), "Update");
+            string client = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "gstbll-localupdate");
+            string cwd = Environment.CurrentDirectory;
+            System.IO.Directory.CreateDirectory(serverUpdate);
+            System.IO.Directory.CreateDirectory(System.IO.Path.Combine(client, "Webtelbin"));
+            System.IO.File.WriteAllText(System.IO.Path.Combine(serverUpdate, "configAutoUpdate.xml"), "not xml");
+            System.IO.File.WriteAllText(System.IO.Path.Combine(client, "Webtelbin", "DLL.xml"), "<XV><CSS>1</CSS></XV>");
+            try
+            {
+                Environment.CurrentDirectory = client;   // LocalUpdate_BLL's folders hang off the working directory
+                LocalUpdate_BLL update = new LocalUpdate_BLL();
+                Assert.False(Within(() => update.TransferZipFileFromServerToClient()));
+                Assert.Equal("Failed", update.webex.ErrorMessage);
+            }
+            finally
+            {
+                Environment.CurrentDirectory = cwd;
+                System.IO.File.Delete(System.IO.Path.Combine(serverUpdate, "configAutoUpdate.xml"));
+            }
+        }
     }
 }
