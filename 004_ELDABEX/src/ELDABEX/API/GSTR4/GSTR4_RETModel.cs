@@ -178,7 +178,7 @@ namespace ELDABEX.API.GSTR4
         private string _noteType;
         [Output(OutputEnums.Flat)]
         [Json(true, JsonEnums.Optional, false, false)]
-        [Validator(false, 2, 3, "^([CD]{1}|RNV)$", false)]
+        [Validator(false, 1, 3, "^([CD]{1}|RNV)$", false)]
         [Join(JoinEnums.InnerJoin)]
         [MapN("ntty")]
         [CpCsv("Note Type")]
@@ -246,7 +246,7 @@ namespace ELDABEX.API.GSTR4
         private string _reason;
         [Output(OutputEnums.Flat)]
         [Json(true, JsonEnums.Optional, false, false)]
-        [Validator(false, 5, 8, "^([A-Z]{1}|PRE-GST)$", false)]
+        [Validator(false, 1, 8, "^([A-Z]{1}|PRE-GST)$", false)]
         [Join(JoinEnums.InnerJoin)]
         [MapN("rsn")]
         [CpCsv("Reason")]
