@@ -72,14 +72,17 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                             string[] strerr = responseData.Message.Split(',');
                             foreach (string error in strerr)
                             {
-                                // This skips blank or one-character pieces, such as the empty
-                                // piece after a trailing comma. A piece of 2 or 3 characters still
-                                // reaches Substring(0, 4) and throws.
-                                if (error.Trim().Length > 1)
+                                // Pieces are trimmed, and any piece shorter than a 4-character code
+                                // is skipped. A code that appears twice has its texts kept together
+                                // under one key, because errors is keyed by code.
+                                string piece = error.Trim();
+                                if (piece.Length >= 4)
                                 {
-                                    // errors is a dictionary keyed by code, so a code that appears
-                                    // twice throws and ends up in the catch block.
-                                    responseData.errors.Add(error.Substring(0, 4), new string[] { error.Substring(4) });
+                                    string code = piece.Substring(0, 4);
+                                    string[] texts = new string[] { piece.Substring(4) };
+                                    if (responseData.errors.ContainsKey(code))
+                                        texts = responseData.errors[code].Concat(texts).ToArray();
+                                    responseData.errors[code] = texts;
                                 }
                             }
 
@@ -102,9 +105,14 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
                             foreach (string error in str)
                             {
-                                if (error.Trim().Length > 1)
+                                string piece = error.Trim();
+                                if (piece.Length >= 4)
                                 {
-                                    responseData.errors.Add(error.Substring(0, 4), new string[] { error.Substring(4) });
+                                    string code = piece.Substring(0, 4);
+                                    string[] texts = new string[] { piece.Substring(4) };
+                                    if (responseData.errors.ContainsKey(code))
+                                        texts = responseData.errors[code].Concat(texts).ToArray();
+                                    responseData.errors[code] = texts;
                                 }
 
                             }

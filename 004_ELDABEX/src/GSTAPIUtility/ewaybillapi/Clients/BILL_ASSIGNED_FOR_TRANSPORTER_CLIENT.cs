@@ -74,12 +74,17 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                             string[] strerr = responseData.Message.Split(',');
                             foreach (string error in strerr)
                             {
-                                // This skips blank or one-character pieces. A piece of 2 or 3
-                                // characters still reaches Substring(0, 4) and throws. A code that
-                                // appears twice also throws, because errors is keyed by code.
-                                if (error.Trim().Length > 1)
+                                // Pieces are trimmed, and any piece shorter than a 4-character code
+                                // is skipped. A code that appears twice has its texts kept together
+                                // under one key, because errors is keyed by code.
+                                string piece = error.Trim();
+                                if (piece.Length >= 4)
                                 {
-                                    responseData.errors.Add(error.Substring(0, 4), new string[] { error.Substring(4) });
+                                    string code = piece.Substring(0, 4);
+                                    string[] texts = new string[] { piece.Substring(4) };
+                                    if (responseData.errors.ContainsKey(code))
+                                        texts = responseData.errors[code].Concat(texts).ToArray();
+                                    responseData.errors[code] = texts;
                                 }
                             }
 
@@ -101,9 +106,14 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
                             foreach (string error in str)
                             {
-                                if (error.Trim().Length > 1)
+                                string piece = error.Trim();
+                                if (piece.Length >= 4)
                                 {
-                                    responseData.errors.Add(error.Substring(0, 4), new string[] { error.Substring(4) });
+                                    string code = piece.Substring(0, 4);
+                                    string[] texts = new string[] { piece.Substring(4) };
+                                    if (responseData.errors.ContainsKey(code))
+                                        texts = responseData.errors[code].Concat(texts).ToArray();
+                                    responseData.errors[code] = texts;
                                 }
 
                             }
