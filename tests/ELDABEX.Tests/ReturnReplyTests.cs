@@ -1,0 +1,53 @@
+using ELDABEX.API.GSTR6;
+using ELDABEX.API.GSTR8;
+using ELDABEX.API.GSTR9C;
+using Newtonsoft.Json;
+using Xunit;
+
+namespace ELDABEX.Tests
+{
+    /// <summary>
+    /// The return clients read the portal's decrypted reply with JsonConvert into these models
+    /// (ELDABEXReturnsClient.Decrypt); the stand-in can't answer these returns, so the replies are
+    /// read here the same way.
+    /// </summary>
+    public class ReturnReplyTests
+    {
+        [Fact]
+        public void GSTR8_reply_keeps_the_counterparty_notes_rates_and_paise_of_its_TCS_and_note_sections()
+        {
+            GSTR8Total reply = JsonConvert.DeserializeObject<GSTR8Total>(@"{""gstin"":""27AABCA1234K1ZY"",""ret_period"":""042024"",
+                ""cdnura"":[{""ctin"":""29AADCB5678M1ZZ"",""nt"":[{},{}]}],
+                ""tcs"":[{""ctin"":""29AADCB5678M1ZZ"",""val"":25050,""tcs_crt"":0.5,""tcs_camt"":125.25,""tcs_srt"":0.5,""tcs_samt"":125.25}],
+                ""tcsa"":[{""octin"":""29AADCB5678M1ZZ"",""ctin"":""27AABCA1234K1ZY"",""tcs_crt"":0.5,""tcs_camt"":10.5}]}");
+
+            Assert.Equal("29AADCB5678M1ZZ", reply.cdnura[0].CounterpartyGstin);
+            Assert.Equal(2, reply.cdnura[0].Notes.Count);
+            TcsDetail tcs = reply.tcs[0];
+            Assert.Equal("29AADCB5678M1ZZ", tcs.CounterpartyGstin);
+            Assert.Equal(25050, tcs.Value);
+            Assert.Equal(0.5, tcs.TcsCgstRate);
+            Assert.Equal(125.25, tcs.tcs_camt);
+            Assert.Equal(0.5, tcs.TcsSgstRate);
+            Assert.Equal("27AABCA1234K1ZY", reply.tcsa[0].CounterpartyGstin);
+            Assert.Equal(0.5, reply.tcsa[0].TcsCgstRate);
+            Assert.Equal(10.5, reply.tcsa[0].tcs_camt);
+        }
+
+        [Fact]
+        public void GSTR6_and_GSTR9C_summaries_load_central_tax_with_paise_and_credit_beyond_the_int_range()
+        {
+            GSTR6_SUMMARY gstr6 = JsonConvert.DeserializeObject<GSTR6_SUMMARY>(@"{""section_summary"":[{""sec_nm"":""B2B"",""ttl_cgst"":1250.75,
+                ""cpty_sum"":[{""ctin"":""29AADCB5678M1ZZ"",""ttl_cgst"":1250.75}],""elglst"":{""ttl_cgst"":900.5}}]}");
+            Assert.Equal(1250.75, gstr6.section_summary[0].ttl_cgst);
+            Assert.Equal(1250.75, gstr6.section_summary[0].cpty_sum[0].ttl_cgst);
+            Assert.Equal(900.5, gstr6.section_summary[0].elglst.ttl_cgst);
+
+            GSTR9C_GetSumm_AuditedData gstr9c = JsonConvert.DeserializeObject<GSTR9C_GetSumm_AuditedData>(
+                @"{""table12"":{""itc_claim"":3000000000,""unrec_itc"":2500.5},""table14"":{""unrec_itc"":{""itc_avail"":3000000000.5}}}");
+            Assert.Equal(3000000000L, gstr9c.table12.itc_claim);
+            Assert.Equal(2500.5, gstr9c.table12.unrec_itc);
+            Assert.Equal(3000000000.5, gstr9c.table14.unrec_itc.itc_avail);
+        }
+    }
+}
