@@ -471,6 +471,7 @@ namespace TBUtility
                 {
                     DialogResult duplicateResult = MessageBox.Show(Constants.MESSAGE_LOGIN_USER_EXIST, this.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
                     bool isFocus = txtLoginUser.Focus();
+                    this.DialogResult = DialogResult.None;
                     return;
                 }
                 if (SaveConfiguration())
