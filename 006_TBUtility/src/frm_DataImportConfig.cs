@@ -265,14 +265,15 @@ namespace TBUtility
 					rootElement.AppendChild(databaseElement);
 					settingsDocument.AppendChild(rootElement);
 					settingsDocument.Save(settingFolderPath + "\\Settings\\" + configFileName);
-					// The dialog closes only after the file is written. Any failure is swallowed
-					// and leaves the form open.
+					// The dialog closes only after the file is written. A failure shows its
+					// message and leaves the form open.
 					DialogResult = DialogResult.OK;
 					Close();
 				}
 			}
-			catch (Exception)
+			catch (Exception ex)
 			{
+				DialogResult result = MessageBox.Show(ex.Message, GlobalVeriable.ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Hand);
 			}
 		}
 

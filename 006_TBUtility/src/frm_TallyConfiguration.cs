@@ -219,14 +219,15 @@ namespace TBUtility
                     File.WriteAllText(settingFolderPath + "\\" + configFilePath, TILLTemplate.ToString());
                     IsSelectionCancel = EnumoDirectoryInfo.DeleteFile(Application.StartupPath, txtTDLPath.GetText());
                     IsSelectionCancel = false;
-                    // Closes the dialog only when the folder exists and the write succeeded. Any
-                    // exception is swallowed, so on failure the form stays open with no message.
+                    // Closes the dialog only when the folder exists and the write succeeded. On
+                    // failure the form stays open and shows the exception's message.
                     this.DialogResult = DialogResult.OK;
                     this.Close();
                 }
             }
-            catch (Exception)
+            catch (Exception ex)
             {
+                DialogResult result = MessageBox.Show(ex.Message);
             }
 
             try
