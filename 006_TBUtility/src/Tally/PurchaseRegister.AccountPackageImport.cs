@@ -714,7 +714,8 @@ namespace TBUtility.Tally
                 {
                     InstanceHolder438.clh(objPurchaseVoucherDetail, EmbeddedResources.asa(32451));
                 }
-                else if (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(_Rows_item, EmbeddedResources.asa(18460))), decimal.Zero))
+                // A zero-rate row of the fixed tax class then takes the second label instead.
+                if (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(_Rows_item, EmbeddedResources.asa(18460))), decimal.Zero))
                 {
                     if (InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(_Rows_item, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)))
                     {
