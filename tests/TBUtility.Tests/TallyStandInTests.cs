@@ -188,5 +188,13 @@ namespace TBUtility.Tests
             Assert.Equal(Globals.B2C_Purchase_SEZ_SHIPPED, Tally_Util.GetPurchaseNatureofTransaction(classes[5].sClassifyName));
             Assert.Equal("", Tally_Util.GetSaleNatureofTransaction(classes[0].sClassifyName));
         }
+
+        [Fact]
+        public void AllMasters_CarryTheLedgerClassificationsOfTheSameReply()
+        {
+            var masters = Connect((port, server, path) => new LedgerMaster(port, server, path)).GetAllMasterList();
+
+            Assert.Equal(new[] { "0001", "0002", "0003", "0005", "0006", "0007" }, masters.Item2.Select(c => c.sClassify.Substring(9)));
+        }
     }
 }
