@@ -795,7 +795,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = mysqlcon.CommitTransaction();
+                        blnStatus = mysqlcon.CommitTransaction();
                     }
                     else
                     {
@@ -885,7 +885,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = SqlDbUtil.CommitTransaction();
+                        blnStatus = SqlDbUtil.CommitTransaction();
                     }
                     else
                     {
@@ -2268,7 +2268,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = mysqlcon.CommitTransaction();
+                        blnStatus = mysqlcon.CommitTransaction();
                     }
                     else
                     {
@@ -2357,7 +2357,7 @@ namespace GSTDALC
                 {
                     if (WebtelError.getExceptionMessage() == MessageManager.getMessage(1100))
                     {
-                        bool ooa = SqlDbUtil.CommitTransaction();
+                        blnStatus = SqlDbUtil.CommitTransaction();
                     }
                     else
                     {
