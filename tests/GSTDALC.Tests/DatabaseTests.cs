@@ -219,5 +219,25 @@ namespace GSTDALC.Tests
             Assert.Equal(2, ds.Tables["party"].Rows.Count);
             Assert.Equal("Beta", ds.Tables["party"].Rows[1]["Name"]);
         }
+
+        [Fact]
+        public void InsertQueryBulkRestoresTheBackupRowsAndReportsSuccess()
+        {
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBComp = "gstdalc_t_comp";
+            Run("DROP DATABASE IF EXISTS gstdalc_t_comp8");
+            Assert.True(app.CreateCompany(8));
+            Run("CREATE TABLE gstdalc_t_comp8.party (Id INT, Name VARCHAR(50))");
+            XmlDocument backup = new XmlDocument();
+            backup.LoadXml("<Backup><Row><party_Id>insert into party values (1, '{name}')</party_Id></Row></Backup>");
+            System.Collections.Hashtable parties = new System.Collections.Hashtable();
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+
+            bool restored = new BaseDALC(DatabaseType.MySql, 8, app).InsertQueryBulk("Row", backup,
+                new System.Collections.Hashtable { { "{name}", "Alpha" } }, ref parties, ref error);
+
+            Assert.True(restored);
+            Assert.Equal(1, Count("select count(*) from gstdalc_t_comp8.party where Name = 'Alpha'"));
+        }
     }
 }
