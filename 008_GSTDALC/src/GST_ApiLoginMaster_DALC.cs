@@ -18,7 +18,7 @@ namespace GSTDALC
 
         private static string EscapeSqlValue(string value)
         {
-            return value == null ? null : value.Replace("'", "''");
+            return value == null ? null : value.Replace("\\", "\\\\").Replace("'", "''");
         }
 
         public bool IsExistUserName(string UserName, ref WebtelException.WebtelException webexception)
