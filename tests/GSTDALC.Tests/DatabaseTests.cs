@@ -239,5 +239,40 @@ namespace GSTDALC.Tests
             Assert.True(restored);
             Assert.Equal(1, Count("select count(*) from gstdalc_t_comp8.party where Name = 'Alpha'"));
         }
+
+        static GSTApplicatationClass ApiDatabase()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_api");
+            Run("CREATE DATABASE gstdalc_t_api");
+            Run("CREATE TABLE gstdalc_t_api.Gst_API_Login_Master (ROWID BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, USERNAME VARCHAR(100), ASSESSEEID BIGINT, PREMISEID BIGINT)");
+            Run("CREATE TABLE gstdalc_t_api.GST_API_Authentication (Id BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, ASSESSEEID BIGINT, PREMISEID BIGINT, GSTIN VARCHAR(20), USERID VARCHAR(100))");
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBOrganisation = "gstdalc_t_api";
+            return app;
+        }
+
+        [Fact]
+        public void ApiLoginUserNameCheckFindsOnlyThatName()
+        {
+            GSTApplicatationClass app = ApiDatabase();
+            Run("INSERT INTO gstdalc_t_api.Gst_API_Login_Master (USERNAME, ASSESSEEID, PREMISEID) VALUES ('api.user', 1, 2)");
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+
+            // A data-layer object reads once (its read closes and drops its connection), as each server call makes its own.
+            Assert.True(new GST_ApiLoginMaster_DALC(app).IsExistUserName("api.user", ref error));
+            Assert.False(new GST_ApiLoginMaster_DALC(app).IsExistUserName("new.user", ref error));
+        }
+
+        [Fact]
+        public void ApiAuthenticationFindsADomainUserId()
+        {
+            GSTApplicatationClass app = ApiDatabase();
+            Run("INSERT INTO gstdalc_t_api.GST_API_Authentication (ASSESSEEID, PREMISEID, GSTIN, USERID) VALUES (1, 2, '27AABCA1234K1ZY', 'CORP\\\\asha')");
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+
+            DataSet ds = new GST_API_Authentication_DALC(app).GetData(1, 2, "27AABCA1234K1ZY", "CORP\\asha", ref error);
+
+            Assert.Equal(1, ds.Tables["WHERE"].Rows.Count);
+        }
     }
 }
