@@ -173,5 +173,31 @@ namespace GSTDALC.Tests
             Assert.Empty(remote.DALC_GetTransferLogData(ref missing).Tables);
             Assert.Contains(missing.errlist, line => line.Contains("SP_MasterLog"));
         }
+
+        [Fact]
+        public void APartyNamedOnlyInATallyLedgerIsInUse()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_party");
+            GetRemotClassObject remote = new GetRemotClassObject();
+            remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
+            remote.GSTApplicatationClass_Setdbname("gstdalc_t_party");
+            Assert.True(remote.GSTApplicatationClass_CreateOrganisationMaster());
+            Run("INSERT INTO gstdalc_t_party.tb_Party_Tally_Ledger (Party_Code, Tally_Ledger_name) VALUES (7, 'Asha Traders')");
+
+            // The first row holds the ledger's name, not a number.
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+            Assert.True(remote.PartyMaster_DALC_IsExistParty_InOtherTbl(7, ref error) > 0);
+            Assert.Equal(0, remote.PartyMaster_DALC_IsExistParty_InOtherTbl(8, ref error));
+        }
+
+        [Fact]
+        public void TheServerVersionIsZeroWithoutItsUpdateFile()
+        {
+            GetRemotClassObject remote = new GetRemotClassObject();
+            remote.ApplicationRegistration_DALC_SetDBType(DatabaseType.MySql);
+
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+            Assert.Equal(0m, remote.LocalUpdate_DALC_Get_ServerVersion(ref error));
+        }
     }
 }
