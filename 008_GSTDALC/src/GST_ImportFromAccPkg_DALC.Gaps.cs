@@ -58,10 +58,10 @@ namespace GSTDALC
             public static void AddStatement(System.Data.Odbc.OdbcCommand command, string sql) { command.CommandText = sql; }
         }
 
-        /// <summary>Opens and closes a connection to the accounting package's database (TestConnection): 0 when it opened.</summary>
+        /// <summary>Opens and closes a connection to the accounting package's database (TestConnection): CONNECTION_SUCCESS (1) when it opened, as the login form counts it; else 0.</summary>
         public int OpenConnectionForAccPkg(string conString, GSTUtility.AcctPkgDatabaseType acctPkgDatabaseType)
         {
-            return TestConnection(conString, acctPkgDatabaseType);
+            return TestConnection(conString, acctPkgDatabaseType) == 0 ? GSTUtility.Constants.CONNECTION_SUCCESS : 0;
         }
 
         /// <summary>Runs the query on the accounting package's database (FillAccountData).</summary>

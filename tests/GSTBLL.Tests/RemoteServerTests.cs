@@ -188,5 +188,13 @@ namespace GSTBLL.Tests
                 System.IO.File.Delete(System.IO.Path.Combine(serverUpdate, "configAutoUpdate.xml"));
             }
         }
+
+        [Fact]
+        public void Account_package_connection_check_answers_success_only_when_it_opens()
+        {
+            GST_ImportFromAccPkg_BLL package = new GST_ImportFromAccPkg_BLL();
+            Assert.Equal(Constants.CONNECTION_SUCCESS, Within(() => package.Open("server=127.0.0.1;port=3306;user id=wgst;password=wgst", AcctPkgDatabaseType.MYSQL)));
+            Assert.Equal(0, Within(() => package.Open("server=127.0.0.1;port=3306;user id=wgst;password=wrong", AcctPkgDatabaseType.MYSQL)));
+        }
     }
 }
