@@ -74,18 +74,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                             string[] strerr = responseData.Message.Split(',');
                             foreach (string error in strerr)
                             {
-                                // Pieces are trimmed, and any piece shorter than a 4-character code
-                                // is skipped. A code that appears twice has its texts kept together
-                                // under one key, because errors is keyed by code.
-                                string piece = error.Trim();
-                                if (piece.Length >= 4)
-                                {
-                                    string code = piece.Substring(0, 4);
-                                    string[] texts = new string[] { piece.Substring(4) };
-                                    if (responseData.errors.ContainsKey(code))
-                                        texts = responseData.errors[code].Concat(texts).ToArray();
-                                    responseData.errors[code] = texts;
-                                }
+                                CommonHelper.AddErrorPiece(responseData.errors, error);
                             }
 
                         }
@@ -106,15 +95,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
                             foreach (string error in str)
                             {
-                                string piece = error.Trim();
-                                if (piece.Length >= 4)
-                                {
-                                    string code = piece.Substring(0, 4);
-                                    string[] texts = new string[] { piece.Substring(4) };
-                                    if (responseData.errors.ContainsKey(code))
-                                        texts = responseData.errors[code].Concat(texts).ToArray();
-                                    responseData.errors[code] = texts;
-                                }
+                                CommonHelper.AddErrorPiece(responseData.errors, error);
 
                             }
                         }
