@@ -29,10 +29,9 @@ namespace GSTDALC
             // otherwise. For example, Fyear 2023 with a month of 11 outside that range gives
             // 202311.
             int maxDate = Convert.ToInt32((Monthid >= (int)MonthId.January && Monthid <= (int)MonthId.March ? Fyear + 1 : Fyear) + Monthid.ToString().PadLeft(2, '0'));
-            // Carry2BDate must have at least six digits: its first six are taken as a yyyyMM
-            // prefix. This line runs before the try block, so with the default of 0 the Substring
-            // exception reaches the caller instead of being logged.
-            int Carry2BFrom = Convert.ToInt32(Carry2BDate.ToString().Substring(0, 6));
+            // When Carry2BDate has at least six digits, its first six are taken as a yyyyMM
+            // prefix. A shorter value, such as the default of 0, is used as it is.
+            int Carry2BFrom = Convert.ToInt32(Carry2BDate.ToString().Length >= 6 ? Carry2BDate.ToString().Substring(0, 6) : Carry2BDate.ToString());
             // maxDate already has exactly six digits, so this equals maxDate. It is kept in the
             // same form as Carry2BFrom so the two can be compared month to month.
             int maxDateFrom = Convert.ToInt32(maxDate.ToString().Substring(0, 6));
@@ -81,7 +80,7 @@ namespace GSTDALC
                         // A date range is appended only when the selected month is later than the
                         // carry-forward date. With Carry2BData nonzero, or when this test fails,
                         // the open procedure strings get no range.
-                        if (maxDate > Carry2BDate)
+                        if (maxDateFrom > Carry2BFrom)
                         {
                             if (Monthid >= (int)MonthId.January &&
                                 Monthid <= (int)MonthId.March)
@@ -336,9 +335,11 @@ namespace GSTDALC
                 // run after all the appends, or the procedure text stays incomplete.
                 if (IsISD == 0)
                 {
-                    lstQuery[LstStoreProcedure.GSTR2B_GROSS_MISSING_PURTRAN_MONTHWISE_COMAPRISION.ToString()] = Inv_StrCondition2BGSTIN;
+                    if (Inv_StrCondition2BGSTIN.EndsWith(";"))
+                        lstQuery[LstStoreProcedure.GSTR2B_GROSS_MISSING_PURTRAN_MONTHWISE_COMAPRISION.ToString()] = Inv_StrCondition2BGSTIN;
 
-                    lstQuery[LstStoreProcedure.GSTR2B_DR_NOGSTIN_COMPARISION.ToString()] = Inv_StrCondition2BNoGSTIN;
+                    if (Inv_StrCondition2BNoGSTIN.EndsWith(";"))
+                        lstQuery[LstStoreProcedure.GSTR2B_DR_NOGSTIN_COMPARISION.ToString()] = Inv_StrCondition2BNoGSTIN;
 
                     // Fyear is passed twice, once before and once after the 'Partran' source name.
                     lstQuery[LstStoreProcedure.GSTR2B_DR_GSTIN_COMPARISION.ToString()] = FENMEROConstants.PROC_GSTR2B_DR_GSTIN_COMPARISION + "(" +
