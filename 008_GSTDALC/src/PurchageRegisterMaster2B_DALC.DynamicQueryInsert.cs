@@ -51,19 +51,19 @@ namespace GSTDALC
                                         MySqlCmd.CommandType = CommandType.Text;
                                         if (Genericdsinv.Qrytype == 1)
                                         {
-                                            MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + " ` (" + Genericdsinv.Qrycolname + ") VALUES ('" + Genericdsinv.Qryvalue + "') ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "' where " + Genericdsinv.Qryeqalto + "=" + Genericdsinv.TransID;
+                                            MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + "` (" + Genericdsinv.Qrycolname + ") VALUES ('" + Genericdsinv.Qryvalue + "') ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "'";
                                         }
                                         else if (Genericdsinv.Qrytype == 2)
                                         {
-                                            MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + " ` (" + Genericdsinv.Qrycolname + ") VALUES ('" + Genericdsinv.Qryvalue + "') ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "' where " + Genericdsinv.Qryeqalto + "=" + Genericdsinv.TransID;
+                                            MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + "` (" + Genericdsinv.Qrycolname + ") VALUES ('" + Genericdsinv.Qryvalue + "') ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "'";
                                         }
                                         else if (Genericdsinv.Qrytype == 3)
                                         {
-                                            MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + " ` (" + Genericdsinv.Qrycolname + ") VALUES ('" + Genericdsinv.Qryvalue + "') ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "' , " + Genericdsinv.Qryduplicateupdatetocalmonthtab1 + " = '" + Genericdsinv.Qryupdatevalue1 + "' where " + Genericdsinv.Qryeqalto + "= " + Genericdsinv.TransID;
+                                            MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + "` (" + Genericdsinv.Qrycolname + ") VALUES ('" + Genericdsinv.Qryvalue + "') ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "' , " + Genericdsinv.Qryduplicateupdatetocalmonthtab1 + " = '" + Genericdsinv.Qryupdatevalue1 + "'";
                                         }
                                         else if (Genericdsinv.Qrytype == 4)
                                         {
-                                            MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + " ` (" + Genericdsinv.Qrycolname + ") VALUES ('" + Genericdsinv.Qryvalue + "') ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "'," + Genericdsinv.Qryduplicateupdatetocalmonthtab1 + " = '" + Genericdsinv.Qryupdatevalue1 + "'," + Genericdsinv.Qryduplicateupdatetocalmonthtab2 + " = '" + Genericdsinv.Qryupdatevalue2 + "' where " + Genericdsinv.Qryeqalto + "= " + Genericdsinv.TransID;
+                                            MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + "` (" + Genericdsinv.Qrycolname + ") VALUES ('" + Genericdsinv.Qryvalue + "') ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "'," + Genericdsinv.Qryduplicateupdatetocalmonthtab1 + " = '" + Genericdsinv.Qryupdatevalue1 + "'," + Genericdsinv.Qryduplicateupdatetocalmonthtab2 + " = '" + Genericdsinv.Qryupdatevalue2 + "'";
                                         }
 
                                         bool isSuccess = ChkForScalarInsert(ExecuteScalar(mysqlcon, MySqlCmd, "SELECT LAST_INSERT_ID()"), ref ErrorCode);
@@ -71,6 +71,7 @@ namespace GSTDALC
                                         {
                                             if (GetListCount(Genericdsinv.SubInsQueryList) > 0)
                                             {
+                                                bool subFailed = false;
                                                 foreach (GST_GenericInsertQuery subGenericdsinv in Genericdsinv.SubInsQueryList)
                                                 {
                                                     if (subGenericdsinv != null)
@@ -81,19 +82,19 @@ namespace GSTDALC
                                                             MySqlCmd.CommandType = CommandType.Text;
                                                             if (subGenericdsinv.Qrytype == 1)
                                                             {
-                                                                MySqlCmd.CommandText = "INSERT INTO  `" + subGenericdsinv.Qrytblname + " ` (" + subGenericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + subGenericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + subGenericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + subGenericdsinv.Qryupdatevalue + "' where " + subGenericdsinv.Qryeqalto + "=" + subGenericdsinv.TransID;
+                                                                MySqlCmd.CommandText = "INSERT INTO  `" + subGenericdsinv.Qrytblname + "` (" + subGenericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + subGenericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + subGenericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + subGenericdsinv.Qryupdatevalue + "'";
                                                             }
                                                             else if (subGenericdsinv.Qrytype == 2)
                                                             {
-                                                                MySqlCmd.CommandText = "INSERT INTO  `" + subGenericdsinv.Qrytblname + " ` (" + subGenericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + subGenericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + subGenericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + subGenericdsinv.Qryupdatevalue + "' where " + subGenericdsinv.Qryeqalto + "=" + subGenericdsinv.TransID;
+                                                                MySqlCmd.CommandText = "INSERT INTO  `" + subGenericdsinv.Qrytblname + "` (" + subGenericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + subGenericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + subGenericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + subGenericdsinv.Qryupdatevalue + "'";
                                                             }
                                                             else if (subGenericdsinv.Qrytype == 3)
                                                             {
-                                                                MySqlCmd.CommandText = "INSERT INTO  `" + subGenericdsinv.Qrytblname + " ` (" + subGenericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + subGenericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + subGenericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + subGenericdsinv.Qryupdatevalue + "' where " + subGenericdsinv.Qryeqalto + "=" + subGenericdsinv.TransID;
+                                                                MySqlCmd.CommandText = "INSERT INTO  `" + subGenericdsinv.Qrytblname + "` (" + subGenericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + subGenericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + subGenericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + subGenericdsinv.Qryupdatevalue + "'";
                                                             }
                                                             else if (subGenericdsinv.Qrytype == 4)
                                                             {
-                                                                MySqlCmd.CommandText = "INSERT INTO  `" + subGenericdsinv.Qrytblname + " ` (" + subGenericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + subGenericdsinv.Qryvalue + "','','" + subGenericdsinv.Qryvalue2 + "',now(),'0') ON DUPLICATE KEY UPDATE " + subGenericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + subGenericdsinv.Qryupdatevalue + "'," + subGenericdsinv.Qryduplicateupdatetocalmonthtab1 + " = '" + subGenericdsinv.Qryupdatevalue1 + "' where " + subGenericdsinv.Qryeqalto + "= " + subGenericdsinv.TransID;
+                                                                MySqlCmd.CommandText = "INSERT INTO  `" + subGenericdsinv.Qrytblname + "` (" + subGenericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + subGenericdsinv.Qryvalue + "','','" + subGenericdsinv.Qryvalue2 + "',now(),'0') ON DUPLICATE KEY UPDATE " + subGenericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + subGenericdsinv.Qryupdatevalue + "'," + subGenericdsinv.Qryduplicateupdatetocalmonthtab1 + " = '" + subGenericdsinv.Qryupdatevalue1 + "'";
                                                             }
                                                             LastInsertID = 0;
                                                             isSuccess = ChkForScalarInsert(ExecuteScalar(mysqlcon, MySqlCmd, "SELECT LAST_INSERT_ID()"), ref LastInsertID);
@@ -101,6 +102,7 @@ namespace GSTDALC
                                                             {
                                                                 bcp.PrintErrorMessage(BrasatiaError, "System Error! Insert query failed for RD TABLE. " + "");
                                                                 success = false;
+                                                                subFailed = true;
                                                                 continue;
                                                             }
                                                             else
@@ -109,7 +111,7 @@ namespace GSTDALC
                                                                 {
                                                                     bcp.PrintErrorMessage(BrasatiaError, "Status : " + "");
                                                                 }
-                                                                success = true;
+                                                                success = !subFailed;
                                                             }
                                                         }
                                                     }
@@ -121,11 +123,11 @@ namespace GSTDALC
                                                 MySqlCmd.CommandType = CommandType.Text;
                                                 if (Genericdsinv.Qrytype == 1)
                                                 {
-                                                    MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + " ` (" + Genericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + Genericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "' where " + Genericdsinv.Qryeqalto + "=" + Genericdsinv.TransID;
+                                                    MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + "` (" + Genericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + Genericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "'";
                                                 }
                                                 else if (Genericdsinv.Qrytype == 2)
                                                 {
-                                                    MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + " ` (" + Genericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + Genericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "' where " + Genericdsinv.Qryeqalto + "=" + Genericdsinv.TransID;
+                                                    MySqlCmd.CommandText = "INSERT INTO  `" + Genericdsinv.Qrytblname + "` (" + Genericdsinv.Qrycolname + ") VALUES ('" + ErrorCode + "','" + Genericdsinv.Qryvalue + "','',now()) ON DUPLICATE KEY UPDATE " + Genericdsinv.Qryduplicateupdatetocalmonthtab + " = '" + Genericdsinv.Qryupdatevalue + "'";
                                                 }
                                                 LastInsertID = 0;
                                                 isSuccess = ChkForScalarInsert(ExecuteScalar(mysqlcon, MySqlCmd, "SELECT LAST_INSERT_ID()"), ref LastInsertID);
