@@ -66,7 +66,7 @@ JOIN assesseeregistration A ON A.AssesseeID=BCB.AssesseeID AND A.PremisesID=BCB.
 WHERE BCB.BillsType = 'InwardSeekingInput'
  AND ('{0}'= '-10000' or BCB.AssesseeId IN ('{0}'))
 AND('{1}'= '-10000' OR BCB.BranchId IN ('{1}'))
-AND BCB.BranchId = 501 AND BCB.FinancialYear ='{2}' AND BCB.RECORDMODE != '-1' AND BCB.InvoiceSource NOT IN (44) AND BCB.ReportMonth = '{3}' AND BCB.ReportYear = {4}
+AND BCB.FinancialYear ='{3}' AND BCB.RECORDMODE != '-1' AND BCB.InvoiceSource NOT IN (44) AND BCB.ReportMonth = '{2}' AND BCB.ReportYear = {4}
 AND FN_GetFinancialYearForDate(billdate) = '{4}'
 And (date(concat(cast(AM.Year as char(4)),cast(RIGHT(concat('0',cast(AM.MonthNo as char(2)), 2) as date)) >= A.ValidFrom
 AND (A.ValidTo = 0 OR CAST(concat(cast(A.ValidTo as char(6)),cast(date_format(
@@ -137,7 +137,7 @@ LAST_DAY(concat(cast(A.ValidTo as char(6)),cast(RIGHT(concat('0',cast('{3}' as c
                         lstQuery.Add(InwardInvBeforeCarryQuery, string.Format(InwardInvBeforeCarryQuery, AsseseeId, Premiseid, Fyear));
                     }
                 }
-                if (IsISD != (int)Common.InvoiceType.InwardSeekingInput)
+                if (IsISD != (int)Common.InvoiceType.None)
                 {
                     // The report month range is appended only when carrying is enabled
                     // (Carry2AData 0) and the period is after the cut-off. For example, Fyear 2021
@@ -183,9 +183,9 @@ LAST_DAY(concat(cast(A.ValidTo as char(6)),cast(RIGHT(concat('0',cast('{3}' as c
                     {
                         string InwardInvCarryQuery = GSTRDataQueries.GetInwardInvoiceslistByROIwithfilterscarrytotalit;
                         // Monthid - 3 turns April to September into 1 to 6, counted from the start
-                        // of the financial year. This adds under the carryit key, which line 165
-                        // uses only in the other month range.
-                        lstQuery.Add(GSTRDataQueries.GetInwardInvoiceslistByROIwithfilterscarryit, string.Format(InwardInvCarryQuery, AsseseeId, Premiseid, Fyear, (Monthid - 3), (Monthid - 3)));
+                        // of the financial year. This adds under the carrytotalit key, so it does
+                        // not clash with the carryit key added above.
+                        lstQuery.Add(InwardInvCarryQuery, string.Format(InwardInvCarryQuery, AsseseeId, Premiseid, Fyear, (Monthid - 3), (Monthid - 3)));
                     }
                     else if (Monthid >= 10 && Monthid <= 12)
                     {
