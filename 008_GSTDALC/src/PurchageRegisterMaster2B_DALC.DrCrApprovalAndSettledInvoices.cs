@@ -54,7 +54,7 @@ namespace GSTDALC
                     // Held in strQuery rather than stored at once, because the month-window
                     // conditions below are appended to it before it goes into lstQuery.
                     strQuery = "select PAN,GSTIN,LEGALNAMEOFTHERAXPAYER as NAME,TRADEORCOMPANYNAME as TradeName,NOTETYPE,sum(DOCUMENTVALUE) as TOTVALUE,count(*) as Count " +
-                                     "from submit2b_part2 where ASSESSEEID =" + AssesseeId +
+                                     "from submit2b_part2 A where ASSESSEEID =" + AssesseeId +
                                      " and PREMISEID=" + PremiseId +
                                      " and FinancialYear=" + Fyear +
                                      " and monthid=" + Monthid +
@@ -101,7 +101,7 @@ namespace GSTDALC
                     }
                     // Stores the normal query with whatever window conditions were appended above.
                     // When no condition was appended, it filters by month and by strMonth only.
-                    lstQuery["QGet2BSummarycrDrNote"] = strQuery;
+                    lstQuery["QGet2BSummarycrDrNote"] = strQuery + " group by PAN,GSTIN,LEGALNAMEOFTHERAXPAYER,TRADEORCOMPANYNAME,NOTETYPE";
                 }
                 else if (IsISD == 1 && Fyear >= 2017)
                 {
@@ -204,13 +204,13 @@ namespace GSTDALC
                     if (Monthid > 6 && Monthid <= 9)
                     {
                         lstQuery["QC2Ainvoices"] = " (Select PAN,GSTIN,LEGALNAMEOFTHERAXPAYER as NAME,TRADEORCOMPANYNAME as TradeName,NOTETYPE,sum(DOCUMENTVALUE) as TOTVALUE,count(*) as Count " +
-                                     "from Carry2GSTR_2B_Part2List where ASSESSEEID =" + AssesseeId + " and PREMISEID=" + PremiseId + " and FinancialYear=" + (Fyear) + " and ACTION='For Approval' and MonthId between  '20170" + (Monthid - 3) + "' and '20170" + (Monthid - 1) + "')";
+                                     "from Carry2GSTR_2B_Part2List where ASSESSEEID =" + AssesseeId + " and PREMISEID=" + PremiseId + " and FinancialYear=" + (Fyear) + " and ACTION='For Approval' and MonthId between  '20170" + (Monthid - 3) + "' and '20170" + (Monthid - 1) + "' group by PAN,GSTIN,LEGALNAMEOFTHERAXPAYER,TRADEORCOMPANYNAME,NOTETYPE)";
                     }
                     else if (Monthid >= 10 && Monthid <= 12)
                     {
                         // October to December use the fixed range '201709' to '201712'.
                         lstQuery["QC2Ainvoices"] = " (Select PAN,GSTIN,LEGALNAMEOFTHERAXPAYER as NAME,TRADEORCOMPANYNAME as TradeName,NOTETYPE,sum(DOCUMENTVALUE) as TOTVALUE,count(*) as Count " +
-                                     "from Carry2GSTR_2B_Part2List where ASSESSEEID =" + AssesseeId + " and PREMISEID=" + PremiseId + " and FinancialYear=" + (Fyear) + " and ACTION='For Approval' and MonthId between  '201709' and '201712')";
+                                     "from Carry2GSTR_2B_Part2List where ASSESSEEID =" + AssesseeId + " and PREMISEID=" + PremiseId + " and FinancialYear=" + (Fyear) + " and ACTION='For Approval' and MonthId between  '201709' and '201712' group by PAN,GSTIN,LEGALNAMEOFTHERAXPAYER,TRADEORCOMPANYNAME,NOTETYPE)";
                     }
                 }
 
@@ -245,8 +245,8 @@ namespace GSTDALC
 
                 // Both the assessee and non-assessee branches apply the same three premise
                 // filters. HO has no party-premise filter, BO limits parties to any premise of the
-                // assessee, and every other level limits them to this premise alone. Only the
-                // assessee branch groups by party.
+                // assessee, and every other level limits them to this premise alone. Both branches
+                // group by party.
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.ASSESSEE)
                 {
                     switch (ApplicationRegistration_DALC.GlobalPartyLevel)
@@ -296,7 +296,7 @@ namespace GSTDALC
                             lstQuery["Qsettled"] = "SELECT B.InvoicetoPartyID as partyid, B.PartyGSTIN as GSTIN, B.PartyPAN as PAN, B.PartyLegalName as NAME, B.PartyTradeName as TradeName, A.NOTETYPE AS NOTETYPE,sum(A.DOCUMENTVALUE) as TaxableValue, sum(A.IGSTPayable) as IGST , sum(A.CGSTPayable) as CGST , sum(A.SGSTPayable) as SGST , sum(A.CompensationcessPayable) as CESS, sum(A.DOCUMENTVALUE+A.IGSTPayable+A.CGSTPayable+A.SGSTPayable+A.CompensationcessPayable) AS TOTVALUE ,Count(A.DOCUMENTVALUE) as cnt " +
                                        "from Submit2B_Part2 A INNER join  OutwardLiabilityHeader B on A.InvoiceAmended=B.DocumentNumber AND A.ASSESSEEID=B.AssesseeID WHERE B.AssesseeID = " + AsseseeId + " AND B.premiseid= " + Premiseid +
                                        " AND B.financialYear=" + Fyear + "-1 and A.FinancialYear=" + Fyear +
-                                       " and A.monthid=" + Monthid + " and A.monthid<=" + Monthid + " and A.InvoiceAmended is not null and (A.DocumentType in ('INV','BOS') or (A.DocumentType='C01' and A.REASONFORCREDIT in('Sales Return','Deficiency in services') ) or (A.DocumentType='D03' and A.REASONFORDEBIT in ('Previously not Provided in Invoice') and A.InvoiceAmended is not null))";
+                                       " and A.monthid=" + Monthid + " and A.monthid<=" + Monthid + " and A.InvoiceAmended is not null and (A.DocumentType in ('INV','BOS') or (A.DocumentType='C01' and A.REASONFORCREDIT in('Sales Return','Deficiency in services') ) or (A.DocumentType='D03' and A.REASONFORDEBIT in ('Previously not Provided in Invoice') and A.InvoiceAmended is not null)) GROUP BY B.InvoicetoPartyID, B.PartyGSTIN , B.PartyPAN , B.PartyLegalName , B.PartyTradeName , A.NOTETYPE ";
                             break;
                         case LevelName.BO:
                             lstQuery["Qsettled"] = "SELECT B.InvoicetoPartyID as partyid, B.PartyGSTIN as GSTIN, B.PartyPAN as PAN, B.PartyLegalName as NAME, B.PartyTradeName as TradeName, A.NOTETYPE AS NOTETYPE,sum(A.DOCUMENTVALUE) as TaxableValue, sum(A.IGSTPayable) as IGST , sum(A.CGSTPayable) as CGST , sum(A.SGSTPayable) as SGST , sum(A.CompensationcessPayable) as CESS, sum(A.DOCUMENTVALUE+A.IGSTPayable+A.CGSTPayable+A.SGSTPayable+A.CompensationcessPayable) AS TOTVALUE ,Count(A.DOCUMENTVALUE) as cnt " +
@@ -304,7 +304,7 @@ namespace GSTDALC
                                        " AND B.financialYear=" + Fyear + "-1 and A.FinancialYear=" + Fyear +
                                        " and A.monthid=" + Monthid + " and A.monthid<=" + Monthid + " and A.InvoiceAmended is not null and (A.DocumentType in ('INV','BOS') or (A.DocumentType='C01' and A.REASONFORCREDIT in('Sales Return','Deficiency in services') ) or (A.DocumentType='D03' and A.REASONFORDEBIT in ('Previously not Provided in Invoice') and A.InvoiceAmended is not null))" +
                                            " and B.PartyPremiseID in (select premiseID from metadataPremise where AssesseeID=" + AsseseeId +
-                                           ")";
+                                           ") GROUP BY B.InvoicetoPartyID, B.PartyGSTIN , B.PartyPAN , B.PartyLegalName , B.PartyTradeName , A.NOTETYPE ";
                             break;
                         default:
                             lstQuery["Qsettled"] = "SELECT B.InvoicetoPartyID as partyid, B.PartyGSTIN as GSTIN, B.PartyPAN as PAN, B.PartyLegalName as NAME, B.PartyTradeName as TradeName, A.NOTETYPE AS NOTETYPE,sum(A.DOCUMENTVALUE) as TaxableValue, sum(A.IGSTPayable) as IGST , sum(A.CGSTPayable) as CGST , sum(A.SGSTPayable) as SGST , sum(A.CompensationcessPayable) as CESS, sum(A.DOCUMENTVALUE+A.IGSTPayable+A.CGSTPayable+A.SGSTPayable+A.CompensationcessPayable) AS TOTVALUE ,Count(A.DOCUMENTVALUE) as cnt " +
@@ -313,7 +313,7 @@ namespace GSTDALC
                                        " and A.monthid=" + Monthid + " and A.monthid<=" + Monthid + " and A.InvoiceAmended is not null and (A.DocumentType in ('INV','BOS') or (A.DocumentType='C01' and A.REASONFORCREDIT in('Sales Return','Deficiency in services') ) or (A.DocumentType='D03' and A.REASONFORDEBIT in ('Previously not Provided in Invoice') and A.InvoiceAmended is not null))" +
                                            " and B.PartyPremiseID in (select premiseID from metadataPremise where AssesseeID=" + AsseseeId +
                                            " and premiseID=" + Premiseid +
-                                           ")";
+                                           ") GROUP BY B.InvoicetoPartyID, B.PartyGSTIN , B.PartyPAN , B.PartyLegalName , B.PartyTradeName , A.NOTETYPE ";
                             break;
                     }
                 }
