@@ -219,9 +219,10 @@ namespace GSTDALC
                                  NumericConstants.ISD_QUERY_NO_62, (Fyear - 1), CommaCharacters.AND, OracleField.TAX_PERIOD, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_62, ")")));
 
                             #endregion
+                        }
 
-                            // This test is nested inside the range check on line 140, so it
-                            // applies only to months that already passed that check.
+                            // This test follows the range check above and applies to
+                            // months above FIVE.
                             if (Monthid > Convert.ToInt32(NumericConstants.FIVE))
                             {
                                 #region " ISD Transaction"
@@ -245,7 +246,6 @@ namespace GSTDALC
 
                                 #endregion
                             }
-                        }
 
                         #region " PR Transaction"
 
@@ -306,7 +306,7 @@ namespace GSTDALC
                         lstQuery.Add("QUERY23", string.Format(FormateSelectQueryS("ISDTRN"), OracleField.ASSESSEE_CODE, OracleField.PREMISES_CODE, OracleTable.ISDTRN,
                             string.Concat(OracleField.ASSESSEE_CODE, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, AsseseeId, CommaCharacters.AND, OracleField.PREMISES_CODE,
                             CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, Premiseid, CommaCharacters.AND, OracleField.TAX_TYPE_VALUE, CommaCharacters.EQUALS,
-                            NumericConstants.ISD_QUERY_NO_61, Fyear, CommaCharacters.AND, OracleField.SUBMISSION_MODE, " != 'F' ")));
+                            NumericConstants.ISD_QUERY_NO_61, Fyear, CommaCharacters.AND, OracleField.SUBMISSION_MODE, " != 'F') ")));
 
                         #endregion
                     }
@@ -333,7 +333,7 @@ namespace GSTDALC
                             string.Concat(OracleField.ASSESSEE_CODE, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, AsseseeId, CommaCharacters.AND, OracleField.PREMISES_CODE,
                             CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, Premiseid, CommaCharacters.AND, OracleField.TAX_TYPE_VALUE, CommaCharacters.EQUALS,
                             NumericConstants.ISD_QUERY_NO_61, Fyear, " AND ", OracleField.TAX_PERIOD, CommaCharacters.EQUALS, Monthid, CommaCharacters.AND, OracleField.SUBMISSION_MODE, CommaCharacters.NOT_EQUALS,
-                            "'F'")));
+                            "'F')")));
 
                         // Line rows must also pass the SUBMISSION_MODE test, which is appended
                         // after the TAX_PAYABLE parenthesis closes. Moving that text inside the
@@ -498,16 +498,16 @@ namespace GSTDALC
                 if (IsISD != Convert.ToInt32(NumericConstants.ISD_QUERY_NO_61) && Fyear == Convert.ToInt32(NumericConstants.TWENTY_THOUASND_THIRTEEN))
                 {
                     // Early months: the previous month is derived as Monthid - ISD_QUERY_NO_61 and
-                    // used for both RETURN_FROM_YEAR and RETURN_FROM_MONTH.
+                    // used for RETURN_FROM_MONTH.
                     if (Monthid > Convert.ToInt32(NumericConstants.ISD_QUERY_NO_61) && Monthid <= Convert.ToInt32(NumericConstants.THREE))
                     {
                         #region " ISD Transaction"
-                        // The same derived value, Monthid - ISD_QUERY_NO_61, is passed to both the
-                        // year and the month fields.
+                        // Fyear is passed to the year field and the derived value,
+                        // Monthid - ISD_QUERY_NO_61, to the month field.
                         lstQuery.Add("QUERYISDTRN", string.Format(FormateSelectQueryS("ISDTRN"), OracleField.ASSESSEE_CODE, OracleField.PREMISES_CODE, OracleTable.ISDTRN,
                             string.Concat(OracleField.ASSESSEE_CODE, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, AsseseeId, CommaCharacters.AND, OracleField.PREMISES_CODE,
                             CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, Premiseid, CommaCharacters.AND, OracleField.TAX_TYPE_VALUE, CommaCharacters.EQUALS,
-                            NumericConstants.ISD_QUERY_NO_61, Fyear, CommaCharacters.AND, OracleField.RETURN_FROM_YEAR, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, (Monthid - NumericConstants.ISD_QUERY_NO_61),
+                            NumericConstants.ISD_QUERY_NO_61, Fyear, CommaCharacters.AND, OracleField.RETURN_FROM_YEAR, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, Fyear,
                             " AND ", OracleField.RETURN_FROM_MONTH, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, (Monthid - NumericConstants.ISD_QUERY_NO_61), CommaCharacters.AND, OracleField.SUBMISSION_MODE, CommaCharacters.NOT_EQUALS, "'F')")));
 
                         // Line rows for the derived month. The same value is also passed right
