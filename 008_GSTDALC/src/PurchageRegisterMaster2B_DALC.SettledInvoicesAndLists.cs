@@ -32,13 +32,13 @@ namespace GSTDALC
                         // For example, taxableamt 1000, basicamt 1000 and cessrate 1 give 1000 +
                         // 4*10 = 1040. The '{4}' placeholder tags every row with transactiontype
                         // "B2B".
-                        lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0 ", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));
+                        lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0)", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));
                     }
                     else if ((int)ApplicationRegistration_DALC.GlobalPartyLevel == 2)
                     {
                         // Placeholder {0} is the assessee id, so REGIONID is compared with the
                         // assessee id here.
-                        lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0 AND PR.REGIONID = {0}", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));
+                        lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0 AND PR.REGIONID = {0})", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));
                     }
                     else
                     {
@@ -62,9 +62,9 @@ namespace GSTDALC
                     }
                     else
                     {
-                        // PLANTID must equal both the assessee id ({0}) and the premise id ({1})
-                        // for a row to match.
-                        lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0 and PR.PLANTID = {0} AND PR.PLANTID = {1})", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));
+                        // PLANTID is compared with the assessee id ({0}), and PLANTMACHINEGSTIN
+                        // with the premise id ({1}).
+                        lstQuery.Add(@"RTO_B2B", string.Format("select * from (SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess,pt.tdstype,pt.isisd,pt.tdsrate,PT.tcs, premiseid, pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '{4}' as transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE PR.ISDELETED = 0 and  pr.SUPPLIERREGTYPE in ('Regular') AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 0 and PR.PLANTID = {0} AND PR.PLANTMACHINEGSTIN = {1})", AsseseeId, Premiseid, Fyear, Monthid, @"B2B"));
                     }
                 }
                 #endregion
@@ -101,7 +101,7 @@ namespace GSTDALC
 
                     // This query has no {4} placeholder, so transactiontype is the literal empty
                     // string.
-                    lstQuery.Add(@"PR_TCS", string.Format(" select * from ( SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess, premiseid, sum( pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) as reversetaxableamt , pr.*, '' transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE pr.ISDELETED = 0 and  pr.TDSTYPE in ('ISD') and pt.ISISD = 1 AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 1 AND PR.SUPPLIERREGTYPE in ('Regular'))", AsseseeId, Premiseid, Fyear, Monthid));
+                    lstQuery.Add(@"PR_TCS", string.Format(" select * from ( SELECT DISTINCT ASSESSEEID, pt.sgst, pt.cgst, pt.igst, pt.cess, premiseid, sum( pr.taxableamt + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100) + ((pr.basicamt*pr.cessrate)/100)) as reversetaxableamt , pr.*, '' transactiontype FROM purchage_register_master2b_tmp pr inner join premise pt on pt.id = pr.premiseid WHERE pr.ISDELETED = 0 and  pr.TDSTYPE in ('ISD') and pt.ISISD = 1 AND PR.REMARKS = 'SETTLED' and PR.ASSESSEEID = {0} AND PR.PREMISEID = {1} AND PR.FINYEARID = {2} AND PR.MONTHID = {3} AND PT.ISISD = 1 AND PR.SUPPLIERREGTYPE in ('Regular'))", AsseseeId, Premiseid, Fyear, Monthid));
 
                     // This query is the same as "PR_TCS" except for the supplier types, 'Overseas'
                     // and 'Consumer' instead of 'Regular'.
@@ -144,9 +144,9 @@ namespace GSTDALC
                 }
                 else if (obj_TransactionType == TransactionType.INV || obj_TransactionType == TransactionType.CRN)
                 {
-                    // INV and CRN return the same rows. The doc type list includes 'Credit Note'
-                    // with a space.
-                    lstQuery.Add(@"INV", string.Format("select * from purchage_register_master2B_tmp where transactiondoctype in ('Invoice', 'Credit Note', 'Journal Voucher', 'Payment Voucher') and month(documentdate) = {0} and finyearid = {1} and assesseeid = {2} and premiseid = {3}", MonthId, Fyear, Assesseeid, PremiseId));
+                    // INV and CRN return the same rows. The doc type list includes 'CreditNote'
+                    // as it is written in the other queries on this table.
+                    lstQuery.Add(@"INV", string.Format("select * from purchage_register_master2B_tmp where transactiondoctype in ('Invoice', 'CreditNote', 'Journal Voucher', 'Payment Voucher') and month(documentdate) = {0} and finyearid = {1} and assesseeid = {2} and premiseid = {3}", MonthId, Fyear, Assesseeid, PremiseId));
 
                 }
                 else if (obj_TransactionType == TransactionType.ISDINV)
@@ -179,9 +179,9 @@ namespace GSTDALC
             try
             {
                 // Fyear 2023 produces '2023-04-01' through '2024-03-31', with both ends inclusive.
-                // Both halves of the UNION ALL use the same conditions, so each matching row
-                // appears twice in the "INV" table.
-                lstQuery.Add(@"INV", string.Format("select * from purchage_register_master2B_tmp where tdstype <> 'ISD' and DOCUMENTDATE between '{0}-04-01' and '{1}-03-31' and assesseeid = {2} and premiseid = {3} union all select * from purchage_register_master2B_tmp where tdstype <> 'ISD' and DOCUMENTDATE between '{0}-04-01' and '{1}-03-31' and assesseeid = {2} and premiseid = {3}", Fyear, Fyear + 1, Assesseeid, PremiseId));
+                // Both halves of the UNION use the same conditions; UNION drops the repeated rows,
+                // so each matching row appears once in the "INV" table.
+                lstQuery.Add(@"INV", string.Format("select * from purchage_register_master2B_tmp where tdstype <> 'ISD' and DOCUMENTDATE between '{0}-04-01' and '{1}-03-31' and assesseeid = {2} and premiseid = {3} union select * from purchage_register_master2B_tmp where tdstype <> 'ISD' and DOCUMENTDATE between '{0}-04-01' and '{1}-03-31' and assesseeid = {2} and premiseid = {3}", Fyear, Fyear + 1, Assesseeid, PremiseId));
 
                 ObjResultSet = BaseFactoryDALC.ExecuteSelectDataSet(this, lstQuery, ref webexception);
                 LogDALC.WriteDebugLog(BrasatiaError, "Execution Done!");
