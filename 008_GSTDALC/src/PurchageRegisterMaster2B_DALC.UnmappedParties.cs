@@ -53,7 +53,7 @@ namespace GSTDALC
 
 
                                         lstQuery.Add("TP001QRY005", "InvDoc.AssesseeId = " + AsseseeId + " And InvDoc.PremiseId = " + Premiseid + " And InvDoc.Fyear = " + Fyear + " And InvDoc.MonthId = " + Monthid + @"  And InvoiceDate < " + Fyear.ToString() + "");
-                                        lstQuery.Add("TP001QRY006", "InvDoc.AssesseeId = " + AsseseeId + " And InvDoc.PremiseId = " + Premiseid + " And InvDoc.Fyear = " + Fyear + " And InvDoc.MonthId = " + Monthid + @"  And InvoiceDate < " + Fyear.ToString() + "");
+                                        lstQuery.Add("TP001QRY006", "InvDoc.AssesseeId = " + AsseseeId + " And InvDoc.PremiseId = " + Premiseid + " And InvDoc.Fyear = " + Fyear + " And InvDoc.MonthId = " + Monthid + @"  And InvoiceDate <= " + Fyear.ToString() + "");
                                     }
                                     else if (Monthid < 07)
                                     {
