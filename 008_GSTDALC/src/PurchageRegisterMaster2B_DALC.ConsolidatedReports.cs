@@ -275,7 +275,7 @@ namespace GSTDALC
                                                                 WHEN(INVOICE.SUBSTITUTEINVOICE = 1 AND invoice.INVOICETYPE IN(4, 5) AND INVOICE.CANCELLEDINVOICE = 0) THEN  4
                                                                 WHEN(INVOICE.CANCELLEDINVOICE = 1)  THEN 3
                                                                 WHEN(INVOICE.INVOICETYPE IN(20, 21, 22, 23) or INVOICE.INVOICETYPE = 15)  THEN 2  
-                                                                ELSE 1 END AS RECOTYPE,
+                                                                ELSE 1 END AS RECOTYPE
                                                                 ,CASE 
                                                                 WHEN tblorginalinvoice.originalregassesseeid IS NULL THEN 0 ELSE tblorginalinvoice.originalregassesseeid END AS originalregassesseeid FROM 
                                                                 invoice 
