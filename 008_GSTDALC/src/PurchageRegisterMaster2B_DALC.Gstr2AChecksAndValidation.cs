@@ -455,7 +455,7 @@ namespace GSTDALC
                 // character. NotUploaded counts 2B master rows with Partytype 2. NotFiledVendors
                 // counts distinct GSTINs. GSTR2BNotUploaded counts rows with IsGstr2BReconcilation
                 // 'N'.
-                lstQuery.Add(BaseGSTQuery.BASEQUERY, "select tempData.*, (@NotFiledCount - NotFiledVendors) as Scenario1Count " +
+                lstQuery.Add(BaseGSTQuery.BASEQUERY, "select tempData.*, (NotFiledCount - NotFiledVendors) as Scenario1Count " +
                                                     "from(select " +
                                                     "(select Count(*) from B2B_Purchase_Register_Master where Premiseid = " + PremiseId +
                                                     " and AssesseeID = " + AssesseeID +
