@@ -15,9 +15,9 @@ namespace GSTDALC
             lstQuery = new Dictionary<string, string>();
             string query_string_Summary_other = "";
             string query_string_other = "";
-            // Builds a yyyyMM number from the financial year and month. Months 4 to 12 take Fyear
-            // + 1, so Fyear 2021 with Monthid 5 gives 202205, and Monthid 2 gives 202102.
-            int Finalfyear = Convert.ToInt32(((Monthid > 3 && Monthid < 13) ? (Fyear + 1) : Fyear) + "" + Monthid.ToString().PadLeft(2, '0'));
+            // Builds a yyyyMM number from the financial year and month. Months 1 to 3 take Fyear
+            // + 1, so Fyear 2021 with Monthid 5 gives 202105, and Monthid 2 gives 202202.
+            int Finalfyear = Convert.ToInt32(((Monthid > 3 && Monthid < 13) ? Fyear : (Fyear + 1)) + "" + Monthid.ToString().PadLeft(2, '0'));
             // Appends "03" to the carry-forward date, so 202204 becomes 20220403. It is compared
             // with VINFYearMonth, which has the same eight-digit shape.
             int Current2BDate = Convert.ToInt32(Carry2BDate + "03");
@@ -120,7 +120,7 @@ namespace GSTDALC
                     else
                     {
                         // For months 1 to 3 the default range begins in April of Fyear itself,
-                        // because Finalfyear already carries Fyear for these months.
+                        // because Finalfyear carries Fyear + 1 for these months.
                         if (VINFYearMonth <= Current2BDate && Monthid < 04)
                         {
                             query_string_Summary_other = query_string_Summary_other + " union " + string.Format((_config.QueryPack[0132].queryText), Carry2BDate, Finalfyear);
