@@ -89,8 +89,8 @@ namespace GSTDALC
             {
                 // The invoice id is a long, so it is appended as plain digits. Both queries fetch
                 // details for that one invoice.
-                lstQuery.Add("GetDatalist", "Exec [PNH_usp_PH_GetSacInvoice_2B] " + InvoiceId);
-                lstQuery.Add("GetSapCodeList", "Exec [PNH_usp_PH_GetInvoice_2B] " + InvoiceId);
+                lstQuery.Add("GetDatalist", "Exec [PNH_usp_PH_GetInvoice_2B] " + InvoiceId);
+                lstQuery.Add("GetSapCodeList", "Exec [PNH_usp_PH_GetSacInvoice_2B] " + InvoiceId);
                 retval = mobjCommonFunction_DALC.FillListDataSet(this, lstQuery, ref webexception);
 
                 ActivityLogger.Log(WebtelError, "Exit from DALC");
