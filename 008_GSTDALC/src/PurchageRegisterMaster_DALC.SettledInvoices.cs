@@ -140,7 +140,7 @@ namespace GSTDALC
                     // carry GSTR4Invoice = 1. It depends on the state=1 rows left by Update1, so
                     // it must run after it.
                     lstQuery.Add("Update3"
-                                    , String.Format(@"UPDATE t_gstr2avskey SET state=3 WHERE ACTION IN(5) 
+                                    , String.Format(@"UPDATE t_gstr2avskey GS SET state=3 WHERE ACTION IN(5) 
                                                         AND GSTIN in(select distinct s.State_GSTIN from M_ExpertInfo ei
                                                         inner join M_ExpertHandling h on ei.ExpertID=h.ExpertID
                                                         inner join M_AssesseeGSTHandling p on h.HandlingID=p.HandlingID
