@@ -37,7 +37,7 @@ namespace GSTDALC
                     // month, year, assessee, premises, which must match the procedure's parameter
                     // order.
                     lstQuery.Add("Fetch_Invoice_ALL", "EXEC GST_SP_NEW_GET_INVOICE_LIST " + MonthId + ", " + Fyear + ", " + Assesseeid + ", " + PremiseId);
-                    lstQuery.Add("GET_COUNT_Fetch_Invoice_ALL", "EXEC GST_SP_NEW_GET_INVOICE_LIST' " + MonthId + ", " + Fyear + ", " + Assesseeid + ", " + PremiseId);
+                    lstQuery.Add("GET_COUNT_Fetch_Invoice_ALL", "EXEC GST_SP_NEW_GET_INVOICE_LIST " + MonthId + ", " + Fyear + ", " + Assesseeid + ", " + PremiseId);
 
 
                     // When the database is neither Oracle11g nor MSSQL2012, no CountInvoices query
@@ -82,7 +82,7 @@ namespace GSTDALC
                     // The list procedure is called with the same arguments for cancelled bills;
                     // only the count queries filter on IS_ACTIVE.
                     lstQuery.Add("Fetch_Invoice_ALL", "EXEC GST_SP_NEW_GET_INVOICE_LIST " + MonthId + ", " + Fyear + ", " + Assesseeid + ", " + PremiseId);
-                    lstQuery.Add("GET_COUNT_Fetch_Invoice_ALL", "EXEC GST_SP_NEW_GET_INVOICE_LIST' " + MonthId + ", " + Fyear + ", " + Assesseeid + ", " + PremiseId);
+                    lstQuery.Add("GET_COUNT_Fetch_Invoice_ALL", "EXEC GST_SP_NEW_GET_INVOICE_LIST " + MonthId + ", " + Fyear + ", " + Assesseeid + ", " + PremiseId);
                     if (ApplicationRegistration_DALC.ApplicationDatatype == DatabaseType.Oracle11g)
                     {
                         // IS_ACTIVE=3 limits the count to rows with that status. The extra Oracle
