@@ -409,10 +409,10 @@ namespace GSTDALC
             {
                 if (MonthTo < (byte)Months.June)
                 {
-                    // When MonthTo is before June, this loop runs up to the SIX bound rather than
+                    // When MonthTo is before June, this loop runs up to December rather than
                     // to MonthTo. The later-month slots are then filled through that bound,
                     // whatever MonthTo is.
-                    for (int i = MonthFrom; i <= (byte)Symbol.SIX; i += (byte)Symbol.ONE)
+                    for (int i = MonthFrom; i <= (int)Month.Dec + (byte)Symbol.ONE; i += (byte)Symbol.ONE)
                     {
                         // Subtracting ONE shifts the loop counter onto the Month enum values. Each
                         // matching case stores the counter itself, not the enum value, in its
@@ -495,12 +495,12 @@ namespace GSTDALC
                 }
                 if (MonthTo < (byte)Months.June)
                 {
-                    // This second pass starts at SEVEN and uses an offset of SIX, unlike the ONE
-                    // used above, so a counter lands on the Jan, Feb and Mar cases under a
-                    // different mapping. It runs only when SEVEN is not greater than MonthTo.
-                    for (int i = (byte)Symbol.SEVEN; i <= MonthTo; i += (byte)Symbol.ONE)
+                    // This second pass starts at ONE and uses the same offset of ONE as above,
+                    // so a counter lands on the Jan, Feb and Mar cases under the same mapping.
+                    // It runs from January through MonthTo.
+                    for (int i = (byte)Symbol.ONE; i <= MonthTo; i += (byte)Symbol.ONE)
                     {
-                        switch (i - (byte)Symbol.SIX)
+                        switch (i - (byte)Symbol.ONE)
                         {
                             case (int)Month.Jan:
                                 FirstMonth = i;
