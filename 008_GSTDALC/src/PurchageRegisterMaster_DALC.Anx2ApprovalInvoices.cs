@@ -144,7 +144,7 @@ namespace GSTDALC
                   // outside 7 to 12.
                   if((Fyear == 2017 || Monthid < 7 || Monthid > 12))
                     {
-                        lstQuery.Add("Query4", "SELECT IFNULL(COUNT(SupplierInvoiceNumber),0) AS SuppornottoGST from t_filinvoicemaster where FromELDABEX = '" + AsseseeId + "' and Premiseid='" + Premiseid + "' AND  IsGSTR2ASupplierNT=0 AND JsonHash ==CalulatedHash AND Fyear =" + Fyear + ";");
+                        lstQuery.Add("Query4", "SELECT IFNULL(COUNT(SupplierInvoiceNumber),0) AS SuppornottoGST from t_filinvoicemaster where FromELDABEX = '" + AsseseeId + "' and Premiseid='" + Premiseid + "' AND  IsGSTR2ASupplierNT=0 AND JsonHash = CalulatedHash AND Fyear =" + Fyear + ";");
                     }
                 }
                  
