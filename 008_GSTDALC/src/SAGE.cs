@@ -30,12 +30,13 @@ namespace GSTDALC
 
 
         /// <summary>
-        /// Fills the static connection fields as a side effect, so a lookup that finds no matching
-        /// AssesseeID reuses whatever the previous call left there.
+        /// Fills the static connection fields as a side effect; they are cleared first, so a lookup
+        /// that finds no matching AssesseeID yields a connection string with empty values.
         /// </summary>
         private static string getConnectionString(long AssesseeID)
         {
             XmlDocument xmlDoc = new XmlDocument();
+            DatabaseServer = DatabaseName = DatabaseUserID = DatabasePassword = "";
             xmlDoc.Load(AppDomain.CurrentDomain.BaseDirectory + "AssesseeState.xml");
 
             // With a single entry, that entry is used whatever its AssesseeID; the ID is only
@@ -123,8 +124,8 @@ namespace GSTDALC
                 Console.WriteLine(objDS.Tables["group"].Rows.Count + " Rows from --> group ");
 
                 // Periods are compared as MONTH*100+YEAR, e.g. April 2023 gives 402023, against
-                // the last six characters of the yyyymmdd text.
-                str = "SELECT * FROM mst_ledger WHERE MONTH(date_from)*100+YEAR(date_from)>=Right( CONVERT(varchar, @PeriodFrom, 112),6) AND  MONTH(date_to)*100+YEAR(date_to)<=Right( CONVERT(varchar, @PeriodTo, 112),6) AND Gst_reg_number =@ELDABEX";
+                // the same value computed from the dd/mm/yyyy period text.
+                str = "SELECT * FROM mst_ledger WHERE MONTH(date_from)*100+YEAR(date_from)>=MONTH(Convert(datetime,@PeriodFrom,103))*100+YEAR(Convert(datetime,@PeriodFrom,103)) AND  MONTH(date_to)*100+YEAR(date_to)<=MONTH(Convert(datetime,@PeriodTo,103))*100+YEAR(Convert(datetime,@PeriodTo,103)) AND Gst_reg_number =@ELDABEX";
 
                 cmdsd = new SqlDataAdapter(str, objcon);
                 AddParameter(cmdsd, "@PeriodFrom", PeriodFrom);
@@ -136,7 +137,7 @@ namespace GSTDALC
 
                 // Dates are parsed with style 103, so PeriodFrom and PeriodTo must be dd/mm/yyyy
                 // strings.
-                object strinvoice = ("SELECT * FROM  tbl_voucher WHERE br_num =@ELDABEX AND Voucher_date >=Convert(datetime,@PeriodFrom,103) AND Voucher_date<=Convert(datetime,@PeriodTo,103)  AND (vouchertypename IN (select vouchertypename from  cfg_vouchertype WHERE (IFNULL(Accounting_type,0)='1' OR IFNULL(Inventory_type,0)='1')))  AND ((Gst_supply_type_hsncode NOT IN ('NA')) AND (Gst_supply_type_hsncode IS NOT NULL) OR (is_cancel_voucher= '0') OR (remarks <> 'Cancelled')) ");
+                object strinvoice = ("SELECT * FROM  tbl_voucher WHERE br_num =@ELDABEX AND Voucher_date >=Convert(datetime,@PeriodFrom,103) AND Voucher_date<=Convert(datetime,@PeriodTo,103)  AND (vouchertypename IN (select vouchertypename from  cfg_vouchertype WHERE (ISNULL(Accounting_type,0)='1' OR ISNULL(Inventory_type,0)='1')))  AND ((Gst_supply_type_hsncode NOT IN ('NA')) AND (Gst_supply_type_hsncode IS NOT NULL) AND ((is_cancel_voucher= '0') OR (remarks <> 'Cancelled'))) ");
                 cmdsd = new SqlDataAdapter(Convert.ToString(strinvoice), objcon);
                 AddParameter(cmdsd, "@PeriodFrom", Convert.ToString(PeriodFrom));
                 AddParameter(cmdsd, "@PeriodTo", Convert.ToString(PeriodTo));
@@ -148,7 +149,7 @@ namespace GSTDALC
 
                 // Allocations also qualify by GST nature or Update_inventory, a wider voucher set
                 // than the voucher table above.
-                object strallocation = "SELECT * FROM  trn_voucher_inventory_allocations WHERE voucher_guid in ( SELECT voucher_guid FROM  tbl_voucher WHERE br_num =@ELDABEX AND Voucher_date >=Convert(datetime,@PeriodFrom,103) AND Voucher_date<=Convert(datetime,@PeriodTo,103)  AND (vouchertypename IN (select vouchertypename from  cfg_vouchertype WHERE (IFNULL(Accounting_type,0)=1 OR IFNULL(Inventory_type,0)=1))  or  Gst_nature_transaction in (select Gst_nature_transaction from  cfg_vouchertype WHERE (IFNULL(Accounting_type,0)=1 OR IFNULL(Inventory_type,0)=1)) or Update_inventory=1) AND IFNULL(gst_supply_type_HSNCode,'NA') !='NA' )";
+                object strallocation = "SELECT * FROM  trn_voucher_inventory_allocations WHERE voucher_guid in ( SELECT voucher_guid FROM  tbl_voucher WHERE br_num =@ELDABEX AND Voucher_date >=Convert(datetime,@PeriodFrom,103) AND Voucher_date<=Convert(datetime,@PeriodTo,103)  AND (vouchertypename IN (select vouchertypename from  cfg_vouchertype WHERE (ISNULL(Accounting_type,0)=1 OR ISNULL(Inventory_type,0)=1))  or  Gst_nature_transaction in (select Gst_nature_transaction from  cfg_vouchertype WHERE (ISNULL(Accounting_type,0)=1 OR ISNULL(Inventory_type,0)=1)) or Update_inventory=1) AND ISNULL(gst_supply_type_HSNCode,'NA') !='NA' )";
                 cmdsd = new SqlDataAdapter(Convert.ToString(strallocation), objcon);
                 AddParameter(cmdsd, "@PeriodFrom", Convert.ToString(PeriodFrom));
                 AddParameter(cmdsd, "@PeriodTo", Convert.ToString(PeriodTo));
@@ -160,7 +161,7 @@ namespace GSTDALC
 
                 // Filled into the same "hsn" table as the allocations, so its rows are appended to
                 // them and the count logged next is the combined total.
-                object strhsn = "SELECT * FROM  trn_voucher_hsnsac WHERE voucher_guid in ( SELECT voucher_guid FROM  tbl_voucher WHERE br_num =@ELDABEX AND Voucher_date >=Convert(datetime,@PeriodFrom,103) AND Voucher_date<=Convert(datetime,@PeriodTo,103)  AND (vouchertypename IN (select vouchertypename from  cfg_vouchertype WHERE (IFNULL(Accounting_type,0)=1 OR IFNULL(Inventory_type,0)=1))) AND ((Gst_supply_type_hsncode NOT IN ('NA')) AND (Gst_supply_type_hsncode IS NOT NULL) OR (is_cancel_voucher= '0') OR (remarks <> 'Cancelled')))";
+                object strhsn = "SELECT * FROM  trn_voucher_hsnsac WHERE voucher_guid in ( SELECT voucher_guid FROM  tbl_voucher WHERE br_num =@ELDABEX AND Voucher_date >=Convert(datetime,@PeriodFrom,103) AND Voucher_date<=Convert(datetime,@PeriodTo,103)  AND (vouchertypename IN (select vouchertypename from  cfg_vouchertype WHERE (ISNULL(Accounting_type,0)=1 OR ISNULL(Inventory_type,0)=1))) AND ((Gst_supply_type_hsncode NOT IN ('NA')) AND (Gst_supply_type_hsncode IS NOT NULL) AND ((is_cancel_voucher= '0') OR (remarks <> 'Cancelled'))))";
                 cmdsd = new SqlDataAdapter(Convert.ToString(strhsn), objcon);
                 AddParameter(cmdsd, "@PeriodFrom", Convert.ToString(PeriodFrom));
                 AddParameter(cmdsd, "@PeriodTo", Convert.ToString(PeriodTo));
@@ -170,7 +171,7 @@ namespace GSTDALC
 
                 // Only HSN masters effective on or before the period start, ordered by start date
                 // so later rates come last.
-                str6 = "select * from mst_hsn where Gst_applicable_from <= @PeriodFrom AND ((Gst_Taxability='Taxable' and (IGST_Rate>0 or SGST_rate >0 or CGST_Rate>0)) or Gst_Taxability='Nil Rated' or Gst_Taxability='Exempted') Order by Gst_applicable_from";
+                str6 = "select * from mst_hsn where Gst_applicable_from <= Convert(datetime,@PeriodFrom,103) AND ((Gst_Taxability='Taxable' and (IGST_Rate>0 or SGST_rate >0 or CGST_Rate>0)) or Gst_Taxability='Nil Rated' or Gst_Taxability='Exempted') Order by Gst_applicable_from";
                 cmdsd = new SqlDataAdapter(str6, objcon);
                 AddParameter(cmdsd, "@PeriodFrom", PeriodFrom);
                 int ctr8 = cmdsd.Fill(objDS, "hsnmaster");
