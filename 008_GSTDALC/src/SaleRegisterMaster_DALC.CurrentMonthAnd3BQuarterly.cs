@@ -117,7 +117,7 @@ namespace GSTDALC
                     {
                         cpu["A2"] = "SELECT SALE_INVOICE B "
                                    + "WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + "  AND E_FLAG IN (0) "
-                                   + sWhereBuyer6 + "  AND nvl(BUYER_TURNOVER_FLAG,\'Y\')<>\'Q\' ORDER BY BUYER_REGID,INVOICE_DATE "
+                                   + sWhereBuyer6 + "  AND nvl(BUYER_TURNOVER_FLAG,\'Y\')<>\'Q\' "
                                    + "UNION ALL "
                                    + "SELECT SALE_INVOICE B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " AND E_FLAG not IN (0) "
                                    + sWhereBuyer6 + "  AND nvl(BUYER_TURNOVER_FLAG,\'Y\')<>\'Q\' ORDER BY BUYER_REGID,INVOICE_DATE ";
