@@ -52,14 +52,14 @@ namespace GSTDALC
                                 this.mySelectQuery["GSTR1HSNSummeryQrtlyB2B"] = "SELECT REPLACE(HSNCode,' ',''),DescriptionOfGoods,'' AS UnitOfMeasurement,SUM(TotalQty) AS TotalQty,'' AS ExchangeRate," +
                                         " SUM(BillTaxableValue) AS TotalValue,(AVG(TaxRate)*100) AS InGSTRate, ROUND((SUM(IntraStateTaxAmount)+SUM(InterStateTaxAmount)),2) AS InGST, ROUND((SUM(CessAmount)+SUM(AddlCessAmount)),2) AS InCESS  FROM  network_r1summary WHERE AssesseeId=" + AssesseeId + "" +
                                         " AND PremiseId=" + PremiseId + " AND FYear=" + Fyear + " AND MonthId=" + MonthId + " AND ReportingFor=0 AND ReturnCounter=0  AND ReturnType=1 AND IsActive=1 GROUP BY HSNCode,DescriptionOfGoods" +
-                                        " UNION ALL SELECT REPLACE(HSNCode,' ',''),DescriptionOfGoods as UnitOfMeasurement,''TotalQty,TotalValue,TotalTaxableValue,GSTRate,TotalIGST,TotalCGST,TotalUTGST" +
-                                        " ,TotalCess,TotalTax FROM network_hsn_summery WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + "  AND FYear=" + Fyear + " AND MonthId=" + MonthId + "  AND ReturnType=2 AND IsActive=1";
+                                        " UNION ALL SELECT REPLACE(HSNCode,' ',''),DescriptionOfGoods,'' AS UnitOfMeasurement,''TotalQty,'' AS ExchangeRate,TotalTaxableValue,GSTRate" +
+                                        " ,ROUND((TotalIGST+TotalCGST+TotalUTGST),2),TotalCess FROM network_hsn_summery WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + "  AND FYear=" + Fyear + " AND MonthId=" + MonthId + "  AND ReturnType=2 AND IsActive=1";
                                 // The LEFT JOIN keeps summary rows that have no matching unit
                                 // code, with a null unit. The Oracle branch uses an inner join and
                                 // drops those rows.
                                 this.mySelectQuery["GstHsnUom"] = "SELECT ExchangeRate,Uqc.UnitOfMeasurement FROM network_hsn_summery hsn" +
                                 " LEFT JOIN network_unitquantitycode uqc ON hsn.UOM=uqc.UnitOfMeasurement" +
-                                " WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + " AND FYear=" + Fyear + " AND MonthId=" + MonthId + " AND ReturnType=1 AND IsActive=1 UNION ALL " +
+                                " WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + " AND FYear=" + Fyear + " AND MonthId=" + MonthId + " AND ReturnType=2 AND IsActive=1 UNION ALL " +
                                 " SELECT IsExchangeRate AS ExchangeRate,rp1.UnitOfMeasurement FROM network_r1summary rp1" +
                                 " WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + " AND FYear=" + Fyear + " AND MonthId=" + MonthId + " AND ReportingFor=0 AND ReturnCounter=0 AND ReturnType=1 AND IsActive=1" +
                                 " GROUP BY rp1.UnitOfMeasurement";
@@ -97,13 +97,13 @@ namespace GSTDALC
                         this.mySelectQuery["GSTR1HSNSummeryQrtlyB2B"] = "SELECT REPLACE(HSNCode,' ',''),DescriptionOfGoods,'' AS UnitOfMeasurement,SUM(TotalQty) AS TotalQty,'' AS ExchangeRate," +
                                   " SUM(BillTaxableValue) AS TotalValue,(AVG(TaxRate)*100) AS InGSTRate, ROUND((SUM(IntraStateTaxAmount)+SUM(InterStateTaxAmount)),2) AS InGST, ROUND((SUM(CessAmount)+SUM(AddlCessAmount)),2) AS InCESS  FROM  network_r1summary WHERE AssesseeId=" + AssesseeId + "" +
                                   " AND PremiseId=" + PremiseId + " AND FYear=" + Fyear + " AND MonthId=" + MonthId + " AND ReportingFor=0 AND ReturnCounter=0  AND ReturnType=1 AND IsActive=1 GROUP BY HSNCode,DescriptionOfGoods" +
-                                  " UNION ALL SELECT REPLACE(HSNCode,' ',''),DescriptionOfGoods as UnitOfMeasurement,''TotalQty,TotalValue,TotalTaxableValue,GSTRate,TotalIGST,TotalCGST,TotalUTGST" +
-                                  " ,TotalCess,TotalTax FROM network_hsn_summery WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + "  AND FYear=" + Fyear + " AND MonthId=" + MonthId + "  AND ReturnType=2 AND IsActive=1";
+                                  " UNION ALL SELECT REPLACE(HSNCode,' ',''),DescriptionOfGoods,'' AS UnitOfMeasurement,''TotalQty,'' AS ExchangeRate,TotalTaxableValue,GSTRate" +
+                                  " ,ROUND((TotalIGST+TotalCGST+TotalUTGST),2),TotalCess FROM network_hsn_summery WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + "  AND FYear=" + Fyear + " AND MonthId=" + MonthId + "  AND ReturnType=2 AND IsActive=1";
 
                         this.mySelectQuery["GstHsnUom"] = "SELECT ExchangeRate,Uqc.UnitOfMeasurement FROM network_hsn_summery hsn" +
                            " INNER JOIN network_unitquantitycode uqc ON hsn.UOM=uqc.UnitOfMeasurement" +
-                           " WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + " AND FYear=" + Fyear + " AND MonthId=" + MonthId + " AND ReturnType=1 AND IsActive=1 UNION ALL " +
-                           " SELECT IsExchangeRate AS ExchangeRate,rp1.UnitOfMeasurement FROM network_r1summary rp1" +
+                           " WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + " AND FYear=" + Fyear + " AND MonthId=" + MonthId + " AND ReturnType=2 AND IsActive=1 UNION ALL " +
+                           " SELECT MAX(IsExchangeRate) AS ExchangeRate,rp1.UnitOfMeasurement FROM network_r1summary rp1" +
                            " WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + " AND FYear=" + Fyear + " AND MonthId=" + MonthId + " AND ReportingFor=0 AND ReturnCounter=0 AND ReturnType=1 AND IsActive=1" +
                            " GROUP BY rp1.UnitOfMeasurement";
                         this.mySelectQuery["GetTotalInvoice"] = "SELECT COUNT(InvoiceId) AS TotalInvoice FROM network_r1hsn hsn WHERE AssesseeId=" + AssesseeId + " AND PremiseId=" + PremiseId + "" +
