@@ -260,13 +260,13 @@ namespace GSTDALC
                 }
                 else
                 {
-                    // This branch builds its month argument differently from the annual-turnover
-                    // branch above, so the text sent for month 0 differs between the two.
+                    // This branch calls the procedures that are not annual-turnover, with month
+                    // arguments built much like those in the branch above.
                     ht["Table"] = "exec sale_hsn_summary @p_Gstr_AssesseeId=" + AsseseeId +
                                   ", @p_Gstr_premisId=" + Premiseid +
                                   ", @p_Gstr_FYear=" + Fyear +
                                   ", @p_Gstr_Month='" +
-                                  (Monthid != 0 ? " and month_id = " + Monthid : ", @p_Gstr_Month='");
+                                  (Monthid == 0 ? "'" : " and month_id = " + Monthid + "'");
 
                     ht["HsnB2B"] = "exec sale_hsn_summary_assb @p_Gstr_AssesseeId=" + AsseseeId +
                                    ", @p_Gstr_premisId=" + Premiseid +
