@@ -318,7 +318,7 @@ namespace GSTDALC
 
                     if (ApplicationRegistration_DALC.ApplicationMode == ERPTaxationMode.DOMESTIC)
                     {
-                        m_dictCommandColl.Add(DatabaseTags.Tag_Command, "EXEC SP_SaleRegister_DALC_IfInvoiceExist_StockReport '" + safeInvoiceNo + "' ,'" + Id + "','" + AssesseeId + "','" + PremiseId + "',''" + Fyear + " ");
+                        m_dictCommandColl.Add(DatabaseTags.Tag_Command, "EXEC SP_SaleRegister_DALC_IfInvoiceExist_StockReport '" + safeInvoiceNo + "' ,'" + Id + "','" + AssesseeId + "','" + PremiseId + "','" + Fyear + "' ");
                     }
                     else
                     {
