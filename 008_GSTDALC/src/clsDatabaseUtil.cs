@@ -653,8 +653,8 @@ namespace GSTDALC
                                     SkipProperty = true;
                                 else if (j == 0)
                                 {
-                                    StringBuilder m = m_Query.Append(string.Concat(objEntity.getPropertyName(), "]"));
-                                    StringBuilder mq = m_QueryValue.Append(string.Concat("@", objEntity.getPropertyName(), "]"));
+                                    StringBuilder m = m_Query.Append(string.Concat(",", objEntity.getPropertyName()));
+                                    StringBuilder mq = m_QueryValue.Append(string.Concat(",@", objEntity.getPropertyName()));
                                     j = j + 1;
                                 }
                                 else
@@ -697,6 +697,7 @@ namespace GSTDALC
                             m_QueryValue.ToString(),
                             ")");
 
+                    ReturnValue = true;
                     m_Query = null;
                     m_QueryValue = null;
                 }
@@ -724,6 +725,7 @@ namespace GSTDALC
 
                         cmd.CommandType = CommandType.Text;
                         cmd.CommandText = m_Query.ToString();
+                        ReturnValue = true;
                         m_Query = null;
                     }
                     catch (Exception ex)
@@ -746,6 +748,7 @@ namespace GSTDALC
 
                         cmd.CommandType = CommandType.Text;
                         cmd.CommandText = m_Query.ToString();
+                        ReturnValue = true;
                         m_Query = null;
                         m_QueryValue = null;
                     }
@@ -828,6 +831,7 @@ namespace GSTDALC
 
                         cmd.CommandType = CommandType.Text;
                         cmd.CommandText = m_Query_.ToString();
+                        ReturnValue = true;
                         m_Query = null;
                     }
                     catch (Exception ex)
@@ -893,6 +897,7 @@ namespace GSTDALC
 
                         cmd.CommandType = CommandType.Text;
                         cmd.CommandText = m_Query.ToString();
+                        ReturnValue = true;
                         m_Query = null;
                     }
                     catch (Exception ex)
@@ -926,6 +931,7 @@ namespace GSTDALC
 
                 cmd.CommandType = CommandType.Text;
                 cmd.CommandText = m_Query.ToString();
+                ReturnValue = true;
                 m_Query = null;
             }
             catch (Exception ex)
@@ -1074,6 +1080,7 @@ namespace GSTDALC
 
                 cmd.CommandType = CommandType.Text;
                 cmd.CommandText = m_Query_.ToString();
+                ReturnValue = true;
                 m_Query = null;
             }
             catch (Exception ex)
