@@ -86,9 +86,11 @@
 
                 else if (AppDatabasetype == DatabaseType.MsSql)
                 {
-                    // The SQL Server branch passes an empty parameter list. AssesseeId and
-                    // PremiseId are not sent on this path.
+                    // The SQL Server branch sends the same assessee and premise ids as the
+                    // MySQL branch.
                     List<SqlParameter> param = new List<SqlParameter>();
+                    param.Add(new SqlParameter(LoadAndCheckRegistrationEntity.CASSESSEEID, AssesseeId));
+                    param.Add(new SqlParameter(LoadAndCheckRegistrationEntity.CPREMISEID, PremiseId));
 
                     // Whatever SqlProcedureRunner returns, including null, replaces the empty
                     // DataSet made above.
