@@ -9,6 +9,18 @@ namespace EWayBill
 {
     public class cls_EwayBillJson
     {
+        private static string JsonEsc(object value)
+        {
+            StringBuilder sb = new StringBuilder();
+            foreach (char c in value.ToString())
+            {
+                if (c == '"' || c == '\\') sb.Append('\\').Append(c);
+                else if (c < ' ') sb.Append("\\u").Append(((int)c).ToString("x4"));
+                else sb.Append(c);
+            }
+            return sb.ToString();
+        }
+
         public StringBuilder GenJson_Transporter(string ctin, DataSet ds_trans)
         {
             StringBuilder sb_data = new StringBuilder();
@@ -36,7 +48,7 @@ namespace EWayBill
                         sb_data.Append("                               \"transName\": \""
                             + dr["TransporterName"].ToString() + "\"," + Environment.NewLine);
                     }
-                    if (dr["MobileNo"] != null)
+                    if (dr["MobileNo"] != null && dr["MobileNo"] != DBNull.Value)
                     {
                         sb_data.Append("                               \"transMob\": "
                             + dr["MobileNo"].ToString() + "," + Environment.NewLine);
@@ -49,19 +61,19 @@ namespace EWayBill
                     if (dr["Address1"] != null)
                     {
                         sb_data.Append("                               \"transBusAddr1\": \""
-                            + dr["Address1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["Address1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["Address2"] != null)
                     {
                         sb_data.Append("                               \"transBusAddr2\": \""
-                            + dr["Address2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["Address2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["Place"] != null)
                     {
                         sb_data.Append("                               \"transBusPlace\": \""
                             + dr["Place"].ToString() + "\"," + Environment.NewLine);
                     }
-                    if (dr["PinCode"] != null)
+                    if (dr["PinCode"] != null && dr["PinCode"] != DBNull.Value)
                     {
                         sb_data.Append("                               \"transBusPincode\": "
                             + dr["PinCode"].ToString() + "," + Environment.NewLine);
@@ -145,17 +157,17 @@ namespace EWayBill
                     if (dr["fromTrdName"] != null)
                     {
                         sb_data.Append("                               \"fromTrdName\": \""
-                            + dr["fromTrdName"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromTrdName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromAddr1"] != null)
                     {
                         sb_data.Append("                               \"fromAddr1\": \""
-                            + dr["fromAddr1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromAddr1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromAddr2"] != null)
                     {
                         sb_data.Append("                               \"fromAddr2\": \""
-                            + dr["fromAddr2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromAddr2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromPlace"] != null)
                     {
@@ -185,17 +197,17 @@ namespace EWayBill
                     if (dr["toTrdName"] != null)
                     {
                         sb_data.Append("                               \"toTrdName\": \""
-                            + dr["toTrdName"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toTrdName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toAddr1"] != null)
                     {
                         sb_data.Append("                               \"toAddr1\": \""
-                            + dr["toAddr1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toAddr1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toAddr2"] != null)
                     {
                         sb_data.Append("                               \"toAddr2\": \""
-                            + dr["toAddr2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toAddr2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toPlace"] != null)
                     {
@@ -257,7 +269,7 @@ namespace EWayBill
                         sb_data.Append("                               \"transMode\": "
                             + dr["transMode"].ToString() + "," + Environment.NewLine);
                     }
-                    if (dr["transDistance"] != null)
+                    if (dr["transDistance"] != null && dr["transDistance"] != DBNull.Value)
                     {
                         sb_data.Append("                               \"transDistance\": "
                             + Convert.ToDouble(dr["transDistance"]).ToString("#0") + "," + Environment.NewLine);
@@ -463,17 +475,17 @@ namespace EWayBill
                     if (dr["fromTrdName"] != null)
                     {
                         sb_data.Append("  \"fromTrdName\": \""
-                            + dr["fromTrdName"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromTrdName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromAddr1"] != null)
                     {
                         sb_data.Append("  \"fromAddr1\": \""
-                            + dr["fromAddr1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromAddr1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromAddr2"] != null)
                     {
                         sb_data.Append("  \"fromAddr2\": \""
-                            + dr["fromAddr2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromAddr2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromPlace"] != null)
                     {
@@ -498,17 +510,17 @@ namespace EWayBill
                     if (dr["toTrdName"] != null)
                     {
                         sb_data.Append("  \"toTrdName\": \""
-                            + dr["toTrdName"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toTrdName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toAddr1"] != null)
                     {
                         sb_data.Append("  \"toAddr1\": \""
-                            + dr["toAddr1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toAddr1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toAddr2"] != null)
                     {
                         sb_data.Append("  \"toAddr2\": \""
-                            + dr["toAddr2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toAddr2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toPlace"] != null)
                     {
@@ -555,7 +567,7 @@ namespace EWayBill
                         sb_data.Append("  \"transMode\": "
                             + dr["transMode"].ToString() + "," + Environment.NewLine);
                     }
-                    if (dr["transDistance"] != null)
+                    if (dr["transDistance"] != null && dr["transDistance"] != DBNull.Value)
                     {
                         sb_data.Append("  \"transDistance\": "
                             + Convert.ToDouble(dr["transDistance"]).ToString("#0") + "," + Environment.NewLine);
@@ -705,7 +717,7 @@ namespace EWayBill
                     if (dr.cancelRmrk != null)
                     {
                         sb_ewaydetails.Append("                               \"cancelRmrk\": \""
-                            + dr.cancelRmrk.ToString() + "\"" + Environment.NewLine);
+                            + JsonEsc(dr.cancelRmrk) + "\"" + Environment.NewLine);
                     }
                     sb_ewaydetails.Append("                            }" + Environment.NewLine);
                     sb_data[i] = sb_ewaydetails.ToString();
@@ -775,7 +787,7 @@ namespace EWayBill
                     if (dr.ReasonRem != null)
                     {
                         sb_ewaydetails.Append("                               \"remark\": \""
-                            + dr.ReasonRem.ToString() + "\"" + Environment.NewLine);
+                            + JsonEsc(dr.ReasonRem) + "\"" + Environment.NewLine);
                     }
                     if (i < (EwayVehicleNoList.Count - 1))
                     {
@@ -835,17 +847,17 @@ namespace EWayBill
                     if (dr["fromTrdName"] != null)
                     {
                         sb_data.Append("  \"fromTrdName\":\""
-                            + dr["fromTrdName"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromTrdName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromAddr1"] != null)
                     {
                         sb_data.Append("  \"fromAddr1\":\""
-                            + dr["fromAddr1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromAddr1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromAddr2"] != null)
                     {
                         sb_data.Append("  \"fromAddr2\":\""
-                            + dr["fromAddr2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromAddr2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromPlace"] != null)
                     {
@@ -875,17 +887,17 @@ namespace EWayBill
                     if (dr["toTrdName"] != null)
                     {
                         sb_data.Append("  \"toTrdName\":\""
-                            + dr["toTrdName"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toTrdName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toAddr1"] != null)
                     {
                         sb_data.Append("  \"toAddr1\":\""
-                            + dr["toAddr1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toAddr1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toAddr2"] != null)
                     {
                         sb_data.Append("  \"toAddr2\":\""
-                            + dr["toAddr2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toAddr2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toPlace"] != null)
                     {
@@ -937,7 +949,7 @@ namespace EWayBill
                         sb_data.Append("  \"transMode\":\""
                             + dr["transMode"].ToString() + "\"," + Environment.NewLine);
                     }
-                    if (dr["transDistance"] != null)
+                    if (dr["transDistance"] != null && dr["transDistance"] != DBNull.Value)
                     {
                         sb_data.Append("  \"transDistance\":\""
                             + Convert.ToDouble(dr["transDistance"]).ToString("#0") + "\"," + Environment.NewLine);
@@ -975,7 +987,7 @@ namespace EWayBill
                     if (dr["subSupplyType"] != null)
                     {
                         sb_data.Append("  \"subSupplyDesc\":\""
-                            + (dr["Remarks"].ToString()) + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["Remarks"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["totInvValue"] != null)
                     {
@@ -1115,17 +1127,17 @@ namespace EWayBill
                     if (dr["fromTrdName"] != null)
                     {
                         sb_data.Append("  \"fromTrdName\":\""
-                            + dr["fromTrdName"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromTrdName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromAddr1"] != null)
                     {
                         sb_data.Append("  \"fromAddr1\":\""
-                            + dr["fromAddr1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromAddr1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromAddr2"] != null)
                     {
                         sb_data.Append("  \"fromAddr2\":\""
-                            + dr["fromAddr2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["fromAddr2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["fromPlace"] != null)
                     {
@@ -1155,17 +1167,17 @@ namespace EWayBill
                     if (dr["toTrdName"] != null)
                     {
                         sb_data.Append("  \"toTrdName\":\""
-                            + dr["toTrdName"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toTrdName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toAddr1"] != null)
                     {
                         sb_data.Append("  \"toAddr1\":\""
-                            + dr["toAddr1"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toAddr1"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toAddr2"] != null)
                     {
                         sb_data.Append("  \"toAddr2\":\""
-                            + dr["toAddr2"].ToString() + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["toAddr2"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["toPlace"] != null)
                     {
@@ -1221,7 +1233,7 @@ namespace EWayBill
                         sb_data.Append("  \"transMode\":\""
                             + dr["transMode"].ToString() + "\"," + Environment.NewLine);
                     }
-                    if (dr["transDistance"] != null)
+                    if (dr["transDistance"] != null && dr["transDistance"] != DBNull.Value)
                     {
                         sb_data.Append("  \"transDistance\":\""
                             + Convert.ToDouble(dr["transDistance"]).ToString("#0") + "\"," + Environment.NewLine);
@@ -1270,7 +1282,7 @@ namespace EWayBill
                     if (dr["Remarks"] != null)
                     {
                         sb_data.Append("  \"subSupplyDesc\":\""
-                            + (dr["Remarks"].ToString()) + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["Remarks"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["DispatchFromGSTIN"] != null)
                     {
@@ -1280,7 +1292,7 @@ namespace EWayBill
                     if (dr["DispatchFromTradeName"] != null)
                     {
                         sb_data.Append("  \"dispatchFromTradeName\":\""
-                            + (dr["DispatchFromTradeName"].ToString()) + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["DispatchFromTradeName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["ShipToGSTIN"] != null)
                     {
@@ -1290,7 +1302,7 @@ namespace EWayBill
                     if (dr["ShipToTradeName"] != null)
                     {
                         sb_data.Append("  \"shipToTradeName\":\""
-                            + (dr["ShipToTradeName"].ToString()) + "\"," + Environment.NewLine);
+                            + JsonEsc(dr["ShipToTradeName"]) + "\"," + Environment.NewLine);
                     }
                     if (dr["TransactionType"] != null)
                     {
