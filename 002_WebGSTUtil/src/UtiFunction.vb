@@ -18,14 +18,18 @@ Public Module UtiFunction
             'Set the initialization vector for the DES algorithm
             DES.IV = ASCIIEncoding.ASCII.GetBytes(sKey)
             'Create the file stream to read the encrypted file back.
-            Dim fsread As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
+            Using fsread As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
             'Create the DES decryptor from the DES instance
             Dim ct As ICryptoTransform
             ct = DES.CreateDecryptor
             'Create the crypto stream set to read and to do a DES decryption transform on incoming bytes.
-            Dim cstream As New CryptoStream(fsread, ct, CryptoStreamMode.Read)
+            Using cstream As New CryptoStream(fsread, ct, CryptoStreamMode.Read)
             'Read the contents of the decrypted file.
-            stroutputDecrypt = New StreamReader(cstream).ReadToEnd()
+            Using sr As New StreamReader(cstream)
+                stroutputDecrypt = sr.ReadToEnd()
+            End Using
+            End Using
+            End Using
 
         Catch X As Exception
         End Try
@@ -55,7 +59,7 @@ Public Module UtiFunction
                 End If
                 Try
                     If (getproxySetting(Application.StartupPath, proxyServer, proxyPort, uname, pwd)) Then
-                        If (ToSafeInt(proxyServer) > 0 And proxyPort > 0) Then
+                        If (Not String.IsNullOrEmpty(TrimAll(proxyServer)) And proxyPort > 0) Then
                             Dim pr As New WebProxy(Convertstringtouri("http://" & TrimAll(proxyServer) & ":" & proxyPort))
                             Dim nc As New NetworkCredential(uname, pwd)
                             pr.Credentials = nc
@@ -102,7 +106,7 @@ Public Module UtiFunction
                 End If
                 Try
                     If (getproxySetting(Application.StartupPath, proxyServer, proxyPort, uname, pwd)) Then
-                        If (ToSafeInt(proxyServer) > 0 And proxyPort > 0) Then
+                        If (Not String.IsNullOrEmpty(TrimAll(proxyServer)) And proxyPort > 0) Then
                             Dim pr As New WebProxy(Convertstringtouri("http://" & TrimAll(proxyServer) & ":" & proxyPort))
                             Dim nc As New NetworkCredential(uname, pwd)
                             pr.Credentials = nc
@@ -186,7 +190,7 @@ Public Module UtiFunction
                         End Try
                     End If
                     Try
-                        If (ToSafeInt(name) > 0 And port > 0) Then
+                        If (Not String.IsNullOrEmpty(TrimAll(name)) And port > 0) Then
                             Dim wc As WebClient = New WebClient()
                             Dim pr As New WebProxy(Convertstringtouri("http://" & name & ":" & port))
                             Dim nc As New NetworkCredential(uname, pwd)
