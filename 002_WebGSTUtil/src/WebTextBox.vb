@@ -509,13 +509,15 @@ Public Class WebTextBox
                 If IsNumeric(e.KeyChar) Then
                     ' Tests the value the text would have with the key inserted at the caret. For
                     ' example, "99" with the caret at the end and key 9 tests Val("999"). Selected
-                    ' text is not removed in this preview.
-                    If Val(Me.Text.Insert(Me.SelectionStart, CStr(e.KeyChar))) > MaxRange Then
+                    ' text is replaced by the key in this preview.
+                    Dim Preview As Double = Val(Me.Text.Remove(Me.SelectionStart, Me.SelectionLength).Insert(Me.SelectionStart, CStr(e.KeyChar)))
+                    If Preview > MaxRange Then
                         e.Handled = ResourceHolder.aom(4308) <> 0
                     End If
                     ' Checked per keystroke on partial text. With Min 100 and an empty box, key 5
-                    ' tests Val("5") = 5.
-                    If Val(Me.Text.Insert(Me.SelectionStart, CStr(e.KeyChar))) < MinRange Then
+                    ' tests Val("5") = 5, which is allowed since more digits can still raise it;
+                    ' only a negative partial value below Min is refused.
+                    If Preview < MinRange AndAlso Preview < 0 Then
                         e.Handled = ResourceHolder.aom(4312) <> 0
                     End If
                 End If
@@ -538,8 +540,8 @@ Public Class WebTextBox
                     SplitText = Split(Me.Text, EmbeddedPayload.apq(2708), ResourceHolder.aom(4360), CType(ResourceHolder.aom(4364), CompareMethod))
                     If Len(SplitText(ResourceHolder.aom(4376))) >= DecPlace Then
                         ' With "12.34" and DecPlace 2, Len - DecPlace is 3, so this test is true
-                        ' only for a caret inside the last two characters.
-                        If Me.SelectionStart > Len(Me.Text) - DecPlace Then
+                        ' for any caret after the separator.
+                        If Me.SelectionStart >= Len(Me.Text) - DecPlace Then
                             e.Handled = ResourceHolder.aom(4380) <> 0
                         End If
                     End If
@@ -704,8 +706,8 @@ Public Class WebTextBox
         Dim XYZ As Integer
         Dim Found As Boolean = ResourceHolder.aom(4692) <> 0
         If ListView IsNot Nothing Then
-            ' Reference is checked against the column count, but every item still needs a subitem
-            ' at that index. Otherwise SubItems throws ArgumentOutOfRangeException.
+            ' Reference is checked against the column count, and items without a subitem at that
+            ' index are skipped.
             If ListView.Columns.Count - ResourceHolder.aom(4696) >= Reference Then
                 DeselectAllItems()
                 SearchListView = ResourceHolder.aom(4700) <> 0
@@ -714,13 +716,13 @@ Public Class WebTextBox
                         ' Left of the item text to Len(Mytext) gives a prefix match. The Found
                         ' flag keeps only the first match selected while the loop continues
                         ' through all items.
-                        If UCase(Strings.Left(ListView.Items(XYZ).SubItems(Reference).Text, Len(Mytext))) = UCase(Mytext) AndAlso Not Found Then
+                        If ListView.Items(XYZ).SubItems.Count > Reference AndAlso UCase(Strings.Left(ListView.Items(XYZ).SubItems(Reference).Text, Len(Mytext))) = UCase(Mytext) AndAlso Not Found Then
                             SearchListView = ResourceHolder.aom(4716) <> 0
                             ListView.Items(XYZ).Selected = ResourceHolder.aom(4720) <> 0
                             ListView.Items(XYZ).EnsureVisible()
                             Found = ResourceHolder.aom(4724) <> 0
                         End If
-                    ElseIf UCase(ListView.Items(XYZ).SubItems(Reference).Text).Contains(UCase(Mytext)) AndAlso Not Found Then
+                    ElseIf ListView.Items(XYZ).SubItems.Count > Reference AndAlso UCase(ListView.Items(XYZ).SubItems(Reference).Text).Contains(UCase(Mytext)) AndAlso Not Found Then
                         SearchListView = ResourceHolder.aom(4728) <> 0
                         ListView.Items(XYZ).Selected = ResourceHolder.aom(4732) <> 0
                         ListView.Items(XYZ).EnsureVisible()
