@@ -2,19 +2,20 @@ Imports System.Runtime.InteropServices
 
 Public Class clsUtil
     <DllImport("kernel32", EntryPoint:="LoadLibrary")> _
-    Private Shared Function LoadLibrary(ByVal lpLibFileName As String) As Integer
+    Private Shared Function LoadLibrary(ByVal lpLibFileName As String) As IntPtr
     End Function
 
     <DllImport("kernel32", EntryPoint:="FreeLibrary")> _
-    Private Shared Function FreeLibrary(ByVal hLibModule As Integer) As Boolean
+    Private Shared Function FreeLibrary(ByVal hLibModule As IntPtr) As Boolean
     End Function
 
-    Private Shared m_Handle As Integer
+    Private Shared m_Handle As IntPtr
+    Private Shared m_VBHandle As IntPtr
     Private Shared m_flag As Boolean
 
     ''' <summary>
-    ''' Both load routines store their handle in the same shared field, so the later load replaces
-    ''' the handle that FreeHDisk releases.
+    ''' Each load routine stores its handle in its own shared field, and FreeHDisk releases
+    ''' both handles.
     ''' </summary>
     Public Shared Sub LoadHDisk()
         Const m_DLL As String = "DllHardDiskNumber.dll"
@@ -27,7 +28,7 @@ Public Class clsUtil
 
     Public Shared Sub LoadVBHDisk()
         Const m_DLL As String = "VBHD.dll"
-        m_Handle = LoadLibrary(m_DLL)
+        m_VBHandle = LoadLibrary(m_DLL)
         If m_flag Then
             m_flag = False
         End If
@@ -38,6 +39,9 @@ Public Class clsUtil
         ' FreeLibrary succeeds once for each load reference still held, so looping until it fails
         ' drops every reference to the module.
         Do While FreeLibrary(m_Handle) = True
+            m_flag = False
+        Loop
+        Do While FreeLibrary(m_VBHandle) = True
             m_flag = False
         Loop
     End Sub
