@@ -52,7 +52,7 @@ Public Class frmCalculator
             .ShowInTaskbar = False
             .FormBorderStyle = FormBorderStyle.FixedToolWindow
             .StartPosition = FormStartPosition.CenterScreen
-            .txtData.Text = CStr(value)
+            .txtData.Text = value.ToString(System.Globalization.CultureInfo.InvariantCulture)
             Dim rs As DialogResult = .ShowDialog
         End With
         Return resultCal
@@ -83,7 +83,7 @@ Public Class frmCalculator
             AppendDigit("6"c)
         ElseIf e.KeyCode = Keys.D7 OrElse e.KeyCode = Keys.NumPad7 Then
             AppendDigit("7"c)
-        ElseIf e.KeyCode = Keys.D8 OrElse e.KeyCode = Keys.NumPad8 Then
+        ElseIf (e.KeyCode = Keys.D8 AndAlso Not e.Shift) OrElse e.KeyCode = Keys.NumPad8 Then
             AppendDigit("8"c)
         ElseIf e.KeyCode = Keys.D9 OrElse e.KeyCode = Keys.NumPad9 Then
             AppendDigit("9"c)
@@ -93,7 +93,7 @@ Public Class frmCalculator
             resultCal = CStr(res)
             Me.Text = ""
             Me.Close()
-        ElseIf e.KeyCode = Keys.Add OrElse (e.KeyCode = Keys.Oemplus OrElse e.Shift AndAlso e.KeyCode = Keys.Oemplus) Then
+        ElseIf e.KeyCode = Keys.Add OrElse (e.Shift AndAlso e.KeyCode = Keys.Oemplus) Then
             optr = True
             Calculate(last, Val(txtData.Text), "+"c)
             txtData.Text = "0"
@@ -113,7 +113,7 @@ Public Class frmCalculator
             Calculate(last, Val(txtData.Text), "/"c)
             txtData.Text = "0"
             msg = True
-        ElseIf e.KeyCode = Keys.Return OrElse e.KeyCode = Keys.Enter Then
+        ElseIf e.KeyCode = Keys.Return OrElse e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Oemplus Then
             ' When the call passed withoutField = True, Enter calculates but leaves the window
             ' open.
             Calculate(last, Val(txtData.Text), "="c)
