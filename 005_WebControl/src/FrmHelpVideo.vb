@@ -26,6 +26,9 @@ Public Class FrmHelpVideo
                         rdbtnHindi.Enabled = True
                     End If
                 Next
+                If Not rdbtnEng.Enabled AndAlso rdbtnHindi.Enabled Then
+                    rdbtnHindi.Checked = True
+                End If
                 ' With a single entry there is nothing to switch to, so the whole language group
                 ' is disabled.
                 If arrVideoDetail.Length = 1 Then
@@ -139,7 +142,7 @@ Public Class FrmHelpVideo
     End Sub
     Public Function settingBeforeRunVideo(src As String, language As String)
         Dim lang As String = "english"
-        If language = "English" Then
+        If language = "Hindi" Then
             lang = "hindi"
         End If
         objvideoDetail.Video = src
