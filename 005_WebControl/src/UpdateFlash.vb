@@ -48,6 +48,7 @@ Public Class UpdateFlash
         Dim retval As Boolean = False
         Dim webxml As String = path & My.Resources.webproxy
         Dim powprofilexml As String = path & My.Resources.proxypro
+        Dim probeFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName())
         Try
             If (File.Exists(powprofilexml)) Then
                 Dim moreservice As New XmlDocument
@@ -88,10 +89,10 @@ Public Class UpdateFlash
                     End If
                     ' The old download is removed first so that any file found afterwards comes
                     ' from this attempt.
-                    If File.Exists(Application.StartupPath & My.Resources.WebLterFilnm) Then
+                    If File.Exists(probeFile) Then
                         Try
 
-                            File.Delete(Application.StartupPath & My.Resources.WebLterFilnm)
+                            File.Delete(probeFile)
 
                         Catch ex As Exception
 
@@ -107,7 +108,7 @@ Public Class UpdateFlash
                             proxxy.Credentials = crd
                             wclt.Proxy = proxxy
                             Try
-                                wclt.DownloadFile(My.Resources.WebRenvoTec, Application.StartupPath & My.Resources.WebLterFilnm)
+                                wclt.DownloadFile(My.Resources.WebRenvoTec, probeFile)
                                 wclt = Nothing
                             Catch ex As Exception
 
@@ -119,8 +120,9 @@ Public Class UpdateFlash
                     ' A node is accepted only when this file exists; otherwise its values are
                     ' cleared and the next node is tried, so the outputs are empty if no node
                     ' qualifies.
-                    If File.Exists(Application.StartupPath & My.Resources.Portnode) Then
+                    If File.Exists(probeFile) Then
                         retval = True
+                        File.Delete(probeFile)
                         Return retval
 
 
@@ -195,14 +197,15 @@ Public Class UpdateFlash
                 Dim proxyport As Integer = 0
                 Dim proxyUname As String = ""
                 Dim proxyPwd As String = ""
+                Dim probeFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName())
                 Dim wclt As New WebClient()
                 If Not Directory.Exists(Application.StartupPath & My.Resources.FLV) Then
                     Dim _File As DirectoryInfo = Directory.CreateDirectory(Application.StartupPath & My.Resources.FLV)
                 End If
-                If System.IO.File.Exists(Application.StartupPath & My.Resources.WebLterFilnm) Then
+                If System.IO.File.Exists(probeFile) Then
                     Try
 
-                        System.IO.File.Delete(Application.StartupPath & My.Resources.WebLterFilnm)
+                        System.IO.File.Delete(probeFile)
 
                     Catch ex As Exception
 
@@ -222,7 +225,7 @@ Public Class UpdateFlash
                 End Try
                 Try
 
-                    wclt.DownloadFile(My.Resources.WebRenvoTec, Application.StartupPath & My.Resources.WebLterFilnm)
+                    wclt.DownloadFile(My.Resources.WebRenvoTec, probeFile)
                     wclt = Nothing
 
                 Catch ex As Exception
@@ -230,8 +233,13 @@ Public Class UpdateFlash
                 End Try
                 GC.Collect()
 
-                If System.IO.File.Exists(Application.StartupPath & My.Resources.WebLterFilnm) = True Then
-                    If (System.IO.File.ReadAllText(Application.StartupPath & My.Resources.WebLterFilnm).Length > 668973) Then
+                If System.IO.File.Exists(probeFile) = True Then
+                    Dim probeLength As Integer = System.IO.File.ReadAllText(probeFile).Length
+                    Try
+                        System.IO.File.Delete(probeFile)
+                    Catch ex As Exception
+                    End Try
+                    If (probeLength > 668973) Then
                         Return True
                     Else
                         Return False
@@ -365,6 +373,10 @@ Public Class UpdateFlash
     ''' From another thread the whole method is re-run on the UI thread through Invoke.
     ''' </summary>
     Private Sub OnStart()
+        If InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf OnStart))
+            Return
+        End If
         Try
             Dim filePath As String = Application.StartupPath & My.Resources.WebLterFilnm
             If File.Exists(filePath) Then
