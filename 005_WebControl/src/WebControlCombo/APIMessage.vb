@@ -13,8 +13,8 @@ Public Class APIMessage
     ''' y 200.
     ''' </summary>
     Public Shared Function GetPointFromLParam(ByVal LParam As IntPtr) As System.Drawing.Point
-        Dim xValue As Integer = CInt(LParam.ToInt32 And &HFFFF)
-        Dim yValue As Integer = CInt(LParam.ToInt32 / 65536)
+        Dim xValue As Integer = (LParam.ToInt32 << 16) >> 16
+        Dim yValue As Integer = LParam.ToInt32 >> 16
         Return New System.Drawing.Point(xValue, yValue)
     End Function
 End Class
