@@ -6,10 +6,10 @@ Namespace WebControlCombo
 ''' callers.
 ''' </summary>
 Public Class APIWindow
-    Private Declare Auto Function NativeInvalidateRect Lib "user32.dll" Alias "InvalidateRect" (ByVal hWnd As IntPtr, ByRef lpRect As IntPtr, ByVal bErase As Integer) As Integer
+    Private Declare Auto Function NativeInvalidateRect Lib "user32.dll" Alias "InvalidateRect" (ByVal hWnd As IntPtr, ByVal lpRect As IntPtr, ByVal bErase As Integer) As Integer
     Private Declare Auto Function NativeMoveWindow Lib "user32.dll" Alias "MoveWindow" (ByVal hWnd As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Integer) As Integer
     Private Declare Auto Function NativeRedrawWindow Lib "user32.dll" Alias "RedrawWindow" (ByVal hWnd As IntPtr, ByRef lprcUpdate As MultiColumnRECTANG, ByVal hrgnUpdate As Integer, ByVal flags As Integer) As Integer
-    Private Declare Auto Function NativeRedrawWindow Lib "user32.dll" Alias "RedrawWindow" (ByVal hWnd As IntPtr, ByRef lprcUpdate As Integer, ByVal hrgnUpdate As Integer, ByVal flags As Integer) As Integer
+    Private Declare Auto Function NativeRedrawWindow Lib "user32.dll" Alias "RedrawWindow" (ByVal hWnd As IntPtr, ByVal lprcUpdate As IntPtr, ByVal hrgnUpdate As Integer, ByVal flags As Integer) As Integer
     Private Declare Auto Function NativeSetParent Lib "user32.dll" Alias "SetParent" (ByVal hWndChild As IntPtr, ByVal hWndNewParent As IntPtr) As Integer
     ''' <summary>
     ''' The A entry points pass 32-bit values. PropertyValue sends its enum straight in as nIndex.
