@@ -118,13 +118,20 @@ Public NotInheritable Class ColumnsList
         If (Item._index < 0) OrElse (Item._index > _count) Then
             Item._index = _count
         End If
+        If (Not Append) AndAlso (Item._index >= _count) Then
+            Item._index = _count - 1
+        End If
         If MultiColumnIndex < 0 Then
             MultiColumnIndex = _count
         End If
+        For i = MultiColumnIndex To Item._index - 1
+            _items(i) = _items(i + 1)
+            _items(i)._index = i
+        Next i
         ' Walks from the source slot down to the target, moving each item up one slot, then drops
         ' Item into the target and renumbers. For example, with Count 3 and target 1, slot 3 takes
         ' 2, slot 2 takes 1, and slot 1 takes Item.
-        For i = MultiColumnIndex To Item._index Step -1
+        For i = Math.Max(MultiColumnIndex, Item._index) To Item._index Step -1
             If i = Item._index Then
                 _items(i) = Item
                 _items(i)._owner = Me
@@ -198,6 +205,7 @@ Public NotInheritable Class ColumnsList
         _count -= 1
         If MultiColumnItem._index < _count Then
             Array.Copy(_items, MultiColumnItem._index + 1, _items, MultiColumnItem._index, _count - MultiColumnItem._index)
+            _items(_count) = Nothing
             For i = MultiColumnItem._index To _count - 1
                 _items(i)._index = i
             Next i
@@ -327,6 +335,7 @@ Public NotInheritable Class ColumnsList
         If TypeOf Value Is String Then
             Return IndexOfKey(CStr(Value))
         End If
+        Return -1
     End Function
 
     Private Sub Insert(ByVal Index As Int32, ByVal Value As Object) Implements IList.Insert
