@@ -21,6 +21,7 @@ Public Class HLSARGBColor
         mRed = Red
         mBlue = Blue
         mGreen = Green
+        CalculateHLS()
     End Sub 'New
     Public Sub New(ByVal Hue As Double, ByVal Luminance As Double, ByVal Saturation As Double)
         ' All three ranges are checked before any field is assigned, so a rejected call leaves
