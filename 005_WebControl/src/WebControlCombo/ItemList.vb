@@ -256,6 +256,7 @@ Namespace WebControlCombo
                 Me.SubItems = Nothing
 
                 Me.FontValue = Nothing
+                RaiseEvent Disposed(Me, EventArgs.Empty)
                 GC.SuppressFinalize(Me)
             End If
         End Sub
