@@ -87,17 +87,22 @@ Namespace WebControlCombo
             Else
                 Indx = -2
             End If
-            ' Only when Indx is -1 does this Add increment CountItem and call UpdateItem. Other
+            ' Only when Indx is negative does this Add increment CountItem and call UpdateItem. Other
             ' outcomes call UpdateSubItem.
-            Dim Replacing As Boolean = Indx = -1
+            Dim Replacing As Boolean = Indx < 0
             ' An _index that is negative or past CountItem means append. For example, with Count 3
             ' an _index of 7 becomes 3.
             If Item._index < 0 OrElse Item._index > CountItem Then Item._index = CountItem
+            If (Not Replacing) AndAlso Item._index >= CountItem Then Item._index = CountItem - 1
             If Indx < 0 Then Indx = CountItem
+            For K As Integer = Indx To Item._index - 1
+                ArrayItem(K) = ArrayItem(K + 1)
+                ArrayItem(K)._index = K
+            Next
             Dim L As Integer = Item._index
             ' On a plain append, Indx and L are both CountItem, so the loop runs once and stores
             ' the item at the end.
-            For K As Integer = Indx To L
+            For K As Integer = Math.Max(Indx, L) To L Step -1
                 If K = Item._index Then
                     ArrayItem(K) = Item
                     ArrayItem(K)._ownerList = Me
@@ -253,6 +258,7 @@ Namespace WebControlCombo
 
         Private Function IList_IndexOf(ByVal value As Object) As Integer Implements System.Collections.IList.IndexOf
             If TypeOf value Is String Then Return Me.IndexOfKey(CType(value, String))
+            Return -1
         End Function
 
         Private Sub IList_Insert(ByVal index As Integer, ByVal value As Object) Implements System.Collections.IList.Insert
