@@ -14,7 +14,7 @@ Public Structure MultiColumnSTRUCTPAINT
     <MarshalAs(UnmanagedType.ByValArray, SizeConst:=32)> Public rgbReserved() As Byte
 
     Public Overrides Function ToString() As String
-        ToString = String.Format("hDC: {0}, Erase: {1}, Rect: {2}, IncrementalUpdate: {3}", MultiColumnhDC, MultiColumniErase, MultiColumnrcPaint.ToString, MultiColumniRestore, MultiColumnIncUpdate)
+        ToString = String.Format("hDC: {0}, Erase: {1}, Rect: {2}, Restore: {3}, IncrementalUpdate: {4}", MultiColumnhDC, MultiColumniErase, MultiColumnrcPaint.ToString, MultiColumniRestore, MultiColumnIncUpdate)
     End Function
 End Structure
 End Namespace
