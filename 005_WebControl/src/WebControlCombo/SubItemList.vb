@@ -99,10 +99,11 @@ Namespace WebControlCombo
                 ' String.Equals is case-sensitive here, so a change of case alone counts as a new
                 ' key. Setting a key never refreshes the host.
                 If IsNothing(_key) OrElse String.Equals(_key, Value) = False Then
-                    Me._key = Value
+                    If IsNothing(_ownerList) Then Me._key = Value
 
                     If IsNothing(_ownerList) = False Then
-                        If _ownerList.GetIndex(Value) = -2 Then Me._key = Value
+                        Dim Indx As Integer = _ownerList.GetIndex(Value)
+                        If Indx = -1 OrElse Indx = Me._index OrElse String.IsNullOrEmpty(Value) Then Me._key = Value
                     End If
                 End If
 
