@@ -323,6 +323,7 @@ Public Class WebTextBox
     Dim BG_LeaveColor_Col_Bln As Color = Color.White
     Dim BG_EnterForeColor_Col_Bln As Color = Color.Black
     Dim Pre_SequenceNo_Int As Short = 0
+    Dim Leaving_Bln As Boolean = False
     Dim FG_LeaveColor_Col_Bln As Color = Color.Black
 
 
@@ -354,8 +355,8 @@ Public Class WebTextBox
 
 
     ''' <summary>
-    ''' A read-only box keeps its own colour. The help point adds the parent's location to this
-    ''' box's, one container level up.
+    ''' A read-only box keeps its own colour. The help point is this box's top-left corner in
+    ''' screen coordinates.
     ''' </summary>
     Private Sub WebTextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
         If Me.ReadOnly = False Then
@@ -364,7 +365,7 @@ Public Class WebTextBox
         If Me.ShowHelp = True Then
             Dim _CurrentControl As Control = Me.Parent
             Dim _HelpString As String = Me.HelpString
-            Help.ShowPopup(_CurrentControl, _HelpString, New Point(Me.Parent.Location.X + Me.Location.X, Me.Parent.Location.Y + Me.Location.Y))
+            Help.ShowPopup(_CurrentControl, _HelpString, Me.PointToScreen(New Point(0, 0)))
         End If
     End Sub
 
@@ -405,6 +406,10 @@ Public Class WebTextBox
                 Me.BackColor = LeaveFocus_Col_Bln
             End If
             IsValidate_Bln = True
+            ' The input-type checks and number formatting run again so the flag matches the text.
+            Leaving_Bln = True
+            WebTextBox_TextChanged(sender, e)
+            Leaving_Bln = False
         End If
 
         Try
@@ -488,7 +493,8 @@ Public Class WebTextBox
         ' FormatNumber's own form, so the nested pass gives the same text. Checking IsNumeric
         ' first keeps text such as a lone "-" away from FormatNumber. With TwoDecimal, "1234.5"
         ' becomes "1234.50"; grouping is off and a leading zero is forced, so ".5" reads "0.50".
-        If IsNumeric(CType(sender, TextBox).Text) And (Me.InputType_Bln = INPUTTYPES_SETTINGS.Currency Or Me.InputType_Bln = INPUTTYPES_SETTINGS.DecimalNumeric) Then
+        ' Formatting waits while the box has focus; Leave runs this handler again to format.
+        If IsNumeric(CType(sender, TextBox).Text) And (Me.InputType_Bln = INPUTTYPES_SETTINGS.Currency Or Me.InputType_Bln = INPUTTYPES_SETTINGS.DecimalNumeric) And (Leaving_Bln Or Not Me.Focused) Then
             Try
 
                 Select Case Precision_Set_Bln
@@ -525,7 +531,7 @@ Public Class WebTextBox
         Try
             Select Case Me.InputType_Bln
                 Case INPUTTYPES_SETTINGS.IntegerNumeric
-                    If Not New Regex("^[0-9]*$").IsMatch(tb.Text) Then
+                    If Not New Regex("^-?[0-9]*$").IsMatch(tb.Text) Then
                         IsValidate_Bln = False
                     Else
                         IsValidate_Bln = True
@@ -553,7 +559,7 @@ Public Class WebTextBox
                     End If
 
                 Case INPUTTYPES_SETTINGS.Currency
-                    If Not New Regex("^\$?(\d{1,3},?(\d{3},?)*\d{3}(\.\d{0,3})?|\d{1,3}(\.\d{2})?)$").IsMatch(tb.Text) Then
+                    If Not New Regex("^[+-]?\$?(\d{1,3},?(\d{3},?)*\d{3}(\.\d{0,3})?|\d{1,3}(\.\d{2})?)$").IsMatch(tb.Text) Then
                         IsValidate_Bln = False
                     Else
                         IsValidate_Bln = True
@@ -579,7 +585,7 @@ Public Class WebTextBox
                     End If
 
                 Case INPUTTYPES_SETTINGS.SerialNumber
-                    If Not New Regex("^\[0-9]*\.?[0-9]+$").IsMatch(tb.Text) Then
+                    If Not New Regex("^[0-9]*\.?[0-9]+$").IsMatch(tb.Text) Then
                         IsValidate_Bln = False
                     Else
                         IsValidate_Bln = True
@@ -721,7 +727,7 @@ Public Class WebTextBox
             Select Case InputType_Bln
 
                 Case INPUTTYPES_SETTINGS.PINCode
-                    If (Char.IsDigit(e.KeyChar) = False) And ((e.KeyChar = ControlChars.Back) = False) And ((e.KeyChar = ChrW(Keys.Delete)) = False) Then
+                    If (Char.IsDigit(e.KeyChar) = False) And ((e.KeyChar = ControlChars.Back) = False) And ((e.KeyChar = ChrW(127)) = False) Then
                         e.Handled = True
                     End If
 
@@ -732,7 +738,7 @@ Public Class WebTextBox
                     If Me.SelectionStart < 2 Then
                         If Not Char.IsDigit(e.KeyChar) Then
                             If e.KeyChar <> ControlChars.Back Then
-                                If e.KeyChar <> ChrW(Keys.Delete) Then
+                                If e.KeyChar <> ChrW(127) Then
                                     If Not Char.IsControl(e.KeyChar) Then
                                         e.Handled = True
                                     End If
@@ -749,7 +755,7 @@ Public Class WebTextBox
                         If Char.IsDigit(e.KeyChar) And ((e.KeyChar = ControlChars.Back) = False) And ((e.KeyChar = ChrW(Keys.Delete)) = False) Then
                             e.Handled = True
                         End If
-                    ElseIf (Char.IsDigit(e.KeyChar) = False) And ((e.KeyChar = ControlChars.Back) = False) And ((e.KeyChar = ChrW(Keys.Delete)) = False) Then
+                    ElseIf (Char.IsDigit(e.KeyChar) = False) And ((e.KeyChar = ControlChars.Back) = False) And ((e.KeyChar = ChrW(127)) = False) Then
                         e.Handled = True
                     End If
 
@@ -1061,7 +1067,7 @@ Public Class WebTextBox
                 End If
 
                 If e.KeyValue = Keys.Right Then
-                    If Me.SelectionStart = 0 And Me.SelectionLength = 0 Then
+                    If Me.SelectionStart = Me.Text.Length And Me.SelectionLength = 0 Then
                         e.Handled = True
                         SendKeys.Send("{TAB}")
                     Else
