@@ -31,22 +31,26 @@ Public Class frm_PopUp
         Try
             ' Val reads the leading number, e.g. "9.11.9600.0" gives 9.11, which passes.
             If Val(GetIEVersion()) > 8 Then
-                Dim UrlOpen As Process = Process.Start("IExplore.exe", url)
+                Using UrlOpen As Process = Process.Start("IExplore.exe", url)
+                End Using
                 Exit Sub
             Else
                 Try
-                    Dim UrlOpen As Process = Process.Start("firefox.exe", url)
+                    Using UrlOpen As Process = Process.Start("firefox.exe", url)
+                    End Using
                     Exit Sub
                 Catch ex As Exception
                 End Try
                 Try
-                    Dim UrlOpen As Process = Process.Start("chrome.exe", url)
+                    Using UrlOpen As Process = Process.Start("chrome.exe", url)
+                    End Using
                     Exit Sub
                 Catch ex As Exception
                 End Try
             End If
             ' Reached only when neither Firefox nor Chrome could be started.
-            Dim UrlOpen1 As Process = Process.Start(url)
+            Using UrlOpen1 As Process = Process.Start(url)
+            End Using
         Catch ex As Exception
         End Try
     End Sub
@@ -55,7 +59,9 @@ Public Class frm_PopUp
 
         ' OpenSubKey returns Nothing when the key is absent, so this throws and OpenUrl opens
         ' nothing.
-        rkey = CStr(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer").GetValue("Version"))
+        Using ieKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Internet Explorer")
+            rkey = CStr(ieKey.GetValue("Version"))
+        End Using
         Return rkey
 
     End Function
