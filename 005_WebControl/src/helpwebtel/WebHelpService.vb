@@ -44,7 +44,7 @@ Namespace helpwebtel
         '''<remarks/>
         Public Sub New()
             MyBase.New
-            Me.Url = "http://www.brasatia.in/WebHelpService.asmx"
+            Me.Url = "https://www.brasatia.in/WebHelpService.asmx"
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 Me.useDefaultCredentialsSetExplicitly = false
