@@ -10,8 +10,8 @@ Public Class pdf2txt
     ''' </summary>
     Public Function Pdf2txt(ByVal Source As String) As DataTable
         Dim _tppaht As String = Source
-        If Not (IO.Directory.Exists(Application.StartupPath & "bin") = True) Then
-            Dim dir As DirectoryInfo = Directory.CreateDirectory(Application.StartupPath & "bin")
+        If Not (IO.Directory.Exists(IO.Path.Combine(Application.StartupPath, "bin")) = True) Then
+            Dim dir As DirectoryInfo = Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "bin"))
         End If
         ' The text file is named after the current month number, for example "\3" in March.
         ' CreateText truncates it, so each call starts from an empty file.
@@ -287,14 +287,14 @@ Public Class pdf2txt
                 ' The text after the first ":" is split on spaces and commas. A numeric last token
                 ' becomes _balutan and the rest becomes _sumbangan, so "X: AAA BBB, 17" gives "AAA
                 ' BBB" and "17". Otherwise _balutan is empty and _sumbangan is the token before
-                ' the last. Without ":" the whole line is used.
+                ' the last, or the only token. Without ":" the whole line is used.
                 _sumbangan = Trim(aPDF(indeks).Substring(aPDF(indeks).IndexOf(":") + 1))
                 Dim bagian() As String = _sumbangan.Split(New String() {" ", ","}, StringSplitOptions.RemoveEmptyEntries)
                 _balutan = bagian(bagian.Length - 1)
                 _sumbangan = Trim(_sumbangan.Replace(_balutan, "").Replace(",", ""))
                 If Not IsNumeric(Trim(_balutan)) Then
                     _balutan = Space(0)
-                    _sumbangan = bagian(bagian.Length - 2)
+                    _sumbangan = bagian(Math.Max(bagian.Length - 2, 0))
                 End If
                 _swjc = "0"
                 indeks = 0
@@ -329,13 +329,13 @@ Public Class pdf2txt
                                 End If
                                 If aPDF(j + i).Contains("IDS.SHU.008") Then
                                     ' From an IDS.SHU.008 line only the text before that code is
-                                    ' appended. After the first ":" the last character is split
-                                    ' off, so "X: 12 5" gives _lipeserta "12" and _inspeserta "5".
+                                    ' appended. After the first ":" the last space-separated part
+                                    ' is split off, so "X: 12 5" gives _lipeserta "12" and _inspeserta "5".
                                     _mpeserta = _mpeserta & Trim(aPDF(j + i).Substring(0, aPDF(j + i).LastIndexOf("IDS.SHU.008")))
                                     _mpeserta = _mpeserta.Replace("~", "")
                                     _lipeserta = Trim(_mpeserta.Substring(_mpeserta.IndexOf(":") + 1))
-                                    _inspeserta = _lipeserta.Substring(Len(_lipeserta) - 1)
-                                    _lipeserta = Trim(_lipeserta.Replace(_inspeserta, ""))
+                                    _inspeserta = _lipeserta.Substring(If(_lipeserta.Contains(" "), _lipeserta.LastIndexOf(" ") + 1, Len(_lipeserta) - 1))
+                                    _lipeserta = Trim(_lipeserta.Substring(0, Len(_lipeserta) - Len(_inspeserta)))
                                 Else
                                     _mpeserta = _mpeserta & Trim(aPDF(j + i).Replace("~", ""))
                                 End If
@@ -739,7 +739,8 @@ Public Class pdf2txt
                         dataRow1.Item("NILAI_PIUTANG_JUALPIUTANG") = Trim(array(j + 3)).Replace(";", ":").Replace("|", ":")
                         dataRow1.Item("NILAI_BTPSHU_SOLIDARITAS") = ""
                         arrayRef = Trim(array(j + 4)).Split(" "c)
-                        dataRow1.Item("NILAI_BTP_BALUTAN") = Trim(Trim(array(j + 5)).Substring(0, array(j + 5).LastIndexOf(",")))
+                        x = Trim(array(j + 5))
+                        dataRow1.Item("NILAI_BTP_BALUTAN") = Trim(If(x.Contains(","), x.Substring(0, x.LastIndexOf(",")), x))
                         dataRow1.Item("NILAI_BTP_SHU") = arrayRef(arrayRef.Length - 2)
                         dataRow1.Item("NILAI_DANAOPR_STANDY") = Trim(arrayRef(arrayRef.Length - 1).Replace(",", ""))
                         Exit Sub
