@@ -88,16 +88,18 @@ Module ApplicationModule
             Des.Key = ASCIIEncoding.ASCII.GetBytes(sKey)
             'Put the initialization vector(IV - Same as Key).
             Des.IV = ASCIIEncoding.ASCII.GetBytes(sKey)
-            Dim fsread As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
+            Using fsread As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
 
             Dim desdencrypt As ICryptoTransform = Des.CreateDecryptor()
             'Create crypto stream set to read and do a 
             'DES decryption transform on incoming bytes.
             Dim cryptostreamr As New CryptoStream(fsread, desdencrypt, CryptoStreamMode.Read)
-            Dim fsDecrypted As New StreamReader(cryptostreamr)
-            Return fsDecrypted.ReadToEnd
+            Using fsDecrypted As New StreamReader(cryptostreamr)
+                Return fsDecrypted.ReadToEnd
+            End Using
+            End Using
         Catch Ex As Exception
-
+            WriteErrorLog("DecryptFile : " & Ex.Message.ToString)
         End Try
     End Function
 
@@ -130,7 +132,7 @@ Module ApplicationModule
         End If
         If Directory.Exists(Application.StartupPath + "\WGSTTemp") Then
             Try
-                Directory.Delete(Application.StartupPath + "\WGSTTemp")
+                Directory.Delete(Application.StartupPath + "\WGSTTemp", True)
             Catch ex As Exception
             End Try
         End If
@@ -141,7 +143,7 @@ Module ApplicationModule
 
         If Directory.Exists(Application.StartupPath + "\Temp") Then
             Try
-                Directory.Delete(Application.StartupPath + "\Temp")
+                Directory.Delete(Application.StartupPath + "\Temp", True)
             Catch ex As Exception
             End Try
         End If
@@ -152,7 +154,7 @@ Module ApplicationModule
 
         If Directory.Exists(Application.StartupPath + "\Temp1") Then
             Try
-                Directory.Delete(Application.StartupPath + "\Temp1")
+                Directory.Delete(Application.StartupPath + "\Temp1", True)
             Catch ex As Exception
             End Try
         End If
@@ -358,6 +360,10 @@ Module ApplicationModule
                 objProcess.StartInfo.Arguments = Convert.ToString(Convert.ToString("/i """) & setupFile & """ /qn INSTALLDIR=""" & strPath32 & """ /L """ & Application.StartupPath & "\MSI-MySQL-Log.txt""")
                 objProcess.Start()
                 objProcess.WaitForExit()
+                If objProcess.ExitCode <> 0 AndAlso objProcess.ExitCode <> 3010 AndAlso objProcess.ExitCode <> 1641 Then
+                    blnContinue = False
+                    Call WriteErrorLog("Install MySQL msi File exit code : " & objProcess.ExitCode.ToString)
+                End If
                 Call WriteErrorLog("Install MySQL msi File Completed")
             Catch ex As Exception
                 blnContinue = False
@@ -389,9 +395,13 @@ Module ApplicationModule
                     Call WriteErrorLog("Install MySQL Instance File")
                     objProcess = New Process
                     objProcess.StartInfo.FileName = strPath32 & Convert.ToString("bin\mysqlinstanceconfig.exe")
-                    objProcess.StartInfo.Arguments = Convert.ToString(Convert.ToString("-i -q "" - l" & Application.StartupPath & "\mysql_install_log.txt"" ""-nMySQL Server 5.5"" ""-p" & strMysqlDataDir & """ -v5.5.56 "" - c" & strPath32 & "my.ini""" & " ServerType=DEVELOPMENT DatabaseType=INNODB  ConnectionUsage=DSS Port=3312 ServiceName=WEBTELGST RootPassword=MYSQL_ROOT_PASSWORD"))
+                    objProcess.StartInfo.Arguments = Convert.ToString(Convert.ToString("-i -q ""-l" & Application.StartupPath & "\mysql_install_log.txt"" ""-nMySQL Server 5.5"" ""-p" & strMysqlDataDir & """ -v5.5.56 ""-c" & strPath32 & "my.ini""" & " ServerType=DEVELOPMENT DatabaseType=INNODB  ConnectionUsage=DSS Port=3312 ServiceName=WEBTELGST RootPassword=MYSQL_ROOT_PASSWORD"))
                     objProcess.Start()
                     objProcess.WaitForExit()
+                    If objProcess.ExitCode <> 0 Then
+                        blnContinue = False
+                        Call WriteErrorLog("Install MySQL Instance File exit code : " & objProcess.ExitCode.ToString)
+                    End If
                     Call WriteErrorLog("Install MySQL Instance File Completed")
                 End If
             Catch ex As Exception
@@ -467,11 +477,13 @@ Module ApplicationModule
             Dim MyRegistry As RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("WGSTServer")
             MyRegistry.SetValue("ApplicationPath", System.IO.Path.GetFullPath(Application.StartupPath))
             MyRegistry.SetValue("USERtype", "MultiUser")
+            MyRegistry.Close()
 
             Dim regKey As Microsoft.Win32.RegistryKey
             regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
             Dim pth As String = System.IO.Path.GetFullPath(Application.StartupPath + "\WGSTSRV.exe")
             regKey.SetValue("WGSTServer", pth)
+            regKey.Close()
         Catch ex As Exception
 
         End Try
@@ -581,12 +593,12 @@ Module ApplicationModule
     Public Sub Create_Setupversion()
         Try
 
-            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Convert.ToString("HKLM\\SOFTWARE\\Brasatia\\GST"))
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(Convert.ToString("SOFTWARE\\Brasatia\\GST"))
         Catch ex As Exception
 
         End Try
         Try
-            Dim srckey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("HKLM\\SOFTWARE\\Brasatia\\GST")
+            Dim srckey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\\Brasatia\\GST")
             srckey.SetValue("SetupVersion", "1.0", RegistryValueKind.String)
 
         Catch ex As Exception
