@@ -7,9 +7,9 @@ Module Utilfunction
     ''' </summary>
     Public Const HWND_BROADCAST As Long = &HFFFF&
 
-    Public Declare Function SetLocaleInfo Lib "kernel32" Alias "SetLocaleInfoA" (ByVal Locale As Long, ByVal LCType As Long, ByVal lpLCData As String) As Boolean
-    Public Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
-    Public Declare Function GetSystemDefaultLCID Lib "kernel32" () As Long
+    Public Declare Function SetLocaleInfo Lib "kernel32" Alias "SetLocaleInfoA" (ByVal Locale As Integer, ByVal LCType As Integer, ByVal lpLCData As String) As Boolean
+    Public Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+    Public Declare Function GetSystemDefaultLCID Lib "kernel32" () As Integer
 
     ''' <summary>
     ''' Appends the message and the current short date, without the time, to Log.txt beside the
