@@ -9,9 +9,9 @@ Public Class frm_DriveList
 
     Private Sub btn_Proceed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Proceed.Click
         Try
-            ' The old file is removed first, so Proceed with nothing checked leaves no config
-            ' file.
-            If System.IO.File.Exists(Application.StartupPath & "\\Config\\MySqlPathDriveWGST.xml") Then
+            ' The old file is removed first only when a drive is checked, so Proceed with nothing
+            ' checked keeps the existing config file.
+            If lv_drive.CheckedItems.Count > 0 AndAlso System.IO.File.Exists(Application.StartupPath & "\\Config\\MySqlPathDriveWGST.xml") Then
                 System.IO.File.Delete(Application.StartupPath & "\\Config\\MySqlPathDriveWGST.xml")
             End If
             If lv_drive.CheckedItems.Count > 0 Then
@@ -43,6 +43,7 @@ Public Class frm_DriveList
                 MessageBox.Show("Please select drive to install database", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
