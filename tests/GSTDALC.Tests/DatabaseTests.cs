@@ -274,5 +274,53 @@ namespace GSTDALC.Tests
 
             Assert.Equal(1, ds.Tables["WHERE"].Rows.Count);
         }
+
+        static GSTApplicatationClass Register2BDatabase()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_2b");
+            Run("CREATE DATABASE gstdalc_t_2b");
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBOrganisation = "gstdalc_t_2b";
+            return app;
+        }
+
+        [Fact]
+        public void GenericInsertWritesTheRowAndItsSubRow()
+        {
+            GSTApplicatationClass app = Register2BDatabase();
+            Run("CREATE TABLE gstdalc_t_2b.inv (Id BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, Amount DECIMAL(18,2))");
+            Run("CREATE TABLE gstdalc_t_2b.inv_log (Id BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, InvId BIGINT, Amount DECIMAL(18,2), Note VARCHAR(50), AddedOn DATETIME)");
+            GSTEntity.GST_GenericInsertQuery sub = new GSTEntity.GST_GenericInsertQuery { TransID = 1, Qrytype = 1, Qrytblname = "inv_log", Qrycolname = "InvId, Amount, Note, AddedOn", Qryvalue = 5, Qryduplicateupdatetocalmonthtab = "Amount", Qryupdatevalue = 5 };
+            GSTEntity.GST_GenericInsertQuery row = new GSTEntity.GST_GenericInsertQuery { TransID = 1, Qrytype = 1, Qrytblname = "inv", Qrycolname = "Amount", Qryvalue = 5, Qryduplicateupdatetocalmonthtab = "Amount", Qryupdatevalue = 5, SubInsQueryList = new List<GSTEntity.GST_GenericInsertQuery> { sub } };
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+
+            Assert.True(new PurchageRegisterMaster2B_DALC(app).Get2BInsertPurchaseDynamicQrydata(new List<GSTEntity.GST_GenericInsertQuery> { row }, ref error));
+            Assert.Equal(1, Count("select count(*) from gstdalc_t_2b.inv_log l join gstdalc_t_2b.inv i on i.Id = l.InvId where l.Amount = 5"));
+        }
+
+        [Fact]
+        public void YearlyInvoiceListHoldsEachInvoiceOnce()
+        {
+            GSTApplicatationClass app = Register2BDatabase();
+            Run("CREATE TABLE gstdalc_t_2b.purchage_register_master2B_tmp (Id BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, ASSESSEEID BIGINT, PREMISEID BIGINT, TDSTYPE VARCHAR(100), DOCUMENTDATE DATETIME)");
+            Run("INSERT INTO gstdalc_t_2b.purchage_register_master2B_tmp (ASSESSEEID, PREMISEID, TDSTYPE, DOCUMENTDATE) VALUES (1, 2, 'Invoice', '2023-05-10')");
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+
+            Assert.Equal(1, new PurchageRegisterMaster2B_DALC(app).GetDataInvoiceslistYearly(1, 2, 2023, ref error).Tables["INV"].Rows.Count);
+        }
+
+        [Fact]
+        public void DrCrNoteSummaryHasARowPerSupplier()
+        {
+            GSTApplicatationClass app = Register2BDatabase();
+            Run("CREATE TABLE gstdalc_t_2b.submit2b_part2 (ASSESSEEID BIGINT, PREMISEID BIGINT, FinancialYear INT, monthid INT, strMonth VARCHAR(100), PAN VARCHAR(20), GSTIN VARCHAR(20), LEGALNAMEOFTHERAXPAYER VARCHAR(250), TRADEORCOMPANYNAME VARCHAR(250), NOTETYPE VARCHAR(100), DOCUMENTVALUE DECIMAL(18,2), REASONFORCREDIT VARCHAR(100))");
+            Run("INSERT INTO gstdalc_t_2b.submit2b_part2 VALUES (1, 2, 2023, 8, '202308', 'AAAPA1234A', '27AAAPA1234A1Z5', 'Alpha', 'Alpha', 'D Debit Note', 100, NULL), " +
+                "(1, 2, 2023, 8, '202308', 'BBBPB1234B', '27BBBPB1234B1Z5', 'Beta', 'Beta', 'D Debit Note', 50, NULL)");
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+
+            DataSet ds = new PurchageRegisterMaster2B_DALC(app).Get2BDrCrlistForApprovalItems(1, 2, 2023, 8, 0, ref error, 1);
+
+            Assert.Equal(2, ds.Tables["QGet2BSummarycrDrNote"].Rows.Count);
+        }
     }
 }
