@@ -322,5 +322,25 @@ namespace GSTDALC.Tests
 
             Assert.Equal(2, ds.Tables["QGet2BSummarycrDrNote"].Rows.Count);
         }
+
+        [Fact]
+        public void VendorStatusCountsUnfiledRowsBeyondTheVendors()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_vendor");
+            Run("CREATE DATABASE gstdalc_t_vendor");
+            Run("CREATE TABLE gstdalc_t_vendor.B2B_Purchase_Register_Master (Premiseid BIGINT, AssesseeID BIGINT, Financialyear INT, FilePeriod VARCHAR(100))");
+            Run("CREATE TABLE gstdalc_t_vendor.b2b_gstr2bmaster (Premiseid BIGINT, AssesseeID BIGINT, FinancialYear INT, Partytype INT, GSTIN VARCHAR(20))");
+            Run("CREATE VIEW gstdalc_t_vendor.B2BGstr2bMaster AS SELECT * FROM gstdalc_t_vendor.b2b_gstr2bmaster");
+            Run("CREATE TABLE gstdalc_t_vendor.GSTR2B_PurchaseRegisterMaster (Premiseid BIGINT, AssesseeID BIGINT, FinancialYear INT, IsGstr2BReconcilation CHAR(1))");
+            Run("INSERT INTO gstdalc_t_vendor.B2B_Purchase_Register_Master VALUES (2, 1, 2023, '04|05'), (2, 1, 2023, '06|07'), (2, 1, 2023, '08|09')");
+            Run("INSERT INTO gstdalc_t_vendor.b2b_gstr2bmaster VALUES (2, 1, 2023, 1, '27AABCA1234K1ZY')");
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBOrganisation = "gstdalc_t_vendor";
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+
+            DataSet ds = new PurchageRegisterMaster2B_DALC(app).GetVendorStatusData(1, 2, 2023, ref error);
+
+            Assert.Equal(2L, Convert.ToInt64(ds.Tables[0].Rows[0]["Scenario1Count"]));
+        }
     }
 }
