@@ -342,5 +342,23 @@ namespace GSTDALC.Tests
 
             Assert.Equal(2L, Convert.ToInt64(ds.Tables[0].Rows[0]["Scenario1Count"]));
         }
+
+        [Fact]
+        public void Anx2ApprovalListCountsHashMatchedInvoicesOf2017()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_anx2");
+            Run("CREATE DATABASE gstdalc_t_anx2");
+            Run("CREATE TABLE gstdalc_t_anx2.t_purchageregistermaster (RegisterMasterID INT, FromELDABEX VARCHAR(20), ToELDABEX VARCHAR(20), SupplierInvoiceID INT, SupplierInvoiceDate DATE, CGST INT, SGST INT, IGST INT, CESS INT, TotalInvoiceValue INT, SupplierInvoiceNumber VARCHAR(20), CalulatedHash VARCHAR(20), JsonHash VARCHAR(20), Premiseid INT, Fyear INT, `Month` INT, IsGSTR2ASupplierNT INT)");
+            Run("CREATE TABLE gstdalc_t_anx2.t_filinvoicemaster LIKE gstdalc_t_anx2.t_purchageregistermaster");
+            Run("CREATE TABLE gstdalc_t_anx2.t_asscommoninfo (AssesseeID INT, PremiseID INT)");
+            Run("INSERT INTO gstdalc_t_anx2.t_filinvoicemaster (FromELDABEX, Premiseid, Fyear, SupplierInvoiceNumber, IsGSTR2ASupplierNT, JsonHash, CalulatedHash) VALUES ('1', 2, 2017, 'INV-1', 0, 'h', 'h')");
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBOrganisation = "gstdalc_t_anx2";
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+
+            DataSet ds = new PurchageRegisterMaster_DALC(app).GetInvoicelistForApprovalANX2(1, 2, 2017, 5, 0, ref error);
+
+            Assert.Equal(1L, Convert.ToInt64(ds.Tables["Query4"].Rows[0]["SuppornottoGST"]));
+        }
     }
 }
