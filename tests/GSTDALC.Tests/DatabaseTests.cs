@@ -240,6 +240,27 @@ namespace GSTDALC.Tests
             Assert.Equal(1, Count("select count(*) from gstdalc_t_comp8.party where Name = 'Alpha'"));
         }
 
+        [Fact]
+        public void QuarterlyHsnSummaryJoinsTheSummaryTableRows()
+        {
+            Run("DROP DATABASE IF EXISTS gstdalc_t_hsn");
+            Run("CREATE DATABASE gstdalc_t_hsn");
+            XmlDocument schema = new XmlDocument();
+            schema.Load(Path.Combine(Path.Combine(ProgramFolder, "Setup"), "TableCreateMysql.xml"));
+            foreach (XmlNode node in schema.SelectNodes("document/node[contains(., ' network_r1summary (') or contains(., ' network_hsn_summery (')]"))
+                Run("USE gstdalc_t_hsn; " + node.InnerText);
+            Run("INSERT INTO gstdalc_t_hsn.network_r1summary (AssesseeId, PremiseId, FYear, MonthId, ReturnType, IsActive, HSNCode, BillTaxableValue) VALUES (1, 2, 2024, 6, 1, 1, '1001', 500)");
+            Run("INSERT INTO gstdalc_t_hsn.network_hsn_summery (AssesseeId, PremiseId, FYear, MonthId, ReturnType, IsActive, HSNCode, TotalTaxableValue) VALUES (1, 2, 2024, 6, 2, 1, '2002', 700)");
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBOrganisation = "gstdalc_t_hsn";
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+
+            DataSet ds = new SaleRegisterMaster_DALC(app).GSTR1_GetHSNSummaryDataQtrly(1, 2, 2024, "6", 0, ref error);
+
+            Assert.Equal(2, ds.Tables["GSTR1HSNSummeryQrtlyB2B"].Rows.Count);
+            Assert.Equal(700m, ds.Tables["GSTR1HSNSummeryQrtlyB2B"].Rows[1]["TotalValue"]);
+        }
+
         static GSTApplicatationClass ApiDatabase()
         {
             Run("DROP DATABASE IF EXISTS gstdalc_t_api");
