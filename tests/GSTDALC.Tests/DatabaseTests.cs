@@ -261,6 +261,17 @@ namespace GSTDALC.Tests
             Assert.Equal(700m, ds.Tables["GSTR1HSNSummeryQrtlyB2B"].Rows[1]["TotalValue"]);
         }
 
+        public class party : GSTEntity.EntityBaseNew { public string Name { get; set; } }
+
+        [Fact]
+        public void SqlServerInsertOfAnEntityIsBuiltAndReportedDone()
+        {
+            System.Data.SqlClient.SqlCommand cmd = new System.Data.SqlClient.SqlCommand();
+
+            Assert.True(clsDatabaseUtil.GetInsertQuery(new party { Name = "Alpha" }, ref cmd));
+            Assert.Equal("INSERT INTO party(ACTIVE,Name) VALUES (1 ,@Name)", cmd.CommandText);
+        }
+
         static GSTApplicatationClass ApiDatabase()
         {
             Run("DROP DATABASE IF EXISTS gstdalc_t_api");
