@@ -1,3 +1,4 @@
+using System;
 using System.Data;
 using EWayBill;
 using Newtonsoft.Json.Linq;
@@ -53,6 +54,19 @@ namespace ELDABEX.Tests
             Assert.Equal("Bolt", (string)item["productName"]);
             Assert.Equal(7318, (int)item["hsnCode"]);
             Assert.Equal(18m, (decimal)item["igstRate"]);
+        }
+
+        [Fact]
+        public void GenJson_ewaybill_List_reads_back_a_quoted_trade_name_and_a_bill_without_distance()
+        {
+            DataSet ds = OneBill();
+            ds.Tables[0].Rows[0]["toTrdName"] = "Shree \"Ganesh\" Traders";
+            ds.Tables[0].Rows[0]["transDistance"] = DBNull.Value;
+
+            JObject bill = JObject.Parse(new cls_EwayBillJson().GenJson_ewaybill_List(ds)[0].Item3);
+
+            Assert.Equal("Shree \"Ganesh\" Traders", (string)bill["toTrdName"]);
+            Assert.Null(bill["transDistance"]);
         }
     }
 }
