@@ -176,6 +176,15 @@ Public Class ServerStartTests
         Assert.Equal("9123", Folder.Run("port", 60).Output.Trim)
     End Sub
 
+    <Fact>
+    Public Sub CreateFolderStructure_EmptiesTheTempFoldersOfAnEarlierRun()
+        Directory.CreateDirectory(Path.Combine(Folder.Root, "Temp"))
+        File.WriteAllText(Path.Combine(Folder.Root, "Temp", "earlier.txt"), "left by an earlier run")
+        Assert.True(Folder.Run("folders", 60).Exited)
+        Assert.True(Directory.Exists(Path.Combine(Folder.Root, "Temp")))
+        Assert.False(File.Exists(Path.Combine(Folder.Root, "Temp", "earlier.txt")))
+    End Sub
+
     ''' <summary>Asks MariaDB with the user that the shipped DataConfig.xml names.</summary>
     Private Shared Function DatabaseExists(ByVal name As String) As Boolean
         Using connection As New MySql.Data.MySqlClient.MySqlConnection("server=127.0.0.1;port=3306;uid=wgst;pwd=wgst")

@@ -21,6 +21,7 @@ Imports GSTUtility
 '''              prints what compareXMLAPIFiles answers.
 '''   cdkey    - the move of the saved API login to a new CD key (MoveApiLogin).
 '''   multiuser, dbupdate, port - prints what CheckMultiUser, CheckDBUpdate or GetPort answer.
+'''   folders  - the start's CreateFolderStructure.
 ''' </summary>
 Public Module StartupHarness
     Private ReadOnly Program As Assembly = GetType(WGSTSRV.frm_Splash).Assembly
@@ -61,6 +62,8 @@ Public Module StartupHarness
                 Console.WriteLine(CallProgram("WGSTSRV.ApplicationModule", "CheckDBUpdate"))
             Case "port"
                 Console.WriteLine(CallOn(New WGSTSRV.frm_Splash, "GetPort"))
+            Case "folders"
+                CallProgram("WGSTSRV.ApplicationModule", "CreateFolderStructure")
         End Select
         Return 0
     End Function
