@@ -66,4 +66,21 @@ Public Class WebTextBoxTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DecimalNumeric_KeepsTheTypedAmountWhileFocused_AndFormatsItOnLeave()
+        Using form As New Form()
+            Dim box As New WebTextBox() With {.InputType = WebTextBox.INPUTTYPES_SETTINGS.DecimalNumeric, .Precision = WebTextBox.PRECISION_SETTINGS.TwoDecimal}
+            Dim other As New WebTextBox()
+            form.Controls.AddRange(New Control() {box, other})
+            form.Show()
+            box.Focus()
+            For Each key As String In {"1", "2", ".", "5"}
+                box.AppendText(key)
+            Next
+            Assert.Equal("12.5", box.Text)
+            other.Focus()
+            Assert.Equal("12.50", box.Text)
+        End Using
+    End Sub
+
 End Class
