@@ -882,16 +882,17 @@ Public Class WebTextBox
             If Me.InputType_Bln = INPUTTYPES_SETTINGS.DecimalNumeric Or Me.InputType_Bln = INPUTTYPES_SETTINGS.IntegerNumeric Then
                 If IsNumeric(e.KeyChar) Or CStr(e.KeyChar) = "." Or CStr(e.KeyChar) = "-" Then
                     If IsNumeric(e.KeyChar) Then
-                        ' The key is tested as if inserted at the caret, ignoring any selection.
+                        ' The key is tested as if it replaced the selection at the caret.
                         ' With Max 100 and "10" typed, a third "5" gives 105 and is refused. Val
                         ' stops at the first character it cannot read.
-                        If Val(Me.Text.Insert(Me.SelectionStart, CStr(e.KeyChar))) > Max_Numeric Then
+                        Dim Preview As Double = Val(Me.Text.Remove(Me.SelectionStart, Me.SelectionLength).Insert(Me.SelectionStart, CStr(e.KeyChar)))
+                        If Preview > Max_Numeric Then
                             e.Handled = True
                         End If
 
-                        ' The same test against Min applies to each digit as typed: with Min 10, a
-                        ' first digit "5" is refused because 5 < 10.
-                        If Val(Me.Text.Insert(Me.SelectionStart, CStr(e.KeyChar))) < Min_Numeric Then
+                        ' Against Min only a negative value is refused, as more digits can still
+                        ' raise a positive one: with Min 10, a first digit "5" is allowed.
+                        If Preview < Min_Numeric AndAlso Preview < 0 Then
                             e.Handled = True
                         End If
                     End If
