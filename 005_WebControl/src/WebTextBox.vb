@@ -1147,9 +1147,8 @@ Public Class WebTextBox
                             Exit For
                         End If
                     ElseIf itemIndex > 0 Then
-                        ' A row with fewer sub-items than itemIndex + 1 makes SubItems throw out
-                        ' of this function.
-                        If Strings.Left(Me.ListView.Items(i).SubItems(itemIndex).Text, Name.Length).ToUpper = Name.ToUpper AndAlso Found = False Then
+                        ' A row with fewer sub-items than itemIndex + 1 is skipped.
+                        If Me.ListView.Items(i).SubItems.Count > itemIndex AndAlso Strings.Left(Me.ListView.Items(i).SubItems(itemIndex).Text, Name.Length).ToUpper = Name.ToUpper AndAlso Found = False Then
                             UnselectListViewItems()
                             flag = True
                             Me.ListView.Items(i).Selected = True
