@@ -782,7 +782,7 @@ Public Class WebTextBox
                 ' Assigning Text raises TextChanged, which may re-case it. The caret is then moved
                 ' to the end.
                 Me.Text = ListBoxName.SelectedItems(ResourceHolder.aom(4824)).Text
-            Else
+            ElseIf ListBoxName.SelectedItems(ResourceHolder.aom(4828)).SubItems.Count > _SearchColumnIndex Then
                 Me.Text = ListBoxName.SelectedItems(ResourceHolder.aom(4828)).SubItems(_SearchColumnIndex).Text
             End If
             Me.SelectionStart = Me.Text.Length
