@@ -29,7 +29,8 @@ Public Class FrmCalculatorTests
                 driven = True
                 For Each name As String In presses
                     shown = form.Controls.Find("txtData", True)(0).Text
-                    If name = "Enter" Then Key(form, Keys.Enter) Else If name = "Escape" Then Key(form, Keys.Escape) Else Press(form, name)
+                    Dim k As Keys
+                    If [Enum].TryParse(name, k) Then Key(form, k) Else Press(form, name)
                 Next
             End Sub
         AddHandler Application.Idle, drive
@@ -49,5 +50,10 @@ Public Class FrmCalculatorTests
         ' The next call on the reused form starts with no operator pending: 5 + 3 * 2 =.
         Assert.Equal("16", Run("cPlus", "Digit3Button", "cMul", "Digit2Button", "Enter"))
         Assert.Equal("2", shown)
+    End Sub
+
+    <Fact>
+    Public Sub DispalyCal_ShiftAnd8OfTheMainRowMultiplies()
+        Assert.Equal("10", Run("D8, Shift", "Digit2Button", "Enter"))
     End Sub
 End Class
