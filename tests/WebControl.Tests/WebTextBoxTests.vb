@@ -83,4 +83,13 @@ Public Class WebTextBoxTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub IntegerNumeric_WithAMinimum_TakesTheFirstDigitOfALargerValue()
+        Using box As New WebTextBox()
+            box.InputType = WebTextBox.INPUTTYPES_SETTINGS.IntegerNumeric
+            box.Min = 100
+            Assert.False(Refused(box, "1"c))
+        End Using
+    End Sub
+
 End Class
