@@ -243,16 +243,13 @@ namespace GSTDALC.Tests
         [Fact]
         public void QuarterlyHsnSummaryJoinsTheSummaryTableRows()
         {
-            Run("DROP DATABASE IF EXISTS gstdalc_t_hsn");
-            Run("CREATE DATABASE gstdalc_t_hsn");
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_hsn");
             XmlDocument schema = new XmlDocument();
             schema.Load(Path.Combine(Path.Combine(ProgramFolder, "Setup"), "TableCreateMysql.xml"));
             foreach (XmlNode node in schema.SelectNodes("document/node[contains(., ' network_r1summary (') or contains(., ' network_hsn_summery (')]"))
                 Run("USE gstdalc_t_hsn; " + node.InnerText);
             Run("INSERT INTO gstdalc_t_hsn.network_r1summary (AssesseeId, PremiseId, FYear, MonthId, ReturnType, IsActive, HSNCode, BillTaxableValue) VALUES (1, 2, 2024, 6, 1, 1, '1001', 500)");
             Run("INSERT INTO gstdalc_t_hsn.network_hsn_summery (AssesseeId, PremiseId, FYear, MonthId, ReturnType, IsActive, HSNCode, TotalTaxableValue) VALUES (1, 2, 2024, 6, 2, 1, '2002', 700)");
-            GSTApplicatationClass app = new GSTApplicatationClass();
-            app.DBOrganisation = "gstdalc_t_hsn";
             WebtelException.WebtelException error = new WebtelException.WebtelException();
 
             DataSet ds = new SaleRegisterMaster_DALC(app).GSTR1_GetHSNSummaryDataQtrly(1, 2, 2024, "6", 0, ref error);
@@ -272,14 +269,20 @@ namespace GSTDALC.Tests
             Assert.Equal("INSERT INTO party(ACTIVE,Name) VALUES (1 ,@Name)", cmd.CommandText);
         }
 
+        static GSTApplicatationClass NewDatabase(string name)
+        {
+            Run("DROP DATABASE IF EXISTS " + name);
+            Run("CREATE DATABASE " + name);
+            GSTApplicatationClass app = new GSTApplicatationClass();
+            app.DBOrganisation = name;
+            return app;
+        }
+
         static GSTApplicatationClass ApiDatabase()
         {
-            Run("DROP DATABASE IF EXISTS gstdalc_t_api");
-            Run("CREATE DATABASE gstdalc_t_api");
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_api");
             Run("CREATE TABLE gstdalc_t_api.Gst_API_Login_Master (ROWID BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, USERNAME VARCHAR(100), ASSESSEEID BIGINT, PREMISEID BIGINT)");
             Run("CREATE TABLE gstdalc_t_api.GST_API_Authentication (Id BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, ASSESSEEID BIGINT, PREMISEID BIGINT, GSTIN VARCHAR(20), USERID VARCHAR(100))");
-            GSTApplicatationClass app = new GSTApplicatationClass();
-            app.DBOrganisation = "gstdalc_t_api";
             return app;
         }
 
@@ -307,19 +310,10 @@ namespace GSTDALC.Tests
             Assert.Equal(1, ds.Tables["WHERE"].Rows.Count);
         }
 
-        static GSTApplicatationClass Register2BDatabase()
-        {
-            Run("DROP DATABASE IF EXISTS gstdalc_t_2b");
-            Run("CREATE DATABASE gstdalc_t_2b");
-            GSTApplicatationClass app = new GSTApplicatationClass();
-            app.DBOrganisation = "gstdalc_t_2b";
-            return app;
-        }
-
         [Fact]
         public void GenericInsertWritesTheRowAndItsSubRow()
         {
-            GSTApplicatationClass app = Register2BDatabase();
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_2b");
             Run("CREATE TABLE gstdalc_t_2b.inv (Id BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, Amount DECIMAL(18,2))");
             Run("CREATE TABLE gstdalc_t_2b.inv_log (Id BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, InvId BIGINT, Amount DECIMAL(18,2), Note VARCHAR(50), AddedOn DATETIME)");
             GSTEntity.GST_GenericInsertQuery sub = new GSTEntity.GST_GenericInsertQuery { TransID = 1, Qrytype = 1, Qrytblname = "inv_log", Qrycolname = "InvId, Amount, Note, AddedOn", Qryvalue = 5, Qryduplicateupdatetocalmonthtab = "Amount", Qryupdatevalue = 5 };
@@ -333,7 +327,7 @@ namespace GSTDALC.Tests
         [Fact]
         public void YearlyInvoiceListHoldsEachInvoiceOnce()
         {
-            GSTApplicatationClass app = Register2BDatabase();
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_2b");
             Run("CREATE TABLE gstdalc_t_2b.purchage_register_master2B_tmp (Id BIGINT NOT NULL AUTO_INCREMENT PRIMARY KEY, ASSESSEEID BIGINT, PREMISEID BIGINT, TDSTYPE VARCHAR(100), DOCUMENTDATE DATETIME)");
             Run("INSERT INTO gstdalc_t_2b.purchage_register_master2B_tmp (ASSESSEEID, PREMISEID, TDSTYPE, DOCUMENTDATE) VALUES (1, 2, 'Invoice', '2023-05-10')");
             BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
@@ -344,7 +338,7 @@ namespace GSTDALC.Tests
         [Fact]
         public void DrCrNoteSummaryHasARowPerSupplier()
         {
-            GSTApplicatationClass app = Register2BDatabase();
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_2b");
             Run("CREATE TABLE gstdalc_t_2b.submit2b_part2 (ASSESSEEID BIGINT, PREMISEID BIGINT, FinancialYear INT, monthid INT, strMonth VARCHAR(100), PAN VARCHAR(20), GSTIN VARCHAR(20), LEGALNAMEOFTHERAXPAYER VARCHAR(250), TRADEORCOMPANYNAME VARCHAR(250), NOTETYPE VARCHAR(100), DOCUMENTVALUE DECIMAL(18,2), REASONFORCREDIT VARCHAR(100))");
             Run("INSERT INTO gstdalc_t_2b.submit2b_part2 VALUES (1, 2, 2023, 8, '202308', 'AAAPA1234A', '27AAAPA1234A1Z5', 'Alpha', 'Alpha', 'D Debit Note', 100, NULL), " +
                 "(1, 2, 2023, 8, '202308', 'BBBPB1234B', '27BBBPB1234B1Z5', 'Beta', 'Beta', 'D Debit Note', 50, NULL)");
@@ -358,16 +352,13 @@ namespace GSTDALC.Tests
         [Fact]
         public void VendorStatusCountsUnfiledRowsBeyondTheVendors()
         {
-            Run("DROP DATABASE IF EXISTS gstdalc_t_vendor");
-            Run("CREATE DATABASE gstdalc_t_vendor");
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_vendor");
             Run("CREATE TABLE gstdalc_t_vendor.B2B_Purchase_Register_Master (Premiseid BIGINT, AssesseeID BIGINT, Financialyear INT, FilePeriod VARCHAR(100))");
             Run("CREATE TABLE gstdalc_t_vendor.b2b_gstr2bmaster (Premiseid BIGINT, AssesseeID BIGINT, FinancialYear INT, Partytype INT, GSTIN VARCHAR(20))");
             Run("CREATE VIEW gstdalc_t_vendor.B2BGstr2bMaster AS SELECT * FROM gstdalc_t_vendor.b2b_gstr2bmaster");
             Run("CREATE TABLE gstdalc_t_vendor.GSTR2B_PurchaseRegisterMaster (Premiseid BIGINT, AssesseeID BIGINT, FinancialYear INT, IsGstr2BReconcilation CHAR(1))");
             Run("INSERT INTO gstdalc_t_vendor.B2B_Purchase_Register_Master VALUES (2, 1, 2023, '04|05'), (2, 1, 2023, '06|07'), (2, 1, 2023, '08|09')");
             Run("INSERT INTO gstdalc_t_vendor.b2b_gstr2bmaster VALUES (2, 1, 2023, 1, '27AABCA1234K1ZY')");
-            GSTApplicatationClass app = new GSTApplicatationClass();
-            app.DBOrganisation = "gstdalc_t_vendor";
             BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
 
             DataSet ds = new PurchageRegisterMaster2B_DALC(app).GetVendorStatusData(1, 2, 2023, ref error);
@@ -378,14 +369,11 @@ namespace GSTDALC.Tests
         [Fact]
         public void Anx2ApprovalListCountsHashMatchedInvoicesOf2017()
         {
-            Run("DROP DATABASE IF EXISTS gstdalc_t_anx2");
-            Run("CREATE DATABASE gstdalc_t_anx2");
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_anx2");
             Run("CREATE TABLE gstdalc_t_anx2.t_purchageregistermaster (RegisterMasterID INT, FromELDABEX VARCHAR(20), ToELDABEX VARCHAR(20), SupplierInvoiceID INT, SupplierInvoiceDate DATE, CGST INT, SGST INT, IGST INT, CESS INT, TotalInvoiceValue INT, SupplierInvoiceNumber VARCHAR(20), CalulatedHash VARCHAR(20), JsonHash VARCHAR(20), Premiseid INT, Fyear INT, `Month` INT, IsGSTR2ASupplierNT INT)");
             Run("CREATE TABLE gstdalc_t_anx2.t_filinvoicemaster LIKE gstdalc_t_anx2.t_purchageregistermaster");
             Run("CREATE TABLE gstdalc_t_anx2.t_asscommoninfo (AssesseeID INT, PremiseID INT)");
             Run("INSERT INTO gstdalc_t_anx2.t_filinvoicemaster (FromELDABEX, Premiseid, Fyear, SupplierInvoiceNumber, IsGSTR2ASupplierNT, JsonHash, CalulatedHash) VALUES ('1', 2, 2017, 'INV-1', 0, 'h', 'h')");
-            GSTApplicatationClass app = new GSTApplicatationClass();
-            app.DBOrganisation = "gstdalc_t_anx2";
             BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
 
             DataSet ds = new PurchageRegisterMaster_DALC(app).GetInvoicelistForApprovalANX2(1, 2, 2017, 5, 0, ref error);
