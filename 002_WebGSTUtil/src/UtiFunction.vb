@@ -19,16 +19,16 @@ Public Module UtiFunction
             DES.IV = ASCIIEncoding.ASCII.GetBytes(sKey)
             'Create the file stream to read the encrypted file back.
             Using fsread As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
-            'Create the DES decryptor from the DES instance
-            Dim ct As ICryptoTransform
-            ct = DES.CreateDecryptor
-            'Create the crypto stream set to read and to do a DES decryption transform on incoming bytes.
-            Using cstream As New CryptoStream(fsread, ct, CryptoStreamMode.Read)
-            'Read the contents of the decrypted file.
-            Using sr As New StreamReader(cstream)
-                stroutputDecrypt = sr.ReadToEnd()
-            End Using
-            End Using
+                'Create the DES decryptor from the DES instance
+                Dim ct As ICryptoTransform
+                ct = DES.CreateDecryptor
+                'Create the crypto stream set to read and to do a DES decryption transform on incoming bytes.
+                Using cstream As New CryptoStream(fsread, ct, CryptoStreamMode.Read)
+                    'Read the contents of the decrypted file.
+                    Using sr As New StreamReader(cstream)
+                        stroutputDecrypt = sr.ReadToEnd()
+                    End Using
+                End Using
             End Using
 
         Catch X As Exception

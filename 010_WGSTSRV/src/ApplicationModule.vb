@@ -90,13 +90,13 @@ Module ApplicationModule
             Des.IV = ASCIIEncoding.ASCII.GetBytes(sKey)
             Using fsread As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
 
-            Dim desdencrypt As ICryptoTransform = Des.CreateDecryptor()
-            'Create crypto stream set to read and do a 
-            'DES decryption transform on incoming bytes.
-            Dim cryptostreamr As New CryptoStream(fsread, desdencrypt, CryptoStreamMode.Read)
-            Using fsDecrypted As New StreamReader(cryptostreamr)
-                Return fsDecrypted.ReadToEnd
-            End Using
+                Dim desdencrypt As ICryptoTransform = Des.CreateDecryptor()
+                'Create crypto stream set to read and do a 
+                'DES decryption transform on incoming bytes.
+                Dim cryptostreamr As New CryptoStream(fsread, desdencrypt, CryptoStreamMode.Read)
+                Using fsDecrypted As New StreamReader(cryptostreamr)
+                    Return fsDecrypted.ReadToEnd
+                End Using
             End Using
         Catch Ex As Exception
             WriteErrorLog("DecryptFile : " & Ex.Message.ToString)
