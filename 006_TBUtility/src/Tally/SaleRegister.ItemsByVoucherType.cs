@@ -93,38 +93,7 @@ namespace TBUtility.Tally
                 }
                 InstanceHolder206.bth(item, ResourceHolder.are(9784));
                 InstanceHolder185.brr(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(15534))));
-                // When the check on this amount holds, the label depends on whether every row in
-                // the set shares the same value. A mixed set gets an empty label, and a uniform
-                // set gets the resource label.
-                if (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero))
-                {
-                    // CopyToDataTable throws on an empty sequence. It is safe to call here because
-                    // the loop runs only while the row set has at least one row.
-                    DataRow[] matches = InstanceHolder176.bqz(rows.CopyToDataTable(), InstanceHolder277.byx(EmbeddedResources.asa(39930), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460)))));
-                    if (rows.Count() != matches.Length)
-                    {
-                        InstanceHolder164.bqb(item, "");
-                    }
-                    else
-                    {
-                        InstanceHolder164.bqb(item, EmbeddedResources.asa(32451));
-                    }
-                }
-                // Then this flag tests the tax-class field against a fixed label and checks that a
-                // second field converts to 0, for a row at that same zero amount. Either this flag
-                // or the fallback test with both fields at 0 sets the second label in place of the
-                // first.
-                bool byStandardValue =
-                    InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                    InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
-                    InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0;
-                if (byStandardValue ||
-                    (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                     InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(13572)))) == 0 &&
-                     InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0))
-                {
-                    InstanceHolder164.bqb(item, EmbeddedResources.asa(32470));
-                }
+                SetRateLabels(item, row, rows);
                 // The item is added even when neither label branch assigned anything.
                 InstanceHolder143.bol(items, item);
             }
@@ -198,34 +167,50 @@ namespace TBUtility.Tally
                 }
                 InstanceHolder206.bth(item, ResourceHolder.are(9832));
                 InstanceHolder185.brr(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(15534))));
-                if (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero))
-                {
-                    // The row set cannot be empty inside the loop, so CopyToDataTable cannot throw
-                    // on an empty sequence here.
-                    DataRow[] matches = InstanceHolder176.bqz(rows.CopyToDataTable(), InstanceHolder277.byx(EmbeddedResources.asa(39930), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460)))));
-                    if (rows.Count() != matches.Length)
-                    {
-                        InstanceHolder164.bqb(item, "");
-                    }
-                    else
-                    {
-                        InstanceHolder164.bqb(item, EmbeddedResources.asa(32451));
-                    }
-                }
-                bool byStandardValue =
-                    InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                    InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
-                    InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0;
-                if (byStandardValue ||
-                    (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                     InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(13572)))) == 0 &&
-                     InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0))
-                {
-                    InstanceHolder164.bqb(item, EmbeddedResources.asa(32470));
-                }
+                SetRateLabels(item, row, rows);
                 InstanceHolder143.bol(items, item);
             }
             return items;
+        }
+
+        /// <summary>
+        /// Sets the item's rate label for a row of the voucher-type row set: the taxable and the
+        /// exempt items share this step.
+        /// </summary>
+        private static void SetRateLabels(SaleItemDetail item, DataRow row, DataRow[] rows)
+        {
+            // When the check on this amount holds, the label depends on whether every row in
+            // the set shares the same value. A mixed set gets an empty label, and a uniform
+            // set gets the resource label.
+            if (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero))
+            {
+                // CopyToDataTable throws on an empty sequence. It is safe to call here because
+                // the row set holds this row.
+                DataRow[] matches = InstanceHolder176.bqz(rows.CopyToDataTable(), InstanceHolder277.byx(EmbeddedResources.asa(39930), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460)))));
+                if (rows.Count() != matches.Length)
+                {
+                    InstanceHolder164.bqb(item, "");
+                }
+                else
+                {
+                    InstanceHolder164.bqb(item, EmbeddedResources.asa(32451));
+                }
+            }
+            // Then this flag tests the tax-class field against a fixed label and checks that a
+            // second field converts to 0, for a row at that same zero amount. Either this flag
+            // or the fallback test with both fields at 0 sets the second label in place of the
+            // first.
+            bool byStandardValue =
+                InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
+                InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
+                InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0;
+            if (byStandardValue ||
+                (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
+                 InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(13572)))) == 0 &&
+                 InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0))
+            {
+                InstanceHolder164.bqb(item, EmbeddedResources.asa(32470));
+            }
         }
 
         /// <summary>
