@@ -9,16 +9,11 @@ namespace EWayBill
 {
     public class cls_EwayBillJson
     {
+        // The value as the text of a JSON string, without its quotes.
         private static string JsonEsc(object value)
         {
-            StringBuilder sb = new StringBuilder();
-            foreach (char c in value.ToString())
-            {
-                if (c == '"' || c == '\\') sb.Append('\\').Append(c);
-                else if (c < ' ') sb.Append("\\u").Append(((int)c).ToString("x4"));
-                else sb.Append(c);
-            }
-            return sb.ToString();
+            string quoted = Newtonsoft.Json.JsonConvert.ToString(value.ToString());
+            return quoted.Substring(1, quoted.Length - 2);
         }
 
         public StringBuilder GenJson_Transporter(string ctin, DataSet ds_trans)
