@@ -84,7 +84,7 @@ Partial Public NotInheritable Class DownloadForm
 
     Private Sub OnFormLoad(sender As Object, e As System.EventArgs)
 
-        Slot035.Invoke(Me)
+        DownloadFormLoad.Invoke(Me)
 
     End Sub
 
