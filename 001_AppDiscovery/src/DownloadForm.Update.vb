@@ -9,12 +9,12 @@ Imports Ionic.Zip
 Partial Public NotInheritable Class DownloadForm
 
     ''' <summary>Shows the updater's caption in the bottom label.</summary>
-    Private Sub Label2_Click1()
+    Private Sub ShowCaption()
         Label2.Text = AppPaths.Caption
     End Sub
 
     ''' <summary>Appends a dated line to UpdateLog.txt in the program folder.</summary>
-    Private Sub WriteTolOG(ByVal message As String)
+    Private Sub WriteToLog(ByVal message As String)
         Try
             File.AppendAllText(Path.Combine(Application.StartupPath, "UpdateLog.txt"), Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & message & Environment.NewLine)
         Catch ex As Exception
@@ -25,7 +25,7 @@ Partial Public NotInheritable Class DownloadForm
     Private Sub AddToLog(ByVal message As String)
         List_status.Items.Add(message)
         List_status.EnsureVisible(List_status.Items.Count - 1)
-        WriteTolOG(message)
+        WriteToLog(message)
     End Sub
 
     ''' <summary>

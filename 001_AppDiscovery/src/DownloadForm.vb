@@ -76,7 +76,7 @@ Partial Public NotInheritable Class DownloadForm
                         Handles MyBase.Load
         Try
             Me.Text = StringConstants.GetString(58)
-            Label2_Click1()
+            ShowCaption()
             lblInfo.Text = ""
             ' The settings file is loaded outside its own Try, so a malformed file throws here.
             ' Extensions are then not loaded and the first title stays.
@@ -87,11 +87,11 @@ Partial Public NotInheritable Class DownloadForm
             _extensions = New List(Of IExtension)
             WebtelDownload.Core.Extensions.Manager.LoadAssembly(_extensions, ExtensionSettings.Extensions)
         Catch ex As Exception
-            Call WriteTolOG(ex.Message & StringConstants.GetString(103))
+            Call WriteToLog(ex.Message & StringConstants.GetString(103))
         End Try
 
         ' Logging and starting the worker run whether or not the setup above succeeded.
-        Call WriteTolOG(StringConstants.GetString(130))
+        Call WriteToLog(StringConstants.GetString(130))
         bkwstart.RunWorkerAsync()
         Application.DoEvents()
     End Sub
