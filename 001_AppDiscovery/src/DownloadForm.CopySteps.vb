@@ -138,12 +138,12 @@ Partial Public NotInheritable Class DownloadForm
         ' Update only when the local pair is lower than the remote pair. And binds tighter than
         ' Or, so this reads A < C Or (A = C And B < D). Example: local 2,5 against remote 2,7
         ' starts the update; 3,0 against 2,9 does not, and the pair is logged below.
-        If _bytesReceived < _remoteMajorVersion Or _bytesReceived = _remoteMajorVersion And _bytesTotal < _maxRetries Then
+        If _localMajorVersion < _remoteMajorVersion Or _localMajorVersion = _remoteMajorVersion And _localMinorVersion < _remoteMinorVersion Then
             StartUpdate()
             Return
         End If
 
-        AddToLog(StringConstants.GetString(6095) & _bytesReceived & StringConstants.GetString(322) & _bytesTotal & StringConstants.GetString(6144) & _remoteMajorVersion & StringConstants.GetString(322) & _maxRetries)
+        AddToLog(StringConstants.GetString(6095) & _localMajorVersion & StringConstants.GetString(322) & _localMinorVersion & StringConstants.GetString(6144) & _remoteMajorVersion & StringConstants.GetString(322) & _remoteMinorVersion)
 
     End Sub
 

@@ -22,9 +22,9 @@ Partial Public NotInheritable Class DownloadForm
     Private _threadLimit As Integer = IntConstants.GetValue(1916)
     Private _timeoutSeconds As Integer = IntConstants.GetValue(1920)
     Private _remoteMajorVersion As Integer = IntConstants.GetValue(1924)
-    Private _maxRetries As Integer = IntConstants.GetValue(1928)
-    Private _bytesReceived As Integer = IntConstants.GetValue(1932)
-    Private _bytesTotal As Integer = IntConstants.GetValue(1936)
+    Private _remoteMinorVersion As Integer = IntConstants.GetValue(1928)
+    Private _localMajorVersion As Integer = IntConstants.GetValue(1932)
+    Private _localMinorVersion As Integer = IntConstants.GetValue(1936)
     Private _keepPartialFiles As Boolean = IntConstants.GetValue(1940) <> 0
     Private _verifyChecksum As Boolean = IntConstants.GetValue(1944) <> 0
     Private _showBalloonTips As Boolean = IntConstants.GetValue(1948) <> 0
@@ -137,7 +137,7 @@ Partial Public NotInheritable Class DownloadForm
         parts(IntConstants.GetValue(132)) = StringConstants.GetString(283)
         parts(IntConstants.GetValue(136)) = _remoteMajorVersion.ToString()
         parts(IntConstants.GetValue(140)) = StringConstants.GetString(322)
-        parts(IntConstants.GetValue(144)) = _maxRetries.ToString()
+        parts(IntConstants.GetValue(144)) = _remoteMinorVersion.ToString()
         parts(IntConstants.GetValue(148)) = StringConstants.GetString(325)
         updateLabel.Text = String.Concat(parts)
         ' This lets the label repaint before any further work on the UI thread.
