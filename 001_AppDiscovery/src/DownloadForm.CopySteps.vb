@@ -153,11 +153,11 @@ Partial Public NotInheritable Class DownloadForm
             If Directory.Exists(AppPaths.SetupFolder) Then
                 ' The folder is emptied first so no old files remain in setup.
                 Directory.Delete(AppPaths.SetupFolder, True)
-                Dim di As DirectoryInfo = Directory.CreateDirectory(AppPaths.SetupFolder)
+                Directory.CreateDirectory(AppPaths.SetupFolder)
                 File.SetAttributes(AppPaths.SetupFolder, FileAttributes.Normal)
             Else
 
-                Dim di As DirectoryInfo = Directory.CreateDirectory(AppPaths.SetupFolder)
+                Directory.CreateDirectory(AppPaths.SetupFolder)
                 File.SetAttributes(AppPaths.SetupFolder, FileAttributes.Normal)
 
             End If

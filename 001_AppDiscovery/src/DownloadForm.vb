@@ -130,7 +130,6 @@ Partial Public NotInheritable Class DownloadForm
 
     Private Sub AddStatusItem()
         lbl_Update.Visible = IntConstants.GetValue(124) <> 0
-        Dim updateLabel As Label = lbl_Update
         ' The array length and each slot index come from the table. String.Concat treats an
         ' unfilled slot as empty text.
         Dim parts As String() = StringArrayFactory.Create(IntConstants.GetValue(128))
@@ -139,7 +138,7 @@ Partial Public NotInheritable Class DownloadForm
         parts(IntConstants.GetValue(140)) = StringConstants.GetString(322)
         parts(IntConstants.GetValue(144)) = _remoteMinorVersion.ToString()
         parts(IntConstants.GetValue(148)) = StringConstants.GetString(325)
-        updateLabel.Text = String.Concat(parts)
+        lbl_Update.Text = String.Concat(parts)
         ' This lets the label repaint before any further work on the UI thread.
         Application.DoEvents()
     End Sub
