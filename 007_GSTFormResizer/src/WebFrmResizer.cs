@@ -68,7 +68,7 @@ namespace GSTFormResizer
                                     // Hidden columns keep their width. The cast truncates, so 100
                                     // * 1.5 gives 150, but 75 * 1.3333 gives 99.9975 and becomes
                                     // 99.
-                                    WebDGridCol.Width = (int)((float)(WebDGridCol.Width) * FWdth);
+                                    WebDGridCol.Width = (int)(WebDGridCol.Width * FWdth);
                                 }
                                 if (FbIsGridAlternat == true)
                                 {
@@ -86,7 +86,7 @@ namespace GSTFormResizer
                             for (lIndx = 0; lIndx <= WebListViewControl.Columns.Count + -1; lIndx++)
                             {
                                 ColumnHeader WebCol = WebListViewControl.Columns[lIndx];
-                                WebCol.Width = (int)((float)(WebCol.Width) * FWdth);
+                                WebCol.Width = (int)(WebCol.Width * FWdth);
                             }
                         }
                         else if (aChdControl.HasChildren)
@@ -159,7 +159,7 @@ namespace GSTFormResizer
                                         DataGridViewColumn WebDGridCol = WebDatGridControl.Columns[lCol];
                                         if (WebDGridCol.Visible == true)
                                         {
-                                            WebDGridCol.Width = (int)((float)(WebDGridCol.Width) * FWdth);
+                                            WebDGridCol.Width = (int)(WebDGridCol.Width * FWdth);
                                         }
                                         if (FbIsGridAlternat == true)
                                         {
@@ -175,7 +175,7 @@ namespace GSTFormResizer
                                     for (lIndx = 0; lIndx <= WebListViewControl.Columns.Count + -1; lIndx++)
                                     {
                                         ColumnHeader WebCol = WebListViewControl.Columns[lIndx];
-                                        WebCol.Width = (int)((float)(WebCol.Width) * FWdth);
+                                        WebCol.Width = (int)(WebCol.Width * FWdth);
                                     }
                                 }
                                 else if (aChdControl.HasChildren)
