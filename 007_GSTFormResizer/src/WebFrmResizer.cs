@@ -109,16 +109,14 @@ namespace GSTFormResizer
         /// </summary>
         public void ResizeFrmControls(Form objWebFrm, int DWdth, int DHgt)
         {
-            int lDHeight = DHgt;
-            int lDWidth = DWdth;
             int HeightOnRes, WidthOnRes;
             // The primary screen is always used, whichever monitor the form is shown on.
             Rectangle aRect = Screen.PrimaryScreen.Bounds;
             HeightOnRes = aRect.Height;
             aRect = Screen.PrimaryScreen.Bounds;
             WidthOnRes = aRect.Width;
-            FHgt = ((float)HeightOnRes / (float)lDHeight);
-            FWdth = ((float)WidthOnRes / (float)lDWidth);
+            FHgt = ((float)HeightOnRes / (float)DHgt);
+            FWdth = ((float)WidthOnRes / (float)DWdth);
             try
             {
                 // Automatic scaling is turned off first so that it does not compound the manual
