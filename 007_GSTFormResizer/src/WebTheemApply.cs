@@ -85,7 +85,7 @@ namespace GSTFormResizer
                                 continue;
 
                             aChdControl.ForeColor = Color.Black;
-                            if (Convert.ToString(aChdControl.Name).ToUpper() == "")
+                            if (aChdControl.Name.ToUpper() == "")
                             {
                                 // The label's existing bold state is preserved, and only the size
                                 // is set, to 8.25 pt.
@@ -184,7 +184,7 @@ namespace GSTFormResizer
                                 aChdControl.ForeColor = Color.Black;
                                 // Here the label keeps its font and receives only the black fore
                                 // colour set above.
-                                if (Convert.ToString(aChdControl.Name).ToUpper() == "")
+                                if (aChdControl.Name.ToUpper() == "")
                                     continue;
 
                                 if (Convert.ToString(aChdControl.Tag).ToUpper() == "")
