@@ -321,11 +321,11 @@ Module ApplicationModule
         If strBaseArgument.Trim.Length = 0 Then strBaseArgument = MysqlDir
         strMysql32Path = strBaseArgument
 
-        strMysql32Path = strMysql32Path & Convert.ToString(":\Program Files\MySQL\MySQL Server 5.5")
-        If Directory.Exists(strBaseArgument & Convert.ToString(":\Program Files (x86)")) Then
-            strBaseArgument = strBaseArgument & Convert.ToString(":\Program Files (x86)")
+        strMysql32Path = strMysql32Path & ":\Program Files\MySQL\MySQL Server 5.5"
+        If Directory.Exists(strBaseArgument & ":\Program Files (x86)") Then
+            strBaseArgument = strBaseArgument & ":\Program Files (x86)"
         Else
-            strBaseArgument = strBaseArgument & Convert.ToString(":\Program Files")
+            strBaseArgument = strBaseArgument & ":\Program Files"
         End If
         CopyFromDir = strBaseArgument
 
@@ -342,11 +342,11 @@ Module ApplicationModule
             WriteErrorLog("Installed MySql in case of Single User and bit=")
             Dim blnContinue As Boolean = True
             Dim setupFile As String = Nothing
-            strSetupPath = strMysql32Path & Convert.ToString("\data")
-            strPath32 = strMysql32Path & Convert.ToString("\")
+            strSetupPath = strMysql32Path & "\data"
+            strPath32 = strMysql32Path & "\"
             strMysqlDataDir = strMysql32Path
             strarg = "GRANT ALL PRIVILEGES ON *.* TO 'root'@'%' IDENTIFIED BY 'MYSQL_ROOT_PASSWORD' WITH GRANT OPTION;"
-            If CopyFromDir = MysqlDrive & Convert.ToString(":\Program Files (x86)") Then
+            If CopyFromDir = MysqlDrive & ":\Program Files (x86)" Then
                 setupFile = Application.StartupPath & "\Tools\mysql64.msi"
             Else
                 setupFile = Application.StartupPath & "\Tools\mysql.msi"
@@ -355,9 +355,9 @@ Module ApplicationModule
             Dim objProcess As New Process
             Try
                 Call WriteErrorLog("Install MySQL msi File")
-                Call WriteErrorLog(Convert.ToString(Convert.ToString("/i """) & setupFile & """ /qn INSTALLDIR=""" & strPath32 & """ /L """ & Application.StartupPath & "\MSI-MySQL-Log.txt"""))
+                Call WriteErrorLog("/i """ & setupFile & """ /qn INSTALLDIR=""" & strPath32 & """ /L """ & Application.StartupPath & "\MSI-MySQL-Log.txt""")
                 objProcess.StartInfo.FileName = "msiexec"
-                objProcess.StartInfo.Arguments = Convert.ToString(Convert.ToString("/i """) & setupFile & """ /qn INSTALLDIR=""" & strPath32 & """ /L """ & Application.StartupPath & "\MSI-MySQL-Log.txt""")
+                objProcess.StartInfo.Arguments = "/i """ & setupFile & """ /qn INSTALLDIR=""" & strPath32 & """ /L """ & Application.StartupPath & "\MSI-MySQL-Log.txt"""
                 objProcess.Start()
                 objProcess.WaitForExit()
                 If objProcess.ExitCode <> 0 AndAlso objProcess.ExitCode <> 3010 AndAlso objProcess.ExitCode <> 1641 Then
@@ -372,10 +372,10 @@ Module ApplicationModule
 
             Try
                 If blnContinue = True Then
-                    Call WriteErrorLog(Convert.ToString("Move My ini file to " & strPath32))
+                    Call WriteErrorLog("Move My ini file to " & strPath32)
                     If File.Exists(Application.StartupPath & "\Tools\my.ini") Then
                         Try
-                            File.Copy(Application.StartupPath & "\Tools\my.ini", strPath32 & Convert.ToString("\my.ini"))
+                            File.Copy(Application.StartupPath & "\Tools\my.ini", strPath32 & "\my.ini")
                         Catch ex As Exception
                             WriteErrorLog("Error : " + ex.ToString)
                             blnContinue = False
@@ -394,8 +394,8 @@ Module ApplicationModule
                 If blnContinue = True Then
                     Call WriteErrorLog("Install MySQL Instance File")
                     objProcess = New Process
-                    objProcess.StartInfo.FileName = strPath32 & Convert.ToString("bin\mysqlinstanceconfig.exe")
-                    objProcess.StartInfo.Arguments = Convert.ToString(Convert.ToString("-i -q ""-l" & Application.StartupPath & "\mysql_install_log.txt"" ""-nMySQL Server 5.5"" ""-p" & strMysqlDataDir & """ -v5.5.56 ""-c" & strPath32 & "my.ini""" & " ServerType=DEVELOPMENT DatabaseType=INNODB  ConnectionUsage=DSS Port=3312 ServiceName=WEBTELGST RootPassword=MYSQL_ROOT_PASSWORD"))
+                    objProcess.StartInfo.FileName = strPath32 & "bin\mysqlinstanceconfig.exe"
+                    objProcess.StartInfo.Arguments = "-i -q ""-l" & Application.StartupPath & "\mysql_install_log.txt"" ""-nMySQL Server 5.5"" ""-p" & strMysqlDataDir & """ -v5.5.56 ""-c" & strPath32 & "my.ini""" & " ServerType=DEVELOPMENT DatabaseType=INNODB  ConnectionUsage=DSS Port=3312 ServiceName=WEBTELGST RootPassword=MYSQL_ROOT_PASSWORD"
                     objProcess.Start()
                     objProcess.WaitForExit()
                     If objProcess.ExitCode <> 0 Then
@@ -413,8 +413,8 @@ Module ApplicationModule
                 If blnContinue = True Then
                     Call WriteErrorLog("Set Password and Services to MySQL")
                     objProcess = New Process
-                    objProcess.StartInfo.FileName = strPath32 & Convert.ToString("bin\mysql.exe")
-                    objProcess.StartInfo.Arguments = Convert.ToString("-uroot -pMYSQL_ROOT_PASSWORD -e """ & strarg & """")
+                    objProcess.StartInfo.FileName = strPath32 & "bin\mysql.exe"
+                    objProcess.StartInfo.Arguments = "-uroot -pMYSQL_ROOT_PASSWORD -e """ & strarg & """"
                     objProcess.Start()
                     objProcess.WaitForExit()
                     Call WriteErrorLog("Set Password and Services to MySQL Completed")
@@ -576,14 +576,14 @@ Module ApplicationModule
             Ext = Ext.Trim.ToLower
 
             Try
-                Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Convert.ToString("Software\\Classes\\") & Ext)
+                Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\\Classes\\" & Ext)
             Catch ex As Exception
 
             End Try
 
-            Dim srckey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Convert.ToString("Software\\Classes\\") & Ext) 'Class name in windows start from Software\\Classes\\
+            Dim srckey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\Classes\\" & Ext) 'Class name in windows start from Software\\Classes\\
             srckey.SetValue("", Ext, RegistryValueKind.String) 'Class name you given while defining class name  
-            Dim srckey1 As RegistryKey = Registry.CurrentUser.CreateSubKey(Convert.ToString("Software\\Classes\\") & Ext & "\\shell\\open\\command")
+            Dim srckey1 As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\Classes\\" & Ext & "\\shell\\open\\command")
             srckey1.SetValue("", Application.StartupPath + "\webse.exe ""%l"" ", RegistryValueKind.String)  'this is the name of the process which it will you
 
         Catch ex As Exception
@@ -593,7 +593,7 @@ Module ApplicationModule
     Public Sub Create_Setupversion()
         Try
 
-            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(Convert.ToString("SOFTWARE\\Brasatia\\GST"))
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\\Brasatia\\GST")
         Catch ex As Exception
 
         End Try
