@@ -142,7 +142,7 @@ Public Class WebListView
         Dim i, j As Integer
         ' Headers are added with an empty caption and a width of 5.
         For j = 0 To Column - 1
-            Dim h As System.Windows.Forms.ColumnHeader = Me.Columns.Add("", 5, HorizontalAlignment.Left)
+            Me.Columns.Add("", 5, HorizontalAlignment.Left)
         Next
         ' Adding and populating the list views
         For i = 0 To Row - 1
@@ -150,7 +150,7 @@ Public Class WebListView
             ' Each row ends up with Column + 1 subitems. InitListView(2, 3) gives 3 headers and 2
             ' rows of 4 subitems. Zero or negative counts leave the list empty.
             For j = 0 To Column - 1
-                Dim LSI As System.Windows.Forms.ListViewItem.ListViewSubItem = lvi.SubItems.Add("")
+                lvi.SubItems.Add("")
             Next
         Next
     End Sub
@@ -209,7 +209,7 @@ Public Class WebListView
                 End If
             End If
             ' Me.Select takes focus away, so it is handed back to the text box.
-            Dim bb As Boolean = Me.TextBox.Focus()
+            Me.TextBox.Focus()
         End If
         If e.KeyCode = Keys.Down Or e.KeyCode = Keys.Enter Then ' When Enter or Down Key Pressed The Function Is Called
             ' The selection moves down only while the caret is at the end of the text.
@@ -231,7 +231,7 @@ Public Class WebListView
                     End Try
                 End If
             End If
-            Dim bb As Boolean = Me.TextBox.Focus()
+            Me.TextBox.Focus()
         End If
     End Sub
 
@@ -256,10 +256,10 @@ Public Class WebListView
                 Me.bScrollCorrected = True
                 Me.TextBox.Text = lvi.SubItems.Item(Me.iEditableColumn).Text
                 Me.bScrollCorrected = False
-                Dim h As Boolean = Me.TextBox.Focus()
+                Me.TextBox.Focus()
             End If
             ' Focus goes to the text box even when no row is selected.
-            Dim bb As Boolean = Me.TextBox.Focus()
+            Me.TextBox.Focus()
         Catch ex As Exception
         End Try
     End Sub

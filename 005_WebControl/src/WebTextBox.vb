@@ -674,12 +674,12 @@ Public Class WebTextBox
                     ' will match.
                     If KeyAscii = 8 Then
                         If Me.SelectionLength = Len(Me.Text) Then
-                            Dim dummy As Boolean = SearchInColumn(Strings.Left(Me.Text, Me.Text.Length - 1), SearchColumnIndex_Int)
+                            SearchInColumn(Strings.Left(Me.Text, Me.Text.Length - 1), SearchColumnIndex_Int)
                             e.Handled = False
                             Exit Sub
                         End If
                         If Len(Me.Text) > 1 Then
-                            Dim dummy As Boolean = SearchInColumn(Strings.Left(Me.Text, Me.Text.Length - 1), SearchColumnIndex_Int)
+                            SearchInColumn(Strings.Left(Me.Text, Me.Text.Length - 1), SearchColumnIndex_Int)
                             e.Handled = False
                             Exit Sub
                         End If
