@@ -36,7 +36,7 @@ Public Class FrmHelpVideo
                 End If
             End If
         End If
-        Dim a = ShowVideo()
+        ShowVideo()
     End Sub
     ''' <summary>
     ''' Must run before the form is shown, since Load reads the result. On a service error the
@@ -47,7 +47,7 @@ Public Class FrmHelpVideo
         Try
             arrVideoDetail = obj.GetVideo(TopicID)
         Catch ex As Exception
-            Dim dresult = MessageBox.Show("Error: " & ex.ToString(), "Error")
+            MessageBox.Show("Error: " & ex.ToString(), "Error")
         End Try
     End Function
     Private Function ShowVideo()
@@ -84,7 +84,7 @@ Public Class FrmHelpVideo
                 WebBrowser1.DocumentText = strhtml & srcVideo.Split("?"c)(0).ToString.Replace("!<%#%>!>", "")
             Catch ex As Exception
                 ' A render failure closes the window instead of leaving a blank page.
-                Dim dresult = MessageBox.Show(MyTrace.getTraceStack(ex), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(MyTrace.getTraceStack(ex), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Close()
             End Try
         End If
@@ -105,9 +105,9 @@ Public Class FrmHelpVideo
         WebBrowser1.ScrollBarsEnabled = True
         If rdbtnEng.Checked Then
             rdbtnHindi.Checked = False
-            Dim s = ShowVideo()
+            ShowVideo()
         Else
-            Dim s = ShowVideo()
+            ShowVideo()
             rdbtnEng.Checked = False
         End If
     End Sub
@@ -116,11 +116,11 @@ Public Class FrmHelpVideo
         If rdbtnEng.Checked Then
             rdbtnEng.Checked = True
             rdbtnHindi.Checked = False
-            Dim s = ShowVideo()
+            ShowVideo()
         Else
             rdbtnEng.Checked = False
             rdbtnHindi.Checked = True
-            Dim s = ShowVideo()
+            ShowVideo()
         End If
 
     End Sub

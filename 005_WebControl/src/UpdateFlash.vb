@@ -85,7 +85,7 @@ Public Class UpdateFlash
 
 
                     If Not Directory.Exists(Application.StartupPath & My.Resources.FLV) Then
-                        Dim _File As DirectoryInfo = Directory.CreateDirectory(Application.StartupPath & My.Resources.FLV)
+                        Directory.CreateDirectory(Application.StartupPath & My.Resources.FLV)
                     End If
                     ' The old download is removed first so that any file found afterwards comes
                     ' from this attempt.
@@ -200,7 +200,7 @@ Public Class UpdateFlash
                 Dim probeFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName())
                 Dim wclt As New WebClient()
                 If Not Directory.Exists(Application.StartupPath & My.Resources.FLV) Then
-                    Dim _File As DirectoryInfo = Directory.CreateDirectory(Application.StartupPath & My.Resources.FLV)
+                    Directory.CreateDirectory(Application.StartupPath & My.Resources.FLV)
                 End If
                 If System.IO.File.Exists(probeFile) Then
                     Try
@@ -507,7 +507,7 @@ Public Class UpdateFlash
     Private Sub TrackBar1_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
         ' The saved speed is the slider value plus 20, so slider 0 to 100 stores 20 to 120,
         ' matching the floor of 20 in GetScrollSpeed.
-        Dim test As Boolean = SaveScrollSpeed(Me.TrackBar1.Value + 20)
+        SaveScrollSpeed(Me.TrackBar1.Value + 20)
         LoadWebPage()
     End Sub
 End Class

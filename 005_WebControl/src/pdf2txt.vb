@@ -11,7 +11,7 @@ Public Class pdf2txt
     Public Function Pdf2txt(ByVal Source As String) As DataTable
         Dim _tppaht As String = Source
         If Not (IO.Directory.Exists(IO.Path.Combine(Application.StartupPath, "bin")) = True) Then
-            Dim dir As DirectoryInfo = Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "bin"))
+            Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "bin"))
         End If
         ' The text file is named after the current month number, for example "\3" in March.
         ' CreateText truncates it, so each call starts from an empty file.
