@@ -33,7 +33,7 @@ Public Class APIWindow
             Return NativeGetWindowLong(Handle, PropType)
         End Get
         Set(ByVal Value As Integer)
-            Dim result As Integer = NativeSetWindowLong(Handle, PropType, Value)
+            NativeSetWindowLong(Handle, PropType, Value)
         End Set
     End Property
     ''' <summary>
@@ -58,7 +58,7 @@ Public Class APIWindow
     ''' </summary>
     Public Shared Function GetClientRectangle(ByVal Handle As IntPtr) As Rectangle
         Dim RectValue As New MultiColumnRECTANG
-        Dim result As Integer = NativeGetClientRect(Handle, RectValue)
+        NativeGetClientRect(Handle, RectValue)
         Return MultiColumnRECTANG.ToRectangle(RectValue)
     End Function
     Public Shared Function GetDialogItem(ByVal Dialog As IntPtr, ByVal ControlID As Integer) As IntPtr
@@ -70,40 +70,40 @@ Public Class APIWindow
     ''' </summary>
     Public Shared Sub InvalidateRectangle(ByVal Handle As IntPtr, ByRef Rect As Rectangle, ByVal [Erase] As Boolean)
         Dim RectNative As MultiColumnRECTANG = APIWindow.ConvertRectangleToRECT(Rect)
-        Dim result As Integer = NativeInvalidateRect(Handle, RectNative, [Erase])
+        NativeInvalidateRect(Handle, RectNative, [Erase])
         RectNative = Nothing
     End Sub
     Public Shared Sub InvalidateRectangle(ByVal Handle As IntPtr, ByRef Rect As IntPtr, ByVal [Erase] As Boolean)
-        Dim result As Integer = NativeInvalidateRect(Handle, Rect, [Erase])
+        NativeInvalidateRect(Handle, Rect, [Erase])
     End Sub
     Public Shared Sub Move(ByVal Handle As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal Width As Integer, ByVal Height As Integer, ByVal Repaint As Boolean)
-        Dim result As Integer = NativeMoveWindow(Handle, x, y, Width, Height, Repaint)
+        NativeMoveWindow(Handle, x, y, Width, Height, Repaint)
     End Sub
     ''' <summary>
     ''' PositionMode is passed as the insert-after handle that sets the z-order. SizeMode is passed
     ''' as the SetWindowPos flags.
     ''' </summary>
     Public Shared Sub Position(ByVal Handle As IntPtr, ByVal PositionMode As MultiColumnPositionModesWindow, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal SizeMode As MultiColumnModesWindowSize)
-        Dim result As Integer = NativeSetWindowPos(Handle, PositionMode, x, y, cx, cy, SizeMode)
+        NativeSetWindowPos(Handle, PositionMode, x, y, cx, cy, SizeMode)
     End Sub
     Public Shared Sub ReDraw(ByVal Handle As IntPtr, ByVal RedrawMode As MultiColumnMessagesRedrawWindow)
-        Dim result As Integer = NativeRedrawWindow(Handle, IntPtr.Zero, Nothing, RedrawMode)
+        NativeRedrawWindow(Handle, IntPtr.Zero, Nothing, RedrawMode)
     End Sub
     ''' <summary>
     ''' Only DrawRect is redrawn, converted to edge coordinates first.
     ''' </summary>
     Public Shared Sub ReDraw(ByVal Handle As IntPtr, ByVal DrawRect As Rectangle, ByVal RedrawMode As MultiColumnMessagesRedrawWindow)
         Dim RectNative As MultiColumnRECTANG = APIWindow.ConvertRectangleToRECT(DrawRect)
-        Dim result As Integer = NativeRedrawWindow(Handle, RectNative, Nothing, RedrawMode)
+        NativeRedrawWindow(Handle, RectNative, Nothing, RedrawMode)
     End Sub
     ''' <summary>
     ''' The previous parent handle that SetParent returns is discarded.
     ''' </summary>
     Public Shared Sub SetParent(ByVal Handle As IntPtr, ByVal ParentHandle As IntPtr)
-        Dim result As Integer = NativeSetParent(Handle, ParentHandle)
+        NativeSetParent(Handle, ParentHandle)
     End Sub
     Public Shared Sub Show(ByVal Handle As IntPtr, ByVal ShowMode As MultiColumnModesWindowShow)
-        Dim result As Integer = NativeShowWindow(Handle, ShowMode)
+        NativeShowWindow(Handle, ShowMode)
     End Sub
 End Class
 End Namespace
