@@ -9,7 +9,6 @@ Public Class pdf2txt
     ''' Errors while loading the PDF propagate to the caller; errors while parsing do not.
     ''' </summary>
     Public Function Pdf2txt(ByVal Source As String) As DataTable
-        Dim _tppaht As String = Source
         If Not (IO.Directory.Exists(IO.Path.Combine(Application.StartupPath, "bin")) = True) Then
             Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "bin"))
         End If
@@ -20,7 +19,7 @@ Public Class pdf2txt
         ' The writer must be closed before ReadAllText, or the text may not yet be flushed to the
         ' file.
         Using (_file)
-            _file.WriteLine(getTextFromPdf(_tppaht))
+            _file.WriteLine(getTextFromPdf(Source))
         End Using
         BuatTabelGaji(File.ReadAllText(_tpTxt))
         ' A failed delete is ignored; the next call in the same month truncates the file anyway.

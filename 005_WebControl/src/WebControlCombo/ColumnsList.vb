@@ -79,17 +79,11 @@ Public NotInheritable Class ColumnsList
 
 #Region " Methods "
     Public Overloads Sub Add(ByVal Key As String, ByVal Text As String)
-        Dim i As ColumnList
-        i = New ColumnList(Key, Text)
-        Add(i)
-        i = Nothing
+        Add(New ColumnList(Key, Text))
     End Sub
 
     Public Overloads Sub Add(ByVal Index As Int32, ByVal Key As String, ByVal Text As String)
-        Dim i As ColumnList
-        i = New ColumnList(Index, Key, Text)
-        Add(i)
-        i = Nothing
+        Add(New ColumnList(Index, Key, Text))
     End Sub
 
     Public Overloads Sub Add(ByVal Item As ColumnList)
@@ -158,17 +152,11 @@ Public NotInheritable Class ColumnsList
     End Sub
 
     Public Overloads Sub Add(ByVal Text As String)
-        Dim i As ColumnList
-        i = New ColumnList(Text)
-        Add(i)
-        i = Nothing
+        Add(New ColumnList(Text))
     End Sub
 
     Public Overloads Sub Add(ByVal Index As Int32, ByVal Text As String)
-        Dim i As ColumnList
-        i = New ColumnList(Index, Text)
-        Add(i)
-        i = Nothing
+        Add(New ColumnList(Index, Text))
     End Sub
 
     Public Sub Clear()

@@ -54,24 +54,16 @@ Namespace WebControlCombo
         End Property
 
         Public Sub Add(ByVal Text As String)
-            Dim itemSub As New SubItemList(Text)
-            Me.Add(itemSub)
-            itemSub = Nothing
+            Me.Add(New SubItemList(Text))
         End Sub
         Public Sub Add(ByVal Index As Integer, ByVal Text As String)
-            Dim itemSub As New SubItemList(Index, Text)
-            Me.Add(itemSub)
-            itemSub = Nothing
+            Me.Add(New SubItemList(Index, Text))
         End Sub
         Public Sub Add(ByVal Key As String, ByVal Text As String)
-            Dim itemSub As New SubItemList(Key, Text)
-            Me.Add(itemSub)
-            itemSub = Nothing
+            Me.Add(New SubItemList(Key, Text))
         End Sub
         Public Sub Add(ByVal Index As Integer, ByVal Key As String, ByVal Text As String)
-            Dim itemSub As New SubItemList(Index, Key, Text)
-            Me.Add(itemSub)
-            itemSub = Nothing
+            Me.Add(New SubItemList(Index, Key, Text))
         End Sub
         ''' <summary>
         ''' The array grows only when every slot is used. After a Remove one spare slot is left, so
