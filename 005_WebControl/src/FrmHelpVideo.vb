@@ -20,9 +20,9 @@ Public Class FrmHelpVideo
                 rdbtnEng.Enabled = False
                 rdbtnHindi.Enabled = False
                 For Each videoD As helpwebtel.videodetail In arrVideoDetail
-                    If videoD.language.ToString.ToLower = "english" Then
+                    If videoD.language.ToLower = "english" Then
                         rdbtnEng.Enabled = True
-                    ElseIf videoD.language.ToString.ToLower = "hindi" Then
+                    ElseIf videoD.language.ToLower = "hindi" Then
                         rdbtnHindi.Enabled = True
                     End If
                 Next
@@ -61,9 +61,9 @@ Public Class FrmHelpVideo
                 ' Each match overwrites srcVideo, so with duplicate languages the last entry wins;
                 ' with no match the page body stays empty.
                 For Each videoD As helpwebtel.videodetail In arrVideoDetail
-                    If videoD.language.ToString.ToLower = lang Then
+                    If videoD.language.ToLower = lang Then
                         srcVideo = videoD.Video
-                    ElseIf videoD.language.ToString.ToLower = lang Then
+                    ElseIf videoD.language.ToLower = lang Then
                         srcVideo = videoD.Video
                     End If
                 Next
@@ -81,7 +81,7 @@ Public Class FrmHelpVideo
             Try
                 ' Video is markup appended inside the centred paragraph; everything from its first
                 ' "?" on is dropped before it is written.
-                WebBrowser1.DocumentText = strhtml & srcVideo.Split("?"c)(0).ToString.Replace("!<%#%>!>", "")
+                WebBrowser1.DocumentText = strhtml & srcVideo.Split("?"c)(0).Replace("!<%#%>!>", "")
             Catch ex As Exception
                 ' A render failure closes the window instead of leaving a blank page.
                 MessageBox.Show(MyTrace.getTraceStack(ex), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

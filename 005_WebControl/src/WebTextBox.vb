@@ -428,9 +428,9 @@ Public Class WebTextBox
 
                         Case AUTOFORMAT_SETTINGS.TitleCase
                             ' Setting Text moves the caret, so it is saved and put back.
-                            Dim SelStart As Object = Me.SelectionStart
+                            Dim SelStart As Integer = Me.SelectionStart
                             CType(sender, TextBox).Text = Me.ToProperCase(Me.Text)
-                            Me.SelectionStart = CInt(SelStart)
+                            Me.SelectionStart = SelStart
                     End Select
             End Select
         Catch ex As Exception

@@ -8,7 +8,7 @@ Namespace WebControlCombo
 ''' </summary>
 Public Class FocusChangeEventArgs
     Inherits System.EventArgs
-    Protected Friend MultiColumn_Direction As DirectionFocus = CType(Nothing, DirectionFocus)
+    Protected Friend MultiColumn_Direction As DirectionFocus
     Public Handled As Boolean
 #Region " Constructors "
     Friend Sub New(ByVal Direction As DirectionFocus)
