@@ -39,9 +39,9 @@ Public NotInheritable Class ColumnsList
 #End Region
 
 #Region " Properties "
-    Public ReadOnly Property Contains(ByVal MultiColumnKey As String) As Boolean
+    Public ReadOnly Property Contains(ByVal Key As String) As Boolean
         Get
-            Return IndexOfKey(MultiColumnKey) >= 0
+            Return IndexOfKey(Key) >= 0
         End Get
     End Property
 
@@ -51,26 +51,26 @@ Public NotInheritable Class ColumnsList
         End Get
     End Property
 
-    Default Public ReadOnly Property Item(ByVal MultiColumnIndex As Int32) As ColumnList
+    Default Public ReadOnly Property Item(ByVal Index As Int32) As ColumnList
         Get
             If _count = 0 Then
                 Return Nothing
             End If
             ' Bounds are checked against the array capacity, not Count. An index out of range
             ' returns Nothing instead of throwing.
-            If (MultiColumnIndex < 0) Or (MultiColumnIndex > (_items.GetLength(0) - 1)) Then
+            If (Index < 0) Or (Index > (_items.GetLength(0) - 1)) Then
                 Return Nothing
             End If
-            Return _items(MultiColumnIndex)
+            Return _items(Index)
         End Get
     End Property
 
     Default Public ReadOnly Property Item(ByVal Key As String) As ColumnList
         Get
-            Dim MultiColumnIndex As Int32
-            MultiColumnIndex = IndexOfKey(Key)
-            If MultiColumnIndex >= 0 Then
-                Return _items(MultiColumnIndex)
+            Dim Index As Int32
+            Index = IndexOfKey(Key)
+            If Index >= 0 Then
+                Return _items(Index)
             End If
             Return Nothing
         End Get
@@ -87,7 +87,7 @@ Public NotInheritable Class ColumnsList
     End Sub
 
     Public Overloads Sub Add(ByVal Item As ColumnList)
-        Dim MultiColumnIndex As Int32
+        Dim PreviousIndex As Int32
         Dim i As Int32
         Dim Append As Boolean
 
@@ -99,14 +99,14 @@ Public NotInheritable Class ColumnsList
         ' replace or move of that slot. A Nothing or empty key always appends.
         If IsNothing(Item._key) = False Then
             If Item._key.Length() > 0 Then
-                MultiColumnIndex = IndexOfKey(Item._key)
+                PreviousIndex = IndexOfKey(Item._key)
             Else
-                MultiColumnIndex = -1
+                PreviousIndex = -1
             End If
         Else
-            MultiColumnIndex = -1
+            PreviousIndex = -1
         End If
-        Append = (MultiColumnIndex = -1)
+        Append = (PreviousIndex = -1)
         ' Any index outside 0 to Count, including the default -1, becomes Count, so the column
         ' goes last.
         If (Item._index < 0) OrElse (Item._index > _count) Then
@@ -115,17 +115,17 @@ Public NotInheritable Class ColumnsList
         If (Not Append) AndAlso (Item._index >= _count) Then
             Item._index = _count - 1
         End If
-        If MultiColumnIndex < 0 Then
-            MultiColumnIndex = _count
+        If PreviousIndex < 0 Then
+            PreviousIndex = _count
         End If
-        For i = MultiColumnIndex To Item._index - 1
+        For i = PreviousIndex To Item._index - 1
             _items(i) = _items(i + 1)
             _items(i)._index = i
         Next i
         ' Walks from the source slot down to the target, moving each item up one slot, then drops
         ' Item into the target and renumbers. For example, with Count 3 and target 1, slot 3 takes
         ' 2, slot 2 takes 1, and slot 1 takes Item.
-        For i = Math.Max(MultiColumnIndex, Item._index) To Item._index Step -1
+        For i = Math.Max(PreviousIndex, Item._index) To Item._index Step -1
             If i = Item._index Then
                 _items(i) = Item
                 _items(i)._owner = Me
@@ -139,8 +139,8 @@ Public NotInheritable Class ColumnsList
         If Append Then
             _count += 1
             RaiseEvent ItemAdded(Item)
-        ElseIf MultiColumnIndex <> Item._index Then
-            RaiseEvent ItemMoved(MultiColumnIndex, Item._index)
+        ElseIf PreviousIndex <> Item._index Then
+            RaiseEvent ItemMoved(PreviousIndex, Item._index)
         Else
             RaiseEvent ItemChanged(Item)
         End If
@@ -183,25 +183,25 @@ Public NotInheritable Class ColumnsList
         Remove(Item(Key))
     End Sub
 
-    Public Sub Remove(ByVal MultiColumnItem As ColumnList)
+    Public Sub Remove(ByVal Item As ColumnList)
         Dim i As Int32
 
         ' Raised before disposal so that handlers still see the column's key and index.
-        RaiseEvent ItemRemoved(MultiColumnItem)
-        _items(MultiColumnItem._index).Dispose()
-        _items(MultiColumnItem._index) = Nothing
+        RaiseEvent ItemRemoved(Item)
+        _items(Item._index).Dispose()
+        _items(Item._index) = Nothing
         _count -= 1
-        If MultiColumnItem._index < _count Then
-            Array.Copy(_items, MultiColumnItem._index + 1, _items, MultiColumnItem._index, _count - MultiColumnItem._index)
+        If Item._index < _count Then
+            Array.Copy(_items, Item._index + 1, _items, Item._index, _count - Item._index)
             _items(_count) = Nothing
-            For i = MultiColumnItem._index To _count - 1
+            For i = Item._index To _count - 1
                 _items(i)._index = i
             Next i
         End If
         ' After a removal the capacity is always Count plus 10 slots, so 4 columns left gives 14.
         ReDim Preserve _items(_count + 9)
-        MultiColumnItem.Dispose()
-        MultiColumnItem = Nothing
+        Item.Dispose()
+        Item = Nothing
     End Sub
 
     Public Sub Remove()

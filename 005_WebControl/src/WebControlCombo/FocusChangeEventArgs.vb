@@ -8,17 +8,17 @@ Namespace WebControlCombo
 ''' </summary>
 Public Class FocusChangeEventArgs
     Inherits System.EventArgs
-    Protected Friend MultiColumn_Direction As DirectionFocus
+    Protected Friend _direction As DirectionFocus
     Public Handled As Boolean
 #Region " Constructors "
     Friend Sub New(ByVal Direction As DirectionFocus)
-        Me.MultiColumn_Direction = Direction
+        Me._direction = Direction
     End Sub
 #End Region
 #Region " Properties "
     Public ReadOnly Property Direction() As DirectionFocus
         Get
-            Return MultiColumn_Direction
+            Return _direction
         End Get
     End Property
 #End Region
