@@ -90,7 +90,7 @@ Public Class FrmHelpVideo
         End If
         Return Nothing
     End Function
-    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox2.Enter
+    Private Sub GroupBox2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox2.Enter
 
     End Sub
     Private Sub BrowserDocumentCompleted(ByVal sender As Object, _

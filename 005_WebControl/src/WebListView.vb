@@ -187,7 +187,7 @@ Public Class WebListView
     ''' <summary>
     ''' Moves the selection in the List with the keys pressed in the Text Box
     ''' </summary>
-    Private Sub OnKeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Ext_TextBox.KeyUp
+    Private Sub TextBoxKeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Ext_TextBox.KeyUp
         If e.KeyCode = Keys.Up Then ' Code When Up Key Is pressed on the List
             ' The selection moves up only while the caret sits at the start of the text.
             If Ext_TextBox.SelectionStart = 0 Then
@@ -266,7 +266,7 @@ Public Class WebListView
     ''' <summary>
     ''' Enables the cursor on item when mouse clicked the Item
     ''' </summary>
-    Private Sub OnMouseDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub ListViewClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
         ' A click gives the list focus so keys reach it.
         Me.Select()
     End Sub
