@@ -1169,7 +1169,7 @@ Public Class WebTextBox
     ''' functions, it searches only when the list has at least two columns.
     ''' </summary>
     Public Function SearchName(ByVal Name As String) As Boolean
-        Dim flag As Boolean
+        Dim Found As Boolean
         Dim i As Integer
         Dim SearchLimit_Int As Integer = 1
         If Me.ListView IsNot Nothing Then
@@ -1179,14 +1179,14 @@ Public Class WebTextBox
                         UnselectListViewItems()
                         Me.ListView.Items(i).Selected = True
                         Me.ListView.Items(i).EnsureVisible()
-                        flag = True
+                        Found = True
                         RaiseEvent ListItemFound(Me.ListView.SelectedItems(0))
                         Exit For
                     End If
                 Next
             End If
         End If
-        Return flag
+        Return Found
     End Function
 
 
@@ -1194,7 +1194,7 @@ Public Class WebTextBox
     ''' Matches the whole column-0 text, ignoring case, rather than a prefix.
     ''' </summary>
     Public Function SearchName2(ByVal Name As String) As Boolean
-        Dim flag As Boolean
+        Dim Found As Boolean
         Dim i As Integer
         Dim SearchLimit_Int As Integer = 1
         If Me.ListView IsNot Nothing Then
@@ -1204,20 +1204,20 @@ Public Class WebTextBox
                         UnselectListViewItems()
                         Me.ListView.Items(i).Selected = True
                         Me.ListView.Items(i).EnsureVisible()
-                        flag = True
+                        Found = True
                         RaiseEvent ListItemFound(Me.ListView.SelectedItems(0))
                         Exit For
                     End If
                 Next
             End If
         End If
-        Return flag
+        Return Found
     End Function
 
 
     'Overloading 23/11/2023
     Public Function SearchName3(ByVal Name As String, ByVal SearchItemIndex As Integer) As Boolean
-        Dim flag As Boolean
+        Dim Found As Boolean
         Dim i As Integer
         Dim SearchLimit_Int As Integer = 1
         If Me.ListView IsNot Nothing Then
@@ -1227,13 +1227,13 @@ Public Class WebTextBox
                         UnselectListViewItems()
                         Me.ListView.Items(i).Selected = True
                         Me.ListView.Items(i).EnsureVisible()
-                        flag = True
+                        Found = True
                         Exit For
                     End If
                 Next
             End If
         End If
-        Return flag
+        Return Found
     End Function
 
     'Overloading 24/11/2023
@@ -1241,7 +1241,7 @@ Public Class WebTextBox
         ' itemIndex is 0 both when row 0 matches and when nothing does; use the return value to
         ' tell them apart.
         itemIndex = 0
-        Dim flag As Boolean
+        Dim Found As Boolean
         Dim i As Integer
         Dim SearchLimit_Int As Integer = 1
         If Me.ListView IsNot Nothing Then
@@ -1252,20 +1252,20 @@ Public Class WebTextBox
                         Me.ListView.Items(i).Selected = True
                         Me.ListView.Items(i).EnsureVisible()
                         itemIndex = i
-                        flag = True
+                        Found = True
                         RaiseEvent ListItemFound(Me.ListView.SelectedItems(0))
                         Exit For
                     End If
                 Next
             End If
         End If
-        Return flag
+        Return Found
     End Function
 
     'Added On 26/11/2023
     Public Function SearchName5(ByVal ID As Integer, ByVal sColumnIndex As Integer, ByRef itemIndex As Integer) As Boolean
         itemIndex = 0
-        Dim flag As Boolean
+        Dim Found As Boolean
         Dim i As Integer
         Dim SearchLimit_Int As Integer = 1
         If Me.ListView IsNot Nothing Then
@@ -1278,14 +1278,14 @@ Public Class WebTextBox
                         Me.ListView.Items(i).Selected = True
                         Me.ListView.Items(i).EnsureVisible()
                         itemIndex = i
-                        flag = True
+                        Found = True
                         RaiseEvent ListItemFound(Me.ListView.SelectedItems(0))
                         Exit For
                     End If
                 Next
             End If
         End If
-        Return flag
+        Return Found
     End Function
 
     ''' <summary>
