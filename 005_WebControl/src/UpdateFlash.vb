@@ -277,11 +277,10 @@ Public Class UpdateFlash
     End Function
 
     ''' <summary>
-    ''' The result is never set, so this always returns False. A failed delete is ignored, but a
-    ''' failure in WriteAllText propagates to the caller.
+    ''' Always returns False. A failed delete is ignored, but a failure in WriteAllText propagates
+    ''' to the caller.
     ''' </summary>
     Public Function SaveScrollSpeed(ByVal Speed As Integer) As Boolean
-        Dim res As Boolean = False
         Try
             If System.IO.File.Exists(Application.StartupPath & My.Resources.ScrollSpeedfile) Then
 
@@ -291,7 +290,7 @@ Public Class UpdateFlash
 
         End Try
         System.IO.File.WriteAllText(Application.StartupPath & My.Resources.ScrollSpeedfile, Speed.ToString)
-        Return res
+        Return False
     End Function
 
     ''' <summary>
@@ -474,7 +473,6 @@ Public Class UpdateFlash
     ''' </summary>
     Private Function setNewUpdatelabel(ByVal path As String) As Object
         WebBrowser1.Navigate(My.Resources.WebLterPreHTMLTit)
-        Dim result As Object = Nothing
         Try
             If Me.WebBrowser1.Document IsNot Nothing Then
                 Me.WebBrowser1.Document.Write(String.Empty)
@@ -485,7 +483,7 @@ Public Class UpdateFlash
         Me.WebBrowser1.Refresh()
         Me.WebBrowser1.DocumentText = path
         Me.WebBrowser1.ScrollBarsEnabled = False
-        Return result
+        Return Nothing
     End Function
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         doNull(Me)

@@ -363,9 +363,7 @@ Public Class WebTextBox
             Me.BackColor = EnterFocus_Col_Bln
         End If
         If Me.ShowHelp = True Then
-            Dim _CurrentControl As Control = Me.Parent
-            Dim _HelpString As String = Me.HelpString
-            Help.ShowPopup(_CurrentControl, _HelpString, Me.PointToScreen(New Point(0, 0)))
+            Help.ShowPopup(Me.Parent, Me.HelpString, Me.PointToScreen(New Point(0, 0)))
         End If
     End Sub
 
