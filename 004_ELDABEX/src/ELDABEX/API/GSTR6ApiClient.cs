@@ -59,8 +59,8 @@ namespace ELDABEX.API
             ELDABEXResult<ResponseDataInfo> output = Put<UnsignedDataInfo, ResponseDataInfo>(info, TxnID);
 
             // These must be read after the Put, since the sizes are recorded during the exchange.
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
 
             // A null payload means no decodable response came back. The status code, error data
             // and raw response text are then copied so the caller can see why.
@@ -74,27 +74,27 @@ namespace ELDABEX.API
                     result = BuildResult<PutInfo>(output, data);
 
                     ResultJsonSetter.SetLastJson(result, LastJson);
-                    ResultCodeSetter2.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHeaderSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    PutStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHeaderSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
                 else
                 {
                     // On an error payload nothing is decrypted. The error and the status travel
                     // back on the factory-created result.
                     ErrorSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultCodeSetter2.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHeaderSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    PutStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHeaderSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
             else
             {
-                ResultHeaderSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultHeaderSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 // Marks the result with a fixed status value so callers can tell a transport
                 // failure from a server-reported one.
-                ResultCodeSetter2.SetStatus(result, ApiEndpoints.Get(751));
-                ResultCodeSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                PutStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailSetter.SetResponseData(result, MessageReader.GetResponseData(output));
 
             }
             return result;
@@ -108,7 +108,7 @@ namespace ELDABEX.API
         public ELDABEXResult<GSTR6Total> GetB2B(string TxnID, out long ReqDataLength, out long ResDataLength, string PartyTIN, string from_time, string action_required = "")
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             // Seeded placeholder sizes. The recorded ones replace them after the call.
             ReqDataLength = ConstantLookup.Get(1160);
             ResDataLength = ConstantLookup.Get(1164);
@@ -132,8 +132,8 @@ namespace ELDABEX.API
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             // Read after Get, because the base class records the sizes during the exchange.
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
@@ -142,14 +142,14 @@ namespace ELDABEX.API
                     // of section data, and it is decrypted as such. The result then keeps the
                     // factory-created instance with only the token, status, last JSON and status
                     // code filled, and no data.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -160,7 +160,7 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                     }
 
@@ -171,7 +171,7 @@ namespace ELDABEX.API
                     // copied onto the factory-created result.
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -179,10 +179,10 @@ namespace ELDABEX.API
             {
                 // No payload at all. The status code, a fixed status, the error data and the raw
                 // response text are kept so the failure can be diagnosed.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
             return result;
         }
@@ -194,7 +194,7 @@ namespace ELDABEX.API
         public ELDABEXResult<GSTR6Total> GetCDN(string TxnID, out long ReqDataLength, out long ResDataLength, string PartyTIN, string from_time, string action_required = "")
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1168);
             ResDataLength = ConstantLookup.Get(1172);
 
@@ -214,22 +214,22 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // A token status means the data must be fetched separately. Only the token is
                     // returned here.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -240,7 +240,7 @@ namespace ELDABEX.API
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -250,7 +250,7 @@ namespace ELDABEX.API
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -258,10 +258,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -274,7 +274,7 @@ namespace ELDABEX.API
         public ELDABEXResult<GSTR6Total> GetISD(string TxnID, out long ReqDataLength, out long ResDataLength)
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1176);
             ResDataLength = ConstantLookup.Get(1180);
 
@@ -288,21 +288,21 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: the result carries the token and no section data.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -313,7 +313,7 @@ namespace ELDABEX.API
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -323,7 +323,7 @@ namespace ELDABEX.API
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -331,10 +331,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -363,22 +363,22 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // A token status still applies here. The list result then carries only the
                     // token and no sections.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        InstanceHolder110.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        SummaryStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
                         SummaryTokenSetter.SetToken(result, data1);
-                        InstanceHolder182.SetLastJson(result, LastJson);
-                        InstanceHolder134.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        SummaryLastJsonSetter.SetLastJson(result, LastJson);
+                        SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -386,9 +386,9 @@ namespace ELDABEX.API
                         // The summary is converted before BuildResult, so the caller never sees
                         // the raw GSTR6_SUMMARY object.
                         result = BuildResult<List<GSTR6_SectionSummary>>(output, SummaryConverter.ToSectionList(data1));
-                        InstanceHolder182.SetLastJson(result, LastJson);
-                        InstanceHolder110.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder134.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        SummaryLastJsonSetter.SetLastJson(result, LastJson);
+                        SummaryStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                     }
 
@@ -397,9 +397,9 @@ namespace ELDABEX.API
                 {
                     // Server-reported error. Nothing is converted, and the error and status go
                     // onto the factory-created list result.
-                    InstanceHolder158.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    InstanceHolder110.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    InstanceHolder134.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    SummaryErrorSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    SummaryStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -408,10 +408,10 @@ namespace ELDABEX.API
 
                 // Transport failure, with the same handling as in GetB2B but using the list-result
                 // setters.
-                InstanceHolder134.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
-                InstanceHolder110.SetStatus(result, ApiEndpoints.Get(751));
-                InstanceHolder086.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                InstanceHolder062.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                SummaryStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                SummaryErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                SummaryMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -423,7 +423,7 @@ namespace ELDABEX.API
         public ELDABEXResult<GSTR6Total> GetLatefee(string TxnID, out long ReqDataLength, out long ResDataLength)
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1192);
             ResDataLength = ConstantLookup.Get(1196);
 
@@ -436,21 +436,21 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -461,7 +461,7 @@ namespace ELDABEX.API
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -471,7 +471,7 @@ namespace ELDABEX.API
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -479,10 +479,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
 
             }
 
@@ -496,7 +496,7 @@ namespace ELDABEX.API
         public ELDABEXResult<GSTR6Total> GetITC(string TxnID, out long ReqDataLength, out long ResDataLength)
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1200);
             ResDataLength = ConstantLookup.Get(1204);
 
@@ -509,21 +509,21 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -534,7 +534,7 @@ namespace ELDABEX.API
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -544,7 +544,7 @@ namespace ELDABEX.API
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -552,10 +552,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -567,7 +567,7 @@ namespace ELDABEX.API
         public ELDABEXResult<GSTR6Total> GetMISMATCH(string TxnID, out long ReqDataLength, out long ResDataLength)
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1208);
             ResDataLength = ConstantLookup.Get(1212);
 
@@ -581,22 +581,22 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
 
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -607,7 +607,7 @@ namespace ELDABEX.API
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -617,7 +617,7 @@ namespace ELDABEX.API
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -625,10 +625,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -641,7 +641,7 @@ namespace ELDABEX.API
         public ELDABEXResult<GSTR6Total> GetRefClaim(string TxnID, out long ReqDataLength, out long ResDataLength)
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1216);
             ResDataLength = ConstantLookup.Get(1220);
 
@@ -655,22 +655,22 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
 
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -680,7 +680,7 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -690,7 +690,7 @@ namespace ELDABEX.API
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -698,10 +698,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -730,7 +730,7 @@ namespace ELDABEX.API
             string data = QueryStringBuilder.Build(provider, getdata);
             GenerateRequestInfo info = RefundRequestFactory.Create();
             // This must be the same value as the action above, so the body and the query agree.
-            InstanceHolder13.SetReturnType(info, ApiEndpoints.Get(3590));
+            RefundActionSetter.SetAction(info, ApiEndpoints.Get(3590));
             RefundIdentitySetter.SetGstin(info, GstinProvider.GetGstin(this));
             RefundPeriodSetter.SetRetPeriod(info, ret_period);
 
@@ -738,8 +738,8 @@ namespace ELDABEX.API
             ELDABEXResult<ResponseDataInfo> output = Post<GenerateRequestInfo, ResponseDataInfo>(request, TxnID);
 
             // Read after Post, because the sizes are recorded during the exchange.
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
 
             if (PayloadGetter.GetPayload(output) != null)
             {
@@ -750,7 +750,7 @@ namespace ELDABEX.API
                     result = BuildResult<PostInfo>(output, data1);
                     RefundReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
                     RefundJsonSetter.SetLastJson(result, LastJson);
-                    RefundTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    RefundTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
                 else
                 {
@@ -758,7 +758,7 @@ namespace ELDABEX.API
                     // nothing is decrypted.
                     RefundReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
                     RefundErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    RefundTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    RefundTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                 }
 
@@ -767,10 +767,10 @@ namespace ELDABEX.API
             {
                 // Transport failure, with the same fields as the GET methods but using the
                 // refund-result setters.
-                RefundTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                RefundTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 RefundReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                RefundErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                RefundDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                RefundErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                RefundDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
 
@@ -785,7 +785,7 @@ namespace ELDABEX.API
           string action_required = "")
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1232);
             ResDataLength = ConstantLookup.Get(1236);
 
@@ -806,21 +806,21 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -831,7 +831,7 @@ namespace ELDABEX.API
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -841,7 +841,7 @@ namespace ELDABEX.API
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -849,10 +849,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
             return result;
         }
@@ -864,7 +864,7 @@ namespace ELDABEX.API
         public ELDABEXResult<GSTR6Total> GetCDNA(string TxnID, out long ReqDataLength, out long ResDataLength, string PartyTIN, string action_required = "")
         {
             ELDABEXResult<GSTR6Total> result;
-            result = InstanceHolder038.Create();
+            result = GSTR6ResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1240);
             ResDataLength = ConstantLookup.Get(1244);
 
@@ -880,22 +880,22 @@ namespace ELDABEX.API
 
             string data = QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
-            ReqDataLength = InstanceHolder379.GetReqDataLength(this);
-            ResDataLength = InstanceHolder354.GetResDataLength(this);
+            ReqDataLength = RequestSizeReader.GetReqDataLength(this);
+            ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (InstanceHolder180.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        InstanceHolder014.SetToken(result, data1);
+                        ResultTokenSetter.SetToken(result, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -905,7 +905,7 @@ namespace ELDABEX.API
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
                         ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -915,7 +915,7 @@ namespace ELDABEX.API
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -923,10 +923,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, InstanceHolder455.GetStatusCode(output));
+                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, InstanceHolder405.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, InstanceHolder355.GetResponseData(output));
+                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;

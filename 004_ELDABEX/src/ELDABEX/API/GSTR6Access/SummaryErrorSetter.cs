@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Puts the portal's error block on a GSTR6ApiClient result.</summary>
-    internal static class InstanceHolder158
+    internal static class SummaryErrorSetter
     {
         public static void SetError<T>(ELDABEXResult<T> result, ErrorMsgInfo error)
         {

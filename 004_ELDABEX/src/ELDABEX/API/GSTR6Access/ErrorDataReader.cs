@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>The error code of a GSTR6ApiClient call.</summary>
-    internal static class InstanceHolder405
+    internal static class ErrorDataReader
     {
         public static string GetErrorData(ELDABEXResult<ResponseDataInfo> output)
         {

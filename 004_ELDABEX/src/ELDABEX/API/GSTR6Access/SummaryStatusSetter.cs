@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Puts the portal status code on a GSTR6ApiClient result.</summary>
-    internal static class InstanceHolder110
+    internal static class SummaryStatusSetter
     {
         public static void SetStatus<T>(ELDABEXResult<T> result, string status)
         {

@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>The request size of the client's last call.</summary>
-    internal static class InstanceHolder379
+    internal static class RequestSizeReader
     {
         public static long GetReqDataLength(ELDABEXApiClientBase client)
         {

@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>A new, empty GSTR-6 result.</summary>
-    internal static class InstanceHolder038
+    internal static class GSTR6ResultFactory
     {
         public static ELDABEXResult<GSTR6Total> Create()
         {

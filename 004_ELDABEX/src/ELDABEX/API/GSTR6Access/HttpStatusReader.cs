@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>The HTTP status of a GSTR6ApiClient call.</summary>
-    internal static class InstanceHolder455
+    internal static class HttpStatusReader
     {
         public static int GetStatusCode(ELDABEXResult<ResponseDataInfo> output)
         {

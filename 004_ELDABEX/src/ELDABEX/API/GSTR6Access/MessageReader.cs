@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>The message of a GSTR6ApiClient call.</summary>
-    internal static class InstanceHolder355
+    internal static class MessageReader
     {
         public static string GetResponseData(ELDABEXResult<ResponseDataInfo> output)
         {

@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Whether two status codes are the same.</summary>
-    internal static class InstanceHolder180
+    internal static class StatusMatcher
     {
         public static bool Matches(string value, string expected)
         {

@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Puts the download token of a large reply on a GSTR6ApiClient result.</summary>
-    internal static class InstanceHolder014
+    internal static class ResultTokenSetter
     {
         public static void SetToken<T>(ELDABEXResult<T> result, TokenResponse token)
         {

@@ -5,9 +5,9 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Sets the action of a refund-claim request.</summary>
-    internal static class InstanceHolder13
+    internal static class RefundActionSetter
     {
-        public static void SetReturnType(GenerateRequestInfo info, string value)
+        public static void SetAction(GenerateRequestInfo info, string value)
         {
             info.action = value;
         }

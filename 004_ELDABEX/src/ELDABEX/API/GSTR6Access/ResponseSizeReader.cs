@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>The reply size of the client's last call.</summary>
-    internal static class InstanceHolder354
+    internal static class ResponseSizeReader
     {
         public static long GetResDataLength(ELDABEXApiClientBase client)
         {
