@@ -74,22 +74,22 @@ namespace ELDABEX.API
                     result = BuildResult<PutInfo>(output, data);
 
                     ResultJsonSetter.SetLastJson(result, LastJson);
-                    PutStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHeaderSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    PutStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    PutHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
                 else
                 {
                     // On an error payload nothing is decrypted. The error and the status travel
                     // back on the factory-created result.
                     ErrorSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    PutStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHeaderSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    PutStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    PutHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
             else
             {
-                ResultHeaderSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                PutHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 // Marks the result with a fixed status value so callers can tell a transport
                 // failure from a server-reported one.
                 PutStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
@@ -142,14 +142,14 @@ namespace ELDABEX.API
                     // of section data, and it is decrypted as such. The result then keeps the
                     // factory-created instance with only the token, status, last JSON and status
                     // code filled, and no data.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -159,8 +159,8 @@ namespace ELDABEX.API
 
                         result = BuildResult<GSTR6Total>(output, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                     }
 
@@ -170,8 +170,8 @@ namespace ELDABEX.API
                     // Server-reported error. Nothing is decrypted, and the error and status are
                     // copied onto the factory-created result.
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -179,8 +179,8 @@ namespace ELDABEX.API
             {
                 // No payload at all. The status code, a fixed status, the error data and the raw
                 // response text are kept so the failure can be diagnosed.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
@@ -222,14 +222,14 @@ namespace ELDABEX.API
                 {
                     // A token status means the data must be fetched separately. Only the token is
                     // returned here.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -239,8 +239,8 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -249,8 +249,8 @@ namespace ELDABEX.API
                 else
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -258,8 +258,8 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
@@ -295,14 +295,14 @@ namespace ELDABEX.API
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: the result carries the token and no section data.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -312,8 +312,8 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -322,8 +322,8 @@ namespace ELDABEX.API
                 else
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -331,8 +331,8 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
@@ -371,11 +371,11 @@ namespace ELDABEX.API
                 {
                     // A token status still applies here. The list result then carries only the
                     // token and no sections.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        SummaryStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        SummaryStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         SummaryTokenSetter.SetToken(result, data1);
                         SummaryLastJsonSetter.SetLastJson(result, LastJson);
                         SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
@@ -387,7 +387,7 @@ namespace ELDABEX.API
                         // the raw GSTR6_SUMMARY object.
                         result = BuildResult<List<GSTR6_SectionSummary>>(output, SummaryConverter.ToSectionList(data1));
                         SummaryLastJsonSetter.SetLastJson(result, LastJson);
-                        SummaryStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        SummaryStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                     }
@@ -398,7 +398,7 @@ namespace ELDABEX.API
                     // Server-reported error. Nothing is converted, and the error and status go
                     // onto the factory-created list result.
                     SummaryErrorSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    SummaryStatusSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    SummaryStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
@@ -443,14 +443,14 @@ namespace ELDABEX.API
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -460,8 +460,8 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -470,8 +470,8 @@ namespace ELDABEX.API
                 else
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -479,8 +479,8 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
 
@@ -516,14 +516,14 @@ namespace ELDABEX.API
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -533,8 +533,8 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -543,8 +543,8 @@ namespace ELDABEX.API
                 else
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -552,8 +552,8 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
@@ -589,14 +589,14 @@ namespace ELDABEX.API
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -606,8 +606,8 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -616,8 +616,8 @@ namespace ELDABEX.API
                 else
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -625,8 +625,8 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
@@ -663,14 +663,14 @@ namespace ELDABEX.API
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -679,8 +679,8 @@ namespace ELDABEX.API
                         // Replaces the factory result, so status fields follow this line.
                         result = BuildResult<GSTR6Total>(output, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -689,8 +689,8 @@ namespace ELDABEX.API
                 else
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -698,8 +698,8 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
@@ -748,17 +748,17 @@ namespace ELDABEX.API
                     // Fields are set after BuildResult because it replaces the result object.
                     PostInfo data1 = Decrypt<PostInfo>(PayloadGetter.GetPayload(output));
                     result = BuildResult<PostInfo>(output, data1);
-                    RefundReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    RefundStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     RefundJsonSetter.SetLastJson(result, LastJson);
-                    RefundTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
                 else
                 {
                     // Server-reported error. The status and error go onto the factory result, and
                     // nothing is decrypted.
-                    RefundReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    RefundStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     RefundErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    RefundTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                 }
 
@@ -767,8 +767,8 @@ namespace ELDABEX.API
             {
                 // Transport failure, with the same fields as the GET methods but using the
                 // refund-result setters.
-                RefundTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                RefundReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                RefundStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 RefundErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 RefundDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
@@ -813,14 +813,14 @@ namespace ELDABEX.API
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -830,8 +830,8 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -840,8 +840,8 @@ namespace ELDABEX.API
                 else
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -849,8 +849,8 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
@@ -887,15 +887,15 @@ namespace ELDABEX.API
                 if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
-                    if (StatusMatcher.Matches(ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
+                    if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         ResultTokenSetter.SetToken(result, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -904,8 +904,8 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
 
                         ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -914,8 +914,8 @@ namespace ELDABEX.API
                 else
                 {
                     ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultReferenceSetter.SetStatus(result, ReferenceReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -923,8 +923,8 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultTimestampSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultReferenceSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
                 ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
                 ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }

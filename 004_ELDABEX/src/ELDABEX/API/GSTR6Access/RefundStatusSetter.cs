@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Puts the portal status code on a GSTR6ApiClient result.</summary>
-    internal static class RefundReferenceSetter
+    internal static class RefundStatusSetter
     {
         public static void SetStatus<T>(ELDABEXResult<T> result, string status)
         {

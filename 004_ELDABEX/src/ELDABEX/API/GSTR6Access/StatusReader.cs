@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>The portal status code of a reply body.</summary>
-    internal static class ReferenceReader
+    internal static class StatusReader
     {
         public static string GetStatus(ResponseDataInfo payload)
         {
