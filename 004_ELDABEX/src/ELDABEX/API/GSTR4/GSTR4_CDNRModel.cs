@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Xml.Schema;
 using System.Xml.Serialization;
 using Newtonsoft.Json;
 using ELDABEX.JSON.GSTR4;
@@ -57,7 +58,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("^([CD]{1}|RNV)$")]
         [CA(902, "Enter valid Note type")]
         [JsonProperty("ntty")]
-        [XmlElement("ntty", Form = XmlForm.Unqualified)]
+        [XmlElement("ntty", Form = XmlSchemaForm.Unqualified)]
         public string NoteType
         {
             get { return _noteType; }
@@ -83,7 +84,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("^[^0-9]{1}[a-zA-Z0-9]{0,15}")]
         [CA(902, "Enter valid Note Number. Should begin with alpha")]
         [JsonProperty("nt_num")]
-        [XmlElement("nt_num", Form = XmlForm.Unqualified)]
+        [XmlElement("nt_num", Form = XmlSchemaForm.Unqualified)]
         public string nt_num
         {
             get { return _noteNumber; }
@@ -110,7 +111,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("(((0[1-9]|[12]{1}[0-9]|[3]{1}[0-1]{1})\\/(0[13578]|1[02])\\/(((19|2[0-9])[0-9]{2})))|((0[1-9]|[12]{1}[0-9]|[3]{1}[0])\\/(0[469]|11)\\/((19|2[0-9])[0-9]{2}))|((0[1-9]|1[0-9]|2[0-8])\\/(02)\\/((19|2[0-9])[0-9]{2}))|(29\\/(02)\\/(((19|2[02468][048])|(2[13579][26])|(2[13579][048])|(2[02468][26])))))")]
         [CA(903, "Note Date should be between 01/07/2017 and 31/10/2020")]
         [JsonProperty("nt_dt")]
-        [XmlElement("nt_dt", Form = XmlForm.Unqualified)]
+        [XmlElement("nt_dt", Form = XmlSchemaForm.Unqualified)]
         public string NoteDate
         {
             get { return _noteDate; }
@@ -136,7 +137,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("^[^0-9]{1}[a-zA-Z0-9]{0,15}")]
         [CA(905, "Enter valid Invoice Number. Should begin with alpha")]
         [JsonProperty("inum")]
-        [XmlElement("inum", Form = XmlForm.Unqualified)]
+        [XmlElement("inum", Form = XmlSchemaForm.Unqualified)]
         public string InvoiceNumber
         {
             get { return _invoiceNumber; }
@@ -161,7 +162,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("^([A-Z]{1}|PRE-GST)$")]
         [CA(904, "Enter valid Reason")]
         [JsonProperty("rsn")]
-        [XmlElement("rsn", Form = XmlForm.Unqualified)]
+        [XmlElement("rsn", Form = XmlSchemaForm.Unqualified)]
         public string Reason
         {
             get { return _reason; }
@@ -186,7 +187,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("^([0-9]{2}[a-zA-Z]{4}[a-zA-Z0-9]{1}[1-9A-Z]{1}[1-9A-C]{1}[0-9a-zA-Z]{1}[zZ]{1}[0-9a-zA-Z]{1})?$")]
         [CA(909, "Enter valid Supplier GSTIN/UID")]
         [JsonProperty("p_gst")]
-        [XmlElement("p_gst", Form = XmlForm.Unqualified)]
+        [XmlElement("p_gst", Form = XmlSchemaForm.Unqualified)]
         public string PlaceOfSupply
         {
             get { return _placeOfSupply; }
@@ -211,7 +212,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("(((0[1-9]|[12]{1}[0-9]|[3]{1}[0-1]{1})\\/(0[13578]|1[02])\\/(((19|2[0-9])[0-9]{2})))|((0[1-9]|[12]{1}[0-9]|[3]{1}[0])\\/(0[469]|11)\\/((19|2[0-9])[0-9]{2}))|((0[1-9]|1[0-9]|2[0-8])\\/(02)\\/((19|2[0-9])[0-9]{2}))|(29\\/(02)\\/(((19|2[02468][048])|(2[13579][26])|(2[13579][048])|(2[02468][26])))))")]
         [CA(905, "Invoice Date should be between 01/07/2017 and 31/10/2020")]
         [JsonProperty("idt")]
-        [XmlElement("idt", Form = XmlForm.Unqualified)]
+        [XmlElement("idt", Form = XmlSchemaForm.Unqualified)]
         public string InvoiceDate
         {
             get { return _invoiceDate; }
@@ -258,7 +259,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("(((0[1-9]|[12]{1}[0-9]|[3]{1}[0-1]{1})\\/(0[13578]|1[02])\\/(((19|2[0-9])[0-9]{2})))|((0[1-9]|[12]{1}[0-9]|[3]{1}[0])\\/(0[469]|11)\\/((19|2[0-9])[0-9]{2}))|((0[1-9]|1[0-9]|2[0-8])\\/(02)\\/((19|2[0-9])[0-9]{2}))|(29\\/(02)\\/(((19|2[02468][048])|(2[13579][26])|(2[13579][048])|(2[02468][26])))))")]
         [CA(906, "Original Document Month/Year should be between 07/2017 and 10/2020")]
         [JsonProperty("opd")]
-        [XmlElement("opd", Form = XmlForm.Unqualified)]
+        [XmlElement("opd", Form = XmlSchemaForm.Unqualified)]
         public string OriginalPeriod
         {
             get { return _originalPeriod; }
@@ -314,7 +315,7 @@ namespace ELDABEX.API.GSTR4
         [Number(false)]
         [Validity(ValidType.RP_)]
         [JsonProperty("itms")]
-        [XmlElement("itms", Form = XmlForm.Unqualified)]
+        [XmlElement("itms", Form = XmlSchemaForm.Unqualified)]
         public List<GSTR4_CDNRItm> Items
         {
             get { return _items; }
@@ -348,7 +349,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("^([0-9]{2}[a-zA-Z]{4}[a-zA-Z0-9]{1}[1-9A-Z]{1}[1-9A-C]{1}[0-9a-zA-Z]{1}[zZ]{1}[0-9a-zA-Z]{1})$")]
         [CA(923, "Enter valid counter party GSTIN")]
         [JsonProperty("ctin")]
-        [XmlElement("ctin", Form = XmlForm.Unqualified)]
+        [XmlElement("ctin", Form = XmlSchemaForm.Unqualified)]
         public string Gstin
         {
             get { return _gstin; }
@@ -372,7 +373,7 @@ namespace ELDABEX.API.GSTR4
         [Pattern("^[yYnN]?$")]
         [CA(925, "CFS should be Y or N")]
         [JsonProperty("cfs")]
-        [XmlElement("cfs", Form = XmlForm.Unqualified)]
+        [XmlElement("cfs", Form = XmlSchemaForm.Unqualified)]
         public string FilingStatus
         {
             get { return _filingStatus; }
@@ -395,7 +396,7 @@ namespace ELDABEX.API.GSTR4
         [Number(false)]
         [Validity(ValidType.REG_)]
         [JsonProperty("nt")]
-        [XmlElement("nt", Form = XmlForm.Unqualified)]
+        [XmlElement("nt", Form = XmlSchemaForm.Unqualified)]
         public List<CdnrNote> Notes
         {
             get { return _notes; }
