@@ -51,8 +51,7 @@ namespace ELDABEX.API
             authreqmodel.password = this.userid;
             authreqmodel.key = ELDABEXCrypto.Encrypt_AES_ECB_Base64(this.password, this.ELDABEXConstants.EncryptedAuthKey);
             authreqmodel.txnid = ELDABEXCrypto.RSA_Encryption(this.ELDABEXConstants.EncryptedAuthKey);
-            PublicAPIAuthRequestModel request = authreqmodel;
-            authresponse = this.Post<PublicAPIAuthRequestModel, TokenResponseModel>(request, TxnID);
+            authresponse = this.Post<PublicAPIAuthRequestModel, TokenResponseModel>(authreqmodel, TxnID);
             ReqDataLength = this.getRequestDataLength();
             ResDataLength = this.getResponseDataLength();
             authresponse.error = authresponse.data.error;

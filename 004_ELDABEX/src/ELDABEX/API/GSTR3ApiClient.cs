@@ -272,8 +272,7 @@ namespace ELDABEX.API
             genret.Action = GSTR3ActionTypes.SUBMIT_REF;
             genret.Gstin = GetGSTIN();
             genret.RetPeriod = ret_period;
-            GenerateRequestInfo rthmac = genret;
-                ELDABEXResult<ResponseDataInfo> ret = Post<GenerateRequestInfo, ResponseDataInfo>(rthmac, TxnID);
+                ELDABEXResult<ResponseDataInfo> ret = Post<GenerateRequestInfo, ResponseDataInfo>(genret, TxnID);
                 ReqDataLength = GetRequestLength();
                 ResDataLength = GetResponseLength();
                 if (ret.Data != null)

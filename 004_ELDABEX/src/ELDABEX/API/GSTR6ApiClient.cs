@@ -719,7 +719,6 @@ namespace ELDABEX.API
             ResDataLength = ConstantLookup.Get(1228);
 
             ELDABEXResult<PostInfo> result = RefundResultFactory.Create();
-            GSTR6ApiClient provider = this;
             Dictionary<string, string> getdata = DictionaryFactory.Create();
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(2175), GstinProvider.GetGstin(this));
             // Here the action is added before the period. Order has no effect on dictionary
@@ -727,15 +726,14 @@ namespace ELDABEX.API
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(1847), ApiEndpoints.Get(3590));
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(2440), ret_period);
 
-            string data = QueryStringBuilder.Build(provider, getdata);
+            string data = QueryStringBuilder.Build(this, getdata);
             GenerateRequestInfo info = RefundRequestFactory.Create();
             // This must be the same value as the action above, so the body and the query agree.
             RefundActionSetter.SetAction(info, ApiEndpoints.Get(3590));
             RefundIdentitySetter.SetGstin(info, GstinProvider.GetGstin(this));
             RefundPeriodSetter.SetRetPeriod(info, ret_period);
 
-            GenerateRequestInfo request = info;
-            ELDABEXResult<ResponseDataInfo> output = Post<GenerateRequestInfo, ResponseDataInfo>(request, TxnID);
+            ELDABEXResult<ResponseDataInfo> output = Post<GenerateRequestInfo, ResponseDataInfo>(info, TxnID);
 
             // Read after Post, because the sizes are recorded during the exchange.
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);

@@ -939,10 +939,8 @@ namespace ELDABEX.API
             jsonPayload.gstin = this.gstin;
             jsonPayload.ret_period = this.ret_period;
 
-            GenerateRequestInfo p = jsonPayload;
-
             // Submission uses Post, while saves use Put.
-            ELDABEXResult<ResponseDataInfo> responseResult = base.Post<GenerateRequestInfo, ResponseDataInfo>(p, TxnID);
+            ELDABEXResult<ResponseDataInfo> responseResult = base.Post<GenerateRequestInfo, ResponseDataInfo>(jsonPayload, TxnID);
             ReqDataLength = this.ReqDataLength;
             ResDataLength = this.ResDataLength;
             if (responseResult.ErrorCode == ELDABEXConstants.API_SUCESS_CODE)

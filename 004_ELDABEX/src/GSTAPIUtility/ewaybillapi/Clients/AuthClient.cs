@@ -105,12 +105,11 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             // string first.
             user.password = UtilityModule.ByteToBase64String(PasswordBytes);
             user.app_key = UtilityModule.ByteToBase64String(this.AppKeyByte);
-            AuthenticationRequest user1 = user;
             string URL = this.GetURL();
 
             try
             {
-                Result = this.Post<AuthenticationRequest, AuthenticationResponse>(user1, TxnID);
+                Result = this.Post<AuthenticationRequest, AuthenticationResponse>(user, TxnID);
                 ReqDataLength = this.PostBytesLength;
                 ResDataLength = this.GetBytesLength;
 

@@ -40,11 +40,10 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
             reqDatainfo.action = ewaybillConstants.action_CancelBill;
             reqDatainfo.data = EncryptedJson;
-            RequestDataInfo _reqDatainfo = reqDatainfo;
             string URL = this.GetURL();
             try
             {
-                res2 = this.Post<RequestDataInfo, ResponseDataInfo>(_reqDatainfo, TxnID);
+                res2 = this.Post<RequestDataInfo, ResponseDataInfo>(reqDatainfo, TxnID);
                 if(res2 != null)
                     apiResult.MessageCode = Convert.ToString(res2.MessageCode);
                 // A null res2 throws here and is reported by the catch block.

@@ -39,11 +39,10 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
             reqDatainfo.action = ewaybillConstants.action_CreateBillBilty;
             reqDatainfo.data = EncryptedJson;
-            RequestDataInfo _reqDatainfo = reqDatainfo;
             string URL = this.GetURL();
             try
             {
-                res2 = this.Post<RequestDataInfo, ResponseDataInfo>(_reqDatainfo, TxnID);
+                res2 = this.Post<RequestDataInfo, ResponseDataInfo>(reqDatainfo, TxnID);
                 if(res2 != null)
                     apiResult.MessageCode = Convert.ToString(res2.MessageCode);
                 // If res2 is null this line throws, and the catch block records the exception

@@ -41,14 +41,13 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             // consolidated generation.
             dataPost.action = "ConsEwb";
             dataPost.data = ans;
-            RequestDataInfo data = dataPost;
 
             string payload = GetCommonPayload();
             try
             {
                 // Post can return null. The log step is skipped in that case, but the next line
                 // then throws and the catch block records the failure.
-                dataGet = Post<RequestDataInfo, ResponseDataInfo>(data, TxnID);
+                dataGet = Post<RequestDataInfo, ResponseDataInfo>(dataPost, TxnID);
                 if (dataGet != null)
                 {
                     apiresult.AddLog("" + CommonHelper.SerializeToJsonAPI(dataGet));

@@ -34,11 +34,10 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             requestDataInfo.Action = ewaybillConstants.json_label_data;
             requestDataInfo.Data = data;
 
-            RequestDataInfo request = requestDataInfo;
             string _path = Getpath();
             try
             {
-                eresult = Post<RequestDataInfo, ResponseDataInfo>(request, TxnID);
+                eresult = Post<RequestDataInfo, ResponseDataInfo>(requestDataInfo, TxnID);
 
                 if (eresult != null)
                 {
