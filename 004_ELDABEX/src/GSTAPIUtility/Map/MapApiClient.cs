@@ -19,7 +19,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 16)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&language=fr-FR", origin, destination);
           return;
         }
       }
@@ -29,7 +29,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 19)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", origin, destination);
           return;
         }
       }
@@ -39,7 +39,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 22)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", origin, destination);
           return;
         }
       }
@@ -49,7 +49,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 24)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", origin, destination);
           return;
         }
       }
@@ -59,7 +59,7 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 2)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", origin, destination);
           return;
         }
       }
@@ -69,11 +69,11 @@ namespace GSTAPIUtility.Map
         now = DateTime.Now;
         if (now.Hour <= 5)
         {
-          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", (object) origin, (object) destination);
+          this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now&language=fr-FR", origin, destination);
           return;
         }
       }
-      this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now", (object) origin, (object) destination);
+      this.url = string.Format("https://maps.googleapis.com/maps/api/distancematrix/json?origins={0}&destinations={1}&mode=driving&departure_time=now", origin, destination);
     }
 
     private HttpClient getHttpClient()

@@ -13,12 +13,10 @@ namespace GSTAPIUtility.ewaybillapi
       DataTable table = dataSet.Tables["items"];
       string format = "errorcode = '{0}' and funType = '{1}'";
       object[] objArray = new object[2];
-      int index1 = 0;
       string str = Util.EscapeFilterValue(errorCode);
-      objArray[index1] = (object) str;
-      int index2 = 1;
+      objArray[0] = str;
       string type = Util.EscapeFilterValue(funType);
-      objArray[index2] = (object) type;
+      objArray[1] = type;
       string filterExpression = string.Format((IFormatProvider) null, format, objArray);
       DataRow[] dataRowArray = table.Select(filterExpression);
       if (dataRowArray.Length != 0)
@@ -42,7 +40,7 @@ namespace GSTAPIUtility.ewaybillapi
     public static DateTime NumberToDateTime(long TotSecond)
     {
       DateTime dateTime = new DateTime(1970, 1, 1, 0, 0, 0, 0);
-      DateTime newDateTime = dateTime.AddSeconds((double) TotSecond);
+      DateTime newDateTime = dateTime.AddSeconds(TotSecond);
       return newDateTime;
     }
   }
