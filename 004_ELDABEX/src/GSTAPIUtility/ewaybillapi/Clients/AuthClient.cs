@@ -150,7 +150,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 this.errorDesc = ex.ToString();
                 Result.StatusCd = Consts.num_Zero;
                 Result.ErrorMessage = ex.ToString();
-                Result.Status = "0";
+                Result.Status = ewaybillConstants.json_label_status_failure;
             }
             return Result;
         }

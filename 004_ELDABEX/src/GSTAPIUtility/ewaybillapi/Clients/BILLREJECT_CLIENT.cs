@@ -114,7 +114,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             {
                 apiResult.StatusCd = Consts.num_Zero;
                 apiResult.ErrorMessage = ex.ToString();
-                apiResult.Status = "0";
+                apiResult.Status = ewaybillConstants.json_label_status_failure;
                 if (res2 != null)
                     apiResult.MessageCode = Convert.ToString(res2.MessageCode);
             }

@@ -43,23 +43,23 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 }
                 // Success data is encrypted with the session key (Sek) alone. Compare the
                 // transporter client, which first unwraps a per-response key.
-                if (dataGet.ResponseData.StatusCd == "1")
+                if (dataGet.ResponseData.StatusCd == ewaybillConstants.json_label_status_success)
                 {
-                    apiresult.StatusCode = "1";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_success;
                     string json = Gstin.GSPLogin_Cryptography.doDecryptForSek(dataGet.ResponseData.Data, this.client.Sek);
 
                     responseData = JsonConvert.DeserializeObject<EWAY_GetBillsForTransporterCollection>(json);
                     responseData.ResponseJson = json;
-                    responseData.Status = "1";
+                    responseData.Status = ewaybillConstants.json_label_status_success;
 
                 }
                 else if (dataGet.ResponseData.Data_Json != null)
                 {
-                    apiresult.StatusCode = "0";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
                     string json = CommonHelper.Base64Decode(dataGet.ResponseData.Data_Json);
 
                     responseData = JsonConvert.DeserializeObject<EWAY_GetBillsForTransporterCollection>(json);
-                    responseData.Status = "0";
+                    responseData.Status = ewaybillConstants.json_label_status_failure;
                     responseData.ResponseJson = json;
                     string[] str;
                     // Error messages come in two shapes: "code+text,code+text" with no colon, or
@@ -102,8 +102,8 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 }
                 else
                 {
-                    apiresult.StatusCode = "0";
-                    responseData.Status = "0";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
+                    responseData.Status = ewaybillConstants.json_label_status_failure;
                     apiresult.ErrorCode = "ERROR_Exception";
                     responseData.ResponseJson = "ERROR_Exception";
                 }
@@ -112,7 +112,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             }
             catch (Exception ex)
             {
-                apiresult.StatusCode = "0";
+                apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
                 apiresult.ErrorCode = ex.ToString();
                 apiresult.ErrorDesc = "";
                 if (dataGet != null)

@@ -42,9 +42,9 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 {
                     apiresult.AddLog("" + CommonHelper.SerializeToJsonAPI(dataGet));
                 }
-                if (dataGet.ResponseData.StatusCd == "1")
+                if (dataGet.ResponseData.StatusCd == ewaybillConstants.json_label_status_success)
                 {
-                    apiresult.StatusCode = "1";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_success;
                     // This response has two layers. Rek is first decrypted with the session key to
                     // get a per-response key, and only that key decrypts Data. Using Sek directly
                     // on Data would not give readable JSON.
@@ -53,15 +53,15 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
                     responseData = JsonConvert.DeserializeObject<EWAY_GetBillsForTransporterCollection>(json);
                     responseData.ResponseJson = json;
-                    responseData.Status = "1";
+                    responseData.Status = ewaybillConstants.json_label_status_success;
                 }
                 else if (dataGet.ResponseData.Data_Json != null)
                 {
-                    apiresult.StatusCode = "0";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
                     string json = CommonHelper.Base64Decode(dataGet.ResponseData.Data_Json);
 
                     responseData = JsonConvert.DeserializeObject<EWAY_GetBillsForTransporterCollection>(json);
-                    responseData.Status = "0";
+                    responseData.Status = ewaybillConstants.json_label_status_failure;
                     responseData.ResponseJson = json;
                     string[] str;
                     // Error messages come in two shapes: "code+text,code+text" with no colon, or
@@ -103,8 +103,8 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 }
                 else
                 {
-                    apiresult.StatusCode = "0";
-                    responseData.Status = "0";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
+                    responseData.Status = ewaybillConstants.json_label_status_failure;
                     apiresult.ErrorCode = "ERROR_Exception";
                     responseData.ResponseJson = "ERROR_Exception";
                 }
@@ -113,7 +113,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             }
             catch (Exception ex)
             {
-                apiresult.StatusCode = "0";
+                apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
                 apiresult.ErrorCode = ex.ToString();
                 apiresult.ErrorDesc = "";
                 if (dataGet != null)

@@ -53,26 +53,26 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                     apiresult.AddLog("" + CommonHelper.SerializeToJsonAPI(dataGet));
                 }
 
-                if (dataGet.ResponseData.StatusCd == "1")
+                if (dataGet.ResponseData.StatusCd == ewaybillConstants.json_label_status_success)
                 {
-                    apiresult.StatusCode = "1";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_success;
                     // Success data is encrypted with the session key alone, with no per-response
                     // key.
                     string json_1 = Gstin.GSPLogin_Cryptography.doDecryptForSek(dataGet.ResponseData.Data, this.client.Sek);
 
                     responseData = JsonConvert.DeserializeObject<CONS_EBILLGEN_RESPONSE>(json_1);
                     responseData.ResponseJson = json_1;
-                    responseData.Status = "1";
+                    responseData.Status = ewaybillConstants.json_label_status_success;
 
 
 
                 }
                 else if (dataGet.ResponseData.Data_Json != null)
                 {
-                    apiresult.StatusCode = "0";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
                     string json_1 = CommonHelper.Base64Decode(dataGet.ResponseData.Data_Json);
                     responseData = JsonConvert.DeserializeObject<CONS_EBILLGEN_RESPONSE>(json_1);
-                    responseData.Status = "0";
+                    responseData.Status = ewaybillConstants.json_label_status_failure;
                     responseData.ResponseJson = json_1;
                     string[] str;
                     // Error messages come in two shapes: "code+text,code+text" with no colon, or
@@ -116,8 +116,8 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 {
                     // If the service sets neither a success status nor Data_Json, there is nothing
                     // to parse, so a fixed error marker is recorded instead.
-                    apiresult.StatusCode = "0";
-                    responseData.Status = "0";
+                    apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
+                    responseData.Status = ewaybillConstants.json_label_status_failure;
                     apiresult.ErrorCode = "ERROR_Exception";
                     responseData.ResponseJson = "ERROR_Exception";
                 }
@@ -126,7 +126,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             }
             catch (Exception ex)
             {
-                apiresult.StatusCode = "0";
+                apiresult.StatusCode = ewaybillConstants.json_label_status_failure;
                 apiresult.ErrorCode = ex.ToString();
                 apiresult.ErrorDesc = "";
                 if (dataGet != null)
