@@ -18,17 +18,17 @@ namespace ELDABEX.API
     /// </summary>
     public class GSTR1A_ApiClient : ELDABEXReturnsClient
     {
-        private ELDABEXAuthClient aua;
+        private ELDABEXAuthClient authProvider;
         /// <summary>
         /// The base client is built with the save_gstr1a constant for every method, including the
         /// Get methods below.
         /// </summary>
         public GSTR1A_ApiClient(ELDABEXAuthClient provider, string gstin, string ret_period) : base(provider, API.APIConstants.save_gstr1a, gstin, ret_period)
         {
-            aua = provider;
+            authProvider = provider;
             // This writes a static field on ELDABEXConstants, so creating any instance changes the
             // public IP value seen by all other code that reads it.
-            ELDABEXConstants.publicip = aua.GetPublicIP();
+            ELDABEXConstants.publicip = authProvider.GetPublicIP();
         }
         public ELDABEXResult<PutInfo> Save(string jsn,string TxnID, out long ReqDataLength, out long ResDataLength)
         {

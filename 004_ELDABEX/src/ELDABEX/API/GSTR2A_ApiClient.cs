@@ -9,11 +9,11 @@ namespace ELDABEX.API
     /// </summary>
     public partial class GSTR2A_ApiClient : ELDABEXReturnsClient
     {
-        private ELDABEXAuthClient auc;
+        private ELDABEXAuthClient authProvider;
         public GSTR2A_ApiClient(ELDABEXAuthClient provider, string gstin, string ret_period)
             : base(provider, ELDABEXConstants.GSTR2A, gstin, ret_period)
         {
-            auc = provider;
+            authProvider = provider;
             // publicip is a static value on ELDABEXConstants, so it is shared by every client, and
             // the most recently constructed client decides it.
             ELDABEXConstants.publicip = provider.GetIP();

@@ -10,11 +10,11 @@ namespace ELDABEX.API
     /// </summary>
     public class GSTR3ApiClient : ELDABEXReturnsClient
     {
-        private ELDABEXAuthClient aud;
+        private ELDABEXAuthClient authProvider;
         public GSTR3ApiClient(ELDABEXAuthClient provider, string gstin, string ret_period)
             : base(provider, ELDABEXConstants.GSTR3, gstin, ret_period)
         {
-            aud = provider;
+            authProvider = provider;
             // This overwrites the shared static publicip for all clients.
             ELDABEXConstants.publicip = provider.GetIP();
         }

@@ -9,11 +9,11 @@ namespace ELDABEX.API
     /// </summary>
     public class GSTR3BApiClient : ELDABEXReturnsClient
     {
-        private ELDABEXAuthClient aue;
+        private ELDABEXAuthClient authProvider;
         public GSTR3BApiClient(ELDABEXAuthClient provider, string gstin, string ret_period)
             : base(provider, ELDABEXConstants.GSTR3B, gstin, ret_period)
         {
-            aue = provider;
+            authProvider = provider;
             // This overwrites the shared static publicip for all clients.
             ELDABEXConstants.publicip = provider.GetIP();
         }

@@ -17,12 +17,12 @@ namespace ELDABEX.API
         /// Keeps the auth provider passed to the constructor, the same one handed to the base
         /// class.
         /// </summary>
-        private ELDABEXAuthClient auf;
+        private ELDABEXAuthClient authProvider;
 
         public GSTR6ApiClient(ELDABEXAuthClient provider, string gstin, string ret_period)
             : base(provider, ApiEndpoints.Get(3615), gstin, ret_period)
         {
-            auf = provider;
+            authProvider = provider;
             // Writes to a static field, so every client that reads ELDABEXConstants.publicip sees the
             // address resolved by the most recently built client. The lookup runs during
             // construction, so building a client can block on the network.
