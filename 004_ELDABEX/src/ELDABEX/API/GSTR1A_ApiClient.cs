@@ -32,9 +32,9 @@ namespace ELDABEX.API
         }
         public ELDABEXResult<PutInfo> Save(string jsn,string TxnID, out long ReqDataLength, out long ResDataLength)
         {
-            // The JSON passes through GoAhead before encryption, so the encrypted payload is the
+            // The JSON passes through RemoveJunk before encryption, so the encrypted payload is the
             // transformed text, not the caller's original string.
-            jsn = jsn.GoAhead();
+            jsn = ELDABEXCommon.RemoveJunk(jsn);
             ELDABEXResult<PutInfo> rslt = ELDABEXResult<PutInfo>.New();
             // Out parameters must be assigned on every path. They start at zero and are
             // overwritten with the sizes recorded by the base client after the call.
@@ -44,8 +44,8 @@ namespace ELDABEX.API
             this.action = API.APIConstants.save_action;
             UnsignedDataInfo info1 = this.Encrypt(jsn);
             info1.UpdateAction(API.APIConstants.save_action);
-            info1.UpdateXtn(this.gstin);
-            info1.UpdateTxn(ret_period);
+            info1.UpdateGstin(this.gstin);
+            info1.UpdateRetPeriod(ret_period);
             // TxnID is passed through to the base Put unchanged.
             ELDABEXResult<ResponseDataInfo> res = this.Put<UnsignedDataInfo, ResponseDataInfo>(info1, TxnID);
 

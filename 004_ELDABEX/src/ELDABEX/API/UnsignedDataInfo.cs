@@ -37,13 +37,13 @@ namespace ELDABEX.API
         }
 
         /// <summary>Sets the GSTIN (GSTR1A_ApiClient.Save).</summary>
-        public void UpdateXtn(string value)
+        public void UpdateGstin(string value)
         {
             gstin = value;
         }
 
         /// <summary>Sets the return period (GSTR1A_ApiClient.Save).</summary>
-        public void UpdateTxn(string value)
+        public void UpdateRetPeriod(string value)
         {
             ret_period = value;
         }

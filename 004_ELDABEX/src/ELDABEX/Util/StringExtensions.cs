@@ -1,17 +1,10 @@
 using System;
-using ELDABEX.API;
 
 namespace ELDABEX.Util
 {
     /// <summary>String helpers of GSTR1A_ApiClient.</summary>
     public static class StringExtensions
     {
-        /// <summary>The JSON made ready to send: ELDABEXCommon.RemoveJunk under the name GSTR1A_ApiClient calls.</summary>
-        public static string GoAhead(this string json)
-        {
-            return ELDABEXCommon.RemoveJunk(json);
-        }
-
         public static bool IsBlankOrEmpty(this string value)
         {
             return string.IsNullOrWhiteSpace(value);
