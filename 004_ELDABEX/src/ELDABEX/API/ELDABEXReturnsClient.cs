@@ -71,7 +71,7 @@ namespace ELDABEX.API
         }
 
         /// <summary>The decrypted JSON of a reply; it becomes LastJson.</summary>
-        public string DecryptRCName(ResponseDataInfo response)
+        public string DecryptJson(ResponseDataInfo response)
         {
             byte[] rek = ELDABEXCrypto.AES_Decrypt_Token(response.rek, SessionKey());
             byte[] plain = ELDABEXCrypto.AES_Decrypt(Convert.FromBase64String(response.data), rek);
@@ -83,7 +83,7 @@ namespace ELDABEX.API
 
         public T Decrypt<T>(ResponseDataInfo response)
         {
-            string json = DecryptRCName(response);
+            string json = DecryptJson(response);
             return JsonConvert.DeserializeObject<T>(json);
         }
 

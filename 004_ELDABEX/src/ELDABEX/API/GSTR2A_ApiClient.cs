@@ -58,7 +58,7 @@ namespace ELDABEX.API
             {
                 if (ret.Data.Error == null)
                 {
-                    var jscode = DecryptRCName(ret.Data);
+                    var jscode = DecryptJson(ret.Data);
                     // If the decrypted name is blank, the result is returned with no status code,
                     // data or HTTP status set.
                     if (!string.IsNullOrWhiteSpace(jscode))
@@ -138,7 +138,7 @@ namespace ELDABEX.API
             {
                 if (ret.Data.Error == null)
                 {
-                    var jscode = DecryptRCName(ret.Data);
+                    var jscode = DecryptJson(ret.Data);
                     if (!string.IsNullOrWhiteSpace(jscode))
                     {
                         if (jscode.Contains(ELDABEXConstants.AUTH_TOKEN))
@@ -210,7 +210,7 @@ namespace ELDABEX.API
             {
                 if (ret.Data.Error == null)
                 {
-                    var jscode = DecryptRCName(ret.Data);
+                    var jscode = DecryptJson(ret.Data);
                     if (!string.IsNullOrWhiteSpace(jscode))
                     {
                         // A token response is reported as INVALIDATE instead of being decoded as
