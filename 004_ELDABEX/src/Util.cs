@@ -68,8 +68,7 @@ using System.Windows.Forms;
             double TotSec = total.TotalSeconds;
             // "F0" rounds to the nearest whole second rather than truncating, so 1.6 s becomes 2.
             // For example, 2000-01-01 00:00:00 UTC gives 946684800.
-            long noWeeks = Convert.ToInt64(TotSec.ToString("F0"));
-            return noWeeks;
+            return Convert.ToInt64(TotSec.ToString("F0"));
         }
 
         /// <summary>
@@ -204,8 +203,7 @@ using System.Windows.Forms;
             // The text is taken as UTF-8 so Base64Decode restores it exactly. Null input throws
             // ArgumentNullException.
             var plainTextBytes = Encoding.UTF8.GetBytes(plainText);
-            string Encode = System.Convert.ToBase64String(plainTextBytes);
-            return Encode;
+            return System.Convert.ToBase64String(plainTextBytes);
         }
 
         #endregion

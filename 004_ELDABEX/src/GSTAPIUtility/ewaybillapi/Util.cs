@@ -40,8 +40,7 @@ namespace GSTAPIUtility.ewaybillapi
     public static DateTime NumberToDateTime(long TotSecond)
     {
       DateTime dateTime = new DateTime(1970, 1, 1, 0, 0, 0, 0);
-      DateTime newDateTime = dateTime.AddSeconds(TotSecond);
-      return newDateTime;
+      return dateTime.AddSeconds(TotSecond);
     }
   }
 }

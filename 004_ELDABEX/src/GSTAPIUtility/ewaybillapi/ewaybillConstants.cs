@@ -12,8 +12,7 @@ namespace GSTAPIUtility.ewaybillapi
 
     public static byte[] GetAppKeyBytes()
     {
-        byte[] key = Encoding.UTF8.GetBytes("YOUR_APP_KEY".PadRight(32, ' ').Substring(0, 32));
-        return key;
+        return Encoding.UTF8.GetBytes("YOUR_APP_KEY".PadRight(32, ' ').Substring(0, 32));
     }
 
     public static byte[] CreateAesKeyBC()
