@@ -33,30 +33,30 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             string URL = this.GetURL(Query_params);
             ApiResult<EWAY_GetBillsForTransporterCollection> apiResult = new ApiResult<EWAY_GetBillsForTransporterCollection>();
             EWAY_GetBillsForTransporterCollection ews = new EWAY_GetBillsForTransporterCollection();
-            ApiResult<ResponseDataInfo> res2 = new ApiResult<ResponseDataInfo>();
+            ApiResult<ResponseDataInfo> response = new ApiResult<ResponseDataInfo>();
             try
             {
-                res2 = this.Get<ResponseDataInfo>(TxnID);
-                if(res2 != null)
-                    apiResult.MessageCode = Convert.ToString(res2.MessageCode);
+                response = this.Get<ResponseDataInfo>(TxnID);
+                if(response != null)
+                    apiResult.MessageCode = Convert.ToString(response.MessageCode);
 
                 // If Get returns null this line throws and the catch block reports it.
-                if (res2.ResObj.status == Consts.num_one)
+                if (response.ResObj.status == Consts.num_one)
                 {
                     apiResult.StatusCd = Consts.num_one;
                     // The reply key (rek) is first decrypted with the session key, and that result
                     // then decrypts the data.
-                    byte[] bytes = UtilityCryptography.DecryptBySymmetricKey(res2.ResObj.rek, client_auth.DecryptedKey);
-                    string b = UtilityModule.Decrypt(res2.ResObj.data, bytes);
+                    byte[] bytes = UtilityCryptography.DecryptBySymmetricKey(response.ResObj.rek, client_auth.DecryptedKey);
+                    string b = UtilityModule.Decrypt(response.ResObj.data, bytes);
 
                     ews = JsonConvert.DeserializeObject<EWAY_GetBillsForTransporterCollection>(b);
                     ews.resjson = b;
                     ews.status = Consts.num_one; 
                 }
-                else if(res2.ResObj.error!=null)
+                else if(response.ResObj.error!=null)
                 {
                     apiResult.StatusCd = Consts.num_Zero;
-                    string ErrorResponse = UtilityModule.Decrypt(res2.ResObj.error); 
+                    string ErrorResponse = UtilityModule.Decrypt(response.ResObj.error); 
                     ews = JsonConvert.DeserializeObject<EWAY_GetBillsForTransporterCollection>(ErrorResponse);
                     ews.status = Consts.num_Zero;
                     ews.resjson = ErrorResponse;
@@ -115,8 +115,8 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 apiResult.StatusCd = Consts.num_Zero;
                 apiResult.ErrorMessage = ex.ToString();
                 apiResult.Status = ewaybillConstants.json_label_status_failure;
-                if (res2 != null)
-                    apiResult.MessageCode = Convert.ToString(res2.MessageCode);
+                if (response != null)
+                    apiResult.MessageCode = Convert.ToString(response.MessageCode);
             }
 
             // ResObj is always set, even after an exception, with whatever ews held at that point.

@@ -35,7 +35,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             string EncryptedJson = UtilityModule.Encrypt(json,client_auth.DecryptedKey);
             ApiResult<EWAY_Cancellation_RESPONSE> apiResult = new ApiResult<EWAY_Cancellation_RESPONSE>();
             EWAY_Cancellation_RESPONSE ews = new EWAY_Cancellation_RESPONSE();
-            ApiResult<ResponseDataInfo> res2 = new ApiResult<ResponseDataInfo>();
+            ApiResult<ResponseDataInfo> response = new ApiResult<ResponseDataInfo>();
             RequestDataInfo reqDatainfo = new RequestDataInfo();
 
             reqDatainfo.action = ewaybillConstants.action_CancelBill;
@@ -43,26 +43,26 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             string URL = this.GetURL();
             try
             {
-                res2 = this.Post<RequestDataInfo, ResponseDataInfo>(reqDatainfo, TxnID);
-                if(res2 != null)
-                    apiResult.MessageCode = Convert.ToString(res2.MessageCode);
-                // A null res2 throws here and is reported by the catch block.
-                if (res2.ResObj.status == Consts.num_one)
+                response = this.Post<RequestDataInfo, ResponseDataInfo>(reqDatainfo, TxnID);
+                if(response != null)
+                    apiResult.MessageCode = Convert.ToString(response.MessageCode);
+                // A null response throws here and is reported by the catch block.
+                if (response.ResObj.status == Consts.num_one)
                 {
                     apiResult.StatusCd = Consts.num_one;
                     // Unlike the assigned-bills download, the reply data here is decrypted
                     // directly with the session key, with no rek step.
-                    string b = UtilityModule.Decrypt(res2.ResObj.data,client_auth.DecryptedKey);
+                    string b = UtilityModule.Decrypt(response.ResObj.data,client_auth.DecryptedKey);
                     ews = JsonConvert.DeserializeObject<EWAY_Cancellation_RESPONSE>(b);
                     ews.resjson = b;
                     ews.status = Consts.num_one;
 
                 }
-                else if (res2.ResObj.error != null)
+                else if (response.ResObj.error != null)
                 {
                     apiResult.StatusCd = Consts.num_Zero;
                     // The error payload is decrypted without the session key.
-                    string ErrorResponse = UtilityModule.Decrypt(res2.ResObj.error);
+                    string ErrorResponse = UtilityModule.Decrypt(response.ResObj.error);
 
                     ews = JsonConvert.DeserializeObject<EWAY_Cancellation_RESPONSE>(ErrorResponse);
                     ews.status = Consts.num_Zero;
@@ -119,8 +119,8 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 apiResult.StatusCd = Consts.num_Zero;
                 apiResult.ErrorMessage = ex.ToString();
                 apiResult.Status = ewaybillConstants.json_label_status_failure;
-                if (res2 != null)
-                    apiResult.MessageCode = Convert.ToString(res2.MessageCode);
+                if (response != null)
+                    apiResult.MessageCode = Convert.ToString(response.MessageCode);
             }
 
              

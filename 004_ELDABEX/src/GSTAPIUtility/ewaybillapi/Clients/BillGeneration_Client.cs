@@ -34,7 +34,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             string EncryptedJson = UtilityModule.Encrypt(json,client_auth.DecryptedKey);
             ApiResult<Generate_EWAYBILL_RESPONSE> apiResult = new ApiResult<Generate_EWAYBILL_RESPONSE>();
             Generate_EWAYBILL_RESPONSE ews = new Generate_EWAYBILL_RESPONSE();
-            ApiResult<ResponseDataInfo> res2 = new ApiResult<ResponseDataInfo>();
+            ApiResult<ResponseDataInfo> response = new ApiResult<ResponseDataInfo>();
             RequestDataInfo reqDatainfo = new RequestDataInfo();
 
             reqDatainfo.action = ewaybillConstants.action_CreateBillBilty;
@@ -42,26 +42,26 @@ namespace GSTAPIUtility.ewaybillapi.Clients
             string URL = this.GetURL();
             try
             {
-                res2 = this.Post<RequestDataInfo, ResponseDataInfo>(reqDatainfo, TxnID);
-                if(res2 != null)
-                    apiResult.MessageCode = Convert.ToString(res2.MessageCode);
-                // If res2 is null this line throws, and the catch block records the exception
+                response = this.Post<RequestDataInfo, ResponseDataInfo>(reqDatainfo, TxnID);
+                if(response != null)
+                    apiResult.MessageCode = Convert.ToString(response.MessageCode);
+                // If response is null this line throws, and the catch block records the exception
                 // message.
-                if (res2.ResObj.status == Consts.num_one)
+                if (response.ResObj.status == Consts.num_one)
                 {
                     apiResult.StatusCd = Consts.num_one;
                     // Success data is decrypted directly with the session key.
-                    string b = UtilityModule.Decrypt(res2.ResObj.data,client_auth.DecryptedKey);
+                    string b = UtilityModule.Decrypt(response.ResObj.data,client_auth.DecryptedKey);
                     ews = JsonConvert.DeserializeObject<Generate_EWAYBILL_RESPONSE>(b);
                     ews.resjson = b;
                     ews.status = Consts.num_one;
 
                 }
-                else if (res2.ResObj.error != null)
+                else if (response.ResObj.error != null)
                 {
                     apiResult.StatusCd = Consts.num_Zero;
                     // The error text is decrypted without the session key.
-                    string ErrorResponse = UtilityModule.Decrypt(res2.ResObj.error);
+                    string ErrorResponse = UtilityModule.Decrypt(response.ResObj.error);
 
                     ews =JsonConvert.DeserializeObject<Generate_EWAYBILL_RESPONSE>(ErrorResponse);
                     ews.status = Consts.num_Zero;
@@ -117,8 +117,8 @@ namespace GSTAPIUtility.ewaybillapi.Clients
                 apiResult.StatusCd = Consts.num_Zero;
                 apiResult.ErrorMessage = ex.ToString();
                 apiResult.Status = ewaybillConstants.json_label_status_failure;
-                if (res2 != null)
-                    apiResult.MessageCode = Convert.ToString(res2.MessageCode);
+                if (response != null)
+                    apiResult.MessageCode = Convert.ToString(response.MessageCode);
             }
 
              
