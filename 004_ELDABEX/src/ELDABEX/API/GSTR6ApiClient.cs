@@ -66,14 +66,14 @@ namespace ELDABEX.API
             // and raw response text are then copied so the caller can see why.
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Status and last JSON are set after BuildResult, because that call makes a
                     // new object and anything set earlier on the old one would be lost.
                     PutInfo data = Decrypt<PutInfo>(PayloadGetter.GetPayload(output));
                     result = BuildResult<PutInfo>(output, data);
 
-                    ResultJsonSetter.SetLastJson(result, LastJson);
+                    PutLastJsonSetter.SetLastJson(result, LastJson);
                     PutStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     PutHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -81,7 +81,7 @@ namespace ELDABEX.API
                 {
                     // On an error payload nothing is decrypted. The error and the status travel
                     // back on the factory-created result.
-                    ErrorSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    PutErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     PutStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     PutHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -93,8 +93,8 @@ namespace ELDABEX.API
                 // Marks the result with a fixed status value so callers can tell a transport
                 // failure from a server-reported one.
                 PutStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                PutErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                PutMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
 
             }
             return result;
@@ -136,7 +136,7 @@ namespace ELDABEX.API
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // When the status matches this value, the payload is a TokenResponse instead
                     // of section data, and it is decrypted as such. The result then keeps the
@@ -169,7 +169,7 @@ namespace ELDABEX.API
                 {
                     // Server-reported error. Nothing is decrypted, and the error and status are
                     // copied onto the factory-created result.
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -181,8 +181,8 @@ namespace ELDABEX.API
                 // response text are kept so the failure can be diagnosed.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
             return result;
         }
@@ -218,7 +218,7 @@ namespace ELDABEX.API
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // A token status means the data must be fetched separately. Only the token is
                     // returned here.
@@ -248,7 +248,7 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -260,8 +260,8 @@ namespace ELDABEX.API
                 // Transport failure, with the same handling as in GetB2B.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -292,7 +292,7 @@ namespace ELDABEX.API
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: the result carries the token and no section data.
                     if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
@@ -321,7 +321,7 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -333,8 +333,8 @@ namespace ELDABEX.API
                 // Transport failure, with the same handling as in GetB2B.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -367,7 +367,7 @@ namespace ELDABEX.API
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // A token status still applies here. The list result then carries only the
                     // token and no sections.
@@ -397,7 +397,7 @@ namespace ELDABEX.API
                 {
                     // Server-reported error. Nothing is converted, and the error and status go
                     // onto the factory-created list result.
-                    SummaryErrorSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    SummaryErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     SummaryStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -440,7 +440,7 @@ namespace ELDABEX.API
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
                     if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
@@ -469,7 +469,7 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -481,8 +481,8 @@ namespace ELDABEX.API
                 // Transport failure, with the same handling as in GetB2B.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
 
             }
 
@@ -513,7 +513,7 @@ namespace ELDABEX.API
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
                     if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
@@ -542,7 +542,7 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -554,8 +554,8 @@ namespace ELDABEX.API
                 // Transport failure, with the same handling as in GetB2B.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -586,7 +586,7 @@ namespace ELDABEX.API
 
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
                     if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
@@ -615,7 +615,7 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -627,8 +627,8 @@ namespace ELDABEX.API
                 // Transport failure, with the same handling as in GetB2B.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -660,7 +660,7 @@ namespace ELDABEX.API
 
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
                     if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
@@ -688,7 +688,7 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -700,8 +700,8 @@ namespace ELDABEX.API
                 // Transport failure, with the same handling as in GetB2B.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -741,13 +741,13 @@ namespace ELDABEX.API
 
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Fields are set after BuildResult because it replaces the result object.
                     PostInfo data1 = Decrypt<PostInfo>(PayloadGetter.GetPayload(output));
                     result = BuildResult<PostInfo>(output, data1);
                     RefundStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    RefundJsonSetter.SetLastJson(result, LastJson);
+                    RefundLastJsonSetter.SetLastJson(result, LastJson);
                     RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
                 else
@@ -755,7 +755,7 @@ namespace ELDABEX.API
                     // Server-reported error. The status and error go onto the factory result, and
                     // nothing is decrypted.
                     RefundStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    RefundErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    RefundErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                 }
@@ -767,8 +767,8 @@ namespace ELDABEX.API
                 // refund-result setters.
                 RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 RefundStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                RefundErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                RefundDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                RefundErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                RefundMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
 
@@ -808,7 +808,7 @@ namespace ELDABEX.API
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
                     if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
@@ -837,7 +837,7 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -849,8 +849,8 @@ namespace ELDABEX.API
                 // Transport failure, with the same handling as in GetB2B.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
             return result;
         }
@@ -882,7 +882,7 @@ namespace ELDABEX.API
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
             if (PayloadGetter.GetPayload(output) != null)
             {
-                if (ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)) == null)
+                if (ErrorReader.GetError(PayloadGetter.GetPayload(output)) == null)
                 {
                     // Token response: only the token and status are returned.
                     if (StatusMatcher.Matches(StatusReader.GetStatus(PayloadGetter.GetPayload(output)), ApiEndpoints.Get(2753)))
@@ -911,7 +911,7 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorCodeSetter.SetError(result, ErrorCodeReader.GetError(PayloadGetter.GetPayload(output)));
+                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
@@ -923,8 +923,8 @@ namespace ELDABEX.API
                 // Transport failure, with the same handling as in GetB2B.
                 ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorDetailSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultDetailsSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;

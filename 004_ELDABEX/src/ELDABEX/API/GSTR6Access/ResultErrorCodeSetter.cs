@@ -4,12 +4,12 @@ using ELDABEX.API.GSTR6;
 
 namespace ELDABEX.API
 {
-    /// <summary>Puts the portal's error block on a GSTR6ApiClient result.</summary>
+    /// <summary>Puts the error code of a failed call on a GSTR6ApiClient result.</summary>
     internal static class ResultErrorCodeSetter
     {
-        public static void SetError<T>(ELDABEXResult<T> result, ErrorMsgInfo error)
+        public static void SetErrorData<T>(ELDABEXResult<T> result, string errorCode)
         {
-            result.AddError(error);
+            result.AddErrorCode(errorCode);
         }
     }
 }

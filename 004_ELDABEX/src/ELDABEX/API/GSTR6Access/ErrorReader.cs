@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>The error block of a reply body.</summary>
-    internal static class ErrorCodeReader
+    internal static class ErrorReader
     {
         public static ErrorMsgInfo GetError(ResponseDataInfo payload)
         {
