@@ -8,7 +8,6 @@ namespace GSTBLL
         public static void AppendTourXml(EntityPChild row, object child) { row.ChildEntityList.Add(child); }
         public static void AddObjToChild(EntityPChild row, object child) { row.ChildEntityList.Add(child); }
         public static void AddMsgNode(EntityPChild row, object child) { row.ChildEntityList.Add(child); }
-        public static void gds(EntityPChild row, object child) { row.ChildEntityList.Add(child); }
-        public static void gds(System.Collections.Generic.List<EntityBaseNew> children, EntityBaseNew child) { children.Add(child); }
+        public static void AddObjToChild(System.Collections.Generic.List<EntityBaseNew> children, EntityBaseNew child) { children.Add(child); }
     }
 }

@@ -8,6 +8,5 @@ namespace GSTBLL
         public static EntityPChild GetChild(EntityPChild row) { return row; }
         public static EntityPChild GetEC(EntityPChild row) { return row; }
         public static EntityPChild Resolve(EntityPChild row) { return row; }
-        public static EntityPChild gil(EntityPChild row) { return row; }
     }
 }

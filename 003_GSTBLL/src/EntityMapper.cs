@@ -9,6 +9,5 @@ namespace GSTBLL
         public static void AddObjToParent(EntityPChild row, object entity) { row.AddParent(entity); }
         public static void SerializeEntity(EntityPChild row, object entity) { row.AddParent(entity); }
         public static void AddMsgNode(EntityPChild row, object entity) { row.AddParent(entity); }
-        public static void fui(EntityPChild row, object entity) { row.AddParent(entity); }
     }
 }

@@ -11,6 +11,5 @@ namespace GSTBLL
         public static DialogResult ShowException(bll_UtilFunction owner, Exception ex, string caption) { return owner.ShowMessageError(ex, caption); }
         public static DialogResult HandleRuntimeErrors(bll_UtilFunction owner, Exception ex, string caption) { return owner.ShowMessageError(ex, caption); }
         public static DialogResult ExceptionThrow(bll_UtilFunction owner, Exception ex, string caption) { return owner.ShowMessageError(ex, caption); }
-        public static DialogResult ffz(bll_UtilFunction owner, Exception ex, string caption) { return owner.ShowMessageError(ex, caption); }
     }
 }

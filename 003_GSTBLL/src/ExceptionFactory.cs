@@ -5,6 +5,5 @@ namespace GSTBLL
     {
         public static BrasatiaException.BrasatiaException GetException() { return new BrasatiaException.BrasatiaException(); }
         public static BrasatiaException.BrasatiaException Clear() { return new BrasatiaException.BrasatiaException(); }
-        public static BrasatiaException.BrasatiaException dyp() { return new BrasatiaException.BrasatiaException(); }
     }
 }

@@ -65,7 +65,7 @@ namespace GSTBLL
         /// </summary>
         public void AddGST_SaleRegisterMaster_Rep()
         {
-            EntityMapper.fui(SaleChild, SaleRegisterReport);
+            EntityMapper.AddObjToParent(SaleChild, SaleRegisterReport);
             SaleRegisterReport = new GST_SaleRegisterMaster_Rep();
         }
 
@@ -75,7 +75,7 @@ namespace GSTBLL
         /// </summary>
         public void AddGST_ItemwiseSaleRegister_Rep()
         {
-            ChildEntityAdder.gds(EntityIdResolver.gil(SaleChild), itemwiseSaleRegisterRep);
+            ChildEntityAdder.AddObjToChild(EntityIdResolver.Resolve(SaleChild), itemwiseSaleRegisterRep);
             itemwiseSaleRegisterRep = new GST_ItemwiseSaleRegister_Rep();
         }
 
@@ -107,31 +107,31 @@ namespace GSTBLL
                     // Serialized on every attempt, so a retry sends whatever SaleChildren holds at
                     // that moment.
                     byte[] buffer = Marker048.hgd(SaleChildren);
-                    bool isCheckGST_SaleReg_Duplicate = DatabaseSelector.gwh(remoteClient, bll_UtilFunction.ClientDBName);
+                    bool isCheckGST_SaleReg_Duplicate = DatabaseSelector.SelectDatabase(remoteClient, bll_UtilFunction.ClientDBName);
                     isOk = Marker122.hlv(remoteClient, buffer, ref webexception);
                     // Reached only if the send call returns without throwing. On an exception the
                     // connection is not closed here.
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
                 {
                     // The user's answer decides whether the loop runs again. One answer is mapped
                     // to a configured value. Any other answer goes to the network error handler.
-                    retryResult = RetryPromptService.eid(this);
+                    retryResult = RetryPromptService.ShowRetryPrompt(this);
                     if ((int)retryResult == ConfigValues.cum(12544))
                     {
                         retryResult = (DialogResult)ConfigValues.cum(12548);
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception exs)
                 {
                     // Errors other than socket errors are shown with a dialog, and the loop ends.
-                    DialogResult msgrlt4 = ExceptionDialog.ffz(this, exs, MessageCatalog.cur(7902));
+                    DialogResult msgrlt4 = ExceptionDialog.ShowException(this, exs, MessageCatalog.cur(7902));
                     break;
                 }
                 // Success leaves the loop at once, whatever retryResult holds.
@@ -434,13 +434,13 @@ namespace GSTBLL
 
             // Pending purchase and sale rows are flushed only if their resolved id exceeds the
             // configured value. Empty batches therefore skip these steps.
-            if (Marker232.huh(EntityIdResolver.gil(currentRecord)) > ConfigValues.cum(12688))
+            if (Marker232.huh(EntityIdResolver.Resolve(currentRecord)) > ConfigValues.cum(12688))
             {
                 Holder278.jge(this);
                 Holder275.jfy(this);
             }
 
-            if (Marker232.huh(EntityIdResolver.gil(SaleChild)) > ConfigValues.cum(12692))
+            if (Marker232.huh(EntityIdResolver.Resolve(SaleChild)) > ConfigValues.cum(12692))
             {
                 Holder272.jfs(this);
                 Holder269.jfm(this);

@@ -298,9 +298,9 @@ namespace GSTBLL
             {
                 webexception = new BrasatiaException.BrasatiaException();
                 byte[] buffer = Marker048.hgd(records);
-                DatabaseSelector.gwh(b.remoteClient, bll_UtilFunction.ClientDBName);
+                DatabaseSelector.SelectDatabase(b.remoteClient, bll_UtilFunction.ClientDBName);
                 bool result = b.remoteClient.GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(buffer, ref webexception);
-                ConnectionCloser.gmx(b.remoteClient);
+                ConnectionCloser.CloseConnection(b.remoteClient);
                 return result;
             }
         }

@@ -40,23 +40,23 @@ namespace GSTBLL
         {
             try
             {
-                DatabaseSelector.gwh(remoteClient, ClientDBName);               
+                DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);               
             }
             catch (System.Net.Sockets.SocketException ex)
             {
-                Response = RetryPromptService.eid(this);
+                Response = RetryPromptService.ShowRetryPrompt(this);
                 if (Response == DialogResult.Cancel)
                 {
                     Response = System.Windows.Forms.DialogResult.Abort;
                 }
                 else
                 {
-                    NetworkErrorHandler.edj(this);
+                    NetworkErrorHandler.CallApplicationClose(this);
                 }
             }
             catch (Exception ex)
             {
-                DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaGST");
+                DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaGST");
             }        
         }
         /// <summary>
@@ -65,7 +65,7 @@ namespace GSTBLL
         /// </summary>
         public void AddGST_UserMasterMaster()
         {
-            EntityMapper.fui(Ent_Child1, DataGST_UserMaster);
+            EntityMapper.AddObjToParent(Ent_Child1, DataGST_UserMaster);
             DataGST_UserMaster = SingletonHolder012.jtk();
         }
         /// <summary>
@@ -74,7 +74,7 @@ namespace GSTBLL
         /// </summary>
         public void AddUserMasterRecord()
         {
-            ListAppender.fkx(Ent_ListChild, Ent_Child1);
+            ListAppender.Add(Ent_ListChild, Ent_Child1);
             Ent_Child1 = SingletonHolder0532.lec();
         }
         /// <summary>
@@ -84,7 +84,7 @@ namespace GSTBLL
         public bool InsertUserMaster(out BrasatiaException.BrasatiaException webexception)
         {
             bool Flag = false;
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             // The loop repeats only while Response is Retry after a socket error; Cancel becomes
             // Abort and ends the loop, returning the last Flag, false if nothing succeeded.
             do
@@ -92,23 +92,23 @@ namespace GSTBLL
                 try
                 {
                     byte[] data = Marker048.hgd(Ent_ListChild);
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     Flag = SingletonHolder015.jtq(remoteClient, data, ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     // Leaving here skips the while test, so a stale Retry in Response from an
                     // earlier call does not cause a second insert.
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
@@ -117,7 +117,7 @@ namespace GSTBLL
                     // Other exceptions are shown in a dialog and not rethrown; Response is then
                     // cleared, so the loop ends even if an earlier socket error in this instance
                     // left it at Retry.
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaREconsiliation");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
@@ -129,32 +129,32 @@ namespace GSTBLL
         public DataSet GetLoginDataData(String username, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet ds = Marker231.huf();
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
                 {
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     ds = Holder210.jay(remoteClient, username, ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception ex)
                 {
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaREconsiliation");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
@@ -167,32 +167,32 @@ namespace GSTBLL
         public DataSet GetLogData(int FromDate, int ToDate, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet ds = Marker231.huf();
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
                 {
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     ds = SingletonHolder096.jzw(remoteClient,FromDate,ToDate, ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception ex)
                 {
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaREconsiliation");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
@@ -207,32 +207,32 @@ namespace GSTBLL
         public bool IsExistUserName(string UserName, Int64 UserId, String DomainName, out BrasatiaException.BrasatiaException webexception)
         {
             bool Flag = false;
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
                 {
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     Flag = SingletonHolder099.kac(remoteClient, Holder165.ixm(UserName), UserId, DomainName, ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception ex)
                 {
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaREconsiliation");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
@@ -246,12 +246,12 @@ namespace GSTBLL
         /// </summary>
         public void AddDataToAssignGSTIN_AssignForm()
         {
-            ChildEntityAdder.gds(DataEnt_AssignGSTIN_ToUser.Child, DataEnt_AssignForm_ToUser);
+            ChildEntityAdder.AddObjToChild(DataEnt_AssignGSTIN_ToUser.Child, DataEnt_AssignForm_ToUser);
             DataEnt_AssignForm_ToUser = SingletonHolder102.kai();
         }
         public void AddDataToUserMaster_AssignGSTIN()
         {
-            ChildEntityAdder.gds(DataGST_UserMaster.Child, DataEnt_AssignGSTIN_ToUser);
+            ChildEntityAdder.AddObjToChild(DataGST_UserMaster.Child, DataEnt_AssignGSTIN_ToUser);
             DataEnt_AssignGSTIN_ToUser = SingletonHolder105.kao();      
         }
         /// <summary>
@@ -261,35 +261,35 @@ namespace GSTBLL
         public bool Insert(out BrasatiaException.BrasatiaException webexception)
         {
             bool Flag = false;
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
                 {
                     byte[] data = Marker048.hgd(Ent_ListChild);
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
 
                     Flag = SingletonHolder006.jsy(remoteClient, data, ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
 
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception ex)
                 {
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaREconsiliation");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
@@ -304,12 +304,12 @@ namespace GSTBLL
         public DataSet GetAssignedDataByUserId(long UserId, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet ds = null;
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
                 {
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     if (UserId == 0)
                     {
                         ds = SingletonHolder111.kba(remoteClient,  ref webexception);
@@ -318,25 +318,25 @@ namespace GSTBLL
                     {
                         ds = SingletonHolder108.kau(remoteClient, UserId, ref webexception);
                     }
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception ex)
                 {
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaREconsiliation");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
@@ -353,30 +353,30 @@ namespace GSTBLL
             bool Flag = false;
             do
             {
-                webexception = ExceptionFactory.dyp();
+                webexception = ExceptionFactory.GetException();
                 try
                 {
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     Flag = SingletonHolder114.kbg(remoteClient, Id, Action, ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception ex)
                 {
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaREconsiliation");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
@@ -386,32 +386,32 @@ namespace GSTBLL
         public DataSet GetUserData( long Id,out BrasatiaException.BrasatiaException webexception)
         {
             DataSet ds = Marker231.huf();
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
                 {
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     ds = SingletonHolder117.kbm(remoteClient, Id, ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception ex)
                 {
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaREconsiliation");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaREconsiliation");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);

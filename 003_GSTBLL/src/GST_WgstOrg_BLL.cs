@@ -23,28 +23,28 @@ namespace GSTBLL
         public DataSet selectWgstOrg(out BrasatiaException.BrasatiaException webexception)
         {
             DataSet ds = Marker231.huf();
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             // webexception is passed to Holder369 before the loop; its effect is not visible here.
             Holder369.jne(webexception);
             do
             {
                 try
                 {
-                    bool db = DatabaseSelector.gwh(remoteClient, "BrasatiaREconsilation_UP");
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, "BrasatiaREconsilation_UP");
                     ds = SingletonHolder363.kuk(remoteClient, ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
@@ -66,24 +66,24 @@ namespace GSTBLL
         public int GST_GST_WgstOrgInsert(string orgname, ref BrasatiaException.BrasatiaException webexception)
         {
             int ds = 0;
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             try
             {
-                bool db = DatabaseSelector.gwh(remoteClient, "BrasatiaREconsilation_UP");
+                bool db = DatabaseSelector.SelectDatabase(remoteClient, "BrasatiaREconsilation_UP");
                 ds = SingletonHolder087.jze(remoteClient,orgname, ref webexception);
-                ConnectionCloser.gmx(remoteClient);
+                ConnectionCloser.CloseConnection(remoteClient);
                 
             }
             catch (System.Net.Sockets.SocketException ex)
             {
-                Response = RetryPromptService.eid(this);
+                Response = RetryPromptService.ShowRetryPrompt(this);
                 if (Response == DialogResult.Cancel)
                 {
                     Response = System.Windows.Forms.DialogResult.Abort;
                 }
                 else
                 {
-                    NetworkErrorHandler.edj(this);
+                    NetworkErrorHandler.CallApplicationClose(this);
                 }
                 
             }
@@ -105,18 +105,18 @@ namespace GSTBLL
             try
             {
                 Name = DatabaseNameProvider.fnf(remoteClient);
-                ConnectionCloser.gmx(remoteClient);                
+                ConnectionCloser.CloseConnection(remoteClient);                
             }
             catch (System.Net.Sockets.SocketException ex)
             {
-                Response = RetryPromptService.eid(this);
+                Response = RetryPromptService.ShowRetryPrompt(this);
                 if (Response == DialogResult.Cancel)
                 {
                     Response = System.Windows.Forms.DialogResult.Abort;
                 }
                 else
                 {
-                    NetworkErrorHandler.edj(this);
+                    NetworkErrorHandler.CallApplicationClose(this);
                 }
             }
             catch (Exception ex)
@@ -130,24 +130,24 @@ namespace GSTBLL
         /// </summary>
         public void GST_GST_Wgst_Backup(string filename,ref BrasatiaException.BrasatiaException webexception)
         {
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             try
             {
-                bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                 SingletonHolder243.kle(remoteClient, filename, ref webexception);
-                ConnectionCloser.gmx(remoteClient);
+                ConnectionCloser.CloseConnection(remoteClient);
                 
             }
             catch (System.Net.Sockets.SocketException ex)
             {
-                Response = RetryPromptService.eid(this);
+                Response = RetryPromptService.ShowRetryPrompt(this);
                 if (Response == DialogResult.Cancel)
                 {
                     Response = System.Windows.Forms.DialogResult.Abort;
                 }
                 else
                 {
-                    NetworkErrorHandler.edj(this);
+                    NetworkErrorHandler.CallApplicationClose(this);
                 }
             }
             catch (Exception ex)
@@ -162,24 +162,24 @@ namespace GSTBLL
         /// </summary>
         public void GST_GST_Wgst_Backupnew(string filename, string dbname, ref BrasatiaException.BrasatiaException webexception)
         {
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             try
             {
-                bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                 SingletonHolder399.kxe(remoteClient, filename, dbname, ref webexception);
-                ConnectionCloser.gmx(remoteClient);
+                ConnectionCloser.CloseConnection(remoteClient);
 
             }
             catch (System.Net.Sockets.SocketException ex)
             {
-                Response = RetryPromptService.eid(this);
+                Response = RetryPromptService.ShowRetryPrompt(this);
                 if (Response == DialogResult.Cancel)
                 {
                     Response = System.Windows.Forms.DialogResult.Abort;
                 }
                 else
                 {
-                    NetworkErrorHandler.edj(this);
+                    NetworkErrorHandler.CallApplicationClose(this);
                 }
             }
             catch (Exception ex)
@@ -195,24 +195,24 @@ namespace GSTBLL
         /// </summary>
         public void GST_GST_Wgst_Restore(string NewdbName,string backupfile,  ref BrasatiaException.BrasatiaException webexception)
         {
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             try
             {
-                bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                 SingletonHolder1192.ljf(remoteClient, NewdbName, backupfile, ref webexception);
-                ConnectionCloser.gmx(remoteClient);
+                ConnectionCloser.CloseConnection(remoteClient);
                 
             }
             catch (System.Net.Sockets.SocketException ex)
             {
-                Response = RetryPromptService.eid(this);
+                Response = RetryPromptService.ShowRetryPrompt(this);
                 if (Response == DialogResult.Cancel)
                 {
                     Response = System.Windows.Forms.DialogResult.Abort;
                 }
                 else
                 {
-                    NetworkErrorHandler.edj(this);
+                    NetworkErrorHandler.CallApplicationClose(this);
                 }
             }
             catch (Exception ex)

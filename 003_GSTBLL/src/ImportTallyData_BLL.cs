@@ -26,32 +26,32 @@ namespace GSTBLL
         public DataSet GetMasterData(double Assesseeid,double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet ds = Marker231.huf();
-            webexception = ExceptionFactory.dyp();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
                 {
-                    bool db = DatabaseSelector.gwh(remoteClient, ClientDBName);
+                    bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     ds = SingletonHolder120.kbs(remoteClient, Assesseeid,PremiseId,ref webexception);
-                    ConnectionCloser.gmx(remoteClient);
+                    ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException ex)
                 {
-                    Response = RetryPromptService.eid(this);
+                    Response = RetryPromptService.ShowRetryPrompt(this);
                     if (Response == DialogResult.Cancel)
                     {
                         Response = System.Windows.Forms.DialogResult.Abort;
                     }
                     else
                     {
-                        NetworkErrorHandler.edj(this);
+                        NetworkErrorHandler.CallApplicationClose(this);
                     }
                     continue;
                 }
                 catch (Exception ex)
                 {
-                    DialogResult Res = ExceptionDialog.ffz(this, ex, "BrasatiaGST");
+                    DialogResult Res = ExceptionDialog.ShowException(this, ex, "BrasatiaGST");
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);

@@ -10,6 +10,5 @@ namespace GSTBLL
         public static void AddObjToList(List<EntityPChild> rows, EntityPChild row) { rows.Add(row); }
         public static void AddItem(List<EntityPChild> rows, EntityPChild row) { rows.Add(row); }
         public static void Add(List<EntityPChild> rows, EntityPChild row) { rows.Add(row); }
-        public static void fkx(List<EntityPChild> rows, EntityPChild row) { rows.Add(row); }
     }
 }

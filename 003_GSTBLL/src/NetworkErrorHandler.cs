@@ -9,6 +9,5 @@ namespace GSTBLL
         public static void ShowError(bll_UtilFunction owner) { owner.ExitApplication(); }
         public static void Handle(bll_UtilFunction owner) { owner.ExitApplication(); }
         public static void CallApplicationClose(bll_UtilFunction owner) { owner.ExitApplication(); }
-        public static void edj(bll_UtilFunction owner) { owner.ExitApplication(); }
     }
 }

@@ -10,6 +10,5 @@ namespace GSTBLL
         public static DialogResult ShowErrorInsert(bll_UtilFunction owner) { return owner.ShowMessageSrvConn(); }
         public static DialogResult ConnectionError(bll_UtilFunction owner) { return owner.ShowMessageSrvConn(); }
         public static DialogResult CallExceptionHandler(bll_UtilFunction owner) { return owner.ShowMessageSrvConn(); }
-        public static DialogResult eid(bll_UtilFunction owner) { return owner.ShowMessageSrvConn(); }
     }
 }

@@ -10,6 +10,5 @@ namespace Services
         public static void CloseConnection(GetRemotClassObject remoteClient) { remoteClient.CloseConnection(); }
         public static void ClearNodeReference(GetRemotClassObject remoteClient) { remoteClient.CloseConnection(); }
         public static void DBConnectionClose(GetRemotClassObject remoteClient) { remoteClient.CloseConnection(); }
-        public static void gmx(GetRemotClassObject remoteClient) { remoteClient.CloseConnection(); }
     }
 }

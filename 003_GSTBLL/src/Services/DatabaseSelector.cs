@@ -10,6 +10,5 @@ namespace Services
         public static bool GetDBConnection(GetRemotClassObject remoteClient, string dbName) { return remoteClient.SelectDatabase(dbName); }
         public static bool SelectDatabase(GetRemotClassObject remoteClient, string dbName) { return remoteClient.SelectDatabase(dbName); }
         public static bool OpenConnection(GetRemotClassObject remoteClient, string dbName) { return remoteClient.SelectDatabase(dbName); }
-        public static bool gwh(GetRemotClassObject remoteClient, string dbName) { return remoteClient.SelectDatabase(dbName); }
     }
 }
