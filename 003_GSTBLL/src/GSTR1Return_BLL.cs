@@ -29,7 +29,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetDataGSTR1Return(int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {

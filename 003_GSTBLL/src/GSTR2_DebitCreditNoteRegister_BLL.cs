@@ -85,7 +85,7 @@ namespace GSTBLL
         public void AddDebitCreditNoteRegisterRecord()
         {
             ListAppender.AddObjToList(lstEPC, objEPC);
-            objEPC = SingletonHolder0532.GetNewEntityPChild();
+            objEPC = EmptyEntityRowFactory.GetNewEntityPChild();
         }
         /// <summary>
         /// Works like AddGST_DebitCreditNoteRegisterMaster, but for the duplicate-register buffer.
@@ -142,7 +142,7 @@ namespace GSTBLL
                 {
                     // Serialization runs inside the try block, so it is repeated on every retry
                     // and its exceptions go through the same handlers as the network call.
-                    Byte[] dataToCompress = Marker048.SerializeEntityListDS(lstEPC);
+                    Byte[] dataToCompress = EntityListSerializer.SerializeEntityListDS(lstEPC);
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
                     result = RegisterSaver.Insert(remoteClient, dataToCompress, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
@@ -189,7 +189,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetData(ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -239,7 +239,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetDrCrData(long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -283,7 +283,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetPurchaseDebitCreditDataByID(long InvoiceId, string Type, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -330,7 +330,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    Byte[] dataToCompress = Marker048.SerializeEntityListDS(lstEPC);
+                    Byte[] dataToCompress = EntityListSerializer.SerializeEntityListDS(lstEPC);
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
                     result = Marker175.UpdateGST2PurchaseDrCrRegister(remoteClient, dataToCompress, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
@@ -372,7 +372,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    Byte[] dataToCompress = Marker048.SerializeEntityListDS(lstEPC);
+                    Byte[] dataToCompress = EntityListSerializer.SerializeEntityListDS(lstEPC);
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
                     result = Marker175.UpdateGST2PurchaseDrCrRegister(remoteClient, dataToCompress, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
@@ -409,7 +409,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetDrCrList(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -450,7 +450,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetDrCrListYearly(double AssesseeId, double PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -489,7 +489,7 @@ namespace GSTBLL
 
         public DataSet GetDrCrListForCompare(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -531,7 +531,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetDrCrData_dup(double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -654,7 +654,7 @@ namespace GSTBLL
 
         public DataSet GetCurrentMonthData(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -695,7 +695,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetGSTR2SettledNotes(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -734,7 +734,7 @@ namespace GSTBLL
 
         public DataSet BLL_GetCDN_EligibilityITC(long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -773,7 +773,7 @@ namespace GSTBLL
 
         public DataSet BLL_GSTR2_DebitCredit_Note_Summary(long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -812,7 +812,7 @@ namespace GSTBLL
 
         public DataSet BLL_GSTR2_DebitCredit_Note_SummaryRatewise(long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {

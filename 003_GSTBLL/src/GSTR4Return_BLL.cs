@@ -29,7 +29,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetDataGSTR4Return(int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -71,7 +71,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GSTReport_BLL_GetGSTR4Json(string ProcName, double AssesseeId, double PremiseId, int Fyear, int Month, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet dts = Marker231.getNewDataSet();
+            DataSet dts = EmptyDataSetFactory.getNewDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {

@@ -44,7 +44,7 @@ namespace GSTBLL
         public void AddISDCreditReceivedRecord()
         {
             ListAppender.Add(ISDCreditReceivedList, ISDCreditReceivedEntity);
-            ISDCreditReceivedEntity = SingletonHolder0532.ClearEntity();//Clear GST2 RegRecord entity
+            ISDCreditReceivedEntity = EmptyEntityRowFactory.ClearEntity();//Clear GST2 RegRecord entity
         }
         /// <summary>
         /// Retry loop rule: a socket error shows a retry prompt and continues, and the loop repeats
@@ -63,7 +63,7 @@ namespace GSTBLL
                     // The whole list is serialized on every attempt; entries must be added with
                     // AddISDCreditReceivedRecord before calling, and the list is never cleared
                     // here, so a second call sends the same rows again.
-                    var XmlBytes = Marker048.GetXmlBuffer(ISDCreditReceivedList);
+                    var XmlBytes = EntityListSerializer.GetXmlBuffer(ISDCreditReceivedList);
                     DatabaseSelector.OpenConnection(remoteClient, bll_UtilFunction.ClientDBName);
                     bReturn = CreditInsertService.Add(remoteClient, XmlBytes, ref webexception);
                     ConnectionCloser.DBConnectionClose(remoteClient);
@@ -100,7 +100,7 @@ namespace GSTBLL
             {
             try
                 {
-                    var XmlBytes = Marker048.GetXmlBuffer(ISDCreditReceivedList);
+                    var XmlBytes = EntityListSerializer.GetXmlBuffer(ISDCreditReceivedList);
                     DatabaseSelector.OpenConnection(remoteClient, bll_UtilFunction.ClientDBName);
                     bReturn = Holder315.Update(remoteClient, XmlBytes, ref webexception);
                     ConnectionCloser.DBConnectionClose(remoteClient);
@@ -126,7 +126,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetGSTR_2ISDList(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ReturnTable = Marker231.CreateDataSet();
+            DataSet ReturnTable = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.Clear();
             do
             {
@@ -157,7 +157,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetGSTR_2ISDListForCompare(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ReturnTable = Marker231.CreateDataSet();
+            DataSet ReturnTable = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.Clear();
             do
             {

@@ -45,7 +45,7 @@ namespace GSTBLL
         public void AddITCReceivedRecord()
         {
             ListAppender.Add(ITCReceivedList, ITCReceivedEntity);
-            ITCReceivedEntity = SingletonHolder0532.ClearEntity();//Clear GST2 RegRecord entity
+            ITCReceivedEntity = EmptyEntityRowFactory.ClearEntity();//Clear GST2 RegRecord entity
         }
         /// <summary>
         /// Sends every pending entry as one XML buffer; the list is not cleared afterwards, so
@@ -60,7 +60,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    var XmlBytes = Marker048.GetXmlBuffer(ITCReceivedList);
+                    var XmlBytes = EntityListSerializer.GetXmlBuffer(ITCReceivedList);
                     DatabaseSelector.OpenConnection(remoteClient, bll_UtilFunction.ClientDBName);
                     bReturn = SingletonHolder0652.InsertGST2ITCReceivedRegister(remoteClient, XmlBytes, ref webexception);
                     ConnectionCloser.DBConnectionClose(remoteClient);
@@ -86,7 +86,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetData(int MonthId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ReturnTable = Marker231.CreateDataSet();
+            DataSet ReturnTable = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.Clear();
             do
             {

@@ -84,7 +84,7 @@ namespace GSTBLL
                 {
                     // The list is serialised again on each pass of the loop, so a retry sends
                     // exactly the records staged at that moment.
-                    byte[] objBytes = Marker048.Serialize(objChildList);
+                    byte[] objBytes = EntityListSerializer.Serialize(objChildList);
                     // The client database must be selected before each data-layer call. The result
                     // is not checked, so a failed selection only shows up through the call that
                     // follows.
@@ -182,11 +182,11 @@ namespace GSTBLL
                     Data_AdvanceTaxMaster.DeleteRow = ConfigValues.GetValue(3424);
                     // Order matters: the master is prepared first, then details, then references,
                     // and all of it before serialising. A helper that runs after
-                    // Marker048.Serialize would not be included in the bytes that are sent.
+                    // EntityListSerializer.Serialize would not be included in the bytes that are sent.
                     SetAdvanceTaxMasterCommand();
                     SetAdvanceTaxDetailCommand();
                     SetAdvanceTaxReferenceCommand();
-                    byte[] objBytes = Marker048.Serialize(objChildList);
+                    byte[] objBytes = EntityListSerializer.Serialize(objChildList);
                     bool dbSelected = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     bRetVal = GST_AdvanceTaxImp_DALC.DeleteAdvanceTaxByIdImport(remoteClient, objBytes, out webexception);
                     ConnectionCloser.ClearNodeReference(remoteClient);
@@ -374,7 +374,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] objBytes = Marker048.Serialize(objChildList);
+                    byte[] objBytes = EntityListSerializer.Serialize(objChildList);
                     bool dbSelected = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     bRetVal = GST_AdvanceTaxImp_DALC.UpdateAdvanceTaxImport(remoteClient, objBytes, out webexception);
                     ConnectionCloser.ClearNodeReference(remoteClient);

@@ -72,7 +72,7 @@ namespace GSTBLL
                 {
                     // Serialised inside the loop, so a retry sends the records staged at that
                     // moment.
-                    byte[] objBytes = Marker048.Serialize(objChildList);
+                    byte[] objBytes = EntityListSerializer.Serialize(objChildList);
                     bool dbSelected = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     bRetVal = GST_AdvanceTaxImpR2_DALC.InsertAdvanceTaxImportR2(remoteClient, objBytes, out webexception);
                     // Skipped when the data-layer call throws, so the reference is not cleared
@@ -187,7 +187,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] objBytes = Marker048.Serialize(objChildList);
+                    byte[] objBytes = EntityListSerializer.Serialize(objChildList);
                     bool dbSelected = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     bRetVal = TmpGST_AdvanceTaxImpR2_DALC.UpdateAdvanceTaxImportR2(remoteClient, objBytes, out webexception);
                     ConnectionCloser.ClearNodeReference(remoteClient);

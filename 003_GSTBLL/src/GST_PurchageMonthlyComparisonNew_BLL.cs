@@ -91,7 +91,7 @@ namespace GSTBLL
         public void AddPurchageRegisterRecord()
         {
             ListAppender.Append(_GSTPurchageRegisterRecordlistR2, childobjectR2);           
-            childobjectR2 = SingletonHolder0532.CreateChild();
+            childobjectR2 = EmptyEntityRowFactory.CreateChild();
         }
 
         /// <summary>
@@ -103,7 +103,7 @@ namespace GSTBLL
             EntityMapper.AppendToXml(childobjectR2, DataGST_2ItemwisepurchaseRegister);
             DataGST_2ItemwisepurchaseRegister = Itemwise2RegisterFactory.createItemwisepurchaseRegister();
             ListAppender.Append(_GSTPurchageRegisterRecordlistR2, childobjectR2);
-            childobjectR2 = SingletonHolder0532.CreateChild();
+            childobjectR2 = EmptyEntityRowFactory.CreateChild();
         }
 
         /// <summary>
@@ -175,7 +175,7 @@ namespace GSTBLL
                     else
                     {
                         bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                        byte[] arr = Marker048.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
+                        byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
                         rlbrow = InvoiceSaverById.InsertRecord(remoteClient, arr, ref webexception);
                         ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                     }
@@ -348,7 +348,7 @@ namespace GSTBLL
                 {
                         // Serialising before the attach means a serialisation failure is reported
                         // before any connection work starts.
-                        byte[] arr = Marker048.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
+                        byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
                         bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                         rlbrow = Holder159.UpdateRecord(remoteClient, arr, ref webexception);      
                         ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
@@ -441,7 +441,7 @@ namespace GSTBLL
             DataGST_ItemwisePurchageRegister = ItemwisePurchageRegisterFactory.createItemwisePurchageRegister();
 
             ListAppender.Append(_GSTPurchageRegisterRecordlistR2, childobjectR2);
-            childobjectR2 = SingletonHolder0532.CreateChild();
+            childobjectR2 = EmptyEntityRowFactory.CreateChild();
         }
 
         /// <summary>
@@ -463,7 +463,7 @@ namespace GSTBLL
         public void AddPurchageRegisterRecord2()
         {
             ListAppender.Append(_GSTPurchageRegisterRecordlistR2, childobject2);
-            childobject2 = SingletonHolder0532.CreateChild();
+            childobject2 = EmptyEntityRowFactory.CreateChild();
         }
 
         /// <summary>
@@ -524,7 +524,7 @@ namespace GSTBLL
                     else
                     {
                         // Serialises the list before the attach, as in the update path.
-                        byte[] arr = Marker048.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
+                        byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
                         bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                         rlbrow = PurchaseRegisterBytesSaver.InsertRecord(remoteClient, arr, ref webexception);
                         ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
@@ -578,7 +578,7 @@ namespace GSTBLL
                     // The attach happens after the in-memory changes and refreshes above have
                     // already run.
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    byte[] arr = Marker048.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
+                    byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
                     rlbrow = PurchaseRegisterDeleter.DeleteRecords(remoteClient, arr, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
@@ -833,7 +833,7 @@ namespace GSTBLL
         public void AddDebitCreditNoteRegisterRecord()
         {
             ListAppender.Append(_GSTDebitCreditPurchageRegisterRecordlist, childobject);
-            childobject = SingletonHolder0532.CreateChild();
+            childobject = EmptyEntityRowFactory.CreateChild();
         }
 
         /// <summary>
@@ -848,7 +848,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] arr = Marker048.Obj2ByteArr(_GSTDebitCreditPurchageRegisterRecordlist);
+                    byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTDebitCreditPurchageRegisterRecordlist);
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                     rlbrow = Marker012.InsertRecord(remoteClient, arr, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
@@ -1080,7 +1080,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] arr = Marker048.Obj2ByteArr(_GSTDebitCreditPurchageRegisterRecordlist);
+                    byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTDebitCreditPurchageRegisterRecordlist);
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                     rlbrow = Marker321.ModifyRecord(remoteClient, arr, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
@@ -1257,7 +1257,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] arr = Marker048.Obj2ByteArr(_GSTDebitCreditPurchageRegisterRecordlist1);
+                    byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTDebitCreditPurchageRegisterRecordlist1);
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                     rlbrow = RegisterSaver.InsertRecord(remoteClient, arr, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
@@ -1436,7 +1436,7 @@ namespace GSTBLL
             DataGST_ItemwisePurchageRegister2B = new GST_ItemwisePurchageRegister2B();
 
             ListAppender.Append(_GSTPurchageRegisterRecordlistR2, childobjectR2);
-            childobjectR2 = SingletonHolder0532.CreateChild();
+            childobjectR2 = EmptyEntityRowFactory.CreateChild();
         }
 
         /// <summary>

@@ -106,7 +106,7 @@ namespace GSTBLL
                 {
                     // Serialized on every attempt, so a retry sends whatever SaleChildren holds at
                     // that moment.
-                    byte[] buffer = Marker048.hgd(SaleChildren);
+                    byte[] buffer = EntityListSerializer.Serialize(SaleChildren);
                     bool isCheckGST_SaleReg_Duplicate = DatabaseSelector.SelectDatabase(remoteClient, bll_UtilFunction.ClientDBName);
                     isOk = Marker122.hlv(remoteClient, buffer, ref webexception);
                     // Reached only if the send call returns without throwing. On an exception the
@@ -214,14 +214,14 @@ namespace GSTBLL
 
             foreach (var objData in itmPopLstData)
             {
-                string m_sParty_Code = Holder165.ixm(TextConverter.edr(Holder296.jho(objData)));
-                string m_sParty_GSTNo = Holder165.ixm(TextConverter.edr(Holder389.jos(objData)));
-                string m_sParty_PinCode = Holder165.ixm(TextConverter.edr(Holder395.jpe(objData)));
+                string m_sParty_Code = TextTrimmer.Trim(TextConverter.edr(Holder296.jho(objData)));
+                string m_sParty_GSTNo = TextTrimmer.Trim(TextConverter.edr(Holder389.jos(objData)));
+                string m_sParty_PinCode = TextTrimmer.Trim(TextConverter.edr(Holder395.jpe(objData)));
                 string m_sParty_Type = TextConverter.edr(Holder416.jqu(objData)) == string.Empty ? MessageCatalog.cur(24662) : TextConverter.edr(Holder416.jqu(objData));
 
                 // The record reference must parse to a nonzero number no larger than the
                 // configured limit. Otherwise the record is logged and skipped.
-                if (IntConverter.eil(Holder165.ixm(TextConverter.edr(Holder206.jaq(objData)))) == 0 || IntConverter.eil(Holder165.ixm(Holder206.jaq(objData))) > ConfigValues.cum(12580))
+                if (IntConverter.eil(TextTrimmer.Trim(TextConverter.edr(Holder206.jaq(objData)))) == 0 || IntConverter.eil(TextTrimmer.Trim(Holder206.jaq(objData))) > ConfigValues.cum(12580))
                 {
                     Push_ErrorList objErrInner = new Push_ErrorList();
                     ErrorReferenceSetter.ewz(objErrInner, Holder206.jaq(objData));
@@ -241,7 +241,7 @@ namespace GSTBLL
                     // continue.
                     if (TextConverter.edr(Holder413.jqo(objData)) == MessageCatalog.cur(24085))
                     {
-                        if (IntConverter.eil(Holder165.ixm(TextConverter.edr(Holder410.jqi(objData)))) == 0)
+                        if (IntConverter.eil(TextTrimmer.Trim(TextConverter.edr(Holder410.jqi(objData)))) == 0)
                         {
                             Push_ErrorList objErrInner = new Push_ErrorList();
                             ErrorReferenceSetter.ewz(objErrInner, Holder206.jaq(objData));
@@ -261,7 +261,7 @@ namespace GSTBLL
                     }
                     else if (Marker238.hut(m_sParty_Type) == MessageCatalog.cur(25512) || Marker238.hut(m_sParty_Type) == MessageCatalog.cur(24665))
                     {
-                        string sVendorCode = Holder165.ixm(TextConverter.edr(Holder404.jpw(objData)));
+                        string sVendorCode = TextTrimmer.Trim(TextConverter.edr(Holder404.jpw(objData)));
                         // A vendor code that parses to zero or above the limit cannot be used to
                         // create a party master, so the record is rejected.
                         if (IntConverter.eil(sVendorCode) == 0 || IntConverter.eil(sVendorCode) > ConfigValues.cum(12600))
@@ -277,9 +277,9 @@ namespace GSTBLL
                         {
                             // A GSTIN value that parses above one bound but below another is
                             // rejected as malformed.
-                            if (IntConverter.eil(Holder165.ixm(TextConverter.edr(Holder389.jos(objData)))) > ConfigValues.cum(12608))
+                            if (IntConverter.eil(TextTrimmer.Trim(TextConverter.edr(Holder389.jos(objData)))) > ConfigValues.cum(12608))
                             {
-                                if (IntConverter.eil(Holder165.ixm(TextConverter.edr(Holder389.jos(objData)))) < ConfigValues.cum(12612))
+                                if (IntConverter.eil(TextTrimmer.Trim(TextConverter.edr(Holder389.jos(objData)))) < ConfigValues.cum(12612))
                                 {
                                     Push_ErrorList objErrInner = new Push_ErrorList();
                                     ErrorReferenceSetter.ewz(objErrInner, Holder206.jaq(objData));
@@ -293,9 +293,9 @@ namespace GSTBLL
 
                             // When the GSTIN value parses to exactly the configured value, it must
                             // also pass the numeric check.
-                            if (IntConverter.eil(Holder165.ixm(TextConverter.edr(Holder389.jos(objData)))) == ConfigValues.cum(12620))
+                            if (IntConverter.eil(TextTrimmer.Trim(TextConverter.edr(Holder389.jos(objData)))) == ConfigValues.cum(12620))
                             {
-                                if (!(NumericChecker.dyx(this, Holder165.ixm(TextConverter.edr(Holder389.jos(objData))), "", "")))
+                                if (!(NumericChecker.dyx(this, TextTrimmer.Trim(TextConverter.edr(Holder389.jos(objData))), "", "")))
                                 {
                                     Push_ErrorList objErrInner = new Push_ErrorList();
                                     ErrorReferenceSetter.ewz(objErrInner, Holder206.jaq(objData));
@@ -333,7 +333,7 @@ namespace GSTBLL
                                 // the record and skips it without changing result.
                                 if (TextConverter.edr(Holder377.jnu(objData)) != "")
                                 {
-                                    if (!(CodeValidator.enf(this, Holder165.ixm(Holder377.jnu(objData)))))
+                                    if (!(CodeValidator.enf(this, TextTrimmer.Trim(Holder377.jnu(objData)))))
                                     {
                                         Push_ErrorList objErrInner = new Push_ErrorList();
                                         ErrorReferenceSetter.ewz(objErrInner, Holder206.jaq(objData));
@@ -353,7 +353,7 @@ namespace GSTBLL
                                 Holder392.joy(objPushPartyMaster, Holder395.jpe(objData));
                                 // The flag is set only when at least one of the two identity
                                 // fields is non-empty.
-                                if (Holder165.ixm(Holder389.jos(objData)) != "" || Holder165.ixm(Holder386.jom(objData)) != "")
+                                if (TextTrimmer.Trim(Holder389.jos(objData)) != "" || TextTrimmer.Trim(Holder386.jom(objData)) != "")
                                 {
                                     Holder383.jog(objPushPartyMaster, ConfigValues.cum(12636));
                                 }
@@ -402,7 +402,7 @@ namespace GSTBLL
                             // without touching result.
                             if (TextConverter.edr(Holder377.jnu(objData)) != "")
                             {
-                                if (!(CodeValidator.enf(this, Holder165.ixm(Holder377.jnu(objData)))))
+                                if (!(CodeValidator.enf(this, TextTrimmer.Trim(Holder377.jnu(objData)))))
                                 {
                                     Push_ErrorList objErrInner = new Push_ErrorList();
                                     ErrorReferenceSetter.ewz(objErrInner, Holder206.jaq(objData));
@@ -491,14 +491,14 @@ namespace GSTBLL
             // second configured value.
             int randomNumber = RandomGenerator.Next(ConfigValues.cum(12716), ConfigValues.cum(12720));
             AutoGeneratedGstin = string.Concat(gstinPrefix, randomNumber.ToString());
-            VendorFieldWriter.emz(vendorMaster, Holder165.ixm(Holder404.jpw(objPartyMaster)));
-            Marker226.htv(vendorMaster, string.Concat(Holder165.ixm(Holder404.jpw(objPartyMaster)), MessageCatalog.cur(22172), AutoGeneratedGstin, MessageCatalog.cur(22177)));
+            VendorFieldWriter.emz(vendorMaster, TextTrimmer.Trim(Holder404.jpw(objPartyMaster)));
+            Marker226.htv(vendorMaster, string.Concat(TextTrimmer.Trim(Holder404.jpw(objPartyMaster)), MessageCatalog.cur(22172), AutoGeneratedGstin, MessageCatalog.cur(22177)));
             Marker164.hpb(vendorMaster, AutoGeneratedGstin);
             Marker102.hkh(vendorMaster, ConfigValues.cum(12724));
 
             // Same rule as the push party master. The flag is one when either identity field is
             // non-empty, and zero otherwise.
-            if (Holder165.ixm(Holder389.jos(objPartyMaster)) != "" || Holder165.ixm(Holder386.jom(objPartyMaster)) != "")
+            if (TextTrimmer.Trim(Holder389.jos(objPartyMaster)) != "" || TextTrimmer.Trim(Holder386.jom(objPartyMaster)) != "")
             {
                 Marker350.idj(vendorMaster, decimal.One);
             }
@@ -600,7 +600,7 @@ namespace GSTBLL
             SingletonHolder131.kco(itemwisePurchaseRegister, TextConverter.edr(SingletonHolder134.kcu(objData)));
             SingletonHolder128.kci(itemwisePurchaseRegister, ConfigValues.cum(12740));
             SingletonHolder122.kbw(itemwisePurchaseRegister, SingletonHolder125.kcc(objData));
-            SingletonHolder1182.ljd(itemwisePurchaseRegister, Holder165.ixm(SingletonHolder119.kbq(objData)));
+            SingletonHolder1182.ljd(itemwisePurchaseRegister, TextTrimmer.Trim(SingletonHolder119.kbq(objData)));
             SingletonHolder242.klc(itemwisePurchaseRegister, SingletonHolder398.kxc(objData));
             Holder368.jnc(itemwisePurchaseRegister, SingletonHolder086.jzc(objData));
             SingletonHolder116.kbk(itemwisePurchaseRegister, primaryTax1 == decimal.Zero ? itemTax1 : primaryTax1);

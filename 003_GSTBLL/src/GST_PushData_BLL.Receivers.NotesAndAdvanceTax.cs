@@ -71,7 +71,7 @@ namespace GSTBLL
 
 			public static byte[] EntityPurchaseMasterArrayToByteArray(List<EntityPChild> rows)
 			{
-				return Marker048.SerializeEntityListDS(rows);
+				return EntityListSerializer.SerializeEntityListDS(rows);
 			}
 		}
 
@@ -488,7 +488,7 @@ namespace GSTBLL
 		{
 			public static byte[] Serialize(List<EntityPChild> rows)
 			{
-				return Marker048.SerializeEntityListDS(rows);
+				return EntityListSerializer.SerializeEntityListDS(rows);
 			}
 		}
 

@@ -297,7 +297,7 @@ namespace GSTBLL
             public static bool Send(GST_PushData_BLL b, List<EntityPChild> records, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                byte[] buffer = Marker048.hgd(records);
+                byte[] buffer = EntityListSerializer.Serialize(records);
                 DatabaseSelector.SelectDatabase(b.remoteClient, bll_UtilFunction.ClientDBName);
                 bool result = b.remoteClient.GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(buffer, ref webexception);
                 ConnectionCloser.CloseConnection(b.remoteClient);

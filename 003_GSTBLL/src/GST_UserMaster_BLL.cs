@@ -75,7 +75,7 @@ namespace GSTBLL
         public void AddUserMasterRecord()
         {
             ListAppender.Add(Ent_ListChild, Ent_Child1);
-            Ent_Child1 = SingletonHolder0532.lec();
+            Ent_Child1 = EmptyEntityRowFactory.CreateChild();
         }
         /// <summary>
         /// Serializes every queued child in Ent_ListChild and sends them in one call; an empty list
@@ -91,7 +91,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] data = Marker048.hgd(Ent_ListChild);
+                    byte[] data = EntityListSerializer.Serialize(Ent_ListChild);
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     Flag = SingletonHolder015.jtq(remoteClient, data, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
@@ -124,11 +124,11 @@ namespace GSTBLL
             return Flag;
         }
         /// <summary>
-        /// Returns the dataset from Marker231 if the call fails before a result is assigned.
+        /// Returns the empty dataset if the call fails before a result is assigned.
         /// </summary>
         public DataSet GetLoginDataData(String username, out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ds = Marker231.huf();
+            DataSet ds = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -166,7 +166,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet GetLogData(int FromDate, int ToDate, out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ds = Marker231.huf();
+            DataSet ds = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {
@@ -201,7 +201,7 @@ namespace GSTBLL
 
         }
         /// <summary>
-        /// The user name goes through Holder165 before the check; UserId and DomainName go along so
+        /// The user name goes through TextTrimmer before the check; UserId and DomainName go along so
         /// the check can scope to them.
         /// </summary>
         public bool IsExistUserName(string UserName, Int64 UserId, String DomainName, out BrasatiaException.BrasatiaException webexception)
@@ -213,7 +213,7 @@ namespace GSTBLL
                 try
                 {
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    Flag = SingletonHolder099.kac(remoteClient, Holder165.ixm(UserName), UserId, DomainName, ref webexception);
+                    Flag = SingletonHolder099.kac(remoteClient, TextTrimmer.Trim(UserName), UserId, DomainName, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -266,7 +266,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    byte[] data = Marker048.hgd(Ent_ListChild);
+                    byte[] data = EntityListSerializer.Serialize(Ent_ListChild);
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
 
                     Flag = SingletonHolder006.jsy(remoteClient, data, ref webexception);
@@ -385,7 +385,7 @@ namespace GSTBLL
 
         public DataSet GetUserData( long Id,out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ds = Marker231.huf();
+            DataSet ds = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {

@@ -22,7 +22,7 @@ namespace GSTBLL
 
         public DataSet selectWgstOrg(out BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ds = Marker231.huf();
+            DataSet ds = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.GetException();
             // webexception is passed to Holder369 before the loop; its effect is not visible here.
             Holder369.jne(webexception);

@@ -20,12 +20,12 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Ids arrive as double and are passed unchanged; on failure the Marker231 dataset is
+        /// Ids arrive as double and are passed unchanged; on failure the empty dataset is
         /// returned and errors are shown, not rethrown.
         /// </summary>
         public DataSet GetMasterData(double Assesseeid,double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ds = Marker231.huf();
+            DataSet ds = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.GetException();
             do
             {

@@ -49,7 +49,7 @@ namespace GSTBLL
         public void AddObjEPC_TolstEPC()
         {
             ListAppender.AddObjToList(lstEPChildParent, ObjEPC);
-            ObjEPC = SingletonHolder0532.GetNewEntityPChild();
+            ObjEPC = EmptyEntityRowFactory.GetNewEntityPChild();
         }
         /// <summary>
         /// Sends the serialized list in one call. Returns false if the loop ends without success.
@@ -64,7 +64,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    Byte[] dataToCompress = Marker048.SerializeEntityListDS(lstEPChildParent);
+                    Byte[] dataToCompress = EntityListSerializer.SerializeEntityListDS(lstEPChildParent);
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
                     result = TdsCreditInserter.Insertgstr2_tdscredit(remoteClient, dataToCompress, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
@@ -108,7 +108,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    Byte[] dataToCompress = Marker048.SerializeEntityListDS(lstEPChildParent);
+                    Byte[] dataToCompress = EntityListSerializer.SerializeEntityListDS(lstEPChildParent);
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
                     result = Holder312.Updategstr2_tdscredit(remoteClient, dataToCompress, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);

@@ -4,12 +4,11 @@ using GSTEntity;
 namespace GSTBLL
 {
     /// <summary>Turns the queued rows into the byte[] the server object's members take.</summary>
-    public static class Marker048
+    public static class EntityListSerializer
     {
         public static byte[] Serialize(List<EntityPChild> rows) { return bll_Util.ObjectToByteArray(rows); }
         public static byte[] Obj2ByteArr(List<EntityPChild> rows) { return bll_Util.ObjectToByteArray(rows); }
         public static byte[] SerializeEntityListDS(List<EntityPChild> rows) { return bll_Util.ObjectToByteArray(rows); }
-        public static byte[] hgd(List<EntityPChild> rows) { return bll_Util.ObjectToByteArray(rows); }
         public static byte[] GetXmlBuffer(List<EntityPChild> rows) { return bll_Util.ObjectToByteArray(rows); }
     }
 }

@@ -1,8 +1,8 @@
 namespace GSTBLL
 {
     /// <summary>The entered text without its surrounding blanks (user names, party codes and the like).</summary>
-    public static class Holder165
+    public static class TextTrimmer
     {
-        public static string ixm(string value) { return value == null ? null : value.Trim(); }
+        public static string Trim(string value) { return value == null ? null : value.Trim(); }
     }
 }
