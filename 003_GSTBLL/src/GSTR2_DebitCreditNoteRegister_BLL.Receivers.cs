@@ -56,7 +56,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker051
+        static class DebitCreditNoteReader
         {
             public static DataSet GetDebitCreditInvoiceDataById(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -64,7 +64,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker113
+        static class PurchaseDebitCreditNoteReader
         {
             public static DataSet GetPurchaseDebitCreditNoteDataById(GetRemotClassObject remoteClient, long InvoiceId, string Type, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -72,7 +72,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker175
+        static class DebitCreditNoteUpdater
         {
             public static bool UpdateGST2PurchaseDrCrRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -80,7 +80,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker237
+        static class DebitCreditListReader
         {
             public static DataSet GetDebitCreditListData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -88,7 +88,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker299
+        static class YearlyDebitCreditListReader
         {
             public static DataSet GetDebitCreditListDataYearly(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -98,7 +98,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker361
+        static class DebitCreditCompareListReader
         {
             public static DataSet GetDebitCreditListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -106,7 +106,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker423
+        static class DebitCreditInvoiceDataReader
         {
             public static DataSet GetDebitCreditInvoiceData_dup(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -114,7 +114,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Holder039
+        static class DebitCreditNoteDeleter
         {
             public static bool DeleteDebitCreditInvoiceDataById(GetRemotClassObject remoteClient, long NoteId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -122,7 +122,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Holder153
+        static class NoteExistenceChecker
         {
             public static bool IfNoteExist(GetRemotClassObject remoteClient, long NoteId, string NoteNo, double PartyId, double AssesseeId, double PremiseId, string NoteType, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {

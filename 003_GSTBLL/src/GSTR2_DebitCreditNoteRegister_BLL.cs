@@ -246,7 +246,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    dts = Marker051.GetDebitCreditInvoiceDataById(remoteClient, InvoiceId, ref webexception);
+                    dts = DebitCreditNoteReader.GetDebitCreditInvoiceDataById(remoteClient, InvoiceId, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -290,7 +290,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    dts = Marker113.GetPurchaseDebitCreditNoteDataById(remoteClient, InvoiceId, Type, ref webexception);
+                    dts = PurchaseDebitCreditNoteReader.GetPurchaseDebitCreditNoteDataById(remoteClient, InvoiceId, Type, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -332,7 +332,7 @@ namespace GSTBLL
                 {
                     Byte[] dataToCompress = EntityListSerializer.SerializeEntityListDS(lstEPC);
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    result = Marker175.UpdateGST2PurchaseDrCrRegister(remoteClient, dataToCompress, ref webexception);
+                    result = DebitCreditNoteUpdater.UpdateGST2PurchaseDrCrRegister(remoteClient, dataToCompress, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -374,7 +374,7 @@ namespace GSTBLL
                 {
                     Byte[] dataToCompress = EntityListSerializer.SerializeEntityListDS(lstEPC);
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    result = Marker175.UpdateGST2PurchaseDrCrRegister(remoteClient, dataToCompress, ref webexception);
+                    result = DebitCreditNoteUpdater.UpdateGST2PurchaseDrCrRegister(remoteClient, dataToCompress, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -416,7 +416,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    dts = Marker237.GetDebitCreditListData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                    dts = DebitCreditListReader.GetDebitCreditListData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -457,7 +457,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    dts = Marker299.GetDebitCreditListDataYearly(remoteClient, AssesseeId, PremiseId, Fyear, ref webexception);
+                    dts = YearlyDebitCreditListReader.GetDebitCreditListDataYearly(remoteClient, AssesseeId, PremiseId, Fyear, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -496,7 +496,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    dts = Marker361.GetDebitCreditListForCompare(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                    dts = DebitCreditCompareListReader.GetDebitCreditListForCompare(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -538,7 +538,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    dts = Marker423.GetDebitCreditInvoiceData_dup(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                    dts = DebitCreditInvoiceDataReader.GetDebitCreditInvoiceData_dup(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -580,7 +580,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    result = Holder039.DeleteDebitCreditInvoiceDataById(remoteClient, NoteId, ref webexception);
+                    result = DebitCreditNoteDeleter.DeleteDebitCreditInvoiceDataById(remoteClient, NoteId, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -622,7 +622,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    result = Holder153.IfNoteExist(remoteClient, NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, ref webexception);
+                    result = NoteExistenceChecker.IfNoteExist(remoteClient, NoteId, NoteNo, PartyId, AssesseeId, PremiseId, NoteType, Fyear, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }

@@ -11,7 +11,7 @@ namespace GSTBLL
     /// <summary>The server receivers of GSTR4Return_BLL, joined to the server object's members.</summary>
     public partial class GSTR4Return_BLL
     {
-        static class SingletonHolder030
+        static class Gstr4ReturnReader
         {
             public static DataSet GetDataGSTR4Return(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -19,7 +19,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class SingletonHolder186
+        static class Gstr4JsonReader
         {
             public static DataSet GSTReport_BLL_Get_GSTR4Json(GetRemotClassObject remoteClient, string ProcName, double AssesseeId, double PremiseId, int Fyear, int Month, ref BrasatiaException.BrasatiaException webexception)
             {

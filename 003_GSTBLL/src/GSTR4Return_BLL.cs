@@ -36,7 +36,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    dts = SingletonHolder030.GetDataGSTR4Return(remoteClient, Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
+                    dts = Gstr4ReturnReader.GetDataGSTR4Return(remoteClient, Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -78,7 +78,7 @@ namespace GSTBLL
                 try
                 {
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    dts = SingletonHolder186.GSTReport_BLL_Get_GSTR4Json(remoteClient, ProcName, AssesseeId, PremiseId, Fyear, Month, ref webexception);
+                    dts = Gstr4JsonReader.GSTReport_BLL_Get_GSTR4Json(remoteClient, ProcName, AssesseeId, PremiseId, Fyear, Month, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }

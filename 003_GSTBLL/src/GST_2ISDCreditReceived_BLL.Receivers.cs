@@ -23,7 +23,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Holder315
+        static class CreditUpdateService
         {
             public static bool Update(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -33,7 +33,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class SingletonHolder033
+        static class IsdListReader
         {
             public static DataSet GetGST2ISDList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -43,7 +43,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class SingletonHolder189
+        static class IsdCompareListReader
         {
             public static DataSet GetGST2ISDListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {

@@ -102,7 +102,7 @@ namespace GSTBLL
                 {
                     var XmlBytes = EntityListSerializer.GetXmlBuffer(ISDCreditReceivedList);
                     DatabaseSelector.OpenConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    bReturn = Holder315.Update(remoteClient, XmlBytes, ref webexception);
+                    bReturn = CreditUpdateService.Update(remoteClient, XmlBytes, ref webexception);
                     ConnectionCloser.DBConnectionClose(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
@@ -133,7 +133,7 @@ namespace GSTBLL
                 try
                 {
                     DatabaseSelector.OpenConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    ReturnTable = SingletonHolder033.GetGST2ISDList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                    ReturnTable = IsdListReader.GetGST2ISDList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                     ConnectionCloser.DBConnectionClose(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
@@ -164,7 +164,7 @@ namespace GSTBLL
                 try
                 {
                     DatabaseSelector.OpenConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    ReturnTable = SingletonHolder189.GetGST2ISDListForCompare(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                    ReturnTable = IsdCompareListReader.GetGST2ISDListForCompare(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                     ConnectionCloser.DBConnectionClose(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)

@@ -11,11 +11,11 @@ namespace GSTBLL
     /// <summary>The server receivers of GST_2ITCReceived_BLL, joined to the server object's members.</summary>
     public partial class GST_2ITCReceived_BLL
     {
-        static class SingletonHolder345
+        static class ItcReceivedFactory
         {
             public static GST_2ITCReceived ClearGST_2ITCReceivedObject() { return new GST_2ITCReceived(); }
         }
-        static class SingletonHolder0652
+        static class ItcReceivedInserter
         {
             public static bool InsertGST2ITCReceivedRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {

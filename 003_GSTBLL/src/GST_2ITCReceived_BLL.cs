@@ -40,7 +40,7 @@ namespace GSTBLL
         public void AddGST_2ITCReceived()
         {
             EntityMapper.SerializeEntity(ITCReceivedEntity, DataGST_2ITCReceived);//Set To Entity
-            DataGST_2ITCReceived = SingletonHolder345.ClearGST_2ITCReceivedObject();//Clear GST2 RegRecord object
+            DataGST_2ITCReceived = ItcReceivedFactory.ClearGST_2ITCReceivedObject();//Clear GST2 RegRecord object
         }
         public void AddITCReceivedRecord()
         {
@@ -62,7 +62,7 @@ namespace GSTBLL
                 {
                     var XmlBytes = EntityListSerializer.GetXmlBuffer(ITCReceivedList);
                     DatabaseSelector.OpenConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    bReturn = SingletonHolder0652.InsertGST2ITCReceivedRegister(remoteClient, XmlBytes, ref webexception);
+                    bReturn = ItcReceivedInserter.InsertGST2ITCReceivedRegister(remoteClient, XmlBytes, ref webexception);
                     ConnectionCloser.DBConnectionClose(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)

@@ -58,7 +58,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Holder214
+        static class AdvanceByIdReader
         {
             public static DataSet GetAdvanceListById(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, double Id, out WebtelException.WebtelException webexception)
             {
@@ -84,7 +84,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class SingletonHolder412
+        static class DocUtilizationChecker
         {
             /// <summary>Whether the advance is already used in a debit or credit note.</summary>
             public static bool CheckImportDocInDebitOrCreditNote(GetRemotClassObject remoteClient, long Id, out WebtelException.WebtelException webexception)

@@ -401,7 +401,7 @@ namespace GSTBLL
             return bRetVal;
         }// end UpdateAdvanceTaxRegister
         /// <summary>
-        /// Same filters as GetAdvanceList, narrowed down by Id. The query goes through Holder214
+        /// Same filters as GetAdvanceList, narrowed down by Id. The query goes through AdvanceByIdReader
         /// rather than the class's own data layer.
         /// </summary>
         public DataSet GetAdvanceById(double AssesseeId, double PremiseId, int Fyear, int MonthId, double Id, ref WebtelException.WebtelException webexception)
@@ -413,7 +413,7 @@ namespace GSTBLL
                 try
                 {
                     bool dbSelected = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    objds = Holder214.GetAdvanceListById(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, Id, out webexception);
+                    objds = AdvanceByIdReader.GetAdvanceListById(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, Id, out webexception);
                     ConnectionCloser.ClearNodeReference(remoteClient);
                     break;
                 } //end try   
@@ -524,7 +524,7 @@ namespace GSTBLL
                 try
                 {
                     bool dbSelected = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    bRetVal = SingletonHolder412.CheckImportDocInDebitOrCreditNote(remoteClient, Id, out webexception);
+                    bRetVal = DocUtilizationChecker.CheckImportDocInDebitOrCreditNote(remoteClient, Id, out webexception);
                     ConnectionCloser.ClearNodeReference(remoteClient);
                     break;
                 } //end try   

@@ -164,7 +164,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Holder159
+        static class InvoiceUpdater
         {
             public static bool UpdateRecord(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
@@ -216,7 +216,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker155
+        static class PurchaseRegisterClearer
         {
             public static bool DeleteAll(GetRemotClassObject remoteClient, ref WebtelException.WebtelException webexception)
             {
@@ -226,7 +226,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker217
+        static class MonthlyApprovalListReader
         {
             public static DataSet GetList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, int Carry2AData, int Carry2ADate, ref WebtelException.WebtelException webexception)
             {
@@ -236,7 +236,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker279
+        static class Gstr2AListFor2BReader
         {
             public static DataSet GetList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
@@ -246,7 +246,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker341
+        static class MonthlyApprovalItemReader
         {
             public static DataSet GetListDetails(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, ref WebtelException.WebtelException webexception, int Carry2AData, int Carry2ADate)
             {
@@ -256,7 +256,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker403
+        static class Gstr2ASettledInvoiceReader
         {
             public static DataSet GetSettledInvoices(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, ref WebtelException.WebtelException webexception)
             {
@@ -268,35 +268,35 @@ namespace GSTBLL
         }
 
         // ---- 2A debit/credit notes ----
-        static class Marker012
+        static class DebitCreditNoteSaver
         {
             public static bool InsertRecord(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
                 return remoteClient.CrDbPurchase_DALC_InsertCrDbNote(bData, ref webexception);
             }
         }
-        static class Marker073
+        static class DebitCreditNoteClearer
         {
             public static bool DeleteAll(GetRemotClassObject remoteClient, ref WebtelException.WebtelException webexception)
             {
                 return remoteClient.CrDbPurchase_DALC_DeleteCrDbNote(ref webexception);
             }
         }
-        static class Holder061
+        static class PurchaseDebitCreditReader
         {
             public static DataSet GetData(GetRemotClassObject remoteClient, long InvoiceId, ref WebtelException.WebtelException webexception)
             {
                 return remoteClient.DALC_GetPurchaseDrCrData(InvoiceId, ref webexception);
             }
         }
-        static class Marker197
+        static class DebitCreditApprovalListReader
         {
             public static DataSet getListPCmpMDb(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int IsISD, ref WebtelException.WebtelException webexception)
             {
                 return remoteClient.DALC_GetGSTR2ADrCrListForApproval(AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref webexception);
             }
         }
-        static class Holder019
+        static class MonthlyDebitCreditListReader
         {
             public static DataSet getListPCmpMDbApproval(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int formType, int IsISD, int Carry2AData, int Carry2ADate, ref WebtelException.WebtelException webexception)
             {
@@ -306,7 +306,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Holder081
+        static class MonthlyDebitCreditItemReader
         {
             public static DataSet getListPCmpMDbDetails(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int Monthid, int formType, int IsISD, ref WebtelException.WebtelException webexception, int Carry2AData, int Carry2ADate)
             {
@@ -316,14 +316,14 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker321
+        static class DebitCreditNoteModifier
         {
             public static bool ModifyRecord(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
                 return remoteClient.CrDbPurchase_DALC_UpdateCrDbNote(bData, ref webexception);
             }
         }
-        static class Holder195
+        static class SettledNoteReader
         {
             public static DataSet GetSettledNotes(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, int formType, int IsISD, ref WebtelException.WebtelException webexception)
             {
@@ -333,7 +333,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Marker445
+        static class CfsDataReader
         {
             public static bool GetCFSData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, ref WebtelException.WebtelException webexception)
             {

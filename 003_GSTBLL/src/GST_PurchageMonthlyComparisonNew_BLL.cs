@@ -350,7 +350,7 @@ namespace GSTBLL
                         // before any connection work starts.
                         byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTPurchageRegisterRecordlistR2);
                         bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                        rlbrow = Holder159.UpdateRecord(remoteClient, arr, ref webexception);      
+                        rlbrow = InvoiceUpdater.UpdateRecord(remoteClient, arr, ref webexception);      
                         ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -608,7 +608,7 @@ namespace GSTBLL
         }
 
         /// <summary>
-        /// Removes all purchase-register rows through Marker155.DeleteAll. No id or list is sent.
+        /// Removes all purchase-register rows through PurchaseRegisterClearer.DeleteAll. No id or list is sent.
         /// </summary>
         public bool DeletePurchaseRegister(out WebtelException.WebtelException webexception)
         {
@@ -619,7 +619,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    rlbrow = Marker155.DeleteAll(remoteClient, ref webexception);      
+                    rlbrow = PurchaseRegisterClearer.DeleteAll(remoteClient, ref webexception);      
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -658,7 +658,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Marker217.GetList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, Carry2AData, Carry2ADate, ref webexception);
+                    dset = MonthlyApprovalListReader.GetList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, Carry2AData, Carry2ADate, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -696,7 +696,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Marker279.GetList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+                    dset = Gstr2AListFor2BReader.GetList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -734,7 +734,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Marker341.GetListDetails(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, ref webexception, Carry2AData, Carry2ADate);
+                    dset = MonthlyApprovalItemReader.GetListDetails(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, ref webexception, Carry2AData, Carry2ADate);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -772,7 +772,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Marker403.GetSettledInvoices(remoteClient, AssesseeId, PremiseId, Fyear, MonthId,formType,IsISD, ref webexception);
+                    dset = Gstr2ASettledInvoiceReader.GetSettledInvoices(remoteClient, AssesseeId, PremiseId, Fyear, MonthId,formType,IsISD, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -850,7 +850,7 @@ namespace GSTBLL
                 {
                     byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTDebitCreditPurchageRegisterRecordlist);
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    rlbrow = Marker012.InsertRecord(remoteClient, arr, ref webexception);
+                    rlbrow = DebitCreditNoteSaver.InsertRecord(remoteClient, arr, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -880,7 +880,7 @@ namespace GSTBLL
 
 
         /// <summary>
-        /// Removes all debit/credit-note rows through Marker073.DeleteAll.
+        /// Removes all debit/credit-note rows through DebitCreditNoteClearer.DeleteAll.
         /// </summary>
         public bool DeleteCreditDebitNoteRegister(out WebtelException.WebtelException webexception)
         {
@@ -891,7 +891,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    rlbrow = Marker073.DeleteAll(remoteClient, ref webexception);
+                    rlbrow = DebitCreditNoteClearer.DeleteAll(remoteClient, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -928,7 +928,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Holder061.GetData(remoteClient, InvoiceId, ref webexception);
+                    dset = PurchaseDebitCreditReader.GetData(remoteClient, InvoiceId, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -966,7 +966,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Marker197.getListPCmpMDb(remoteClient, AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref webexception);
+                    dset = DebitCreditApprovalListReader.getListPCmpMDb(remoteClient, AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -1003,7 +1003,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Holder019.getListPCmpMDbApproval(remoteClient, AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, Carry2AData, Carry2ADate, ref webexception);
+                    dset = MonthlyDebitCreditListReader.getListPCmpMDbApproval(remoteClient, AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, Carry2AData, Carry2ADate, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -1040,7 +1040,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Holder081.getListPCmpMDbDetails(remoteClient, AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, ref webexception, Carry2AData, Carry2ADate);
+                    dset = MonthlyDebitCreditItemReader.getListPCmpMDbDetails(remoteClient, AssesseeId, PremiseId, Fyear, Monthid, formType, IsISD, ref webexception, Carry2AData, Carry2ADate);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -1082,7 +1082,7 @@ namespace GSTBLL
                 {
                     byte[] arr = EntityListSerializer.Obj2ByteArr(_GSTDebitCreditPurchageRegisterRecordlist);
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    rlbrow = Marker321.ModifyRecord(remoteClient, arr, ref webexception);
+                    rlbrow = DebitCreditNoteModifier.ModifyRecord(remoteClient, arr, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -1120,7 +1120,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    dset = Holder195.GetSettledNotes(remoteClient, AssesseeId, PremiseId, Fyear, Monthid,formType,IsISD, ref webexception);
+                    dset = SettledNoteReader.GetSettledNotes(remoteClient, AssesseeId, PremiseId, Fyear, Monthid,formType,IsISD, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)
@@ -1161,7 +1161,7 @@ namespace GSTBLL
                 try
                 {
                     bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
-                    IsCFSAvail = Marker445.GetCFSData(remoteClient, AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
+                    IsCFSAvail = CfsDataReader.GetCFSData(remoteClient, AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
                     ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                 }
                 catch (SocketException ex)

@@ -66,7 +66,7 @@ namespace GSTBLL
         public void AddGST_UserMasterMaster()
         {
             EntityMapper.AddObjToParent(Ent_Child1, DataGST_UserMaster);
-            DataGST_UserMaster = SingletonHolder012.jtk();
+            DataGST_UserMaster = UserMasterFactory.Create();
         }
         /// <summary>
         /// Appends the current Ent_Child1 to Ent_ListChild and swaps in a new child, so repeated
@@ -93,7 +93,7 @@ namespace GSTBLL
                 {
                     byte[] data = EntityListSerializer.Serialize(Ent_ListChild);
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    Flag = SingletonHolder015.jtq(remoteClient, data, ref webexception);
+                    Flag = UserMasterInserter.InsertUserMaster(remoteClient, data, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     // Leaving here skips the while test, so a stale Retry in Response from an
                     // earlier call does not cause a second insert.
@@ -135,7 +135,7 @@ namespace GSTBLL
                 try
                 {
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    ds = Holder210.jay(remoteClient, username, ref webexception);
+                    ds = LoginMasterReader.GetLoginMasterData(remoteClient, username, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -173,7 +173,7 @@ namespace GSTBLL
                 try
                 {
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    ds = SingletonHolder096.jzw(remoteClient,FromDate,ToDate, ref webexception);
+                    ds = LogDataReader.GetLogData(remoteClient,FromDate,ToDate, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -213,7 +213,7 @@ namespace GSTBLL
                 try
                 {
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    Flag = SingletonHolder099.kac(remoteClient, TextTrimmer.Trim(UserName), UserId, DomainName, ref webexception);
+                    Flag = UserNameChecker.IsExistUserName(remoteClient, TextTrimmer.Trim(UserName), UserId, DomainName, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -247,12 +247,12 @@ namespace GSTBLL
         public void AddDataToAssignGSTIN_AssignForm()
         {
             ChildEntityAdder.AddObjToChild(DataEnt_AssignGSTIN_ToUser.Child, DataEnt_AssignForm_ToUser);
-            DataEnt_AssignForm_ToUser = SingletonHolder102.kai();
+            DataEnt_AssignForm_ToUser = FormAssignmentFactory.Create();
         }
         public void AddDataToUserMaster_AssignGSTIN()
         {
             ChildEntityAdder.AddObjToChild(DataGST_UserMaster.Child, DataEnt_AssignGSTIN_ToUser);
-            DataEnt_AssignGSTIN_ToUser = SingletonHolder105.kao();      
+            DataEnt_AssignGSTIN_ToUser = GstinAssignmentFactory.Create();      
         }
         /// <summary>
         /// Sends the same Ent_ListChild payload as InsertUserMaster but through a different
@@ -269,7 +269,7 @@ namespace GSTBLL
                     byte[] data = EntityListSerializer.Serialize(Ent_ListChild);
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
 
-                    Flag = SingletonHolder006.jsy(remoteClient, data, ref webexception);
+                    Flag = UserMasterSaver.Insert(remoteClient, data, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
 
                     break;
@@ -312,11 +312,11 @@ namespace GSTBLL
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
                     if (UserId == 0)
                     {
-                        ds = SingletonHolder111.kba(remoteClient,  ref webexception);
+                        ds = AssignedDataReader.GetAssignedData(remoteClient,  ref webexception);
                     }
                     else
                     {
-                        ds = SingletonHolder108.kau(remoteClient, UserId, ref webexception);
+                        ds = UserAssignedDataReader.GetAssignedData(remoteClient, UserId, ref webexception);
                     }
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
@@ -357,7 +357,7 @@ namespace GSTBLL
                 try
                 {
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    Flag = SingletonHolder114.kbg(remoteClient, Id, Action, ref webexception);
+                    Flag = UserEnabler.UpdateDisableEnableUser(remoteClient, Id, Action, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -392,7 +392,7 @@ namespace GSTBLL
                 try
                 {
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    ds = SingletonHolder117.kbm(remoteClient, Id, ref webexception);
+                    ds = UserDataReader.GetUserData(remoteClient, Id, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }

@@ -12,53 +12,53 @@ namespace GSTBLL
     {
         static class DatabaseNameProvider
         {
-            public static string fnf(GetRemotClassObject remoteClient) { return remoteClient.GetConfigDBName(); }
+            public static string GetConfigDBName(GetRemotClassObject remoteClient) { return remoteClient.GetConfigDBName(); }
         }
-        static class SingletonHolder363
+        static class OrganisationListReader
         {
-            public static DataSet kuk(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception) { return remoteClient.GST_WgstOrgData(ref webexception); }
+            public static DataSet GetWgstOrgData(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception) { return remoteClient.GST_WgstOrgData(ref webexception); }
         }
-        static class SingletonHolder087
+        static class OrganisationInserter
         {
-            public static int jze(GetRemotClassObject remoteClient, string orgname, ref BrasatiaException.BrasatiaException webexception) { return remoteClient.GST_GST_WgstOrgInsert(orgname, ref webexception); }
+            public static int InsertOrganisation(GetRemotClassObject remoteClient, string orgname, ref BrasatiaException.BrasatiaException webexception) { return remoteClient.GST_GST_WgstOrgInsert(orgname, ref webexception); }
         }
-        static class SingletonHolder243
+        static class DatabaseBackupMaker
         {
-            public static void kle(GetRemotClassObject remoteClient, string filename, ref BrasatiaException.BrasatiaException webexception) { remoteClient.GST_GST_Wgst_Backup(filename, ref webexception); }
+            public static void Backup(GetRemotClassObject remoteClient, string filename, ref BrasatiaException.BrasatiaException webexception) { remoteClient.GST_GST_Wgst_Backup(filename, ref webexception); }
         }
-        static class SingletonHolder399
+        static class NamedDatabaseBackupMaker
         {
-            public static void kxe(GetRemotClassObject remoteClient, string filename, string dbname, ref BrasatiaException.BrasatiaException webexception) { remoteClient.GST_GST_Wgst_BackupNew(filename, dbname, ref webexception); }
+            public static void BackupNew(GetRemotClassObject remoteClient, string filename, string dbname, ref BrasatiaException.BrasatiaException webexception) { remoteClient.GST_GST_Wgst_BackupNew(filename, dbname, ref webexception); }
         }
-        static class SingletonHolder1192
+        static class DatabaseRestorer
         {
-            public static void ljf(GetRemotClassObject remoteClient, string NewdbName, string backupfile, ref BrasatiaException.BrasatiaException webexception) { remoteClient.GST_GST_Wgst_Restore(NewdbName, backupfile, ref webexception); }
+            public static void Restore(GetRemotClassObject remoteClient, string NewdbName, string backupfile, ref BrasatiaException.BrasatiaException webexception) { remoteClient.GST_GST_Wgst_Restore(NewdbName, backupfile, ref webexception); }
         }
 
         /// <summary>The carrier comes fresh from ExceptionFactory; there is nothing to prepare in it before the call.</summary>
-        static class Holder369
+        static class ErrorCarrierPreparer
         {
-            public static void jne(BrasatiaException.BrasatiaException webexception) { }
+            public static void Prepare(BrasatiaException.BrasatiaException webexception) { }
         }
         /// <summary>The carrier's error text so far.</summary>
-        static class Holder232
+        static class ErrorCarrierTextReader
         {
-            public static string jcq(BrasatiaException.BrasatiaException webexception) { return webexception.ErrorMessage; }
+            public static string GetErrorMessage(BrasatiaException.BrasatiaException webexception) { return webexception.ErrorMessage; }
         }
         /// <summary>The caught error's text.</summary>
-        static class Marker225
+        static class ExceptionTextReader
         {
-            public static string htt(Exception ex) { return ex.Message; }
+            public static string GetMessage(Exception ex) { return ex.Message; }
         }
         /// <summary>Joins the carrier's text and the caught error's text.</summary>
-        static class Marker163
+        static class ErrorTextJoiner
         {
-            public static string hoz(string first, string second) { return first + second; }
+            public static string Join(string first, string second) { return first + second; }
         }
         /// <summary>Marks the carrier as holding an error, with the given text.</summary>
-        static class Marker101
+        static class ErrorCarrierMarker
         {
-            public static void hkf(BrasatiaException.BrasatiaException webexception, string message)
+            public static void MarkError(BrasatiaException.BrasatiaException webexception, string message)
             {
                 webexception.ErrorMessage = message;
                 webexception.IsError = true;

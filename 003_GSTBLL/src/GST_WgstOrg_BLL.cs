@@ -24,14 +24,14 @@ namespace GSTBLL
         {
             DataSet ds = EmptyDataSetFactory.CreateDataSet();
             webexception = ExceptionFactory.GetException();
-            // webexception is passed to Holder369 before the loop; its effect is not visible here.
-            Holder369.jne(webexception);
+            // webexception is passed to ErrorCarrierPreparer before the loop; its effect is not visible here.
+            ErrorCarrierPreparer.Prepare(webexception);
             do
             {
                 try
                 {
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, "BrasatiaREconsilation_UP");
-                    ds = SingletonHolder363.kuk(remoteClient, ref webexception);
+                    ds = OrganisationListReader.GetWgstOrgData(remoteClient, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
@@ -50,10 +50,10 @@ namespace GSTBLL
                 }
                 catch (Exception ex)
                 {
-                    // Instead of a dialog, the error is folded into webexception via Marker101, so
+                    // Instead of a dialog, the error is folded into webexception via ErrorCarrierMarker, so
                     // callers must inspect it. Response is cleared, so the loop ends.
                     global::BrasatiaException.BrasatiaException ex1 = webexception;
-                    Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+                    ErrorCarrierMarker.MarkError(ex1, ErrorTextJoiner.Join(ErrorCarrierTextReader.GetErrorMessage(ex1), ExceptionTextReader.GetMessage(ex)));
                     Response = System.Windows.Forms.DialogResult.None;
                 }
             } while (Response == System.Windows.Forms.DialogResult.Retry);
@@ -70,7 +70,7 @@ namespace GSTBLL
             try
             {
                 bool db = DatabaseSelector.SelectDatabase(remoteClient, "BrasatiaREconsilation_UP");
-                ds = SingletonHolder087.jze(remoteClient,orgname, ref webexception);
+                ds = OrganisationInserter.InsertOrganisation(remoteClient,orgname, ref webexception);
                 ConnectionCloser.CloseConnection(remoteClient);
                 
             }
@@ -90,7 +90,7 @@ namespace GSTBLL
             catch (Exception ex)
             {
                 global::BrasatiaException.BrasatiaException ex1 = webexception;
-                Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+                ErrorCarrierMarker.MarkError(ex1, ErrorTextJoiner.Join(ErrorCarrierTextReader.GetErrorMessage(ex1), ExceptionTextReader.GetMessage(ex)));
             } 
             return ds;
         }
@@ -104,7 +104,7 @@ namespace GSTBLL
             string Name = string.Empty;
             try
             {
-                Name = DatabaseNameProvider.fnf(remoteClient);
+                Name = DatabaseNameProvider.GetConfigDBName(remoteClient);
                 ConnectionCloser.CloseConnection(remoteClient);                
             }
             catch (System.Net.Sockets.SocketException ex)
@@ -134,7 +134,7 @@ namespace GSTBLL
             try
             {
                 bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                SingletonHolder243.kle(remoteClient, filename, ref webexception);
+                DatabaseBackupMaker.Backup(remoteClient, filename, ref webexception);
                 ConnectionCloser.CloseConnection(remoteClient);
                 
             }
@@ -153,7 +153,7 @@ namespace GSTBLL
             catch (Exception ex)
             {
                 global::BrasatiaException.BrasatiaException ex1 = webexception;
-                Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+                ErrorCarrierMarker.MarkError(ex1, ErrorTextJoiner.Join(ErrorCarrierTextReader.GetErrorMessage(ex1), ExceptionTextReader.GetMessage(ex)));
             } 
         }
         /// <summary>
@@ -166,7 +166,7 @@ namespace GSTBLL
             try
             {
                 bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                SingletonHolder399.kxe(remoteClient, filename, dbname, ref webexception);
+                NamedDatabaseBackupMaker.BackupNew(remoteClient, filename, dbname, ref webexception);
                 ConnectionCloser.CloseConnection(remoteClient);
 
             }
@@ -185,7 +185,7 @@ namespace GSTBLL
             catch (Exception ex)
             {
                 global::BrasatiaException.BrasatiaException ex1 = webexception;
-                Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+                ErrorCarrierMarker.MarkError(ex1, ErrorTextJoiner.Join(ErrorCarrierTextReader.GetErrorMessage(ex1), ExceptionTextReader.GetMessage(ex)));
             }
         }
 
@@ -199,7 +199,7 @@ namespace GSTBLL
             try
             {
                 bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                SingletonHolder1192.ljf(remoteClient, NewdbName, backupfile, ref webexception);
+                DatabaseRestorer.Restore(remoteClient, NewdbName, backupfile, ref webexception);
                 ConnectionCloser.CloseConnection(remoteClient);
                 
             }
@@ -218,7 +218,7 @@ namespace GSTBLL
             catch (Exception ex)
             {
                 global::BrasatiaException.BrasatiaException ex1 = webexception;
-                Marker101.hkf(ex1, Marker163.hoz(Holder232.jcq(ex1), Marker225.htt(ex)));
+                ErrorCarrierMarker.MarkError(ex1, ErrorTextJoiner.Join(ErrorCarrierTextReader.GetErrorMessage(ex1), ExceptionTextReader.GetMessage(ex)));
             } 
         }
     }

@@ -11,9 +11,9 @@ namespace GSTBLL
     /// <summary>The server receivers of ImportTallyData_BLL, joined to the server object's members.</summary>
     public partial class ImportTallyData_BLL
     {
-        static class SingletonHolder120
+        static class TallyMasterDataReader
         {
-            public static DataSet kbs(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
+            public static DataSet GetMasterData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
                 DataSet result = remoteClient.ImportTallyData_DALC_GetMasterData(Assesseeid, PremiseId, ref e);

@@ -32,7 +32,7 @@ namespace GSTBLL
                 try
                 {
                     bool db = DatabaseSelector.SelectDatabase(remoteClient, ClientDBName);
-                    ds = SingletonHolder120.kbs(remoteClient, Assesseeid,PremiseId,ref webexception);
+                    ds = TallyMasterDataReader.GetMasterData(remoteClient, Assesseeid,PremiseId,ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }

@@ -25,7 +25,7 @@ namespace GSTBLL
                 return result;
             }
         }
-        static class Holder312
+        static class TdsCreditUpdater
         {
             public static bool Updategstr2_tdscredit(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {

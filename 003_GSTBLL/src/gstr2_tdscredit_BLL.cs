@@ -110,7 +110,7 @@ namespace GSTBLL
                 {
                     Byte[] dataToCompress = EntityListSerializer.SerializeEntityListDS(lstEPChildParent);
                     bool conn = DatabaseSelector.GetDBConnection(remoteClient, ClientDBName);
-                    result = Holder312.Updategstr2_tdscredit(remoteClient, dataToCompress, ref webexception);
+                    result = TdsCreditUpdater.Updategstr2_tdscredit(remoteClient, dataToCompress, ref webexception);
                     ConnectionCloser.CloseConnection(remoteClient);
                     break;
                 }
