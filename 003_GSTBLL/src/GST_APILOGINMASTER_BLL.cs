@@ -74,7 +74,7 @@ namespace GSTBLL
 				{
 					// The database is switched on every attempt, so a retry starts against the
 					// client database again.
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_Gst_ApiLoginMaster.Is_Exist_UserName_Data(base.remoteClient, Ex.checkSQLInjectionData(UserName), out webexception);
 					base.Close_Connection(base.remoteClient);
 				}
@@ -119,7 +119,7 @@ namespace GSTBLL
 				try
 				{
 					byte[] numArray = bll_UtilFunction.objMasterDBEncrytpion.EncodeToByte(this.lstEPC);
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_Gst_ApiLoginMaster.Insert(base.remoteClient, numArray, out webex);
 					base.Close_Connection(base.remoteClient);
 				}
@@ -200,7 +200,7 @@ namespace GSTBLL
 				webexception = Ex.IntializeCurrentRecord();
 				try
 				{
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_Gst_ApiLoginMaster.Update_User_Password(base.remoteClient, username, pwd, ROWID, out webexception);
 					base.Close_Connection(base.remoteClient);
 				}
@@ -240,7 +240,7 @@ namespace GSTBLL
 				webexception = Ex.IntializeCurrentRecord();
 				try
 				{
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_Gst_ApiLoginMaster.Update_mobno_Data(base.remoteClient, mobno, ROWID, out webexception);
 					base.Close_Connection(base.remoteClient);
 				}
@@ -279,7 +279,7 @@ namespace GSTBLL
 				webexception = Ex.IntializeCurrentRecord();
 				try
 				{
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_Gst_ApiLoginMaster.Update_EmailID_Data(base.remoteClient, EmailID, ROWID, out webexception);
 					base.Close_Connection(base.remoteClient);
 				}
@@ -319,7 +319,7 @@ namespace GSTBLL
 				webexception = Ex.IntializeCurrentRecord();
 				try
 				{
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_Gst_ApiLoginMaster.Update_cdkey_Data(base.remoteClient, CDKEY, ROWID, out webexception);
 					base.Close_Connection(base.remoteClient);
 				}

@@ -63,7 +63,7 @@ namespace GSTBLL
 				try
 				{
 					byte[] numArray = bll_UtilFunction.objMasterDBEncrytpion.EncodeToByte(this.API_AuthenticationList);
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_GST_API_Authentication.Insert(base.remoteClient, numArray, out webexception);
 					base.Close_Connection(base.remoteClient);
 				}

@@ -98,7 +98,7 @@ namespace GSTBLL
 				try
 				{
 					byte[] numArray = bll_UtilFunction.objMasterDBEncrytpion.EncodeToByte(this.Lst);
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_GST_AnnualB2BSepMaster.Insert(base.remoteClient, numArray, out webexception);
 					base.Close_Connection(base.remoteClient);
 				}

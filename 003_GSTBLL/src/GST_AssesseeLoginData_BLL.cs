@@ -63,7 +63,7 @@ namespace GSTBLL
 				try
 				{
 					byte[] numArray = bll_UtilFunction.objMasterDBEncrytpion.EncodeToByte(this.lstEPC);
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = Data_GST_AssesseeLoginData.Insert(base.remoteClient, numArray, out webexception);
 					if (flag)
 					{

@@ -73,7 +73,7 @@ namespace GSTBLL
 				try
 				{
 					byte[] numArray = bll_UtilFunction.objMasterDBEncrytpion.EncodeToByte(this.Lst);
-					bool flag1 = base.Change_Database(bll_UtilFunction.ClientDBName);
+					base.Change_Database(bll_UtilFunction.ClientDBName);
 					flag = GSTDALC.Data_GST_AuditorMaster.InsertData(base.remoteClient, numArray, out webexception);
 					base.Close_Connection(base.remoteClient);
 				}

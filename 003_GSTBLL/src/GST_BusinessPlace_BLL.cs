@@ -86,7 +86,7 @@ namespace GSTBLL
                     // Serialized before connecting, so a serialization failure is raised before
                     // any connection is opened.
                     byte[] XmlController = GlobalFun.XMLSerialization(this.lstEPC);
-                    bool flag2 = this.Connect(ClientDBName);
+                    this.Connect(ClientDBName);
                     // The out parameter is replaced here with the data layer's own object.
                     flag = new BusinessPlace_DALC().AddBusinessPlace(this.remoteClient, XmlController, out webexception);
                     if (flag)
@@ -251,7 +251,7 @@ namespace GSTBLL
                 webexception = new BrasatiaException();
                 try
                 {
-                    bool flag2 = this.Connect(ClientDBName);
+                    this.Connect(ClientDBName);
                     flag = new BusinessPlace_DALC().UpdateBusinessPlaceDelFlag(this.remoteClient, BusinessPlaceId, DelFlag, out webexception);
                     this.CloseConnection(this.remoteClient);
                     break;

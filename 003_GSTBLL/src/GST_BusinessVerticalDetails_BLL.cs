@@ -53,7 +53,7 @@ namespace GSTBLL
                 {
                     // Here the connection opens before serialization, so a serialization failure
                     // happens while the connection is open.
-                    bool flag2 = this.Connect(ClientDBName);
+                    this.Connect(ClientDBName);
                     byte[] XmlController = GlobalFun.XMLSerialization(this.lstEPC);
                     flag = new GST_BusinessVerticalDetails_DALC().InsertBusinessVerticalDetails(this.remoteClient, XmlController, out webexception);
                     if (flag)

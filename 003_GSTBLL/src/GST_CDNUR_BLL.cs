@@ -50,7 +50,7 @@ namespace GSTBLL
                 try
                 {
                     byte[] XmlController = GlobalFun.XMLSerialization(this.lstEPC);
-                    bool flag2 = this.Connect(ClientDBName);
+                    this.Connect(ClientDBName);
                     flag = new GST_CDNUR_DALC().InsertData(this.remoteClient, XmlController, out webexception);
                     if (flag)
                     {

@@ -81,7 +81,7 @@ namespace GSTBLL
                 {
                     // Serialized before connecting.
                     byte[] XmlController = GlobalFun.XMLSerialization(this.LstCashPayable);
-                    bool flag2 = this.Connect(ClientDBName);
+                    this.Connect(ClientDBName);
                     flag = new CashPayable_DALC().InsertData(this.remoteClient, XmlController, out webexception);
                     this.CloseConnection(this.remoteClient);
                     break;

@@ -73,7 +73,7 @@ namespace GSTBLL
                 try
                 {
                     byte[] XmlController = GlobalFun.XMLSerialization(this.GST_CertificateB1MasterList);
-                    bool flag2 = this.Connect(ClientDBName);
+                    this.Connect(ClientDBName);
                     flag = new GST_CertificateB1_DALC().GST_CertificateB1_Insert(this.remoteClient, XmlController, out webexception);
                     this.CloseConnection(this.remoteClient);
                     break;
@@ -184,7 +184,7 @@ namespace GSTBLL
                 webexception = new BrasatiaException();
                 try
                 {
-                    bool flag2 = this.Connect(ClientDBName);
+                    this.Connect(ClientDBName);
                     flag = new GST_CertificateB1_DALC().UpdateDelFlag(this.remoteClient, BankId, DelFlag, out webexception);
                     this.CloseConnection(this.remoteClient);
                     break;

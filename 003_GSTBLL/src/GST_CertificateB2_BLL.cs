@@ -71,7 +71,7 @@ namespace GSTBLL
                 try
                 {
                     byte[] XmlController = GlobalFun.XMLSerialization(this.GST_CertificateB2MasterList);
-                    bool flag2 = this.Connect(ClientDBName);
+                    this.Connect(ClientDBName);
                     flag = new GST_CertificateB2_DALC().GST_CertificateB2_Insert(this.remoteClient, XmlController, out webexception);
                     this.CloseConnection(this.remoteClient);
                     break;
