@@ -119,7 +119,7 @@ namespace GSTBLL
 
          public bool InsertPurchageIMPG_2BData(out BrasatiaException.BrasatiaException webexception)
          {
-             bool flag2 = false;
+             bool isInserted = false;
              webexception = new BrasatiaException.BrasatiaException();
 
              do
@@ -151,7 +151,7 @@ namespace GSTBLL
 
                         byte[] Pchild = new DBAccess().GetBinaryArray(plist);
 
-                        flag2 = remoteClient.fnGST_four_InsertPurchageIMPGData(Pchild, ref webexception);
+                        isInserted = remoteClient.fnGST_four_InsertPurchageIMPGData(Pchild, ref webexception);
                         length += len;
                     }
                     remoteClient.CloseConnection();
@@ -160,7 +160,7 @@ namespace GSTBLL
                 {
                     byte[] Pchild = new DBAccess().GetBinaryArray(plist);
                     bool flag = remoteClient.CheckDbExistence(ClientDBName);
-                    flag2 = remoteClient.fnGST_four_InsertPurchageIMPGData(Pchild, ref webexception);
+                    isInserted = remoteClient.fnGST_four_InsertPurchageIMPGData(Pchild, ref webexception);
                     remoteClient.CloseConnection();
                     break;
                 }
@@ -183,7 +183,7 @@ namespace GSTBLL
             }
 
              } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
-            return flag2;
+            return isInserted;
         }
 
         #endregion
@@ -191,7 +191,7 @@ namespace GSTBLL
         #region Update Record
         public bool UpdatePurchageIMPGData(out BrasatiaException.BrasatiaException webexception)
         {
-            bool flag2 = false;
+            bool isUpdated = false;
             webexception = new BrasatiaException.BrasatiaException();
 
             do
@@ -201,7 +201,7 @@ namespace GSTBLL
             {
                 byte[] Pchild = new DBAccess().GetBinaryArray(plist);
                 bool flag = remoteClient.CheckDbExistence(ClientDBName);
-                flag2 = remoteClient.fnGST_five_UpdatePurchageIMPGData(Pchild, ref webexception);
+                isUpdated = remoteClient.fnGST_five_UpdatePurchageIMPGData(Pchild, ref webexception);
                 remoteClient.CloseConnection();
                 break;
             }
@@ -224,7 +224,7 @@ namespace GSTBLL
 
             } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
 
-            return flag2;
+            return isUpdated;
         }
 
         #endregion

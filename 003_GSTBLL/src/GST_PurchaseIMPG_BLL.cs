@@ -816,7 +816,7 @@ namespace GSTBLL
         # region Insert Records
         public bool InsertPurchageIMPGData(out BrasatiaException.BrasatiaException webexception)
         {
-            bool flag2 = false;
+            bool isInserted = false;
             webexception = new BrasatiaException.BrasatiaException();
 
             do
@@ -851,7 +851,7 @@ namespace GSTBLL
                         byte[] Pchild = new DBAccess().GetBinaryArray(plist);
 
                
-                        flag2 = remoteClient.fnGST_six_InsertPurchageIMPGData(Pchild, ref webexception);
+                        isInserted = remoteClient.fnGST_six_InsertPurchageIMPGData(Pchild, ref webexception);
                         length += len;
                     }
                     remoteClient.CloseConnection();
@@ -860,7 +860,7 @@ namespace GSTBLL
                 {
                     byte[] Pchild = new DBAccess().GetBinaryArray(plist);
                     bool flag = remoteClient.CheckDbExistence(ClientDBName);
-                    flag2 = remoteClient.fnGST_six_InsertPurchageIMPGData(Pchild, ref webexception);
+                    isInserted = remoteClient.fnGST_six_InsertPurchageIMPGData(Pchild, ref webexception);
                     remoteClient.CloseConnection();
                     break;
                 }
@@ -885,7 +885,7 @@ namespace GSTBLL
             }
 
             } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
-            return flag2;
+            return isInserted;
         }
 
         #endregion
@@ -893,7 +893,7 @@ namespace GSTBLL
         #region Update Record
         public bool UpdatePurchageIMPGData(out BrasatiaException.BrasatiaException webexception)
         {
-            bool flag2 = false;
+            bool isUpdated = false;
             webexception = new BrasatiaException.BrasatiaException();
 
             do
@@ -903,7 +903,7 @@ namespace GSTBLL
                 {
                     byte[] Pchild = new DBAccess().GetBinaryArray(plist);
                     bool flag = remoteClient.CheckDbExistence(ClientDBName);
-                    flag2 = remoteClient.fnGST_seven_UpdatePurchageIMPGData(Pchild, ref webexception);
+                    isUpdated = remoteClient.fnGST_seven_UpdatePurchageIMPGData(Pchild, ref webexception);
                     remoteClient.CloseConnection();
                     break;
                 }
@@ -926,7 +926,7 @@ namespace GSTBLL
 
             } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
 
-            return flag2;
+            return isUpdated;
         }
 
         #endregion
