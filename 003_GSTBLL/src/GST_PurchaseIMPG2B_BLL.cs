@@ -96,7 +96,7 @@ namespace GSTBLL
                 new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -110,7 +110,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL1.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return dataSet;
         }
@@ -168,7 +168,7 @@ namespace GSTBLL
             catch (SocketException)
             {
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult == (DialogResult)(int)enmDialogResult.OK)
+                if (dResult == (DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -182,7 +182,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, objEx, enmExceptionOccuredIn.GSTFUNCTIONINBLL2.ToString());
             }
 
-             } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+             } while (dResult ==(DialogResult)enmDialogResult.YES);
             return isInserted;
         }
 
@@ -208,7 +208,7 @@ namespace GSTBLL
             catch (SocketException)
             {
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -222,7 +222,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL3.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return isUpdated;
         }
@@ -258,7 +258,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -272,7 +272,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL4.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
             return dataSet;
         }
 

@@ -96,7 +96,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -110,7 +110,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
             return DataSet;
         }
         /// <summary>
@@ -139,7 +139,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -153,7 +153,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return DataSet;
         }
@@ -182,7 +182,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -196,7 +196,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return DataSet;
         }
@@ -225,7 +225,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult == (DialogResult)(int)enmDialogResult.OK)
+                    if (dResult == (DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -239,7 +239,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
                 }
 
-            } while (dResult == (DialogResult)(int)enmDialogResult.YES);
+            } while (dResult == (DialogResult)enmDialogResult.YES);
 
             return DataSet;
         }
@@ -264,7 +264,7 @@ namespace GSTBLL
                 new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -278,7 +278,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return DataSet;
         } 
@@ -306,7 +306,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -320,7 +320,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return DataSet;
         }
@@ -349,7 +349,7 @@ namespace GSTBLL
                 new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -363,7 +363,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return DataSet;
         }
@@ -391,7 +391,7 @@ namespace GSTBLL
                 new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -405,7 +405,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return DataSet;
         }
@@ -433,7 +433,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -447,7 +447,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return DataSet;
         }
@@ -475,7 +475,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -489,7 +489,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL5.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return DataSet;
         }
@@ -517,7 +517,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -531,7 +531,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL6.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
             return dataSet;
         }
 
@@ -560,7 +560,7 @@ namespace GSTBLL
                 new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -574,7 +574,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL1.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return dataSet;
         }
@@ -603,7 +603,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -617,7 +617,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL01.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return dataSet;
         }
@@ -644,7 +644,7 @@ namespace GSTBLL
                     new ExceptionLoggingBLL().ExceptionLog(sockex);
 
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult == (DialogResult)(int)enmDialogResult.OK)
+                    if (dResult == (DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -658,7 +658,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL01.ToString());
                 }
 
-            } while (dResult == (DialogResult)(int)enmDialogResult.YES);
+            } while (dResult == (DialogResult)enmDialogResult.YES);
 
             return dataSet;
         }
@@ -682,7 +682,7 @@ namespace GSTBLL
             catch (SocketException)
             {
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -696,7 +696,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL01.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return dataSet;
         }
@@ -719,7 +719,7 @@ namespace GSTBLL
             catch (SocketException)
             {
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -733,7 +733,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL01.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return dataSet;
         }
@@ -757,7 +757,7 @@ namespace GSTBLL
             catch (SocketException)
             {
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -771,7 +771,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL01.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return dataSet;
         }
@@ -794,7 +794,7 @@ namespace GSTBLL
                 catch (SocketException)
                 {
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult == (DialogResult)(int)enmDialogResult.OK)
+                    if (dResult == (DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -808,7 +808,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL01.ToString());
                 }
 
-            } while (dResult == (DialogResult)(int)enmDialogResult.YES);
+            } while (dResult == (DialogResult)enmDialogResult.YES);
 
             return dataSet;
         }
@@ -870,7 +870,7 @@ namespace GSTBLL
             catch (SocketException)
             {
                 dResult = new MessageBAL().MessageShow(this);
-                if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                if (dResult ==(DialogResult)enmDialogResult.OK)
                 {
                     dResult = new DialogResult();
                 }
@@ -884,7 +884,7 @@ namespace GSTBLL
                 DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL2.ToString());
             }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
             return isInserted;
         }
 
@@ -910,7 +910,7 @@ namespace GSTBLL
                 catch (SocketException)
                 {
                     dResult = new MessageBAL().MessageShow(this);
-                    if (dResult ==(DialogResult) (int) enmDialogResult.OK)
+                    if (dResult ==(DialogResult)enmDialogResult.OK)
                     {
                         dResult = new DialogResult();
                     }
@@ -924,7 +924,7 @@ namespace GSTBLL
                     DialogResult d = new ClientSideException().ClntException(this, ex, enmExceptionOccuredIn.GSTFUNCTIONINBLL3.ToString());
                 }
 
-            } while (dResult ==(DialogResult) (int) enmDialogResult.YES);
+            } while (dResult ==(DialogResult)enmDialogResult.YES);
 
             return isUpdated;
         }
