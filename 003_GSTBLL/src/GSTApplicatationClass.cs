@@ -346,7 +346,7 @@ namespace GSTBLL
             if (dts != null)
                 if (dts.Tables[0] != null)
                     if (dts.Tables[0].Rows.Count > 0)
-                        dtr = (DataTable)dts.Tables[0];
+                        dtr = dts.Tables[0];
             return dtr;
         }
         /// <summary>

@@ -116,7 +116,7 @@ namespace GSTBLL
         {
 
 
-            bool Result = (bool)CommonConstants.INSERT_FAIL;
+            bool Result = CommonConstants.INSERT_FAIL;
             webexception = ObjWebExcepCommon1.get_webexcept();
 
             do

@@ -67,7 +67,7 @@ namespace GSTBLL
         {
             // Stays INSERT_FAIL if the save never completes, for example when the user chooses
             // exit on a server-down prompt.
-            bool Result = (bool)CommonConstants.INSERT_FAIL;
+            bool Result = CommonConstants.INSERT_FAIL;
             webexception = ObjWebExcepCommon1.get_webexcept();
             do
             {

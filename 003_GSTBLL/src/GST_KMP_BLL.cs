@@ -73,7 +73,7 @@ namespace GSTBLL
         /// </summary>
         public bool InsertKMPRegister(out BrasatiaException.BrasatiaException webexception)
         {
-            bool Result = (bool)CommonConstants.INSERT_FAIL;
+            bool Result = CommonConstants.INSERT_FAIL;
             webexception = ObjWebExcepCommon1.get_webexcept();
             do
             {

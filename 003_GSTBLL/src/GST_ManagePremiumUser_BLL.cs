@@ -66,7 +66,7 @@ namespace GSTBLL
             webex = ObjWebExcepCommon1.get_webexcept();
 
             // Stays INSERT_FAIL unless the save call returns.
-            bool Result = (bool)CommonConstants.INSERT_FAIL;
+            bool Result = CommonConstants.INSERT_FAIL;
 
             do
             {

@@ -51,7 +51,7 @@ namespace GSTBLL
         public bool InsertGST_ManageReturnProfile(out BrasatiaException.BrasatiaException webexception)
         {
             // Stays INSERT_FAIL unless the save call returns a result.
-            bool Result = (bool)CommonConstants.INSERT_FAIL;
+            bool Result = CommonConstants.INSERT_FAIL;
             webexception = ObjWebExcepCommon1.get_webexcept();
             do
             {

@@ -52,7 +52,7 @@ namespace GSTBLL
         {
             // Stays INSERT_FAIL if the save call never returns, because the value is assigned only
             // from that call.
-            bool Result = (bool)CommonConstants.INSERT_FAIL;
+            bool Result = CommonConstants.INSERT_FAIL;
             webexception = ObjWebExcepCommon1.get_webexcept();
             do
             {
@@ -135,7 +135,7 @@ namespace GSTBLL
         public bool DeleteJobWorkToMfg(long AssesseeId, long PremiseId, int Fyear, int MonthId,ArrayList LstInvoiceId, out BrasatiaException.BrasatiaException webexception)
         {
 
-            bool Result = (bool)CommonConstants.DELETE_FAIL;
+            bool Result = CommonConstants.DELETE_FAIL;
             webexception = ObjWebExcepCommon1.get_webexcept();
 
             do
