@@ -62,8 +62,7 @@ namespace GSTBLL
         {
             public static GST_CheckRecord IfRecordExist(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int MonthId, int Fyear, ref BrasatiaException.BrasatiaException webexception, int FormType)
             {
-                GST_CheckRecord result = remoteClient.Computation_DALC_IfRecordExist(AssesseeId, PremiseId, MonthId, Fyear, ref webexception, FormType);
-                return result;
+                return remoteClient.Computation_DALC_IfRecordExist(AssesseeId, PremiseId, MonthId, Fyear, ref webexception, FormType);
             }
         }
         static class objComputationDashboardDALC

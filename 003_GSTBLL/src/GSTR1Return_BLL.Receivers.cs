@@ -15,8 +15,7 @@ namespace GSTBLL
         {
             public static DataSet GetDataGSTR1Return(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GSTR1Return_DALC_GetDataGSTR1Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GSTR1Return_DALC_GetDataGSTR1Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
             }
         }
     }

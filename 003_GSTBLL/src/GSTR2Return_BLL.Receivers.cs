@@ -26,8 +26,7 @@ namespace GSTBLL
             public DataSet GetGSTR2ReturnData(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GetDataGSTR2Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GetDataGSTR2Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
             }
         }
     }

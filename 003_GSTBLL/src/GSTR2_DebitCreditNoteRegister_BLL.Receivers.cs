@@ -44,48 +44,42 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GSTR2_DebitCreditNoteRegister_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GSTR2_DebitCreditNoteRegister_DALC_Insert(bData, ref webexception);
             }
         }
         static class InvoiceDataQuery
         {
             public static DataSet GetData(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GSTR2_DebitCreditNoteRegister_DALC_GetData(ref webexception);
-                return result;
+                return remoteClient.GSTR2_DebitCreditNoteRegister_DALC_GetData(ref webexception);
             }
         }
         static class DebitCreditNoteReader
         {
             public static DataSet GetDebitCreditInvoiceDataById(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.DALC_GetDebitCreditData(InvoiceId, ref webexception);
-                return result;
+                return remoteClient.DALC_GetDebitCreditData(InvoiceId, ref webexception);
             }
         }
         static class PurchaseDebitCreditNoteReader
         {
             public static DataSet GetPurchaseDebitCreditNoteDataById(GetRemotClassObject remoteClient, long InvoiceId, string Type, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.DALC_GetPurchaseDebitCreditDataByID(InvoiceId, Type, ref webexception);
-                return result;
+                return remoteClient.DALC_GetPurchaseDebitCreditDataByID(InvoiceId, Type, ref webexception);
             }
         }
         static class DebitCreditNoteUpdater
         {
             public static bool UpdateGST2PurchaseDrCrRegister(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.CreditDebit2_DALC_Update(bData, ref webexception);
-                return result;
+                return remoteClient.CreditDebit2_DALC_Update(bData, ref webexception);
             }
         }
         static class DebitCreditListReader
         {
             public static DataSet GetDebitCreditListData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GSTR2_DbCr_DALC_GetDbCrList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GSTR2_DbCr_DALC_GetDbCrList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
         static class YearlyDebitCreditListReader
@@ -102,24 +96,21 @@ namespace GSTBLL
         {
             public static DataSet GetDebitCreditListForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GSTR2_DbCr_DALC_GetDbCrListForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GSTR2_DbCr_DALC_GetDbCrListForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
         static class DebitCreditInvoiceDataReader
         {
             public static DataSet GetDebitCreditInvoiceData_dup(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GSTR2_CreditDebitMaster_DALC_GetDrCrData_dup(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GSTR2_CreditDebitMaster_DALC_GetDrCrData_dup(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
         static class DebitCreditNoteDeleter
         {
             public static bool DeleteDebitCreditInvoiceDataById(GetRemotClassObject remoteClient, long NoteId, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GSTR2_DebitCreditNoteRegister_DALC_DeleteGSTR2DrCrNoteByNoteId(NoteId, ref webexception);
-                return result;
+                return remoteClient.GSTR2_DebitCreditNoteRegister_DALC_DeleteGSTR2DrCrNoteByNoteId(NoteId, ref webexception);
             }
         }
         static class NoteExistenceChecker

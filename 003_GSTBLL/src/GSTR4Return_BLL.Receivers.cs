@@ -15,8 +15,7 @@ namespace GSTBLL
         {
             public static DataSet GetDataGSTR4Return(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GetDataGSTR4Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GetDataGSTR4Return(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
             }
         }
         static class Gstr4JsonReader

@@ -16,8 +16,7 @@ namespace GSTBLL
             public static bool DA_InsertGST_1B2CSARegister(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_1B2CSA_DALC_GST_B2CSARegister(bData, ref webexception);
-                return result;
+                return remoteClient.GST_1B2CSA_DALC_GST_B2CSARegister(bData, ref webexception);
             }
             public static DataSet DA_GetB2CSAData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {

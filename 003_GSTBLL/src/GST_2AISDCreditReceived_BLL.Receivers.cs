@@ -16,20 +16,17 @@ namespace GSTBLL
             public static bool DA_InsertISDCreditReceived(GetRemotClassObject remoteClient, Byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_2AISDCreditReceived_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_2AISDCreditReceived_DALC_Insert(bData, ref webexception);
             }
             public static bool DA_UpdateISDCreditReceived(GetRemotClassObject remoteClient, Byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_2AISDCreditReceived_DALC_Update(bData, ref webexception);
-                return result;
+                return remoteClient.GST_2AISDCreditReceived_DALC_Update(bData, ref webexception);
             }
             public static DataSet DA_GetGSTR_2AISDListForCompare(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GST_2AISDCreditReceived_DALC_GetISDListForCompare(Assesseeid, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GST_2AISDCreditReceived_DALC_GetISDListForCompare(Assesseeid, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
     }

@@ -16,26 +16,22 @@ namespace GSTBLL
             public static bool DA_InsertGST2A_TCSCREDITRECEIVED(GetRemotClassObject remoteClient, Byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_2ATCSCreditReceived_DALC_InsertTCSCredit(bData, ref webexception);
-                return result;
+                return remoteClient.GST_2ATCSCreditReceived_DALC_InsertTCSCredit(bData, ref webexception);
             }
             public static bool DA_UpdateGST2ATCSCreditReceived(GetRemotClassObject remoteClient, Byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_2ATCSCreditReceived_DALC_UpdateTCSCredit(bData, ref webexception);
-                return result;
+                return remoteClient.GST_2ATCSCreditReceived_DALC_UpdateTCSCredit(bData, ref webexception);
             }
             public static DataSet DA_GetGST2ATCSCreditData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                DataSet result = remoteClient.DALC_GSTR2AGetTCSCreditData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.DALC_GSTR2AGetTCSCreditData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static DataSet DA_GetGST2ATCSCreditForCompare(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                DataSet result = remoteClient.DALC_GSTR2AGetTCSCreditDataForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.DALC_GSTR2AGetTCSCreditDataForCompare(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
     }

@@ -19,8 +19,7 @@ namespace GSTBLL
         {
             public static bool Add(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_ISDCreditReceived_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ISDCreditReceived_DALC_Insert(bData, ref webexception);
             }
         }
         static class CreditUpdateService

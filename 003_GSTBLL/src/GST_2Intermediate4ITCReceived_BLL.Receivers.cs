@@ -16,14 +16,12 @@ namespace GSTBLL
             public static bool DA_InsertGST2IntermediateRegister(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_2IntermediateData_DALC_IntermediateData4ITCReceivedRegister(bData, ref webexception);
-                return result;
+                return remoteClient.GST_2IntermediateData_DALC_IntermediateData4ITCReceivedRegister(bData, ref webexception);
             }
             public static DataSet DA_GetData(GetRemotClassObject remoteClient, int MonthId, int Fyear, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                DataSet result = remoteClient.DALC_GetIntermediateData4ITCReceived(MonthId, Fyear, ref webexception);
-                return result;
+                return remoteClient.DALC_GetIntermediateData4ITCReceived(MonthId, Fyear, ref webexception);
             }
         }
     }

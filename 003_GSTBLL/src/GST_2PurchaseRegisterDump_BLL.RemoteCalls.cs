@@ -25,8 +25,7 @@ namespace GSTBLL
         public static bool UpdatePChild(this GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            bool result = remoteClient.PurchageRegisterMaster_DALC_UpdatePurchaseRegister(bData, ref webexception);
-            return result;
+            return remoteClient.PurchageRegisterMaster_DALC_UpdatePurchaseRegister(bData, ref webexception);
         }
         /// <summary>The month's GSTR-2 dump invoices.</summary>
         public static DataSet GetDumpInvoiceList(this GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
@@ -38,8 +37,7 @@ namespace GSTBLL
         public static bool InsertGenericList(this GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            bool result = remoteClient.PurchaseRegisterMaster_DALC_InsertGeneric(bData, ref webexception);
-            return result;
+            return remoteClient.PurchaseRegisterMaster_DALC_InsertGeneric(bData, ref webexception);
         }
     }
 }

@@ -11,21 +11,18 @@ namespace GSTBLL
         public static bool InsertPurchaseRegister(this GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            bool result = remoteClient.GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
-            return result;
+            return remoteClient.GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
         }
         public static DataSet GetInvoiceList(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            DataSet result = remoteClient.GST_2PurchaseRegister_Rep_DALC_GetInvoicelist(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-            return result;
+            return remoteClient.GST_2PurchaseRegister_Rep_DALC_GetInvoicelist(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
         /// <summary>The month's purchase-register report (the server's GST_Purchaseregister_REMOTE).</summary>
         public static DataSet GetPurchaseSummary_DALC(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            DataSet result = remoteClient.GST_Purchaseregister_REMOTE(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-            return result;
+            return remoteClient.GST_Purchaseregister_REMOTE(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
     }
 }

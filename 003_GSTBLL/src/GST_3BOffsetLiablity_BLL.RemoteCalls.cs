@@ -14,14 +14,12 @@ namespace GSTBLL
         public static bool Insert3BOffSet(this GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            bool result = remoteClient.GST_3BOffsetLiablity_DALC_InsertGST_3BOffsetLiablity(bData, ref webexception);
-            return result;
+            return remoteClient.GST_3BOffsetLiablity_DALC_InsertGST_3BOffsetLiablity(bData, ref webexception);
         }
         public static DataSet Get3BOfSetData(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            DataSet result = remoteClient.GST_3BOffsetLiablity_DALC_GetDataGST_3BOffsetLiablityById(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-            return result;
+            return remoteClient.GST_3BOffsetLiablity_DALC_GetDataGST_3BOffsetLiablityById(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
     }
 }

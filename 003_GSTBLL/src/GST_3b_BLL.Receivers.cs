@@ -20,8 +20,7 @@ namespace GSTBLL
             public static DataSet selectgst_3balldetail(GetRemotClassObject remoteClient, Int32 Fyear, Int32 Month, String ProcName, string StateCode, Double GSTAsseessId, Double GSTPremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_3BAllData(Fyear, Month, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_3BAllData(Fyear, Month, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
             }
             public static bool Insertgst_3bOutuptoreverse(GetRemotClassObject remoteClient, Int32 Fyear, Int32 Month, String ProcName, string StateCode, Double GSTAsseessId, Double GSTPremiseId, out BrasatiaException.BrasatiaException webexception, Decimal a_totaltaxval, Decimal a_inttax, Decimal a_centax, Decimal a_statetax, Decimal a_cess, Decimal b_totaltaxval, Decimal b_inttax, Decimal b_centax, Decimal b_statetax, Decimal b_cess, Decimal c_totaltaxval, Decimal c_inttax, Decimal c_centax, Decimal c_statetax, Decimal c_cess, Decimal d_totaltaxval, Decimal d_inttax, Decimal ad_centax, Decimal d_statetax, Decimal d_cess, Decimal e_totaltaxval, Decimal e_inttax, Decimal e_centax, Decimal e_statetax, Decimal e_cess, String FlagC1, String FlagC2, String FlagC3, String FlagC4, String FlagC5, Decimal FlagN1, Decimal FlagN2, Decimal FlagN3, Decimal FlagN4, Decimal FlagN5)
             {
@@ -58,20 +57,17 @@ namespace GSTBLL
             public static bool deletegst_3bdetailsofinterstatesupofunper(GetRemotClassObject remoteClient, Int32 Fyear, Int32 Month, string StateCode, Double GSTAsseessId, Double GSTPremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.deletegst_3bdetailsofinterstatesupofunper(Fyear, Month, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
-                return result;
+                return remoteClient.deletegst_3bdetailsofinterstatesupofunper(Fyear, Month, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
             }
             public static bool deletegst_3bdetailsofinterstatesupofcompo(GetRemotClassObject remoteClient, Int32 Fyear, Int32 Month, string StateCode, Double GSTAsseessId, Double GSTPremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.deletegst_3bdetailsofinterstatesupofcompo(Fyear, Month, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
-                return result;
+                return remoteClient.deletegst_3bdetailsofinterstatesupofcompo(Fyear, Month, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
             }
             public static bool deletegst_3bdetailsofinterstatesupofuinholder(GetRemotClassObject remoteClient, Int32 Fyear, Int32 Month, string StateCode, Double GSTAsseessId, Double GSTPremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.deletegst_3bdetailsofinterstatesupofuinholder(Fyear, Month, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
-                return result;
+                return remoteClient.deletegst_3bdetailsofinterstatesupofuinholder(Fyear, Month, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
             }
             public static bool Insertgst_3beligibleitc(GetRemotClassObject remoteClient, int Fyear, int Month, string ProcName, string StateCode, double GSTAsseessId, double GSTPremiseId, out BrasatiaException.BrasatiaException webexception, decimal a1_itax, decimal a1_ctax, decimal a1_stax, decimal a1_cess, decimal a2_itax, decimal a2_ctax, decimal a2_stax, decimal a2_cess, decimal a3_itax, decimal a3_ctax, decimal a3_stax, decimal a3_cess, decimal a4_itax, decimal a4_ctax, decimal a4_stax, decimal a4_cess, decimal a5_itax, decimal a5_ctax, decimal a5_stax, decimal a5_cess, decimal b1_itax, decimal b1_ctax, decimal b1_stax, decimal b1_cess, decimal b2_itax, decimal b2_ctax, decimal b2_stax, decimal b2_cess, decimal c_itax, decimal c_ctax, decimal c_stax, decimal c_cess, decimal d1_itax, decimal d1_ctax, decimal d1_stax, decimal d1_cess, decimal d2_itax, decimal d2_ctax, decimal d2_stax, decimal d2_cess, string FlagC1, string FlagC2, string FlagC3, string FlagC4, string FlagC5, decimal FlagN1, decimal FlagN2, decimal FlagN3, decimal FlagN4, decimal FlagN5)
             {

@@ -53,33 +53,28 @@ namespace GSTBLL
             public static DataSet GetInvoiceListData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsError, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GSTR4_GetInvoiceListData(AssesseeId, PremiseId, Fyear, MonthId, IsError, ref webexception);
-                return result;
+                return remoteClient.GSTR4_GetInvoiceListData(AssesseeId, PremiseId, Fyear, MonthId, IsError, ref webexception);
             }
             /// <summary>The composition dealer's purchase-register update.</summary>
             public static bool UpdateGST4purchaseRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.PurchaseRegisterMaster_DALC_UpdatePurchaseRegisterMaster(bData, ref webexception);
-                return result;
+                return remoteClient.PurchaseRegisterMaster_DALC_UpdatePurchaseRegisterMaster(bData, ref webexception);
             }
             public static DataSet GetInvoiceListQuarterly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST4PurchageRegisterMaster_DALC_GetInvoiceListQuarterly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GST4PurchageRegisterMaster_DALC_GetInvoiceListQuarterly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static DataSet GetReportData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int status, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST4PurchageRegisterMaster_DALC_GetReportQuarterly(AssesseeId, PremiseId, Fyear, MonthId, status, ref webexception);
-                return result;
+                return remoteClient.GST4PurchageRegisterMaster_DALC_GetReportQuarterly(AssesseeId, PremiseId, Fyear, MonthId, status, ref webexception);
             }
             public static DataSet GetDumpInvoiceList_CompositionDealer(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GSTR2DumpGetInvoiceList_CompositionDealer(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GSTR2DumpGetInvoiceList_CompositionDealer(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static DataSet GetDumpInvoiceListR2(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {

@@ -18,28 +18,23 @@ namespace GSTBLL
             public static GST_4PurchaseRegisterMaster GetPurchMasterdata() { return new GST_4PurchaseRegisterMaster(); }
             public static bool InsertPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                bool result = remoteClient.GST_4PurchaseRegisterMaster_DALC_InsertPurchaseRegisterMaster(bData, ref webexception);
-                return result;
+                return remoteClient.GST_4PurchaseRegisterMaster_DALC_InsertPurchaseRegisterMaster(bData, ref webexception);
             }
             public static DataSet GetInvoicedata(GetRemotClassObject remoteClient, long InvoiceId, ref WebtelException.WebtelException webexception)
             {
-                DataSet result = remoteClient.DALC_GetGSTR4PurchaseInvoiceData(InvoiceId, ref webexception);
-                return result;
+                return remoteClient.DALC_GetGSTR4PurchaseInvoiceData(InvoiceId, ref webexception);
             }
             public static DataSet GetInvoiceslist(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
-                DataSet result = remoteClient.GSTR4GetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GSTR4GetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static bool Invoicelist_PortalCheck(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
             {
-                bool result = remoteClient.GetInvoicelistCheck(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GetInvoicelistCheck(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static bool checkInvoice_isExist(GetRemotClassObject remoteClient, long PartyID, long InvId, string InvoiceNo, double AssesseeId, double PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
             {
-                bool result = remoteClient.DALC_IfPurR4InvoiceExist(PartyID, InvId, InvoiceNo, AssesseeId, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.DALC_IfPurR4InvoiceExist(PartyID, InvId, InvoiceNo, AssesseeId, PremiseId, Fyear, ref webexception);
             }
             public static DataSet GetInvoicelistData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsError, ref WebtelException.WebtelException webexception)
             {

@@ -21,8 +21,7 @@ namespace GSTBLL
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Int32 Fyear, System.Int32 MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_6ISDAdjustment_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GST_6ISDAdjustment_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
     }

@@ -17,14 +17,12 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_API_Authentication_DALC_API_AuthenticationRegister(bData, ref webexception);
-                return result;
+                return remoteClient.GST_API_Authentication_DALC_API_AuthenticationRegister(bData, ref webexception);
             }
             public static DataSet GetData_API_Authentication(GetRemotClassObject remoteClient, long AssesseeID, long PremiseID, string GSTIN, string UserID, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.DALC_GetData_API_Authentication(AssesseeID, PremiseID, GSTIN, UserID, ref webexception);
-                return result;
+                return remoteClient.DALC_GetData_API_Authentication(AssesseeID, PremiseID, GSTIN, UserID, ref webexception);
             }
         }
     }

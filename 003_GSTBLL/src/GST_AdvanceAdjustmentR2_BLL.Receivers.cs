@@ -21,44 +21,37 @@ namespace GSTBLL
             public static DataSet GetDataAdvance(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataGST_AdvanceAdjustmentList(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataGST_AdvanceAdjustmentList(Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
             }
             public static DataSet GetDataSaleRegisterR2(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, double PartyMasterId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataSaleRegister(Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, ref webexception);
-                return result;
+                return remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataSaleRegister(Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, ref webexception);
             }
             public static bool InsertAdvanceTaxAdjustmentR2(GetRemotClassObject remoteClient, Byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.gst_advanceadjustmentR2_DALC_Insertgst_advanceadjustment(bData, ref webexception);
-                return result;
+                return remoteClient.gst_advanceadjustmentR2_DALC_Insertgst_advanceadjustment(bData, ref webexception);
             }
             public static DataSet GetDataAdvanceTaxAdjustmentR2(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, double PartyMasterId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataAdvanceTaxAdjustment(Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, ref webexception);
-                return result;
+                return remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataAdvanceTaxAdjustment(Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, ref webexception);
             }
             public static DataSet GetDataAdvanceTaxAdjustmentbyIdR2(GetRemotClassObject remoteClient, double prmgst_advanceadjustmentId, int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.gst_advanceadjustmentR2_DALC_GetDatagst_advanceadjustmentById(prmgst_advanceadjustmentId, Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.gst_advanceadjustmentR2_DALC_GetDatagst_advanceadjustmentById(prmgst_advanceadjustmentId, Fyear, MonthId, Assesseeid, PremiseId, ref webexception);
             }
             public static bool UpdateAdvanceTaxAdjustmentR2(GetRemotClassObject remoteClient, Byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AdvanceAdjustmentR2_DALC_UpdateAdjustment(bData, ref webexception);
-                return result;
+                return remoteClient.GST_AdvanceAdjustmentR2_DALC_UpdateAdjustment(bData, ref webexception);
             }
             public static DataSet GetDataPurchaseRegisterByPartyListR2(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, string PartyIdList, int FormType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataPurchaseRegisterByPartyList(Fyear, MonthId, Assesseeid, PremiseId, PartyIdList, FormType, ref webexception);
-                return result;
+                return remoteClient.GST_AdvanceAdjustmentR2_DALC_GetDataPurchaseRegisterByPartyList(Fyear, MonthId, Assesseeid, PremiseId, PartyIdList, FormType, ref webexception);
             }
         }
     }

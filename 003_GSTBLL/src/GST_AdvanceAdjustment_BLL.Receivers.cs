@@ -52,8 +52,7 @@ namespace GSTBLL
             public static DataSet GetDataAdvanceTaxAdjustment(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, double PartyMasterId, int FormType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AdvanceAdjustment_DALC_GetDataAdvanceTaxAdjustment(Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, FormType, ref webexception);
-                return result;
+                return remoteClient.GST_AdvanceAdjustment_DALC_GetDataAdvanceTaxAdjustment(Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, FormType, ref webexception);
             }
             public static DataSet GetDataAdvanceTaxAdjustmentbyId(GetRemotClassObject remoteClient, double prmgst_advanceadjustmentId, int Fyear, int MonthId, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
@@ -65,14 +64,12 @@ namespace GSTBLL
             public static bool DeleteAdjustmentsById(GetRemotClassObject remoteClient, Int64 AdjustId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AdvanceAdjustment_DALC_DeletebyId(AdjustId, ref webexception);
-                return result;
+                return remoteClient.GST_AdvanceAdjustment_DALC_DeletebyId(AdjustId, ref webexception);
             }
             public static bool UpdateAdvanceAdjustmentRegister(GetRemotClassObject remoteClient, Byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.gst_advanceadjustment_DALC_Update(bData, ref webexception);
-                return result;
+                return remoteClient.gst_advanceadjustment_DALC_Update(bData, ref webexception);
             }
             public static DataSet GetDataAdjustmentbyAdvanceId(GetRemotClassObject remoteClient, int Fyear, int MonthId, double Assesseeid, double PremiseId, int FormType, double AdvanceId, out BrasatiaException.BrasatiaException webexception)
             {
@@ -84,14 +81,12 @@ namespace GSTBLL
             public static DataSet IsDocumentAdjusted(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, string DocumentNo, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.gst_advanceadjustment_DALC_IsDocumentAdjusted(Assesseeid, PremiseId, DocumentNo, ref webexception);
-                return result;
+                return remoteClient.gst_advanceadjustment_DALC_IsDocumentAdjusted(Assesseeid, PremiseId, DocumentNo, ref webexception);
             }
             public static DataSet GetAdvanceTaxSale(GetRemotClassObject remoteClient, Int64 Assesseeid, Int64 PremiseId, int Fyear, int MonthId, int masterType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AdvanceAdjustment_DALC_GetAdvanceTaxSaleProc(Assesseeid, PremiseId, Fyear, MonthId, masterType, ref webexception);
-                return result;
+                return remoteClient.GST_AdvanceAdjustment_DALC_GetAdvanceTaxSaleProc(Assesseeid, PremiseId, Fyear, MonthId, masterType, ref webexception);
             }
         }
     }

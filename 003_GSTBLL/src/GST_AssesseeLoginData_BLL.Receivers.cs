@@ -17,14 +17,12 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AssesseeLoginData_DALC_InsertGST_AssesseeLoginData(bData, ref webexception);
-                return result;
+                return remoteClient.GST_AssesseeLoginData_DALC_InsertGST_AssesseeLoginData(bData, ref webexception);
             }
             public static DataSet GetAssessLoginData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AssesseeLoginData_DALC_GetDataGST_AssesseeLoginDataList(ref webexception);
-                return result;
+                return remoteClient.GST_AssesseeLoginData_DALC_GetDataGST_AssesseeLoginDataList(ref webexception);
             }
         }
     }

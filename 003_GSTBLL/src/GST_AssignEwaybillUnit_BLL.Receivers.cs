@@ -17,26 +17,22 @@ namespace GSTBLL
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AssignEwaybillUnit_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_AssignEwaybillUnit_DALC_Insert(bData, ref webexception);
             }
             public static DataSet GetUnitList(GetRemotClassObject remoteClient, long UserId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AssignEwaybillUnit_DALC_GetUnitList(UserId, ref webexception);
-                return result;
+                return remoteClient.GST_AssignEwaybillUnit_DALC_GetUnitList(UserId, ref webexception);
             }
             public static DataSet GetUnitList(GetRemotClassObject remoteClient, long UserId, long assesseeId, long bussinessVerticalId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AssignEwaybillUnit_DALC_GetUnitList(UserId, assesseeId, bussinessVerticalId, ref webexception);
-                return result;
+                return remoteClient.GST_AssignEwaybillUnit_DALC_GetUnitList(UserId, assesseeId, bussinessVerticalId, ref webexception);
             }
             public static DataSet GetAssignedDataByUserId(GetRemotClassObject remoteClient, long UserId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AssignEwaybillUnit_DALC_AssignedUnit(UserId, ref webexception);
-                return result;
+                return remoteClient.GST_AssignEwaybillUnit_DALC_AssignedUnit(UserId, ref webexception);
             }
         }
     }

@@ -17,14 +17,12 @@ namespace GSTDALC
         public static bool InsertData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            bool result = remoteClient.GST_AuditorMaster_DALC_Insert(bData, ref webexception);
-            return result;
+            return remoteClient.GST_AuditorMaster_DALC_Insert(bData, ref webexception);
         }
         public static DataSet GetData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            DataSet result = remoteClient.GST_AuditorMaster_DALC_GetData(ref webexception);
-            return result;
+            return remoteClient.GST_AuditorMaster_DALC_GetData(ref webexception);
         }
     }
 
@@ -35,8 +33,7 @@ namespace GSTDALC
         public static DataSet GetPremiseAuditorData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, out BrasatiaException.BrasatiaException webexception)
         {
             webexception = new BrasatiaException.BrasatiaException();
-            DataSet result = remoteClient.GST_AuditorMaster_DALC_GetPremiseAuditorData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return remoteClient.GST_AuditorMaster_DALC_GetPremiseAuditorData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
     }
 }

@@ -18,14 +18,12 @@ namespace GSTBLL
             public bool InsertGST_AuthRepresentative(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AuthRepresentative_DALC_InsertGST_AuthRepresentative(bData, ref webexception);
-                return result;
+                return remoteClient.GST_AuthRepresentative_DALC_InsertGST_AuthRepresentative(bData, ref webexception);
             }
             public DataSet GetDataGST_AuthRepresntative(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AuthRepresentative_DALC_GetDataGST_AuthRepresentativeList(Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_AuthRepresentative_DALC_GetDataGST_AuthRepresentativeList(Assesseeid, PremiseId, ref webexception);
             }
             public bool DeleteGST_AuthRepresentative(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {

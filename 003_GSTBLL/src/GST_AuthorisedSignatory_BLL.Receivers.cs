@@ -18,26 +18,22 @@ namespace GSTBLL
             public bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AuthorisedSignatory_DALC_InsertGST_AuthorisedSignatory(bData, ref webexception);
-                return result;
+                return remoteClient.GST_AuthorisedSignatory_DALC_InsertGST_AuthorisedSignatory(bData, ref webexception);
             }
             public bool Delete(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AuthorisedSignatory_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_AuthorisedSignatory_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref webexception);
             }
             public bool DeleteByKMPId(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, double KMPId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_AuthorisedSignatory_DALC_DeleteByAsseseeIdPremiseIdKMPId(Assesseeid, PremiseId, KMPId, ref webexception);
-                return result;
+                return remoteClient.GST_AuthorisedSignatory_DALC_DeleteByAsseseeIdPremiseIdKMPId(Assesseeid, PremiseId, KMPId, ref webexception);
             }
             public DataSet GetDataGST_AuthorisedSignatoryList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_AuthorisedSignatory_DALC_GetDataGST_AuthorisedSignatoryList(AssesseeId, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_AuthorisedSignatory_DALC_GetDataGST_AuthorisedSignatoryList(AssesseeId, PremiseId, ref webexception);
             }
         }
     }

@@ -17,24 +17,20 @@ namespace GSTBLL
         {
             public string FindSum(GetRemotClassObject remoteClient, int AssesseeId, int PremiseID, DataSet ds)
             {
-                string result = remoteClient.GST_BackupRestoreDALC_GetPremiseBackup(AssesseeId, PremiseID, ds);
-                return result;
+                return remoteClient.GST_BackupRestoreDALC_GetPremiseBackup(AssesseeId, PremiseID, ds);
             }
             public DataSet GetQuery(GetRemotClassObject remoteClient, int AssesseeId, int PremiseID, string TableName)
             {
-                DataSet result = remoteClient.GetQuery(AssesseeId, PremiseID, TableName);
-                return result;
+                return remoteClient.GetQuery(AssesseeId, PremiseID, TableName);
             }
             public DataSet GetSchemaData(GetRemotClassObject remoteClient)
             {
-                DataSet result = remoteClient.GetDatabseSchemaGetDs();
-                return result;
+                return remoteClient.GetDatabseSchemaGetDs();
             }
             public long InsertQuery(GetRemotClassObject remoteClient, string Query, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                long result = remoteClient.GST_BackupRestoreDALC_InsertQuery(Query, ref webexception);
-                return result;
+                return remoteClient.GST_BackupRestoreDALC_InsertQuery(Query, ref webexception);
             }
             public bool InsertQueryBulk(GetRemotClassObject remoteClient, string tagName, DataSet xdoc, Hashtable AssesseeList, ref Hashtable PartyList, out BrasatiaException.BrasatiaException webexception)
             {
@@ -43,8 +39,7 @@ namespace GSTBLL
             }
             public DataSet GetDynamicQuery(GetRemotClassObject remoteClient, string BackupTable, string Query)
             {
-                DataSet result = remoteClient.GetDynamicQuery(BackupTable, Query);
-                return result;
+                return remoteClient.GetDynamicQuery(BackupTable, Query);
             }
         }
     }

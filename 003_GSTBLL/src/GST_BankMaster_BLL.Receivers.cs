@@ -14,20 +14,17 @@ namespace GSTBLL
             public bool InsertBankMasterRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_BankMaster_DALC_BankMasterRegister(bData, ref webexception);
-                return result;
+                return remoteClient.GST_BankMaster_DALC_BankMasterRegister(bData, ref webexception);
             }
             public DataSet GetBankMasterData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_BankMaster_DALC_GetDataBankMaster(Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_BankMaster_DALC_GetDataBankMaster(Assesseeid, PremiseId, ref webexception);
             }
             public bool UpdateDelFlag(GetRemotClassObject remoteClient, long BankId, int DelFlag, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_BankMaster_DALC_UpdateDelFlag(BankId, DelFlag, ref webexception);
-                return result;
+                return remoteClient.GST_BankMaster_DALC_UpdateDelFlag(BankId, DelFlag, ref webexception);
             }
         }
     }

@@ -16,14 +16,12 @@ namespace GSTBLL
             public DataSet GetBusinessVerticalDetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.DALC_GetBusinessVerticalDetailsData(AssesseeId, PremiseId, fyear, ref webexception);
-                return result;
+                return remoteClient.DALC_GetBusinessVerticalDetailsData(AssesseeId, PremiseId, fyear, ref webexception);
             }
             public bool InsertBusinessVerticalDetails(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_BusinessVerticalDetail_DALC_InserBusinessVertical(bData, ref webexception);
-                return result;
+                return remoteClient.GST_BusinessVerticalDetail_DALC_InserBusinessVertical(bData, ref webexception);
             }
         }
     }

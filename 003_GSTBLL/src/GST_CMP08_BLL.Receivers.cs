@@ -17,8 +17,7 @@ namespace GSTBLL
             public static bool InsertGST_CMP08(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                bool result = remoteClient.InsertGST_Cmp08_DALC(bData, ref webexception);
-                return result;
+                return remoteClient.InsertGST_Cmp08_DALC(bData, ref webexception);
             }
         }
         static class DataLoadObj
@@ -26,8 +25,7 @@ namespace GSTBLL
             public static byte[] GetPreviousMonthInformationDataTable(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int monthId, int fyear, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                byte[] result = remoteClient.GetGST_Cmp08_DALC(Assesseeid, PremiseId, monthId, fyear, ref webexception);
-                return result;
+                return remoteClient.GetGST_Cmp08_DALC(Assesseeid, PremiseId, monthId, fyear, ref webexception);
             }
         }
     }

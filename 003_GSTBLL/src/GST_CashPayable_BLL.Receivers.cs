@@ -16,14 +16,12 @@ namespace GSTBLL
             public DataSet GetPremiseDetails(GetRemotClassObject remoteClient, long Assesseeid, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_CashPayable_DALC_GetPremiseMaster(Assesseeid, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GST_CashPayable_DALC_GetPremiseMaster(Assesseeid, Fyear, MonthId, ref webexception);
             }
             public bool InsertData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CashPayable_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_CashPayable_DALC_Insert(bData, ref webexception);
             }
         }
     }

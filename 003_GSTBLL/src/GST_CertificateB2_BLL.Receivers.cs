@@ -16,20 +16,17 @@ namespace GSTBLL
             public DataSet GST_CertificateB2_GetAddress(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_CertificateB2Master_DALC_GetAddress(Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_CertificateB2Master_DALC_GetAddress(Assesseeid, PremiseId, ref webexception);
             }
             public DataSet GST_CertificateB2_GetData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int FYear, long AuditorId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_CertificateB2Master_DALC_GetData(Assesseeid, PremiseId, FYear, AuditorId, ref webexception);
-                return result;
+                return remoteClient.GST_CertificateB2Master_DALC_GetData(Assesseeid, PremiseId, FYear, AuditorId, ref webexception);
             }
             public bool GST_CertificateB2_Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CertificateB2Master_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_CertificateB2Master_DALC_Insert(bData, ref webexception);
             }
         }
     }

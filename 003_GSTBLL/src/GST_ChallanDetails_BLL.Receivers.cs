@@ -16,20 +16,17 @@ namespace GSTBLL
             public bool InsertChallan(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid(bData, ref webexception);
             }
             public bool DeleteChallan(GetRemotClassObject remoteClient, string Id, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid(Id, ref webexception);
-                return result;
+                return remoteClient.GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid(Id, ref webexception);
             }
             public DataSet GetChallanData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList(ref webexception);
-                return result;
+                return remoteClient.GST_ChallanTaxPaid_DALC_GetDataGST_ChallanTaxPaidList(ref webexception);
             }
         }
     }

@@ -16,26 +16,22 @@ namespace GSTBLL
             public static bool InsertCreditDistributionRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CreditDistributionMaster_DALC_InsertCreditDistributionMaster(bData, ref webexception);
-                return result;
+                return remoteClient.GST_CreditDistributionMaster_DALC_InsertCreditDistributionMaster(bData, ref webexception);
             }
             public static DataSet GetCreditDistributionData(GetRemotClassObject remoteClient, double CrDistributionMasterId, double AssesseeId, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.DALC_GetCreditDistributionData(CrDistributionMasterId, AssesseeId, PremiseId, ref webexception);
-                return result;
+                return remoteClient.DALC_GetCreditDistributionData(CrDistributionMasterId, AssesseeId, PremiseId, ref webexception);
             }
             public static DataSet DeleteCreditDistributionChildData(GetRemotClassObject remoteClient, double CrDistributionMasterId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_CreditDistributionMaster_DALC_DeleteCreditDistributionChildData(CrDistributionMasterId, ref webexception);
-                return result;
+                return remoteClient.GST_CreditDistributionMaster_DALC_DeleteCreditDistributionChildData(CrDistributionMasterId, ref webexception);
             }
             public static bool IsISDMasterUsed(GetRemotClassObject remoteClient, long MasterId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CreditDistributionMaster_DALC_IsISDMasterUsed(MasterId, ref webexception);
-                return result;
+                return remoteClient.GST_CreditDistributionMaster_DALC_IsISDMasterUsed(MasterId, ref webexception);
             }
         }
     }

@@ -14,20 +14,17 @@ namespace GSTBLL
         public static bool Insert_ErpComapny(this GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            bool result = remoteClient.GST_ErpCompany_DALC_Insert(bData, ref webexception);
-            return result;
+            return remoteClient.GST_ErpCompany_DALC_Insert(bData, ref webexception);
         }
         public static DataSet GetAllErpCompanyList(this GetRemotClassObject remoteClient, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            DataSet result = remoteClient.GST_ErpCompany_DALC_GetAllErpCompanyList(ref webexception);
-            return result;
+            return remoteClient.GST_ErpCompany_DALC_GetAllErpCompanyList(ref webexception);
         }
         public static DataSet GetAllErpCompanyListByPremiseID(this GetRemotClassObject remoteClient, double PremiseID, out WebtelException.WebtelException webexception)
         {
             webexception = new WebtelException.WebtelException();
-            DataSet result = remoteClient.GST_ErpCompany_DALC_GetAllErpCompanyListByPremiseID(PremiseID, ref webexception);
-            return result;
+            return remoteClient.GST_ErpCompany_DALC_GetAllErpCompanyListByPremiseID(PremiseID, ref webexception);
         }
     }
 }

@@ -11,16 +11,14 @@ namespace GSTBLL
         {
             public static bool ExecuteMethod(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                bool result = remoteClient.GST_EwayOutwardSupply_DALC_InsertEwayOutwardSupply(bData, ref webexception);
-                return result;
+                return remoteClient.GST_EwayOutwardSupply_DALC_InsertEwayOutwardSupply(bData, ref webexception);
             }
         }
         static class objBLmobj
         {
             public static bool ExecuteMethod(GetRemotClassObject remoteClient, byte[] bData, ref WebtelException.WebtelException webexception)
             {
-                bool result = remoteClient.GST_EwayOutwardSupply_UpdateEwayOutwardSupply(bData, ref webexception);
-                return result;
+                return remoteClient.GST_EwayOutwardSupply_UpdateEwayOutwardSupply(bData, ref webexception);
             }
         }
         /// <summary>The month's e-way list (the server's read overload of UpdateEwayOutwardSupply).</summary>
@@ -28,16 +26,14 @@ namespace GSTBLL
         {
             public static DataSet ExecuteMethod(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, ref WebtelException.WebtelException webexception)
             {
-                DataSet result = remoteClient.GST_EwayOutwardSupply_UpdateEwayOutwardSupply(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GST_EwayOutwardSupply_UpdateEwayOutwardSupply(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
         static class GBLMonthlyobj
         {
             public static DataSet ExecuteMethod(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, ref WebtelException.WebtelException webexception)
             {
-                DataSet result = remoteClient.GST_EwayOutwardSupply_GetDataEwayMonthly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GST_EwayOutwardSupply_GetDataEwayMonthly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
     }

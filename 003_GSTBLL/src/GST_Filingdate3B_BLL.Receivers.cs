@@ -16,20 +16,17 @@ namespace GSTBLL
             public static bool Insert_Data(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_FilingDate3B_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_FilingDate3B_DALC_Insert(bData, ref webexception);
             }
             public static DataSet GetCurrentYearData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_FilingDate3B_DALC_GetCurrentYearData(Assesseeid, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.GST_FilingDate3B_DALC_GetCurrentYearData(Assesseeid, PremiseId, Fyear, ref webexception);
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_FilingDate3B_DALC_GetCurrentMonthData(Assesseeid, PremiseId, Fyear, Monthid, ref webexception);
-                return result;
+                return remoteClient.GST_FilingDate3B_DALC_GetCurrentMonthData(Assesseeid, PremiseId, Fyear, Monthid, ref webexception);
             }
         }
     }

@@ -12,44 +12,37 @@ namespace GSTBLL
             public static bool Insert_GST_GSTINStatus(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_GSTINStatus_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_GSTINStatus_DALC_Insert(bData, ref webexception);
             }
             public static DataSet GetGST_GSTINStatus(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTINStatus_DALC_GetGST_GSTINStatus(ref webexception);
-                return result;
+                return remoteClient.GST_GSTINStatus_DALC_GetGST_GSTINStatus(ref webexception);
             }
             public static DataSet GetGST_FilingStatus(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTINStatus_DALC_GetGST_FilingStatus(ref webexception);
-                return result;
+                return remoteClient.GST_GSTINStatus_DALC_GetGST_FilingStatus(ref webexception);
             }
             public static DataSet GetGST_FilingStatusDeatils(GetRemotClassObject remoteClient, byte[] gstin, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTINStatus_DALCFilingStatusDeatils(gstin, ref webexception);
-                return result;
+                return remoteClient.GST_GSTINStatus_DALCFilingStatusDeatils(gstin, ref webexception);
             }
             public static DataSet GetGST_GSTINStatusByGSTIN(GetRemotClassObject remoteClient, string SearchGSTIN, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTINStatus_DALC_GetGST_GSTINStatusByGSTIN(SearchGSTIN, ref webexception);
-                return result;
+                return remoteClient.GST_GSTINStatus_DALC_GetGST_GSTINStatusByGSTIN(SearchGSTIN, ref webexception);
             }
             public static byte[] GstBLL_GetDataSearchBulk(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                byte[] result = remoteClient.GstRemote_GetDataSearchBulk(ref webexception);
-                return result;
+                return remoteClient.GstRemote_GetDataSearchBulk(ref webexception);
             }
             public static bool DeleteSearchData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_GSTINStatus_DeleteSearchData(ref webexception);
-                return result;
+                return remoteClient.GST_GSTINStatus_DeleteSearchData(ref webexception);
             }
         }
     }

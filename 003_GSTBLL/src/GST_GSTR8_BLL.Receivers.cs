@@ -17,14 +17,12 @@ namespace GSTBLL
             public static bool InsertGST_GSTR8(GetRemotClassObject remoteClient, byte[] bData, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                bool result = remoteClient.GST_GSTR8_DALC(bData, ref webexception);
-                return result;
+                return remoteClient.GST_GSTR8_DALC(bData, ref webexception);
             }
             public static DataSet GetSectionWiseDetailsForCurrentMonth(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out WebtelException.WebtelException webexception)
             {
                 webexception = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GST_GSTR8_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GST_GSTR8_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
     }

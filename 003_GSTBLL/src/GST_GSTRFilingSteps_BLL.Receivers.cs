@@ -16,38 +16,32 @@ namespace GSTBLL
             public static bool InsertGST_GSTRFilingSteps(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_GSTRFilingSteps_DALC_InsertGST_GSTRFilingSteps(bData, ref webexception);
-                return result;
+                return remoteClient.GST_GSTRFilingSteps_DALC_InsertGST_GSTRFilingSteps(bData, ref webexception);
             }
             public static DataSet GetGST_GSTFillingStep(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, int MonthId, int Fyear, string ReturnType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStep(AsseesseID, PremiseID, MonthId, Fyear, ReturnType, ref webexception);
-                return result;
+                return remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStep(AsseesseID, PremiseID, MonthId, Fyear, ReturnType, ref webexception);
             }
             public static DataSet GetGST_GSTFillingStepall(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepall(AsseesseID, PremiseID, MonthId, Fyear, ref webexception);
-                return result;
+                return remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepall(AsseesseID, PremiseID, MonthId, Fyear, ref webexception);
             }
             public static DataSet GST_GSTFillingStepallQtrly(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, int MonthId, int Fyear, int monthidQuterly, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepallQtrly(AsseesseID, PremiseID, MonthId, Fyear, monthidQuterly, ref webexception);
-                return result;
+                return remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepallQtrly(AsseesseID, PremiseID, MonthId, Fyear, monthidQuterly, ref webexception);
             }
             public static DataSet GST_GSTFillingStepYearly(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepYearly(AsseesseID, PremiseID, Fyear, ref webexception);
-                return result;
+                return remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepYearly(AsseesseID, PremiseID, Fyear, ref webexception);
             }
             public static DataSet GetGST_GSTFillingLastFive(GetRemotClassObject remoteClient, long AsseesseID, long PremiseID, string Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingLastFive(AsseesseID, PremiseID, Fyear, ref webexception);
-                return result;
+                return remoteClient.GST_GSTRFilingSteps_DALC_GetGST_GSTFillingLastFive(AsseesseID, PremiseID, Fyear, ref webexception);
             }
             public static DataSet GetGST_GSTFillingStepALL(GetRemotClassObject remoteClient, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {

@@ -35,8 +35,7 @@ namespace GSTBLL
             public static bool InsertData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_CashPayable_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_CashPayable_DALC_Insert(bData, ref webexception);
             }
         }
     }

@@ -16,14 +16,12 @@ namespace GSTBLL
             public static bool InsertISDCreditreceived(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ISDCreditReceived_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ISDCreditReceived_DALC_Insert(bData, ref webexception);
             }
             public static DataSet GetGSTR_ISDCredit(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GetGSTR_ISDCredit_DALC_GetISD(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GetGSTR_ISDCredit_DALC_GetISD(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static DataSet GetGSTR_ISDCreditConsQtr(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, string MonthId, out BrasatiaException.BrasatiaException webexception)
             {

@@ -16,8 +16,7 @@ namespace GSTBLL
             public static bool InsertISD_MDistribution(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ISDManualDistribution_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ISDManualDistribution_DALC_Insert(bData, ref webexception);
             }
         }
         static class objISD
@@ -25,8 +24,7 @@ namespace GSTBLL
             public static DataSet GetISD_CurrentData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsEligible, int DocType, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_ISDManualDistribution_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, IsEligible, DocType, ref webexception);
-                return result;
+                return remoteClient.GST_ISDManualDistribution_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, IsEligible, DocType, ref webexception);
             }
         }
     }

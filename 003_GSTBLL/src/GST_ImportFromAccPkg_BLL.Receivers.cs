@@ -11,13 +11,11 @@ namespace GSTBLL
         {
             public static int Open(GetRemotClassObject remoteClient, string conString, AcctPkgDatabaseType acctPkgDatabaseType)
             {
-                int result = remoteClient.OpenConnectionForAccPkg(conString, acctPkgDatabaseType);
-                return result;
+                return remoteClient.OpenConnectionForAccPkg(conString, acctPkgDatabaseType);
             }
             public static DataSet GetDataFromAccPkg(GetRemotClassObject remoteClient, string conString, AcctPkgDatabaseType acctPkgDatabaseType, string query)
             {
-                DataSet result = remoteClient.GetDataFromAccPkg(conString, acctPkgDatabaseType, query);
-                return result;
+                return remoteClient.GetDataFromAccPkg(conString, acctPkgDatabaseType, query);
             }
         }
     }

@@ -15,13 +15,11 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.Insert_MappedState(bData, ref webexception);
-                return result;
+                return remoteClient.Insert_MappedState(bData, ref webexception);
             }
             public static DataSet get_Mapped_States(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GST_MappedStates(ref webexception);
-                return result;
+                return remoteClient.GST_MappedStates(ref webexception);
             }
         }
     }

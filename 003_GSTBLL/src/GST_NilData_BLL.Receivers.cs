@@ -15,18 +15,15 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_NilData_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_NilData_DALC_Insert(bData, ref webexception);
             }
             public static DataSet get_Nil_Data_ByAssesseePremiseFinYear(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GST_NilData_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GST_NilData_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static DataSet get_Nil_Data_GSTR1Report(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, int MonthIdL, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GST_NilData_DALC_GetNilDataForGSTR1Report(AssesseeId, PremiseId, Fyear, MonthId, MonthIdL, ref webexception);
-                return result;
+                return remoteClient.GST_NilData_DALC_GetNilDataForGSTR1Report(AssesseeId, PremiseId, Fyear, MonthId, MonthIdL, ref webexception);
             }
         }
     }

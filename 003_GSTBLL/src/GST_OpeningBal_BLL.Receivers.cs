@@ -15,18 +15,15 @@ namespace GSTBLL
         {
             public static bool InsertGST_OpeningBalance(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_OPENINGBAL_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_OPENINGBAL_DALC_Insert(bData, ref webexception);
             }
             public static bool UpdateGST_OpeningBalance(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_OPENINGBAL_DALC_Update(bData, ref webexception);
-                return result;
+                return remoteClient.GST_OPENINGBAL_DALC_Update(bData, ref webexception);
             }
             public static DataSet get_GST_OpBa_By_AsseseeId_PremisesId_FinYearId_MonthId(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GST_OPENINGBAL_DALC_GetOpeningBal(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
-                return result;
+                return remoteClient.GST_OPENINGBAL_DALC_GetOpeningBal(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
             }
         }
     }

@@ -15,23 +15,19 @@ namespace GSTBLL
         {
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_Partner_DALC_InsertGST_Partner(bData, ref webexception);
-                return result;
+                return remoteClient.GST_Partner_DALC_InsertGST_Partner(bData, ref webexception);
             }
             public static bool DeleteByAsseseeIdPremiseId(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_Partner_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_Partner_DALC_DeleteByAsseseeIdPremiseId(Assesseeid, PremiseId, ref webexception);
             }
             public static bool DeleteByAsseseeIdPremiseIdKMPId(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, double KMPId, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_Partner_DALC_DeleteByAsseseeIdPremiseIdKMPId(Assesseeid, PremiseId, KMPId, ref webexception);
-                return result;
+                return remoteClient.GST_Partner_DALC_DeleteByAsseseeIdPremiseIdKMPId(Assesseeid, PremiseId, KMPId, ref webexception);
             }
             public static DataSet GetGSTPartnerList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GST_Partner_DALC_GetDataGST_PartnerList(AssesseeId, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GST_Partner_DALC_GetDataGST_PartnerList(AssesseeId, PremiseId, ref webexception);
             }
         }
     }

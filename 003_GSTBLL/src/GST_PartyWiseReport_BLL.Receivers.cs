@@ -15,13 +15,11 @@ namespace GSTBLL
         {
             public static bool InsertPartyWiseReport(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_PartyWiseReport_DALC(bData, ref webexception);
-                return result;
+                return remoteClient.GST_PartyWiseReport_DALC(bData, ref webexception);
             }
             public static DataSet get_Current_Month_Data(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GST_PartyWiseReport_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.GST_PartyWiseReport_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, ref webexception);
             }
         }
     }

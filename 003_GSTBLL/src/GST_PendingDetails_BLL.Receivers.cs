@@ -15,16 +15,14 @@ namespace GSTBLL
         {
             public static bool InsertPendingMaster(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_PendingMaster_DALC_InsertPending(bData, ref webexception);
-                return result;
+                return remoteClient.GST_PendingMaster_DALC_InsertPending(bData, ref webexception);
             }
         }
         static class GST_PendingDetails_DALC
         {
             public static DataSet get_PendingDetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.DALC_GetPendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.DALC_GetPendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
             }
             public static void delete_DetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -35,8 +33,7 @@ namespace GSTBLL
         {
             public static DataSet check_PendingDetailsData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.DALC_ChkPendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.DALC_ChkPendingDetailsData(AssesseeId, PremiseId, fyear, MonthId, ref webexception);
             }
         }
     }

@@ -15,13 +15,11 @@ namespace GSTBLL
         {
             public static bool InsertPendingMaster(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_PendingMaster_DALC_InsertPending(bData, ref webexception);
-                return result;
+                return remoteClient.GST_PendingMaster_DALC_InsertPending(bData, ref webexception);
             }
             public static DataSet get_PendingMaster_Data(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.DALC_GetPendingMasterData(AssesseeId, PremiseId, fyear, ref webexception);
-                return result;
+                return remoteClient.DALC_GetPendingMasterData(AssesseeId, PremiseId, fyear, ref webexception);
             }
             public static void delete_PendingMasterData(GetRemotClassObject remoteClient, double MasterId, ref BrasatiaException.BrasatiaException webexception)
             {

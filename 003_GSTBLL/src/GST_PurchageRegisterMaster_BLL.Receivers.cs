@@ -141,48 +141,39 @@ namespace GSTBLL
         {
             public static bool CDPDSave(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
             }
             public static bool FDDClientPDSave(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_InsertPurchageRegisterMaster(bData, ref webexception);
             }
             public static bool UpdateTransactions(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.PurchageRegisterMaster_DALC_UpdatePurchaseRegister(bData, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_UpdatePurchaseRegister(bData, ref webexception);
             }
             public static bool DeleteTransactions(GetRemotClassObject remoteClient, byte[] bData, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.PurchaseRegisterMaster_DALC_DeletePurchaseRegister(bData, ref webexception);
-                return result;
+                return remoteClient.PurchaseRegisterMaster_DALC_DeletePurchaseRegister(bData, ref webexception);
             }
             public static bool DeleteTransactionsCons(GetRemotClassObject remoteClient, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.PurchageRegisterMaster_DALC_DeletePurchageRegister(ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_DeletePurchageRegister(ref webexception);
             }
             public static DataSet GetPD(GetRemotClassObject remoteClient, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.DALC_GetPurchageInvoiceData(InvoiceId, ref webexception);
-                return result;
+                return remoteClient.DALC_GetPurchageInvoiceData(InvoiceId, ref webexception);
             }
             public static DataSet GetInvoiceDatPurcahse2A(GetRemotClassObject remoteClient, long _AsseesseID, long _PremiseID, int _MonthId, int _Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.DALC_GetPurchageInvoiceData2A(_AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
-                return result;
+                return remoteClient.DALC_GetPurchageInvoiceData2A(_AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
             }
             public static bool Check2AInvoiceexist(GetRemotClassObject remoteClient, double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.Check2AInvoiceexist(AsseseeId, Premiseid, Fyear, Monthid, ref webexception);
-                return result;
+                return remoteClient.Check2AInvoiceexist(AsseseeId, Premiseid, Fyear, Monthid, ref webexception);
             }
             public static DataSet GetInvoiceList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GSTR2GetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.GSTR2GetInvoiceList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static DataSet GetInvoiceListForApproval(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -191,23 +182,19 @@ namespace GSTBLL
             }
             public static DataSet GetGSTR2ASettledInvoices(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GSTR2AGetSettledInvoices(AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, ref webexception);
-                return result;
+                return remoteClient.GSTR2AGetSettledInvoices(AssesseeId, PremiseId, Fyear, MonthId, formType, IsISD, ref webexception);
             }
             public static DataSet GetPartyWithInvoice(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, GSTUtility.TransactionType obj_TransType, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetPartyWithInvoice(AssesseeId, PremiseId, Fyear, MonthId, obj_TransType, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetPartyWithInvoice(AssesseeId, PremiseId, Fyear, MonthId, obj_TransType, ref webexception);
             }
             public static DataSet GetUnMappedPartyWithInvoice(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, GSTUtility.TransactionType obj_TransactionType, int IsISD, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetUnMappedPartyWithInvoice(AssesseeId, PremiseId, Fyear, MonthId, obj_TransactionType, IsISD, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetUnMappedPartyWithInvoice(AssesseeId, PremiseId, Fyear, MonthId, obj_TransactionType, IsISD, ref webexception);
             }
             public static DataSet GetUnMappedVendors(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetUnMappedParty(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetUnMappedParty(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static DataSet GetDataInvoiceslistCons(GetRemotClassObject remoteClient, int filtertype, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -220,8 +207,7 @@ namespace GSTBLL
             }
             public static DataSet GetVendorStatus(GetRemotClassObject remoteClient, long AssesseeID, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetVendorStatusData(AssesseeID, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetVendorStatusData(AssesseeID, PremiseId, Fyear, ref webexception);
             }
         }
 
@@ -229,13 +215,11 @@ namespace GSTBLL
         {
             public static bool GetCFSData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, GSTUtility.TransactionType obj_TransactionType, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_PurchaseRegisterMaster_DALC_GetCFSData(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref webexception);
-                return result;
+                return remoteClient.GST_PurchaseRegisterMaster_DALC_GetCFSData(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref webexception);
             }
             public static bool GetSNOData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, GSTUtility.TransactionType obj_TransactionType, ref BrasatiaException.BrasatiaException webexception)
             {
-                bool result = remoteClient.GST_PurchaseRegisterMaster_DALC_GetSNOData(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref webexception);
-                return result;
+                return remoteClient.GST_PurchaseRegisterMaster_DALC_GetSNOData(Assesseeid, PremiseId, Fyear, MonthId, obj_TransactionType, ref webexception);
             }
         }
 
@@ -243,23 +227,19 @@ namespace GSTBLL
         {
             public static DataSet GetAnnualData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy(Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy(Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
             }
             public static DataSet GetPremiseName(GetRemotClassObject remoteClient, long Assesseeid, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.GetRemote_PremiseName(Assesseeid, ref webexception);
-                return result;
+                return remoteClient.GetRemote_PremiseName(Assesseeid, ref webexception);
             }
             public static DataSet GetAnnualDataNew(GetRemotClassObject remoteClient, int Module, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy2A(Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualy2A(Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
             }
             public static DataSet GetAnnualIMPGData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualyIMPG(Assesseeid, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualyIMPG(Assesseeid, PremiseId, Fyear, ref webexception);
             }
             public static DataSet GetAnnualIMPGSEZData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -274,8 +254,7 @@ namespace GSTBLL
         {
             public static DataSet GetAnnualData_4(GetRemotClassObject remoteClient, int Module, long Assesseeid, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR_4ADataAnnualy2A(Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetGSTR_4ADataAnnualy2A(Module, Assesseeid, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
             }
         }
 
@@ -283,8 +262,7 @@ namespace GSTBLL
         {
             public static DataSet GetGSTR3BValData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, string StateCode, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_GetGSTR3BValidationData(Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_GetGSTR3BValidationData(Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
             }
         }
 
@@ -303,18 +281,15 @@ namespace GSTBLL
         {
             public static DataSet CheckGSTR2ATrans(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATrans(Assesseeid, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATrans(Assesseeid, PremiseId, Fyear, ref webexception);
             }
             public static DataSet CheckGSTR2ATransMonthly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
             public static DataSet CheckGSTR2ATransMonthly(GetRemotClassObject remoteClient, int Fyear, int MonthId, int formType, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly(Fyear, MonthId, formType, ref webexception);
-                return result;
+                return remoteClient.PurchageRegisterMaster_DALC_CheckGSTR2ATransMonthly(Fyear, MonthId, formType, ref webexception);
             }
             public static DataSet Check202001Data(GetRemotClassObject remoteClient)
             {
@@ -331,8 +306,7 @@ namespace GSTBLL
         {
             public static DataSet GetDownloadedMonthList(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchaseRegisterMaster_DALC_GetDownloadedCDNRmonthList(AssesseeId, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.PurchaseRegisterMaster_DALC_GetDownloadedCDNRmonthList(AssesseeId, PremiseId, Fyear, ref webexception);
             }
         }
 
@@ -340,8 +314,7 @@ namespace GSTBLL
         {
             public static DataSet GetDataByTransType(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
             {
-                DataSet result = remoteClient.PurchaseRegisterMaster_DALC_GetDataSet(AssesseeId, PremiseId, Fyear, MonthId, AL, ref webexception);
-                return result;
+                return remoteClient.PurchaseRegisterMaster_DALC_GetDataSet(AssesseeId, PremiseId, Fyear, MonthId, AL, ref webexception);
             }
         }
 

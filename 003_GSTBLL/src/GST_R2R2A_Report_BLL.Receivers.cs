@@ -16,8 +16,7 @@ namespace GSTBLL
             public static DataSet R2R2A_Data_Bind(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.Get_ds_R2R2A_Data_FromDb_ro(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                return result;
+                return remoteClient.Get_ds_R2R2A_Data_FromDb_ro(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
             }
         }
     }

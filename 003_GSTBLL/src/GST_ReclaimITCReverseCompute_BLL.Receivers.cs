@@ -16,20 +16,17 @@ namespace GSTBLL
             public static bool GST_ReclaimITCReverseCompute_Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ReclaimITCReverseCompute_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ReclaimITCReverseCompute_DALC_Insert(bData, ref webexception);
             }
             public static bool GST_ReclaimITCReverseCompute_Update(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ReclaimITCReverseCompute_DALC_Update(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ReclaimITCReverseCompute_DALC_Update(bData, ref webexception);
             }
             public static DataSet GST_ReclaimITCReverseCompute_Select(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_ReclaimITCReverseCompute_DALC_GetReclaimITCReverseCompute(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
-                return result;
+                return remoteClient.GST_ReclaimITCReverseCompute_DALC_GetReclaimITCReverseCompute(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
             }
         }
     }

@@ -255,8 +255,7 @@ namespace GSTBLL
             }
             public static bool DeleteStagingData(GetRemotClassObject remoteClient, string gstin, string FormType, int Fyear, int Month, int IsCompleted, int IsSuccess, LogTransaction objtransaction, ref BrasatiaException.BrasatiaException webexception, string unit)
             {
-                bool result = remoteClient.DALC_Delete_StagingData(gstin, FormType, Fyear, Month, IsCompleted, IsSuccess, objtransaction, ref webexception, unit);
-                return result;
+                return remoteClient.DALC_Delete_StagingData(gstin, FormType, Fyear, Month, IsCompleted, IsSuccess, objtransaction, ref webexception, unit);
             }
         }
     }

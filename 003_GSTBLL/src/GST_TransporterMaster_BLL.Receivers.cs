@@ -24,44 +24,37 @@ namespace GSTBLL
             public static Boolean Insert(GetRemotClassObject remoteClient, byte[] BillTransporter, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                Boolean result = remoteClient.gst_TransporterMaster_DALC_Insertgst_TransporterMaster(BillTransporter, ref webexception);
-                return result;
+                return remoteClient.gst_TransporterMaster_DALC_Insertgst_TransporterMaster(BillTransporter, ref webexception);
             }
             public static Boolean IFExists(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Int64 SingleTransporterId, string DisplayName, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                Boolean result = remoteClient.Gst_TransportMasterCheckDisplayNameExists(AssesseeId, PremiseId, SingleTransporterId, DisplayName, ref webexception);
-                return result;
+                return remoteClient.Gst_TransportMasterCheckDisplayNameExists(AssesseeId, PremiseId, SingleTransporterId, DisplayName, ref webexception);
             }
             public static DataSet Get(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.gst_TransporterMaster_DALC_GetDatagst_TransporterMasterList(AssesseeId, PremiseId, ref webexception);
-                return result;
+                return remoteClient.gst_TransporterMaster_DALC_GetDatagst_TransporterMasterList(AssesseeId, PremiseId, ref webexception);
             }
             public static DataSet GetInvNo(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.gst_TransporterMaster_DALC_GetInvNo_TransporterMaster(AssesseeId, PremiseId, ref webexception);
-                return result;
+                return remoteClient.gst_TransporterMaster_DALC_GetInvNo_TransporterMaster(AssesseeId, PremiseId, ref webexception);
             }
             public static Boolean DeleteTransporter(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Collections.ArrayList LstInvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                Boolean result = remoteClient.gst_TransporterMaster_DALC_Delete_TransporterMaster(AssesseeId, PremiseId, LstInvoiceId, ref webexception);
-                return result;
+                return remoteClient.gst_TransporterMaster_DALC_Delete_TransporterMaster(AssesseeId, PremiseId, LstInvoiceId, ref webexception);
             }
             public static DataSet GetTransporterAndVehicleMasterBoth(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GetDataTransportMasterAndVehicleMasterBoth(AssesseeId, PremiseId, ref webexception);
-                return result;
+                return remoteClient.GetDataTransportMasterAndVehicleMasterBoth(AssesseeId, PremiseId, ref webexception);
             }
             public static Boolean DeleteTransporterSingleMaster(GetRemotClassObject remoteClient, System.Int64 AssesseeId, System.Int64 PremiseId, System.Collections.ArrayList LstInvoiceId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                Boolean result = remoteClient.GST_SingleTransportMaster_DALC_DeleteDelFlag(AssesseeId, PremiseId, LstInvoiceId, ref webexception);
-                return result;
+                return remoteClient.GST_SingleTransportMaster_DALC_DeleteDelFlag(AssesseeId, PremiseId, LstInvoiceId, ref webexception);
             }
         }
     }

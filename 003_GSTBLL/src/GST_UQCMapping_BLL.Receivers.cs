@@ -16,20 +16,17 @@ namespace GSTBLL
             public static DataSet GST_GetDataForUQCMapping(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_UQCMapping_DALC_GetDataForUqcMapping(ref webexception);
-                return result;
+                return remoteClient.GST_UQCMapping_DALC_GetDataForUqcMapping(ref webexception);
             }
             public static DataSet GetGST_UQCMappingList(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_UQCMapping_DALC_GetUqcMappingList(ref webexception);
-                return result;
+                return remoteClient.GST_UQCMapping_DALC_GetUqcMappingList(ref webexception);
             }
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_UQCMapping_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_UQCMapping_DALC_Insert(bData, ref webexception);
             }
         }
         static class DataEntGST_Selectd_UQCMapping_DAL

@@ -20,13 +20,11 @@ namespace GSTBLL
             public static DataSet GetCurrentYearData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_UploadDocuments_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.GST_UploadDocuments_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, ref webexception);
             }
             public static byte[] GetFile(GetRemotClassObject remoteClient, string FileName)
             {
-                byte[] result = remoteClient.GST_UploadDocuments_DALC_GetFile(FileName);
-                return result;
+                return remoteClient.GST_UploadDocuments_DALC_GetFile(FileName);
             }
         }
         static class UploadDocuments_DAL
@@ -34,14 +32,12 @@ namespace GSTBLL
             public static bool Insert_Data(GetRemotClassObject remoteClient, byte[] bData, byte[] FileContent, string FileName, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_UploadDocuments_DALC_Insert(bData, FileContent, FileName, ref webexception);
-                return result;
+                return remoteClient.GST_UploadDocuments_DALC_Insert(bData, FileContent, FileName, ref webexception);
             }
             public static bool Delete_Data(GetRemotClassObject remoteClient, byte[] bData, string FileName, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_UploadDocuments_DALC_DeleteWithFile(bData, FileName, ref webexception);
-                return result;
+                return remoteClient.GST_UploadDocuments_DALC_DeleteWithFile(bData, FileName, ref webexception);
             }
         }
     }

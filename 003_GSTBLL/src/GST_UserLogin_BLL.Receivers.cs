@@ -17,8 +17,7 @@ namespace GSTBLL
             public static DataSet GetData(GetRemotClassObject remoteClient, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_UserLogin_DALC_GetData(ref webexception);
-                return result;
+                return remoteClient.GST_UserLogin_DALC_GetData(ref webexception);
             }
             public static bool Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {

@@ -17,14 +17,12 @@ namespace GSTBLL
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, System.Int32 Fyear, System.Int32 Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_advanceadment_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
-                return result;
+                return remoteClient.GST_advanceadment_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
             }
             public static Boolean Insertadvanceadment_DALC(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                Boolean result = remoteClient.GST_advanceadment_DALC(bData, ref webexception);
-                return result;
+                return remoteClient.GST_advanceadment_DALC(bData, ref webexception);
             }
         }
     }

@@ -16,26 +16,22 @@ namespace GSTBLL
             public static bool InsertRateWiseData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_RatewiseData_DALC(bData, ref webexception);
-                return result;
+                return remoteClient.GST_RatewiseData_DALC(bData, ref webexception);
             }
             public static DataSet GetCurrentMonthData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_ratewise_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.GST_ratewise_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
             }
             public static bool DeleteDataRateWise(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.DeleteDataRateWise_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.DeleteDataRateWise_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
             }
             public static DataSet GetRateWiseData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_ratewiseReport_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
-                return result;
+                return remoteClient.GST_ratewiseReport_DAL(AssesseeId, PremiseId, Fyear, ref webexception);
             }
             public static DataSet GetInvoiceWiseData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Formtype, ReturnModule section, string POS, out BrasatiaException.BrasatiaException webexception)
             {

@@ -22,8 +22,7 @@ namespace GSTBLL
             public bool Insertupdatevehicle(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.InsertupdatevehicleList_DALC_InsertupdatevehicleList(bData, ref webexception);
-                return result;
+                return remoteClient.InsertupdatevehicleList_DALC_InsertupdatevehicleList(bData, ref webexception);
             }
         }
     }

@@ -16,14 +16,12 @@ namespace GSTBLL
             public static bool GSTR7AMD_Insert(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_GSTR7AMD_DALC(bData, ref webexception);
-                return result;
+                return remoteClient.GST_GSTR7AMD_DALC(bData, ref webexception);
             }
             public static DataSet GSTR7AMD_GetCurrentMonthData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_GSTR7AMD_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
-                return result;
+                return remoteClient.GST_GSTR7AMD_DALC_GetCurrentMonthData(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
             }
         }
     }

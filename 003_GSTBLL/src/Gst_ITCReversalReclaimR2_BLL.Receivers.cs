@@ -16,8 +16,7 @@ namespace GSTBLL
             public static bool InsertGSTR_ITCReverseReclaimR2(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ITCReversalReclaimR2_DALC_ITCReversalReclaimR2(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ITCReversalReclaimR2_DALC_ITCReversalReclaimR2(bData, ref webexception);
             }
             public static DataSet GetITCReverseReclaimR2(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int MonthId, int Fyear, out BrasatiaException.BrasatiaException webexception)
             {

@@ -16,14 +16,12 @@ namespace GSTBLL
             public static bool InsertGST_ITCReverseCompute(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ITCReverseCompute_DALC_Insert(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ITCReverseCompute_DALC_Insert(bData, ref webexception);
             }
             public static bool UpdateGST_ITCReverseCompute(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.GST_ITCReverseCompute_DALC_Update(bData, ref webexception);
-                return result;
+                return remoteClient.GST_ITCReverseCompute_DALC_Update(bData, ref webexception);
             }
         }
         static class objITCReverseCompute
@@ -31,8 +29,7 @@ namespace GSTBLL
             public static DataSet GetGST_ITCReverseCompute(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int Monthid, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                DataSet result = remoteClient.GST_ITCReverseCompute_DALC_GetITCReverseCompute(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
-                return result;
+                return remoteClient.GST_ITCReverseCompute_DALC_GetITCReverseCompute(AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
             }
         }
     }

@@ -22,38 +22,32 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    bool result = remoteClient.GST_9AddDetails_DALC_Insert(bData, ref webexception);
-                    return result;
+                    return remoteClient.GST_9AddDetails_DALC_Insert(bData, ref webexception);
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    DataSet result = remoteClient.GST_9AddDetails_DALC_GetData(AssesseeId, PremiseId, Fyear, ref webexception);
-                    return result;
+                    return remoteClient.GST_9AddDetails_DALC_GetData(AssesseeId, PremiseId, Fyear, ref webexception);
                 }
                 public static DataSet GetDataBySection(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, ReturnType objReturnType, ReturnModule objReturnModule, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    DataSet result = remoteClient.GST_9AddDetails_DALC_GetDataBySection(AssesseeId, PremiseId, Fyear, objReturnType, objReturnModule, ref webexception);
-                    return result;
+                    return remoteClient.GST_9AddDetails_DALC_GetDataBySection(AssesseeId, PremiseId, Fyear, objReturnType, objReturnModule, ref webexception);
                 }
                 public static bool WriteFile(GetRemotClassObject remoteClient, string FilePath, byte[] FileContent, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    bool result = remoteClient.GST_9AddDetails_DALC_WriteFile(FilePath, FileContent, ref webexception);
-                    return result;
+                    return remoteClient.GST_9AddDetails_DALC_WriteFile(FilePath, FileContent, ref webexception);
                 }
                 public static byte[] ReadFile(GetRemotClassObject remoteClient, string FilePath, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    byte[] result = remoteClient.GST_9AddDetails_DALC_ReadFile(FilePath, ref webexception);
-                    return result;
+                    return remoteClient.GST_9AddDetails_DALC_ReadFile(FilePath, ref webexception);
                 }
                 public static bool RemoveFile(GetRemotClassObject remoteClient, string FilePath, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    bool result = remoteClient.GST_9AddDetails_DALC_RemoveFile(FilePath, ref webexception);
-                    return result;
+                    return remoteClient.GST_9AddDetails_DALC_RemoveFile(FilePath, ref webexception);
                 }
             }
         }

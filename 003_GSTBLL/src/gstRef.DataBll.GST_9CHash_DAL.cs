@@ -22,14 +22,12 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    bool result = remoteClient.GST_9CHash_DALC_Insert(bData, ref webexception);
-                    return result;
+                    return remoteClient.GST_9CHash_DALC_Insert(bData, ref webexception);
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    DataSet result = remoteClient.GST_9CHash_DALC_GetData(AssesseeId, PremiseId, Fyear, ref webexception);
-                    return result;
+                    return remoteClient.GST_9CHash_DALC_GetData(AssesseeId, PremiseId, Fyear, ref webexception);
                 }
             }
         }

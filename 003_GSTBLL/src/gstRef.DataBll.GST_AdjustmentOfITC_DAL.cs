@@ -22,14 +22,12 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    bool result = remoteClient.GST_AdjustmentOfITC_DALC_AdjustmentOfITCRegister(bData, ref webexception);
-                    return result;
+                    return remoteClient.GST_AdjustmentOfITC_DALC_AdjustmentOfITCRegister(bData, ref webexception);
                 }
                 public static DataSet GetAdjustmentITCData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    DataSet result = remoteClient.DALC_GetAdjustmentOfITCData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-                    return result;
+                    return remoteClient.DALC_GetAdjustmentOfITCData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
                 }
                 public static DataSet GetAdjustmentITCDataQuarterly(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, string MonthId, out BrasatiaException.BrasatiaException webexception)
                 {

@@ -22,14 +22,12 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    bool result = remoteClient.GST_AdjustmentofOffsetLiability_DALC_InsertGST_AdjustmentofOffsetLiability(bData, ref webexception);
-                    return result;
+                    return remoteClient.GST_AdjustmentofOffsetLiability_DALC_InsertGST_AdjustmentofOffsetLiability(bData, ref webexception);
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    DataSet result = remoteClient.GST_AdjustmentofOffsetLiability_DALC_GetDataGST_AdjustmentofOffsetLiabilityList(Assesseeid, PremiseId, Fyear, MonthId, ref webexception);
-                    return result;
+                    return remoteClient.GST_AdjustmentofOffsetLiability_DALC_GetDataGST_AdjustmentofOffsetLiabilityList(Assesseeid, PremiseId, Fyear, MonthId, ref webexception);
                 }
             }
         }

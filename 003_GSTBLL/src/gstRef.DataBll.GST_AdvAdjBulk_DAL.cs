@@ -26,8 +26,7 @@ namespace GSTBLL
                 public static bool InsertTransactionData(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
                 {
                     webexception = new BrasatiaException.BrasatiaException();
-                    bool result = remoteClient.insertAdvadjBulk(bData, ref webexception);
-                    return result;
+                    return remoteClient.insertAdvadjBulk(bData, ref webexception);
                 }
                 public static DataSet GetData(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
                 {

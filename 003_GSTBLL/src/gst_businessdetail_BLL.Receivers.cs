@@ -28,8 +28,7 @@ namespace GSTBLL
             public bool DeleteBusinessDetails(GetRemotClassObject remoteClient, double Assesseeid, double PremiseId, out BrasatiaException.BrasatiaException webexception)
             {
                 webexception = new BrasatiaException.BrasatiaException();
-                bool result = remoteClient.BusinessDetails_DALC_DeleteBusinessDetails(Assesseeid, PremiseId, ref webexception);
-                return result;
+                return remoteClient.BusinessDetails_DALC_DeleteBusinessDetails(Assesseeid, PremiseId, ref webexception);
             }
         }
     }
