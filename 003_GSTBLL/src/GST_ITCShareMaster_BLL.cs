@@ -71,10 +71,10 @@ namespace GSTBLL
                 {
                     // The connection result is not checked. A failure to connect shows up as an
                     // exception from the read that follows.
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 
                     DttbLocal = ObjloadCheckBLL.GetItcParty(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -127,7 +127,7 @@ namespace GSTBLL
                     // The list is serialized before connecting, so an error while serializing is
                     // caught before any connection is opened.
                     byte[] lst = ObjCommon.serialize(lstEPC);
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     Result = ObjloadCheckBLL.SaveItcSharemasterDetail(remoteClient, lst, out webexception);
                     if (Result)
                     {

@@ -74,7 +74,7 @@ namespace GSTBLL
                 try
                 {
                     byte[] lst = ObjCommon.serialize(lstEPC);
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     Result = ObjITC_04_DLC.SaveDataToITC_04(remoteClient, lst, out webexception);
                     if (Result)
                     {
@@ -121,9 +121,9 @@ namespace GSTBLL
                 {
                     // The connect result is not used. A failed connection surfaces as an exception
                     // from GetITC_04Data.
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     DttbLocal = ObjITC_04_DLC.GetITC_04Data(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, ITC04FillingPrd, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -159,9 +159,9 @@ namespace GSTBLL
 
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     DttbLocal = ObjITC_04_DLC.GetITC_04DataExist(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -199,9 +199,9 @@ namespace GSTBLL
 
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     DttbLocal = ObjITC_04_DLC.GetDatasummaryDLC(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -237,9 +237,9 @@ namespace GSTBLL
 
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     DttbLocal = ObjITC_04_DLC.GetCurrentMonthDLC(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, _type,ITC04FillingPrd, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {

@@ -80,7 +80,7 @@ namespace GSTBLL
                 try
                 {
                     byte[] lst = ObjCommon.serialize(lstEPC);
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     Result = ObjKMPDLC.SaveKMPRegisterDetail(remoteClient, lst, out webexception);
                     if (Result)
                     {
@@ -122,11 +122,11 @@ namespace GSTBLL
 
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     // A DataSet from the data layer replaces the empty one created above. If the
                     // call throws, the empty DataSet is returned.
                     DttbLocal = ObjKMPDLC.GetKMPData(remoteClient, KMPId, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -162,9 +162,9 @@ namespace GSTBLL
 
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     DttbLocal = ObjKMPDLC.GetKMPData_byAssesseeId(remoteClient, AssesseeId, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -199,9 +199,9 @@ namespace GSTBLL
 
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     DttbLocal = ObjKMPDLC.GetKMPData_KMPList(remoteClient, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -238,7 +238,7 @@ namespace GSTBLL
                 webexception = ObjWebExcepCommon1.get_webexcept();
                 try
                 {
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     flag = ObjKMPDLC.UpdateKMPDelFlag(remoteClient, KMPId, DelFlag, out webexception);
                     ObjCommonDb.CloseConnection(remoteClient);
                 }
@@ -277,7 +277,7 @@ namespace GSTBLL
                 webexception = ObjWebExcepCommon1.get_webexcept();
                 try
                 {
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     flag = ObjKMPDLC.IsPanExist(remoteClient, AssesseeId, PAN, out webexception);
                     ObjCommonDb.CloseConnection(remoteClient);
                 }

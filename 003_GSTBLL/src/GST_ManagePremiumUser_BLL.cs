@@ -31,11 +31,11 @@ namespace GSTBLL
 
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     // The empty DataSet created above is replaced only if this call returns.
                     // Otherwise the empty one is returned.
                     DttbLocal = ObjManagePremiumDB.LoadUserPermission(remoteClient, global_UserId, out webex);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -72,7 +72,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 
                     Result = ObjManagePremiumDB.SaveUserPermission(remoteClient, id, wgst, eway, staging, userID, out webex);
 

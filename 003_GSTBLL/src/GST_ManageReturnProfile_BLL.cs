@@ -60,7 +60,7 @@ namespace GSTBLL
                     // Serialized before connecting, so a serialization error is caught before any
                     // connection is opened.
                     byte[] lst = ObjCommon.serialize(lstEPC);
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     Result = ObjManage_DB.SaveDataToManageReturnProfile(remoteClient, lst, out webexception);
                     if (Result)
                     {
@@ -99,9 +99,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     DttbLocal = ObjManageDataDLC.GetDataManage(remoteClient, AssesseeId, PremiseId, Fyear, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                     
                 }
                 catch (SocketException sockEx)

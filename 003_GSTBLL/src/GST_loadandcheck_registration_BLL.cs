@@ -60,10 +60,10 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     // GSTAsseessId and GSTPremiseId go to the data layer unchanged.
                     DttbLocal = ObjloadCheck_registration_DB.GetData(remoteClient, GSTAsseessId, GSTPremiseId, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {

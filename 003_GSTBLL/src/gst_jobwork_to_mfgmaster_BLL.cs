@@ -59,7 +59,7 @@ namespace GSTBLL
                 try
                 {
                     byte[] lst = ObjCommon.serialize(lstEPC);
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     // All queued records go to the data layer in one call. Records are not sent
                     // one by one.
                     Result = ObjJW_to_MfgDLC.SaveDataToJW_to_Mfg(remoteClient, lst, out webexception);
@@ -103,9 +103,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool flagCon = ObjCommonDb2.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     DttbLocal = ObjJW_to_MfgDLC.GetJWToMfgData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, Newold, ITC04FillingPrd, out webexception);
-                    ObjCommonDb1.CloseConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
                 catch (SocketException sockEx)
                 {
@@ -142,7 +142,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool flagCon = ObjCommonDb1.ConnectingClientDatabase(remoteClient, ClientDBName);
+                    bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     // LstInvoiceId goes to the data layer exactly as supplied, with no check here
                     // for null, empty or duplicate entries.
                     Result = ObjJWToMfg_DeleteDLC.DeleteEntry(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, LstInvoiceId, out webexception);
