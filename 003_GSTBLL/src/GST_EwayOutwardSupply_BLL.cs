@@ -107,7 +107,7 @@ namespace GSTBLL
                     if (Convert.ToInt32(1) == (Convert.ToInt32(2)))
                     {
                         bool result;
-                        result = f.ConnectDataBase(remoteClient, ClientDBName);
+                        result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                         Int32 startIndex = 0;
                         Int32 icount = 0;
@@ -145,7 +145,7 @@ namespace GSTBLL
                         // The list is serialized before connecting, so a serialization failure is
                         // raised before any connection is opened.
                         byte[] param = objmemstream.ConvertToByteArray(ptlist);
-                        bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                        bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                         blnSuccess = FLMobj.ExecuteMethod(remoteClient, param, ref webexception);
 
@@ -200,7 +200,7 @@ namespace GSTBLL
                 {
                     retException = DialogResult.None;
                     byte[] param = objmemstream.ConvertToByteArray(ptlist);
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                     blnSuccess = objBLmobj.ExecuteMethod(remoteClient, param, ref webexception);
 
                     objDAL.DisposeConnection(remoteClient);
@@ -242,7 +242,7 @@ namespace GSTBLL
                 try
                 {
                     retException = DialogResult.None;
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     ds = GBLobj.ExecuteMethod(remoteClient, _AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
 
@@ -286,7 +286,7 @@ namespace GSTBLL
                 try
                 {
                     retException = DialogResult.None;
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     ds = GBLMonthlyobj.ExecuteMethod(remoteClient, _AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
 

@@ -93,7 +93,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                     ds = obj_GST_TransactionDAL.Getgstin(remoteClient, ref webexception);
                     objDAL.DisposeConnection(remoteClient);
                     break;
@@ -134,7 +134,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                     ds = objGBLL_ewaystagingerrorobj.GetErrorData(remoteClient, Fyear, MonthId, gstin, unitCode, ref webexception);
                     objDAL.DisposeConnection(remoteClient);
                     break;
@@ -177,7 +177,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     // The byte array from the data layer backs the stream directly, so the
                     // stream's length is the payload's length.
@@ -242,7 +242,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     ds = objGBLLsuccessobj.GetSuccessData(remoteClient, Fyear, MonthId, gstin, unitCode, ref webexception);
 
@@ -285,7 +285,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     MemoryStream memoryStream =
                         new MemoryStream(obj_ewayTranseobj.GetSuccessDetailsData(remoteClient, Fyear, MonthId, gstin, unitCode, ref webexception));
@@ -341,7 +341,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     ds = objgblLewaystpend.GetPendingData(remoteClient, Fyear, MonthId, gstin, unitCode, ref webexception);
 
@@ -385,7 +385,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     MemoryStream memoryStream =
                         new MemoryStream(obj_ewayTranseobj.GetPendingDetailsData(remoteClient, Fyear, MonthId, gstin, unitCode, ref webexception));
@@ -443,7 +443,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     blnSuccess = delerrord_bllobj.del_errordata(remoteClient,
                                                                  gstin,
@@ -493,7 +493,7 @@ namespace GSTBLL
                 try
                 {
                     byte[] param = objmemstream.ConvertToByteArray(ptlist);
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     blnSuccess = upd_ewaystgtempobj.ExecuteMethod(remoteClient, ref webexception, param);
                     if (blnSuccess)
@@ -541,7 +541,7 @@ namespace GSTBLL
             {
                try
                {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     blnSuccess = GSTERROrdBLL_DelBILLobj.DelBIllData(remoteClient, id, Fyear, Month, objtransaction, ref webexception);
 

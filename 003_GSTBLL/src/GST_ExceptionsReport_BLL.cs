@@ -89,7 +89,7 @@ namespace GSTBLL
                 try
                 {
                 byte[] param = objmemstream.ConvertToByteArray(ptlist);
-                bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                 blnSuccess = objExcepReportDALC.SaveData(remoteClient, param, ref webexception);
                 if (blnSuccess)
                 {
@@ -136,7 +136,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    bool result = f.ConnectDataBase(remoteClient, ClientDBName);
+                    bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
 
                     ds = exceptionReportBLLObj.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, ref webexception);
 
