@@ -258,7 +258,7 @@ namespace GSTBLL
             }
         }
 
-        static class DataGSTR3B_Test7
+        static class Gstr3BValidationReader
         {
             public static DataSet GetGSTR3BValData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, int MonthId, string StateCode, ref BrasatiaException.BrasatiaException webexception)
             {
@@ -266,7 +266,7 @@ namespace GSTBLL
             }
         }
 
-        static class DataGSTR3BQuarterly_Test7
+        static class Gstr3BQuarterlyValidationReader
         {
             public static DataSet GetGSTR3BQuarterlyValData(GetRemotClassObject remoteClient, long Assesseeid, long PremiseId, int Fyear, string MonthId, string StateCode, ref BrasatiaException.BrasatiaException webexception)
             {

@@ -1130,7 +1130,7 @@ namespace GSTBLL
                 try
                 {
                     blncurrentdb = DBAccessControl.SetCurrentDataBase(remoteClient, ClientDBName);
-                    ds = DataGSTR3B_Test7.GetGSTR3BValData(remoteClient, Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
+                    ds = Gstr3BValidationReader.GetGSTR3BValData(remoteClient, Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
                     DataProcess.ReleaseObject(remoteClient);
                 }
                 catch (SocketException ex)
@@ -1164,7 +1164,7 @@ namespace GSTBLL
                 try
                 {
                     blncurrentdb = DBAccessControl.SetCurrentDataBase(remoteClient, ClientDBName);
-                    ds = DataGSTR3BQuarterly_Test7.GetGSTR3BQuarterlyValData(remoteClient, Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
+                    ds = Gstr3BQuarterlyValidationReader.GetGSTR3BQuarterlyValData(remoteClient, Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
                     DataProcess.ReleaseObject(remoteClient);
                 }
                 catch (SocketException ex)

@@ -39,7 +39,7 @@ namespace GSTBLL
                 return remoteClient.GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMasterDump(bData, ref webexception);
             }
         }
-        static class DAL1
+        static class DumpInvoiceListReader
         {
             public static DataSet GetDumpInvoiceList(GetRemotClassObject remoteClient, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception, int IsFrom2B)
             {

@@ -217,7 +217,7 @@ namespace GSTBLL
                 try
                 {
                     Boolean Con = dMasterDal.OpenConnection(ctk, bll_UtilFunction.ClientDBName);
-                    result = DAL1.GetDumpInvoiceList(ctk, AssesseeId, PremiseId, Fyear, MonthId, ref webexception, IsFrom2B);
+                    result = DumpInvoiceListReader.GetDumpInvoiceList(ctk, AssesseeId, PremiseId, Fyear, MonthId, ref webexception, IsFrom2B);
                     comDAl.CloseConnection(ctk);
 
                 }

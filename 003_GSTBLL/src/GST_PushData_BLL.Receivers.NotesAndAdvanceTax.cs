@@ -551,7 +551,7 @@ namespace GSTBLL
 	/// Members of the server object the purchase note push and the advance tax push call on it,
 	/// joined to the facade members doing the job (they stand in GetRemotClassObject.ComputationDrCrAdvance.cs and .ReturnsAndGstr2.cs).
 	/// </summary>
-	internal static class GST_PushData_BLL_RemoteCalls7
+	internal static class PushDataNoteAndAdvanceRemoteCalls
 	{
 		// GetRemotClassObject.ReturnsAndGstr2.cs: the month's GSTR-2 debit/credit notes of the client and firm.
 		public static DataSet GetDbCrPurchaseRegister(this GetRemotClassObject remoteClient, long assesseeId, long premiseId, int fyear, int monthId, ref WebtelException.WebtelException webexception)

@@ -16,7 +16,7 @@ namespace GSTBLL
         GST_SaleRegisterMasterDump GetNewEntity_GST_SaleRegisterMasterDump() { return new GST_SaleRegisterMasterDump(); }
         GST_ItemwiseSaleRegisterDump GetNewEntity_GST_ItemwiseSaleRegisterDump() { return new GST_ItemwiseSaleRegisterDump(); }
 
-        static class God
+        static class SaleRegisterEldabexCalls
         {
             /// <summary>The rows cross to the server as one byte[], as in the serialized path.</summary>
             public static bool InsertSaleRegister(GetRemotClassObject remoteClient, List<EntityPChild> rows, out BrasatiaException.BrasatiaException webexception)

@@ -111,7 +111,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					ds = God.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+					ds = SaleRegisterEldabexCalls.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
@@ -148,14 +148,14 @@ namespace GSTBLL
 					{
 
 						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-						isExecuted = God.InsertSaleRegister(remoteClient, oEntityPChild_list, out webexception);
+						isExecuted = SaleRegisterEldabexCalls.InsertSaleRegister(remoteClient, oEntityPChild_list, out webexception);
 
 					}
 					else
 					{
 						byte[] b = oEntityPChild_list.Serialize(); ;
 						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-						isExecuted = God.InsertSaleRegister(remoteClient, b, out webexception);
+						isExecuted = SaleRegisterEldabexCalls.InsertSaleRegister(remoteClient, b, out webexception);
 
 					}
 
@@ -188,7 +188,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					MemoryStream stream = new MemoryStream(God.GetDataForUpdate(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception));
+					MemoryStream stream = new MemoryStream(SaleRegisterEldabexCalls.GetDataForUpdate(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception));
 					try
 					{
 						ds = (DataSet)new BinaryFormatter().Deserialize(stream);
@@ -228,7 +228,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					ds = God.GetDataForRollBack(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+					ds = SaleRegisterEldabexCalls.GetDataForRollBack(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
@@ -260,7 +260,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					flag = God.GetGSTR1ARecord(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+					flag = SaleRegisterEldabexCalls.GetGSTR1ARecord(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
@@ -293,7 +293,7 @@ namespace GSTBLL
 				{
 
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					ds = God.GetDataById(remoteClient, Id, out webexception);
+					ds = SaleRegisterEldabexCalls.GetDataById(remoteClient, Id, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 
@@ -328,7 +328,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					flag = God.GetPendingActionsFlag(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+					flag = SaleRegisterEldabexCalls.GetPendingActionsFlag(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
@@ -361,7 +361,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					flag = God.GetPendingActionsFlagQty(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+					flag = SaleRegisterEldabexCalls.GetPendingActionsFlagQty(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
@@ -394,7 +394,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					flag = God.IfActionsTakenin1A(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+					flag = SaleRegisterEldabexCalls.IfActionsTakenin1A(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)

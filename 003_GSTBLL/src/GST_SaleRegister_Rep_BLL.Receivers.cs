@@ -13,7 +13,7 @@ namespace GSTBLL
         GST_SaleRegisterMaster_Rep GetNewEntity_GST_SaleRegisterMaster_Rep() { return new GST_SaleRegisterMaster_Rep(); }
         GST_ItemwiseSaleRegister_Rep GetNewEntity_GST_ItemwiseSaleRegister_Rep() { return new GST_ItemwiseSaleRegister_Rep(); }
 
-        static class God
+        static class SaleRegisterRepCalls
         {
             /// <summary>The queued sale-register rows go to the server's sale-register insert.</summary>
             public static bool InsertPurchaseRegister(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)

@@ -87,7 +87,7 @@ namespace GSTBLL
 				{
 					byte[] b = oEntityPChild_list.Serialize(); ;
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					isExecuted = God.InsertPurchaseRegister(remoteClient, b, out webexception);
+					isExecuted = SaleRegisterRepCalls.InsertPurchaseRegister(remoteClient, b, out webexception);
 
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
@@ -119,7 +119,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-					ds = God.GetList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
+					ds = SaleRegisterRepCalls.GetList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)

@@ -11,7 +11,7 @@ namespace GSTBLL
     {
         GST_SeriesMaster GetNewEntity_GSTSeriesMaster() { return new GST_SeriesMaster(); }
 
-        static class God
+        static class SeriesMasterCalls
         {
             public static bool InsertSeriesMaster(GetRemotClassObject remoteClient, byte[] bData, out BrasatiaException.BrasatiaException webexception)
             {

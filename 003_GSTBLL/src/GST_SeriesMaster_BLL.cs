@@ -57,7 +57,7 @@ namespace GSTBLL
 					{
 							byte[] b = oEntityPChild_list.Serialize();
 						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-                        isExecuted = God.InsertSeriesMaster(remoteClient, b, out webexception);
+                        isExecuted = SeriesMasterCalls.InsertSeriesMaster(remoteClient, b, out webexception);
 						if (isExecuted)
 						{
 							oEntityPChild_list.Clear();
@@ -92,7 +92,7 @@ namespace GSTBLL
 					try
 					{
 						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-                        ds = God.GetDataSeriesMaster(remoteClient, assesseeId, premiseId, Fyear, out webexception);
+                        ds = SeriesMasterCalls.GetDataSeriesMaster(remoteClient, assesseeId, premiseId, Fyear, out webexception);
 						OracleConnection.UnregisterConnection(remoteClient);
 					}
 					catch (SocketException)
@@ -122,7 +122,7 @@ namespace GSTBLL
 					try
 					{
 						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-                        isExecuted = God.DeleteSeriesMaster(remoteClient, assesseeId, premiseId, id,fYear, out webexception);
+                        isExecuted = SeriesMasterCalls.DeleteSeriesMaster(remoteClient, assesseeId, premiseId, id,fYear, out webexception);
 						OracleConnection.UnregisterConnection(remoteClient);
 
 						
@@ -157,7 +157,7 @@ namespace GSTBLL
                 try
                 {
                     OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-                    isExecuted = God.DeleteAllSeriesMaster(remoteClient, assesseeId, premiseId, fYear, itemIdForDelete, out webexception);
+                    isExecuted = SeriesMasterCalls.DeleteAllSeriesMaster(remoteClient, assesseeId, premiseId, fYear, itemIdForDelete, out webexception);
                     OracleConnection.UnregisterConnection(remoteClient);
                 }
 
@@ -189,7 +189,7 @@ namespace GSTBLL
 				try
 				{
 					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
-                    ds = God.GetSeriesMasterByFileQuery(remoteClient, queries, out webexception);
+                    ds = SeriesMasterCalls.GetSeriesMasterByFileQuery(remoteClient, queries, out webexception);
 					OracleConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
