@@ -33,7 +33,7 @@ namespace GSTBLL
         }
 
         /// <summary>The application module asked for: the database the server keeps its data in.</summary>
-        static class ff
+        static class AppModule
         {
             public const int RelID = 1;
         }
@@ -43,21 +43,21 @@ namespace GSTBLL
             /// <summary>The description of the module: for RelID the server's database kind, as the server names it ("mssql" or "mysql").</summary>
             public static string GetAppModuleDescription(int module)
             {
-                if (module != ff.RelID)
+                if (module != AppModule.RelID)
                     throw new ArgumentOutOfRangeException("module");
                 return new GetRemotClassObject().GetConfigDBName();
             }
         }
 
         /// <summary>The database kinds the save paths compare with.</summary>
-        static class ss
+        static class SqlServerKind
         {
-            public const string relmsg = "mssql";
+            public const string Name = "mssql";
         }
 
-        static class constants
+        static class OracleKind
         {
-            public const string NodefDY = "oracle";
+            public const string Name = "oracle";
         }
 
         static class PurchaseRegisterMaster2Factory

@@ -125,7 +125,7 @@ namespace GSTBLL
                     // The module description picks the save path. One branch sends in batches, one
                     // sends the whole list in one call, and the third sends the list serialised to
                     // bytes.
-                    if (bllcommondata.GetAppModuleDescription(ff.RelID) == ss.relmsg)
+                    if (bllcommondata.GetAppModuleDescription(AppModule.RelID) == SqlServerKind.Name)
                     {
                         bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                         const int noofTimesloop = 1;
@@ -166,7 +166,7 @@ namespace GSTBLL
                         }
                         ConnectionCloser.DetachClientDBFromAttachedConn(remoteClient);
                     }
-                    else if (bllcommondata.GetAppModuleDescription(ff.RelID) == constants.NodefDY)
+                    else if (bllcommondata.GetAppModuleDescription(AppModule.RelID) == OracleKind.Name)
                     {
                         bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                         rlbrow = InvoiceSaver.InsertRecord(remoteClient, _GSTPurchageRegisterRecordlistR2, ref webexception);
@@ -480,7 +480,7 @@ namespace GSTBLL
             {
                 try
                 {
-                    if (bllcommondata.GetAppModuleDescription(ff.RelID) == constants.NodefDY)
+                    if (bllcommondata.GetAppModuleDescription(AppModule.RelID) == OracleKind.Name)
                     {
                         bool isDBAttached = DatabaseSelector.AttachClientDBToMainDBConnection(remoteClient, bll_UtilFunction.ClientDBName);
                         const int noofRecordtoInsert = 400;
