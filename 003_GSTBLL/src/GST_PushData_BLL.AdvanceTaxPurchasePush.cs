@@ -316,9 +316,9 @@ namespace GSTBLL
 
             if (LstData.Count > 2147483647)
             {
-                Push_ErrorList en2 = new Push_ErrorList();
-                en2.custom_Mesg = Resources.Auto_gstO_gstO_17;
-                LstErr.Add(en2);
+                Push_ErrorList errorEntry = new Push_ErrorList();
+                errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_17;
+                LstErr.Add(errorEntry);
                 return;
             }
 
@@ -326,18 +326,18 @@ namespace GSTBLL
             // rejected.
             if (_Fyear.CompareTo(0) != 1)
             {
-                Push_ErrorList en2 = new Push_ErrorList();
-                en2.custom_Mesg = Resources.Auto_gstO_gstO_18;
-                LstErr.Add(en2);
+                Push_ErrorList errorEntry = new Push_ErrorList();
+                errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_18;
+                LstErr.Add(errorEntry);
                 return;
             }
 
             // Month 0 and months above 12 are rejected.
             if(_MonthId > 12 || _MonthId == 0) 
             {
-                Push_ErrorList en2 = new Push_ErrorList();
-                en2.custom_Mesg = Resources.Auto_gstO_gstO_19;
-                LstErr.Add(en2);
+                Push_ErrorList errorEntry = new Push_ErrorList();
+                errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_19;
+                LstErr.Add(errorEntry);
                 return;
             }
 
@@ -378,11 +378,11 @@ namespace GSTBLL
                     // rejected.
                     if (Misc.getint(Misc.getmyType(push_obj.adv_tax_sup_type)) == 0 || Misc.getint(push_obj.adv_tax_sup_type) > 2)
                     {
-                        Push_ErrorList en2 = new Push_ErrorList();
-                        en2.id = push_obj.adv_tax_sup_type;
-                        en2.custom_Mesg = Resources.Auto_gstO_gstO_20;
-                        en2.Party_Name = push_obj.party_name;
-                        dom.Add(en2);
+                        Push_ErrorList errorEntry = new Push_ErrorList();
+                        errorEntry.id = push_obj.adv_tax_sup_type;
+                        errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_20;
+                        errorEntry.Party_Name = push_obj.party_name;
+                        dom.Add(errorEntry);
                         result = true;
                     }
 
@@ -399,11 +399,11 @@ namespace GSTBLL
 
                     else if ((ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.SINGLE_DATABASE ? GetPartyId(partyName) == 0 : FindPartyIdByKeys(partyName, stateCode, pGstin) == 0) || Misc.getint(partyName) > 35)
                     {
-                        Push_ErrorList en2 = new Push_ErrorList();
-                        en2.id = push_obj.adv_tax_sup_type;
-                        en2.Party_Name = push_obj.party_name;
-                        en2.custom_Mesg = Resources.Auto_gstO_gstO_21;
-                        dom.Add(en2);
+                        Push_ErrorList errorEntry = new Push_ErrorList();
+                        errorEntry.id = push_obj.adv_tax_sup_type;
+                        errorEntry.Party_Name = push_obj.party_name;
+                        errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_21;
+                        dom.Add(errorEntry);
                         result = true;
                     }
 
@@ -419,11 +419,11 @@ namespace GSTBLL
 
                     else if (Misc.getint(push_obj.ledger_code) == 0)
                     {
-                        Push_ErrorList en2 = new Push_ErrorList();
-                        en2.id = push_obj.adv_tax_sup_type;
-                        en2.custom_Mesg = Resources.Auto_gstO_gstO_22;
-                        en2.Party_Name = push_obj.party_name;
-                        dom.Add(en2);
+                        Push_ErrorList errorEntry = new Push_ErrorList();
+                        errorEntry.id = push_obj.adv_tax_sup_type;
+                        errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_22;
+                        errorEntry.Party_Name = push_obj.party_name;
+                        dom.Add(errorEntry);
                         result = true;
                     }
 
@@ -431,11 +431,11 @@ namespace GSTBLL
                     {
                         if (Misc.getmyType(Misc.getmyType(push_obj.ledger_name)) != "" && !IsLedgerNameExist(push_obj.ledger_name))
                         {
-                            Push_ErrorList en2 = new Push_ErrorList();
-                            en2.id = push_obj.adv_tax_sup_type;
-                            en2.custom_Mesg = Resources.Auto_gstO_gstO_29;
-                            en2.BillNo = push_obj.bill_no;
-                            dom.Add(en2);
+                            Push_ErrorList errorEntry = new Push_ErrorList();
+                            errorEntry.id = push_obj.adv_tax_sup_type;
+                            errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_29;
+                            errorEntry.BillNo = push_obj.bill_no;
+                            dom.Add(errorEntry);
                             result = true;
                             // Skips straight to the next entry, so no master or detail is built
                             // for it.
@@ -694,23 +694,23 @@ namespace GSTBLL
                 }
 
                 // The GSTIN was given but no party row came back.
-                Push_ErrorList en2 = new Push_ErrorList();
-                en2.custom_Mesg = Resources.Auto_gstO_gstO_30;
-                en2.id = I.adv_tax_sup_type;
-                en2.Party_Name = I.party_name;
-                en2.BillNo = I.bill_no;
-                dom.Add(en2);
+                Push_ErrorList errorEntry = new Push_ErrorList();
+                errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_30;
+                errorEntry.id = I.adv_tax_sup_type;
+                errorEntry.Party_Name = I.party_name;
+                errorEntry.BillNo = I.bill_no;
+                dom.Add(errorEntry);
 
                 return false;
             }
             else
             {
                 // An entry without a GSTIN is rejected.
-                Push_ErrorList en2 = new Push_ErrorList();
-                en2.custom_Mesg = Resources.Auto_gstO_gstO_31;
-                en2.id = I.adv_tax_sup_type;
-                en2.Party_Name = I.party_name;
-                dom.Add(en2);
+                Push_ErrorList errorEntry = new Push_ErrorList();
+                errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_31;
+                errorEntry.id = I.adv_tax_sup_type;
+                errorEntry.Party_Name = I.party_name;
+                dom.Add(errorEntry);
                 return false;
             }
         }
@@ -733,11 +733,11 @@ namespace GSTBLL
                 Misc.getint(I.date) > Misc.getint(toDate.ToString("yyyyMMdd"))
                 || Misc.getint(I.date) == 0)
             {
-                Push_ErrorList en2 = new Push_ErrorList();
-                en2.id = I.adv_tax_sup_type;
-                en2.Party_Name = I.party_name;
-                en2.custom_Mesg = Resources.Auto_gstO_gstO_32;
-                dom.Add(en2);
+                Push_ErrorList errorEntry = new Push_ErrorList();
+                errorEntry.id = I.adv_tax_sup_type;
+                errorEntry.Party_Name = I.party_name;
+                errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_32;
+                dom.Add(errorEntry);
                 return false;
             }
             else

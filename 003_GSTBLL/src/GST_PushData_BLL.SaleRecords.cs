@@ -175,62 +175,62 @@ namespace GSTBLL
 		/// totals through the ref parameters. Every field must be set before
 		/// AddGST_ItemwiseSaleRegister, because that call replaces the record with a new instance.
 		/// </summary>
-		private void PostSaleItem(GST_PushDataSale r1,
+		private void PostSaleItem(GST_PushDataSale saleLine,
 									ref decimal invoiceTotal,
 									ref decimal netTotal,
 									ref decimal taxableTotal,
 									ref decimal taxTotal)
 		{
-			ItemwiseSaleRecord.HSNCode = r1.HSNCode;
-			ItemwiseSaleRecord.CGSTRate = r1.CGSTRate;
-			ItemwiseSaleRecord.CGSTAmount = r1.CGSTAmount;
-			ItemwiseSaleRecord.NetAmount = r1.NetAmount;
-			ItemwiseSaleRecord.Taxableamt = r1.TaxableValue;
-			ItemwiseSaleRecord.SGSTRate = r1.SGSTRate;
-			ItemwiseSaleRecord.SGSTAmount = r1.SGSTAmount;
-			ItemwiseSaleRecord.IGSTRate = r1.IGSTRate;
-			ItemwiseSaleRecord.IGSTAmount = r1.IGSTAmount;
-			ItemwiseSaleRecord.CESSRate = r1.CESSRate;
-			ItemwiseSaleRecord.CessAmount = r1.CESSAmount;
+			ItemwiseSaleRecord.HSNCode = saleLine.HSNCode;
+			ItemwiseSaleRecord.CGSTRate = saleLine.CGSTRate;
+			ItemwiseSaleRecord.CGSTAmount = saleLine.CGSTAmount;
+			ItemwiseSaleRecord.NetAmount = saleLine.NetAmount;
+			ItemwiseSaleRecord.Taxableamt = saleLine.TaxableValue;
+			ItemwiseSaleRecord.SGSTRate = saleLine.SGSTRate;
+			ItemwiseSaleRecord.SGSTAmount = saleLine.SGSTAmount;
+			ItemwiseSaleRecord.IGSTRate = saleLine.IGSTRate;
+			ItemwiseSaleRecord.IGSTAmount = saleLine.IGSTAmount;
+			ItemwiseSaleRecord.CESSRate = saleLine.CESSRate;
+			ItemwiseSaleRecord.CessAmount = saleLine.CESSAmount;
 			ItemwiseSaleRecord.CompanyId = CompanyId;
 			ItemwiseSaleRecord.FinancialPeriod = EndPeriod;
 			ItemwiseSaleRecord.MonthId = monthId;
 			ItemwiseSaleRecord.FinancialYear = FinancialYear;
 			ItemwiseSaleRecord.NoOfInvoices = (short)ConfigValues.Get(12244);
-			ItemwiseSaleRecord.UQC = r1.UQC;
-			ItemwiseSaleRecord.GoodsorService = r1.GoodsOrService.ToUpper();
-			ItemwiseSaleRecord.Description = r1.Description.Trim();
-			ItemwiseSaleRecord.Quantity = r1.Quantity;
-			ItemwiseSaleRecord.ItemName = r1.ItemName;
-			ItemwiseSaleRecord.ItemCode = r1.ItemCode;
+			ItemwiseSaleRecord.UQC = saleLine.UQC;
+			ItemwiseSaleRecord.GoodsorService = saleLine.GoodsOrService.ToUpper();
+			ItemwiseSaleRecord.Description = saleLine.Description.Trim();
+			ItemwiseSaleRecord.Quantity = saleLine.Quantity;
+			ItemwiseSaleRecord.ItemName = saleLine.ItemName;
+			ItemwiseSaleRecord.ItemCode = saleLine.ItemCode;
 			// Cess is left out of GstRate. For example, CGST 9 plus SGST 9 plus IGST 0 gives 18.
-			ItemwiseSaleRecord.GstRate = Utility.ConvertDecimal(r1.SGSTRate) + Utility.ConvertDecimal(r1.CGSTRate) + Utility.ConvertDecimal(r1.IGSTRate);
+			ItemwiseSaleRecord.GstRate = Utility.ConvertDecimal(saleLine.SGSTRate) + Utility.ConvertDecimal(saleLine.CGSTRate) + Utility.ConvertDecimal(saleLine.IGSTRate);
 
 			// The invoice value is the taxable value plus all four tax amounts, and NetAmount is
 			// not used. For example, 1000 + 90 + 90 + 0 + 0 = 1180.
-			invoiceTotal = invoiceTotal + r1.TaxableValue + Utility.ConvertDecimal(r1.CGSTAmount) + Utility.ConvertDecimal(r1.SGSTAmount) +
-							Utility.ConvertDecimal(r1.IGSTAmount) + Utility.ConvertDecimal(r1.CESSAmount);
+			invoiceTotal = invoiceTotal + saleLine.TaxableValue + Utility.ConvertDecimal(saleLine.CGSTAmount) + Utility.ConvertDecimal(saleLine.SGSTAmount) +
+							Utility.ConvertDecimal(saleLine.IGSTAmount) + Utility.ConvertDecimal(saleLine.CESSAmount);
 
 			string taxCategory;
 			// The category depends on the sum of the three GST rates only, so a line that carries
 			// cess alone falls in the zero-rate category.
-			if (!(r1.CGSTRate + r1.SGSTRate + r1.IGSTRate > 0)) taxCategory = MessageCatalog.Get(24702);
+			if (!(saleLine.CGSTRate + saleLine.SGSTRate + saleLine.IGSTRate > 0)) taxCategory = MessageCatalog.Get(24702);
 			else taxCategory = MessageCatalog.Get(24713);
 			ItemwiseSaleRecord.TaxCategory = taxCategory;
 
-			netTotal += Utility.ConvertDecimal(r1.NetAmount);
-			taxableTotal += Utility.ConvertDecimal(r1.TaxableValue);
-			taxTotal += Utility.ConvertDecimal(r1.CGSTAmount) + Utility.ConvertDecimal(r1.SGSTAmount) +
-						Utility.ConvertDecimal(r1.IGSTAmount) + Utility.ConvertDecimal(r1.CESSAmount);
+			netTotal += Utility.ConvertDecimal(saleLine.NetAmount);
+			taxableTotal += Utility.ConvertDecimal(saleLine.TaxableValue);
+			taxTotal += Utility.ConvertDecimal(saleLine.CGSTAmount) + Utility.ConvertDecimal(saleLine.SGSTAmount) +
+						Utility.ConvertDecimal(saleLine.IGSTAmount) + Utility.ConvertDecimal(saleLine.CESSAmount);
 
-			string supplyType = Utility.ConvertString(r1.SupplyType);
+			string supplyType = Utility.ConvertString(saleLine.SupplyType);
 			supplyType = supplyType != "" ? supplyType : MessageCatalog.Get(24652);
 			ItemwiseSaleRecord.SupplyType = Utility.ConvertInt(supplyType);
 
 			// Validation runs only until the invoice has a nonzero result. Later lines of the same
 			// invoice are not checked once one has failed.
 			if (MasterId == 0)
-				MasterId = ValidateSale((TransactionType)ConfigValues.Get(12248), r1);
+				MasterId = ValidateSale((TransactionType)ConfigValues.Get(12248), saleLine);
 			AddGST_ItemwiseSaleRegister();
 		}
 
