@@ -314,7 +314,7 @@ namespace GSTBLL
             LstErr = new List<Push_ErrorList>();
             dom = new List<Push_ErrorList>();
 
-            if (LstData.Count > 2147483647)
+            if (LstData.Count > int.MaxValue)
             {
                 Push_ErrorList errorEntry = new Push_ErrorList();
                 errorEntry.custom_Mesg = Resources.Auto_gstO_gstO_17;
