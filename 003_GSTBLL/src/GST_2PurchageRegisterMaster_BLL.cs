@@ -176,7 +176,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -192,7 +192,7 @@ namespace GSTBLL
                 }
             }
 
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return status;
         }
@@ -222,7 +222,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -237,7 +237,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return purchageregistermasterinfo;
         }
@@ -268,7 +268,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -283,7 +283,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
             return status;
 
         }
@@ -311,7 +311,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -326,7 +326,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return purchageregistermasterinfo;
         }
@@ -370,7 +370,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -385,7 +385,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return purchageregistermasterinfo;
 
@@ -413,7 +413,7 @@ namespace GSTBLL
                 catch (SocketException)
                 {
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -428,7 +428,7 @@ namespace GSTBLL
                     ShowExceptionMessage(ext, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
             return purchageregistermasterinfo;
         }
 
@@ -458,7 +458,7 @@ namespace GSTBLL
                 {
                     
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -473,7 +473,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return status;
         }
@@ -503,7 +503,7 @@ namespace GSTBLL
                 {
                     
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -518,7 +518,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageC2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return status;
         }
@@ -547,7 +547,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -562,7 +562,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
             return purchageregistermasterinfo;
 
 
@@ -591,7 +591,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -606,7 +606,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
             return purchageregistermasterinfo;
 
         }
@@ -635,7 +635,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -650,7 +650,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return purchageregistermasterinfo;
         }
@@ -684,7 +684,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -699,7 +699,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return dt;
         }
@@ -733,7 +733,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -748,7 +748,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return dt;
         }
@@ -782,7 +782,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -797,7 +797,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return dt;
         }
@@ -828,7 +828,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -843,7 +843,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return dt;
         }
@@ -876,7 +876,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -891,7 +891,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return dt;
         }
@@ -925,7 +925,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -940,7 +940,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return dt;
         }
@@ -973,7 +973,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -988,7 +988,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return dt;
         }
@@ -1021,7 +1021,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -1036,7 +1036,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
 
             return dt;
         }
@@ -1068,7 +1068,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -1083,7 +1083,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
             return dt;
         }
 
@@ -1114,7 +1114,7 @@ namespace GSTBLL
                 {
 
                     Response = ShowSocketExceptionMessage();
-                    if ((int)Response == (int)DialogResult.Abort)
+                    if (Response == DialogResult.Abort)
                     {
                         Response = DialogResult.Ignore;
                     }
@@ -1129,7 +1129,7 @@ namespace GSTBLL
                     ShowExceptionMessage(e, GSTExceptionMessage.Alert_Var_Dialogbox_RedTickMessageO2);
                 }
             }
-            while ((int)Response == (int)DialogResult.Retry);
+            while (Response == DialogResult.Retry);
             return dt;
         }
 
