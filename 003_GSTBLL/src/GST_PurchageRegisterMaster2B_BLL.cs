@@ -976,7 +976,7 @@ namespace GSTBLL
 
                                     // The connection is checked again before the second server
                                     // call inside the same attempt.
-                                    bool chkcon2 = this.chkcon(this.remoteClient, bll_UtilFunction.ClientDBName);
+                                    this.chkcon(this.remoteClient, bll_UtilFunction.ClientDBName);
                                     bool Status = Common_DAL.Purchase202001Data(this.remoteClient, al, out webexception);
                                 }
                             }

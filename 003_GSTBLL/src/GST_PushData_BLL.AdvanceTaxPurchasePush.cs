@@ -205,7 +205,7 @@ namespace GSTBLL
                     // Convert the data in DataSet to a Xml Byte array
                     byte[] data = Misc.EntityPurchaseMasterArrayToByteArray(AdvanceTaxChildren);
 
-                    bool verify3 = bll_UtilFunction.IsTableExistIntoDataBase(remoteClient, bll_UtilFunction.ClientDBName);
+                    bll_UtilFunction.IsTableExistIntoDataBase(remoteClient, bll_UtilFunction.ClientDBName);
 
                     flag = TransactionImport_DALC.GST_PurchaseAdvanceTax_Save(remoteClient, data, ref webexception);
                     // The save is committed right after the call, whatever flag it returned.
@@ -258,7 +258,7 @@ namespace GSTBLL
                     // Convert the data in DataSet to a Xml Byte array
                     byte[] data = Misc.EntityPurchaseMasterArrayToByteArray(AdvanceTaxImportChildren);
 
-                    bool verify3 = bll_UtilFunction.IsTableExistIntoDataBase(remoteClient, bll_UtilFunction.ClientDBName);
+                    bll_UtilFunction.IsTableExistIntoDataBase(remoteClient, bll_UtilFunction.ClientDBName);
                     flag = TransactionImport_DALC.GST_PurchaseAdvanceTax_Save(remoteClient, data, ref webexception);
                     BeginTransaction_DALC.CommitTransaction(remoteClient);
                     return flag;
@@ -510,7 +510,7 @@ namespace GSTBLL
 
         private bool LoadRegisterRows(GST_PushAdvanceTaxRegisterPurchase I)
         {
-            bool verify3 = bll_UtilFunction.IsTableExistIntoDataBase(remoteClient, bll_UtilFunction.ClientDBName);
+            bll_UtilFunction.IsTableExistIntoDataBase(remoteClient, bll_UtilFunction.ClientDBName);
             DataSet rs = PushAdvanceTaxRegisterPurchase_DALC.LoadAdvanceTaxRegister(remoteClient, CompanyId, EndPeriod, FinancialYear, monthId, ref dns);
             BeginTransaction_DALC.CommitTransaction(remoteClient);
             MessageBox.Show(string.Concat(dns.ErrorNumber, Resources.GST_MessageSeparator, dns.Message));

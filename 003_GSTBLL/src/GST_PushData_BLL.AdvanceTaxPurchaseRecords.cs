@@ -17,7 +17,7 @@ namespace GSTBLL
         /// </summary>
         private int ValidateAdvanceTaxRegisterPurchase(GSTEntity.GST_PushAdvanceTaxRegisterPurchase o)
         {
-            decimal d2 = GSTCommonFunctions.StringToDecimal(o.IGSTRate);
+            decimal iGSTRate = GSTCommonFunctions.StringToDecimal(o.IGSTRate);
             decimal cGSTRate = GSTCommonFunctions.StringToDecimal(o.CGSTRate);
             decimal sGSTRate = GSTCommonFunctions.StringToDecimal(o.SGSTRate);
             decimal cessRate = GSTCommonFunctions.StringToDecimal(o.cessRate);
@@ -36,13 +36,13 @@ namespace GSTBLL
             }
             // IGST may go up to 28, while CGST, SGST and cess are each capped at 14. A negative
             // rate is rejected as well.
-            if (d2 < Decimal.Zero || d2 > new decimal(28) || cGSTRate < Decimal.Zero || cGSTRate > new decimal(14) || sGSTRate < Decimal.Zero || sGSTRate > new decimal(14) || cessRate < Decimal.Zero || cessRate > new decimal(14))
+            if (iGSTRate < Decimal.Zero || iGSTRate > new decimal(28) || cGSTRate < Decimal.Zero || cGSTRate > new decimal(14) || sGSTRate < Decimal.Zero || sGSTRate > new decimal(14) || cessRate < Decimal.Zero || cessRate > new decimal(14))
             {
                 return 9022;
             }
             // IGST cannot be mixed with CGST or SGST. If IGST is non-zero, both of the others must
             // be zero.
-            if (d2 != Decimal.Zero)
+            if (iGSTRate != Decimal.Zero)
             {
                 if (cGSTRate != Decimal.Zero || sGSTRate != Decimal.Zero)
                 {
@@ -83,16 +83,16 @@ namespace GSTBLL
             }
             // A rate that is non-zero with a zero amount is rejected. A zero rate together with a
             // non-zero amount is not caught here.
-            if (d2 != Decimal.Zero && o.IGSTAmount == Decimal.Zero || (cGSTRate != Decimal.Zero && o.CGSTAmount == Decimal.Zero || sGSTRate != Decimal.Zero && o.SGSTAmount == Decimal.Zero))
+            if (iGSTRate != Decimal.Zero && o.IGSTAmount == Decimal.Zero || (cGSTRate != Decimal.Zero && o.CGSTAmount == Decimal.Zero || sGSTRate != Decimal.Zero && o.SGSTAmount == Decimal.Zero))
             {
                 return 9028;
             }
             // The amount must lie within plus or minus 1 of taxable value times rate divided by
             // 100. For example, taxable 1000 at IGST 18 expects 180, so an amount from 179 to 181
             // passes.
-            if (d2 > Decimal.Zero)
+            if (iGSTRate > Decimal.Zero)
             {
-                if (o.TaxableValue * d2 / new decimal(100) - o.IGSTAmount > new decimal(1) || o.TaxableValue * d2 / new decimal(100) - o.IGSTAmount < new decimal(-1))
+                if (o.TaxableValue * iGSTRate / new decimal(100) - o.IGSTAmount > new decimal(1) || o.TaxableValue * iGSTRate / new decimal(100) - o.IGSTAmount < new decimal(-1))
                 {
                     return 9029;
                 }
@@ -120,7 +120,7 @@ namespace GSTBLL
             }
             // The four rates are summed and checked as one combined rate. For example, CGST 9 +
             // SGST 9 + cess 0 is checked as 18.
-            if (!GSTCommonFunctions.IsValidGSTRate(d2 + cGSTRate + sGSTRate + cessRate))
+            if (!GSTCommonFunctions.IsValidGSTRate(iGSTRate + cGSTRate + sGSTRate + cessRate))
             {
                 return 9033;
             }

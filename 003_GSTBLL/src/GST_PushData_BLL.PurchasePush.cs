@@ -131,7 +131,7 @@ namespace GSTBLL
                 catch (Exception exs)
                 {
                     // Errors other than socket errors are shown with a dialog, and the loop ends.
-                    DialogResult msgrlt4 = ExceptionDialog.ShowException(this, exs, MessageCatalog.cur(7902));
+                    ExceptionDialog.ShowException(this, exs, MessageCatalog.cur(7902));
                     break;
                 }
                 // Success leaves the loop at once, whatever retryResult holds.

@@ -367,11 +367,11 @@ namespace GSTBLL
         }
         public static void GetGSTINAssesseeAndPremiseId(this GetRemotClassObject remoteClient, string gstin, out long assesseeId, out long premiseId)
         {
-            long v1 = 0L;
-            long v2 = 0L;
-            remoteClient.GetGSTINAssesseeAndPremiseId(gstin, ref v1, ref v2);
-            assesseeId = v1;
-            premiseId = v2;
+            long foundAssesseeId = 0L;
+            long foundPremiseId = 0L;
+            remoteClient.GetGSTINAssesseeAndPremiseId(gstin, ref foundAssesseeId, ref foundPremiseId);
+            assesseeId = foundAssesseeId;
+            premiseId = foundPremiseId;
         }
     }
 }

@@ -135,10 +135,8 @@ namespace GSTBLL
             public static bool UpdateStagingDataForPartyMaster(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, byte[] bData, out string partycode)
             {
                 BrasatiaException.BrasatiaException e = new BrasatiaException.BrasatiaException();
-                string v3;
-                bool result = remoteClient.DALC_Update_StagingDataforpartymaster(FormType, ref e, bData, out v3);
+                bool result = remoteClient.DALC_Update_StagingDataforpartymaster(FormType, ref e, bData, out partycode);
                 webexception = e;
-                partycode = v3;
                 return result;
             }
             public static bool UpdateOtherTableStagingData(GetRemotClassObject remoteClient, string FormType, out BrasatiaException.BrasatiaException webexception, string partycode)
