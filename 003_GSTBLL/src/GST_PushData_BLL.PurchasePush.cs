@@ -568,26 +568,26 @@ namespace GSTBLL
         /// </summary>
         private void FillPurchaseRegister(GST_PushDataPurchase objData, ref decimal modTaxableValue, ref decimal modCGST, ref decimal modSGST, ref decimal modIGST)
         {
-            decimal primaryTax1 = DecimalConverter.ToDecimal(PurchaseTotalIGSTITCReader.Get(objData));
-            decimal primaryTax2 = DecimalConverter.ToDecimal(PurchaseTotalCentralGSTITCReader.Get(objData));
-            decimal primaryTax3 = DecimalConverter.ToDecimal(PurchaseTotalStateGSTITCReader.Get(objData));
-            decimal primaryTax4 = DecimalConverter.ToDecimal(PurchaseTotalCessITCReader.Get(objData));
-            decimal itemTax1 = DecimalConverter.ToDecimal(PurchaseIGSTReader.Get(objData));
-            decimal itemTax2 = DecimalConverter.ToDecimal(PurchaseCentralIGSTReader.Get(objData));
-            decimal itemTax3 = DecimalConverter.ToDecimal(PurchaseStateUTGSTReader.Get(objData));
-            decimal itemTax4 = DecimalConverter.ToDecimal(PurchaseCessReader.Get(objData));
+            decimal itcIgst = DecimalConverter.ToDecimal(PurchaseTotalIGSTITCReader.Get(objData));
+            decimal itcCgst = DecimalConverter.ToDecimal(PurchaseTotalCentralGSTITCReader.Get(objData));
+            decimal itcSgst = DecimalConverter.ToDecimal(PurchaseTotalStateGSTITCReader.Get(objData));
+            decimal itcCess = DecimalConverter.ToDecimal(PurchaseTotalCessITCReader.Get(objData));
+            decimal itemIgst = DecimalConverter.ToDecimal(PurchaseIGSTReader.Get(objData));
+            decimal itemCgst = DecimalConverter.ToDecimal(PurchaseCentralIGSTReader.Get(objData));
+            decimal itemSgst = DecimalConverter.ToDecimal(PurchaseStateUTGSTReader.Get(objData));
+            decimal itemCess = DecimalConverter.ToDecimal(PurchaseCessReader.Get(objData));
 
             ItemwisePurchaseHSNCodeWriter.Set(itemwisePurchaseRegister, PurchaseHSNCodeReader.Get(objData));
             ItemwisePurchaseInvoiceValueWriter.Set(itemwisePurchaseRegister, PurchaseTotalInvoiceValueReader.Get(objData));
             ItemwisePurchaseTaxableamtWriter.Set(itemwisePurchaseRegister, PurchaseTaxableValueReader.Get(objData));
             ItemwisePurchaseIGSTRateWriter.Set(itemwisePurchaseRegister, PurchaseIGSTRateReader.Get(objData));
-            ItemwisePurchaseIGSTAmountWriter.Set(itemwisePurchaseRegister, itemTax1);
+            ItemwisePurchaseIGSTAmountWriter.Set(itemwisePurchaseRegister, itemIgst);
             ItemwisePurchaseCGSTRateWriter.Set(itemwisePurchaseRegister, PurchaseCGSTRateReader.Get(objData));
-            ItemwisePurchaseCGSTAmountWriter.Set(itemwisePurchaseRegister, itemTax2);
+            ItemwisePurchaseCGSTAmountWriter.Set(itemwisePurchaseRegister, itemCgst);
             ItemwisePurchaseSGSTRateWriter.Set(itemwisePurchaseRegister, PurchaseSGSTRateReader.Get(objData));
-            ItemwisePurchaseSGSTAmountWriter.Set(itemwisePurchaseRegister, itemTax3);
+            ItemwisePurchaseSGSTAmountWriter.Set(itemwisePurchaseRegister, itemSgst);
             ItemwisePurchaseCESSRateWriter.Set(itemwisePurchaseRegister, PurchaseCessRateReader.Get(objData));
-            ItemwisePurchaseCessAmountWriter.Set(itemwisePurchaseRegister, itemTax4);
+            ItemwisePurchaseCessAmountWriter.Set(itemwisePurchaseRegister, itemCess);
             ItemwisePurchaseCompanyIdWriter.Set(itemwisePurchaseRegister, CompanyId);
             ItemwisePurchaseFinancialPeriodWriter.Set(itemwisePurchaseRegister, EndPeriod);
             ItemwisePurchaseMonthIdWriter.Set(itemwisePurchaseRegister, monthId);
@@ -603,10 +603,10 @@ namespace GSTBLL
             ItemwisePurchaseDescriptionWriter.Set(itemwisePurchaseRegister, TextTrimmer.Trim(PurchaseDescriptionReader.Get(objData)));
             ItemwisePurchaseItemNameWriter.Set(itemwisePurchaseRegister, PurchaseItemNameReader.Get(objData));
             ItemwisePurchaseITCEligibilityWriter.Set(itemwisePurchaseRegister, PurchaseITCEligibilityReader.Get(objData));
-            ItemwisePurchaseITCIGSTWriter.Set(itemwisePurchaseRegister, primaryTax1 == decimal.Zero ? itemTax1 : primaryTax1);
-            ItemwisePurchaseITCCGSTWriter.Set(itemwisePurchaseRegister, primaryTax2 == decimal.Zero ? itemTax2 : primaryTax2);
-            ItemwisePurchaseITCSGSTWriter.Set(itemwisePurchaseRegister, primaryTax3 == decimal.Zero ? itemTax3 : primaryTax3);
-            ItemwisePurchaseITCCessWriter.Set(itemwisePurchaseRegister, primaryTax4 == decimal.Zero ? itemTax4 : primaryTax4);
+            ItemwisePurchaseITCIGSTWriter.Set(itemwisePurchaseRegister, itcIgst == decimal.Zero ? itemIgst : itcIgst);
+            ItemwisePurchaseITCCGSTWriter.Set(itemwisePurchaseRegister, itcCgst == decimal.Zero ? itemCgst : itcCgst);
+            ItemwisePurchaseITCSGSTWriter.Set(itemwisePurchaseRegister, itcSgst == decimal.Zero ? itemSgst : itcSgst);
+            ItemwisePurchaseITCCessWriter.Set(itemwisePurchaseRegister, itcCess == decimal.Zero ? itemCess : itcCess);
             // MasterId is resolved once per batch, from the first record that reaches this point.
             if (MasterId == 0)
             {
@@ -628,26 +628,26 @@ namespace GSTBLL
         /// </summary>
         private void FillPurchaseItemwiseRegister(GST_PushDataPurchase objData, ref decimal modTaxableValue, ref decimal modCGST, ref decimal modSGST, ref decimal modIGST)
         {
-            decimal primaryTax1 = DecimalConverter.ToDecimal(PurchaseTotalIGSTITCReader.Get(objData));
-            decimal primaryTax2 = DecimalConverter.ToDecimal(PurchaseTotalCentralGSTITCReader.Get(objData));
-            decimal primaryTax3 = DecimalConverter.ToDecimal(PurchaseTotalStateGSTITCReader.Get(objData));
-            decimal primaryTax4 = DecimalConverter.ToDecimal(PurchaseTotalCessITCReader.Get(objData));
-            decimal itemTax1 = DecimalConverter.ToDecimal(PurchaseIGSTReader.Get(objData));
-            decimal itemTax2 = DecimalConverter.ToDecimal(PurchaseCentralIGSTReader.Get(objData));
-            decimal itemTax3 = DecimalConverter.ToDecimal(PurchaseStateUTGSTReader.Get(objData));
-            decimal itemTax4 = DecimalConverter.ToDecimal(PurchaseCessReader.Get(objData));
+            decimal itcIgst = DecimalConverter.ToDecimal(PurchaseTotalIGSTITCReader.Get(objData));
+            decimal itcCgst = DecimalConverter.ToDecimal(PurchaseTotalCentralGSTITCReader.Get(objData));
+            decimal itcSgst = DecimalConverter.ToDecimal(PurchaseTotalStateGSTITCReader.Get(objData));
+            decimal itcCess = DecimalConverter.ToDecimal(PurchaseTotalCessITCReader.Get(objData));
+            decimal itemIgst = DecimalConverter.ToDecimal(PurchaseIGSTReader.Get(objData));
+            decimal itemCgst = DecimalConverter.ToDecimal(PurchaseCentralIGSTReader.Get(objData));
+            decimal itemSgst = DecimalConverter.ToDecimal(PurchaseStateUTGSTReader.Get(objData));
+            decimal itemCess = DecimalConverter.ToDecimal(PurchaseCessReader.Get(objData));
 
             ItemwisePurchaseRepHSNCodeWriter.Set(itemwisePurchaseRegisterRep, PurchaseHSNCodeReader.Get(objData));
             ItemwisePurchaseRepInvoiceValueWriter.Set(itemwisePurchaseRegisterRep, PurchaseTotalInvoiceValueReader.Get(objData));
             ItemwisePurchaseRepTaxableamtWriter.Set(itemwisePurchaseRegisterRep, PurchaseTaxableValueReader.Get(objData));
             ItemwisePurchaseRepIGSTRateWriter.Set(itemwisePurchaseRegisterRep, PurchaseIGSTRateReader.Get(objData));
-            ItemwisePurchaseRepIGSTAmountWriter.Set(itemwisePurchaseRegisterRep, itemTax1);
+            ItemwisePurchaseRepIGSTAmountWriter.Set(itemwisePurchaseRegisterRep, itemIgst);
             ItemwisePurchaseRepCGSTRateWriter.Set(itemwisePurchaseRegisterRep, PurchaseCGSTRateReader.Get(objData));
-            ItemwisePurchaseRepCGSTAmountWriter.Set(itemwisePurchaseRegisterRep, itemTax2);
+            ItemwisePurchaseRepCGSTAmountWriter.Set(itemwisePurchaseRegisterRep, itemCgst);
             ItemwisePurchaseRepSGSTRateWriter.Set(itemwisePurchaseRegisterRep, PurchaseSGSTRateReader.Get(objData));
-            ItemwisePurchaseRepSGSTAmountWriter.Set(itemwisePurchaseRegisterRep, itemTax3);
+            ItemwisePurchaseRepSGSTAmountWriter.Set(itemwisePurchaseRegisterRep, itemSgst);
             ItemwisePurchaseRepCESSRateWriter.Set(itemwisePurchaseRegisterRep, PurchaseCessRateReader.Get(objData));
-            ItemwisePurchaseRepCessAmountWriter.Set(itemwisePurchaseRegisterRep, itemTax4);
+            ItemwisePurchaseRepCessAmountWriter.Set(itemwisePurchaseRegisterRep, itemCess);
             ItemwisePurchaseRepCompanyIdWriter.Set(itemwisePurchaseRegisterRep, CompanyId);
             ItemwisePurchaseRepFinancialPeriodWriter.Set(itemwisePurchaseRegisterRep, EndPeriod);
             ItemwisePurchaseRepMonthIdWriter.Set(itemwisePurchaseRegisterRep, monthId);
@@ -661,17 +661,17 @@ namespace GSTBLL
             ItemwisePurchaseRepQuantityWriter.Set(itemwisePurchaseRegisterRep, PurchaseQuantityReader.Get(objData));
             ItemwisePurchaseRepItemNameWriter.Set(itemwisePurchaseRegisterRep, PurchaseItemNameReader.Get(objData));
             ItemwisePurchaseRepITCEligibilityWriter.Set(itemwisePurchaseRegisterRep, PurchaseITCEligibilityReader.Get(objData));
-            ItemwisePurchaseRepITCIGSTWriter.Set(itemwisePurchaseRegisterRep, primaryTax1 == decimal.Zero ? itemTax1 : primaryTax1);
-            ItemwisePurchaseRepITCCGSTWriter.Set(itemwisePurchaseRegisterRep, primaryTax2 == decimal.Zero ? itemTax2 : primaryTax2);
-            ItemwisePurchaseRepITCSGSTWriter.Set(itemwisePurchaseRegisterRep, primaryTax3 == decimal.Zero ? itemTax3 : primaryTax3);
-            ItemwisePurchaseRepITCCessWriter.Set(itemwisePurchaseRegisterRep, primaryTax4 == decimal.Zero ? itemTax4 : primaryTax4);
+            ItemwisePurchaseRepITCIGSTWriter.Set(itemwisePurchaseRegisterRep, itcIgst == decimal.Zero ? itemIgst : itcIgst);
+            ItemwisePurchaseRepITCCGSTWriter.Set(itemwisePurchaseRegisterRep, itcCgst == decimal.Zero ? itemCgst : itcCgst);
+            ItemwisePurchaseRepITCSGSTWriter.Set(itemwisePurchaseRegisterRep, itcSgst == decimal.Zero ? itemSgst : itcSgst);
+            ItemwisePurchaseRepITCCessWriter.Set(itemwisePurchaseRegisterRep, itcCess == decimal.Zero ? itemCess : itcCess);
             if (MasterId == 0)
             {
                 MasterId = PurchaseDataValidator.ValidatePurchaseData(this, objData);
             }
             ItemwisePurchaseRepGstRateWriter.Set(itemwisePurchaseRegisterRep, DecimalConverter.ToDecimal(PurchaseCGSTRateReader.Get(objData)) + DecimalConverter.ToDecimal(PurchaseIGSTRateReader.Get(objData)) + DecimalConverter.ToDecimal(PurchaseSGSTRateReader.Get(objData)));
             // Same sum as the non-report fill, using the already converted item values.
-            modTaxableValue = modTaxableValue + PurchaseTaxableValueReader.Get(objData) + itemTax1 + itemTax2 + itemTax3 + itemTax4;
+            modTaxableValue = modTaxableValue + PurchaseTaxableValueReader.Get(objData) + itemIgst + itemCgst + itemSgst + itemCess;
             modCGST = modCGST + DecimalConverter.ToDecimal(PurchaseTotalInvoiceValueReader.Get(objData));
             modSGST = modSGST + DecimalConverter.ToDecimal(PurchaseTaxableValueReader.Get(objData));
             modIGST = modIGST + DecimalConverter.ToDecimal(PurchaseIGSTReader.Get(objData)) + DecimalConverter.ToDecimal(PurchaseCentralIGSTReader.Get(objData)) + DecimalConverter.ToDecimal(PurchaseStateUTGSTReader.Get(objData)) + DecimalConverter.ToDecimal(PurchaseCessReader.Get(objData));
