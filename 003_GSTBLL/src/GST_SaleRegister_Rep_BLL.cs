@@ -86,10 +86,10 @@ namespace GSTBLL
 				try
 				{
 					byte[] b = oEntityPChild_list.Serialize(); ;
-					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
+					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
 					isExecuted = SaleRegisterRepCalls.InsertPurchaseRegister(remoteClient, b, out webexception);
 
-					OracleConnection.UnregisterConnection(remoteClient);
+					ClientDatabaseConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -118,9 +118,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
+					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
 					ds = SaleRegisterRepCalls.GetList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-					OracleConnection.UnregisterConnection(remoteClient);
+					ClientDatabaseConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
 				{

@@ -56,13 +56,13 @@ namespace GSTBLL
 					try
 					{
 							byte[] b = oEntityPChild_list.Serialize();
-						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
+						ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
                         isExecuted = SeriesMasterCalls.InsertSeriesMaster(remoteClient, b, out webexception);
 						if (isExecuted)
 						{
 							oEntityPChild_list.Clear();
 						}
-						OracleConnection.UnregisterConnection(remoteClient);
+						ClientDatabaseConnection.UnregisterConnection(remoteClient);
 					}
 
 					catch (SocketException)
@@ -91,9 +91,9 @@ namespace GSTBLL
             {
 					try
 					{
-						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
+						ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
                         ds = SeriesMasterCalls.GetDataSeriesMaster(remoteClient, assesseeId, premiseId, Fyear, out webexception);
-						OracleConnection.UnregisterConnection(remoteClient);
+						ClientDatabaseConnection.UnregisterConnection(remoteClient);
 					}
 					catch (SocketException)
 					{
@@ -121,9 +121,9 @@ namespace GSTBLL
             {
 					try
 					{
-						OracleConnection.RegisterConnection(remoteClient, ClientDBName);
+						ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
                         isExecuted = SeriesMasterCalls.DeleteSeriesMaster(remoteClient, assesseeId, premiseId, id,fYear, out webexception);
-						OracleConnection.UnregisterConnection(remoteClient);
+						ClientDatabaseConnection.UnregisterConnection(remoteClient);
 
 						
 					}
@@ -156,9 +156,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    OracleConnection.RegisterConnection(remoteClient, ClientDBName);
+                    ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
                     isExecuted = SeriesMasterCalls.DeleteAllSeriesMaster(remoteClient, assesseeId, premiseId, fYear, itemIdForDelete, out webexception);
-                    OracleConnection.UnregisterConnection(remoteClient);
+                    ClientDatabaseConnection.UnregisterConnection(remoteClient);
                 }
 
                 catch (SocketException)
@@ -188,9 +188,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					OracleConnection.RegisterConnection(remoteClient, ClientDBName);
+					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
                     ds = SeriesMasterCalls.GetSeriesMasterByFileQuery(remoteClient, queries, out webexception);
-					OracleConnection.UnregisterConnection(remoteClient);
+					ClientDatabaseConnection.UnregisterConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
