@@ -14,7 +14,7 @@ namespace GSTBLL
         /// <summary>The server could not be reached: Retry tries again, Abort and Ignore give up the call.</summary>
         static DialogResult ShowSocketErrorMsg(bll_UtilFunction owner) { return owner.ConnectionErrFound(); }
 
-        static DialogResult catui(bll_UtilFunction owner, Exception ex, string caption) { return owner.ShowMessageError(ex, caption); }
+        static DialogResult ShowCallError(bll_UtilFunction owner, Exception ex, string caption) { return owner.ShowMessageError(ex, caption); }
 
         static class objMessage
         {

@@ -200,7 +200,7 @@ namespace GSTBLL
                 }
                 catch (System.Exception ex)
                 {
-                    DialogResult exceptionResult = catui(this, ex, Constant.DBName);
+                    DialogResult exceptionResult = ShowCallError(this, ex, Constant.DBName);
                     dResult = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
@@ -241,7 +241,7 @@ namespace GSTBLL
                 }
                 catch (System.Exception ex)
                 {
-                    DialogResult exceptionResult = catui(this, ex, Constant.MessageBoxFailedSelecting);
+                    DialogResult exceptionResult = ShowCallError(this, ex, Constant.MessageBoxFailedSelecting);
                     dResult = System.Windows.Forms.DialogResult.None;
                     continue;
                 }
