@@ -158,7 +158,7 @@ namespace GSTBLL
             public static DataSet BLL_GSTR2_DebitCreditNoteSummary(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GSTR2_DebitCredit_Note_Summary((double)AssesseeId, (double)PremiseId, Fyear, MonthId, ref e);
+                DataSet result = remoteClient.GSTR2_DebitCredit_Note_Summary(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }
@@ -168,7 +168,7 @@ namespace GSTBLL
             public static DataSet BLL_GSTR2_DebitCreditNoteSummaryRatewise(GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
             {
                 WebtelException.WebtelException e = new WebtelException.WebtelException();
-                DataSet result = remoteClient.GSTR2_DebitCredit_Note_SummaryRatewise((double)AssesseeId, (double)PremiseId, Fyear, MonthId, ref e);
+                DataSet result = remoteClient.GSTR2_DebitCredit_Note_SummaryRatewise(AssesseeId, PremiseId, Fyear, MonthId, ref e);
                 webexception = ExceptionCarrier.AsBrasatia(e);
                 return result;
             }

@@ -61,11 +61,11 @@ namespace GSTBLL
         }
         public static DataSet BLGet_GSTR4_DebitCredit_Note_Summary(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return remoteClient.GSTR4_DebitCredit_Note_Summary((double)AssesseeId, (double)PremiseId, Fyear, MonthId, ref webexception);
+            return remoteClient.GSTR4_DebitCredit_Note_Summary(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
         public static DataSet BLGet_GSTR4_DebitCredit_Note_SummaryRatewise(this GetRemotClassObject remoteClient, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return remoteClient.GSTR4_DebitCredit_Note_SummaryRatewise((double)AssesseeId, (double)PremiseId, Fyear, MonthId, ref webexception);
+            return remoteClient.GSTR4_DebitCredit_Note_SummaryRatewise(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
     }
 }

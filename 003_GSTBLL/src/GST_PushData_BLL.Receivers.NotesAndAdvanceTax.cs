@@ -557,7 +557,7 @@ namespace GSTBLL
 		public static DataSet GetDbCrPurchaseRegister(this GetRemotClassObject remoteClient, long assesseeId, long premiseId, int fyear, int monthId, ref WebtelException.WebtelException webexception)
 		{
 			BrasatiaException.BrasatiaException e = ExceptionCarrier.AsBrasatia(webexception) ?? new BrasatiaException.BrasatiaException();
-			DataSet result = remoteClient.GSTR2_DbCr_DALC_GetDbCrList((double)assesseeId, (double)premiseId, fyear, monthId, ref e);
+			DataSet result = remoteClient.GSTR2_DbCr_DALC_GetDbCrList(assesseeId, premiseId, fyear, monthId, ref e);
 			webexception = e;
 			return result;
 		}
@@ -566,7 +566,7 @@ namespace GSTBLL
 		public static DataSet GetGST_AdvanceTaxImpMaster(this GetRemotClassObject remoteClient, long assesseeId, long premiseId, int fyear, int monthId, ref BrasatiaException.BrasatiaException webexception)
 		{
 			WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-			DataSet result = remoteClient.AdvanceTaxImp_DALC_GetCurrentMonthData((double)assesseeId, (double)premiseId, fyear, monthId, ref e);
+			DataSet result = remoteClient.AdvanceTaxImp_DALC_GetCurrentMonthData(assesseeId, premiseId, fyear, monthId, ref e);
 			webexception = ExceptionCarrier.AsBrasatia(e);
 			return result;
 		}
