@@ -112,11 +112,11 @@ namespace GSTBLL
                     }
                     continue;
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
                     // The returned choice is stored in dialog_result, and that value decides
                     // whether the call is tried again.
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x28f6));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x28f6));
                     continue;
                 }
             }
@@ -154,9 +154,9 @@ namespace GSTBLL
                     }
                     continue;
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x290d));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x290d));
                     continue;
                 }
             }
@@ -193,9 +193,9 @@ namespace GSTBLL
                     }
                     continue;
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2954));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2954));
                     continue;
                 }
             }
@@ -231,9 +231,9 @@ namespace GSTBLL
                     }
                     continue;
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x291d));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x291d));
                     continue;
                 }
             }
@@ -269,9 +269,9 @@ namespace GSTBLL
                     }
                     continue;
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x28f6));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x28f6));
                     continue;
                 }
             }

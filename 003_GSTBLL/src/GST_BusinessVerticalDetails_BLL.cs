@@ -75,9 +75,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2a2a));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2a2a));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -112,9 +112,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b39));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2b39));
                 }
             }
             while (this.dialog_result == DialogResult.OK);

@@ -71,9 +71,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2bf3));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2bf3));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -108,9 +108,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0xc41));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0xc41));
                 }
             }
             while (this.dialog_result == DialogResult.OK);

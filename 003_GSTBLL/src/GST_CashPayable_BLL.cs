@@ -48,9 +48,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b48));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2b48));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -98,9 +98,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x1a44));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x1a44));
                 }
             }
             while (this.dialog_result == DialogResult.OK);

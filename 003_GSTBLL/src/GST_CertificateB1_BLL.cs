@@ -90,9 +90,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2c62));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2c62));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -127,9 +127,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x290d));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x290d));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -164,9 +164,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2d37));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2d37));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -202,9 +202,9 @@ namespace GSTBLL
                     }
                     continue;
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2b39));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2b39));
                     continue;
                 }
             }

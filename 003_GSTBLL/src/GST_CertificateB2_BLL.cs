@@ -88,9 +88,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2e32));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2e32));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -125,9 +125,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x2f27));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x2f27));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
@@ -161,9 +161,9 @@ namespace GSTBLL
                         this.Communication_Error_Retry();
                     }
                 }
-                catch (Exception exception1)
+                catch (Exception ex)
                 {
-                    this.dialog_result = this.Standard_Exception_Exit_Retry(exception1, this.Get_Local_Resource(0x301c));
+                    this.dialog_result = this.Standard_Exception_Exit_Retry(ex, this.Get_Local_Resource(0x301c));
                 }
             }
             while (this.dialog_result == DialogResult.OK);
