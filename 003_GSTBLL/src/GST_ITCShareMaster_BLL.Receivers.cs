@@ -9,11 +9,11 @@ namespace GSTBLL
     /// <summary>The server receivers and entity makers of GST_ITCShareMaster_BLL, joined to the server object's members.</summary>
     public partial class GST_ITCShareMaster_BLL
     {
-        static class ObjEntLoadAndCheck2
+        static class ItcShareMasterFactory
         {
             public static GST_ITCShareMaster CreateObjItcsharemaster() { return new GST_ITCShareMaster(); }
         }
-        static class ObjEntLoadAndCheck1
+        static class ItemwisePurchaseFactory
         {
             public static GST_2itemwisepurchaseregister Createobjpurchasedata() { return new GST_2itemwisepurchaseregister(); }
         }

@@ -44,7 +44,7 @@ namespace GSTBLL
             // Replaced only after AddChild has received it, so the queued container and the one
             // used next are separate objects.
             ObjEPC = ObjCommon1.CreateNewInstanceObjEPC();
-            Data_GST_ITCShareMaster = ObjEntLoadAndCheck2.CreateObjItcsharemaster();
+            Data_GST_ITCShareMaster = ItcShareMasterFactory.CreateObjItcsharemaster();
         }
         /// <summary>
         /// Same steps as AddITCShareMaster, but for a purchase-register row. Both kinds go into the
@@ -55,7 +55,7 @@ namespace GSTBLL
             ObjCommon1.addDataEntDataToObjEPC(ObjEPC, Data_GST_2itemwisepurchaseregister);
             ObjLstCommon1.AddChild(lstEPC, ObjEPC);
             ObjEPC = ObjCommon1.CreateNewInstanceObjEPC();
-            Data_GST_2itemwisepurchaseregister = ObjEntLoadAndCheck1.Createobjpurchasedata();
+            Data_GST_2itemwisepurchaseregister = ItemwisePurchaseFactory.Createobjpurchasedata();
         }
         /// <summary>
         /// Reads the input-credit party list for one assessee, premise, financial year and month.

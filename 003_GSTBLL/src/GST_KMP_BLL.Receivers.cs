@@ -9,11 +9,11 @@ namespace GSTBLL
     /// <summary>The server receivers and entity makers of GST_KMP_BLL, joined to the server object's members.</summary>
     public partial class GST_KMP_BLL
     {
-        static class ObjKMP1
+        static class KmpFactory
         {
             public static GST_KMP Create_KMP() { return new GST_KMP(); }
         }
-        static class ObjAuthrisedsignatory1
+        static class AuthorisedSignatoryFactory
         {
             public static GST_AuthorisedSignatory CreateAuthrisedsignatory() { return new GST_AuthorisedSignatory(); }
         }

@@ -36,7 +36,7 @@ namespace GSTBLL
         public void AddDataEntGST_KMP_ToObjEPC_Parent()
         {
             ObjCommon1.addDataEntDataToObjEPC(ObjEPC, DataEntGST_KMP);
-            DataEntGST_KMP = ObjKMP1.Create_KMP();
+            DataEntGST_KMP = KmpFactory.Create_KMP();
         }
 
         /// <summary>
@@ -46,7 +46,7 @@ namespace GSTBLL
         public void AddDataToGST_AuthorisedSignatory()
         {
             ObjWorkWithEpc.pass_epcChildentity_returnepcParentdata(ObjParentWork.getepcchild(ObjEPC), DataEntGST_AuthorisedSignatory);
-            DataEntGST_AuthorisedSignatory = ObjAuthrisedsignatory1.CreateAuthrisedsignatory();
+            DataEntGST_AuthorisedSignatory = AuthorisedSignatoryFactory.CreateAuthrisedsignatory();
         }
         /// <summary>
         /// Attaches a partner row as a child of the current ObjEPC, in the same way as a signatory.

@@ -9,7 +9,7 @@ namespace GSTBLL
     /// <summary>The server receivers and entity makers of GST_ManageReturnProfile_BLL, joined to the server object's members.</summary>
     public partial class GST_ManageReturnProfile_BLL
     {
-        static class ObjManage1
+        static class ManageReturnProfileFactory
         {
             public static GST_ManageReturnProfile Create_ManageReturnPtofile() { return new GST_ManageReturnProfile(); }
         }

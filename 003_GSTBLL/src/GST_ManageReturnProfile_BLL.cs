@@ -34,7 +34,7 @@ namespace GSTBLL
         public void AddGST()
         {
             ObjCommon1.addDataEntDataToObjEPC(ObjEPC, DataGST_ManageReturnProfile);
-            DataGST_ManageReturnProfile = ObjManage1.Create_ManageReturnPtofile();
+            DataGST_ManageReturnProfile = ManageReturnProfileFactory.Create_ManageReturnPtofile();
         }
 
         /// <summary>
