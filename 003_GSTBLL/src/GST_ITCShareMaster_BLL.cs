@@ -40,7 +40,7 @@ namespace GSTBLL
         public void AddITCShareMaster()
         {
             ObjCommon1.addDataEntDataToObjEPC(ObjEPC, Data_GST_ITCShareMaster);
-            ObjLstCommon1.AddChild(lstEPC, ObjEPC);
+            ListAppender.Add(lstEPC, ObjEPC);
             // Replaced only after AddChild has received it, so the queued container and the one
             // used next are separate objects.
             ObjEPC = ObjCommon1.CreateNewInstanceObjEPC();
@@ -53,7 +53,7 @@ namespace GSTBLL
         public void AddPurchaseData()
         {
             ObjCommon1.addDataEntDataToObjEPC(ObjEPC, Data_GST_2itemwisepurchaseregister);
-            ObjLstCommon1.AddChild(lstEPC, ObjEPC);
+            ListAppender.Add(lstEPC, ObjEPC);
             ObjEPC = ObjCommon1.CreateNewInstanceObjEPC();
             Data_GST_2itemwisepurchaseregister = ItemwisePurchaseFactory.Createobjpurchasedata();
         }
@@ -64,7 +64,7 @@ namespace GSTBLL
         public DataSet GetITCPartyList(double AssesseeId, double PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
@@ -117,7 +117,7 @@ namespace GSTBLL
 
 
             bool Result = CommonConstants.INSERT_FAIL;
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
 
             do
             {

@@ -57,7 +57,7 @@ namespace GSTBLL
         public void AddObjEPC_TolstEPC()
         {
            
-            ObjLstCommon1.AddChild(lstEPC, ObjEPC);
+            ListAppender.Add(lstEPC, ObjEPC);
             ObjEPC = ObjCommon1.CreateNewInstanceObjEPC();
         }
         #endregion
@@ -68,7 +68,7 @@ namespace GSTBLL
             // Stays INSERT_FAIL if the save never completes, for example when the user chooses
             // exit on a server-down prompt.
             bool Result = CommonConstants.INSERT_FAIL;
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
@@ -114,7 +114,7 @@ namespace GSTBLL
         {
             
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
@@ -153,7 +153,7 @@ namespace GSTBLL
         public DataSet GetITC_04DataExist(long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
 
@@ -193,7 +193,7 @@ namespace GSTBLL
         public DataSet GetDatasummaryBLL(long AssesseeId, long PremiseId, int Fyear, int MonthId, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
 
@@ -231,7 +231,7 @@ namespace GSTBLL
         public DataSet GetCurrentMonthData(long AssesseeId, long PremiseId, int Fyear, int MonthId,int _type,int ITC04FillingPrd , out BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
 

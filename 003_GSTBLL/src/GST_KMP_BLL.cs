@@ -63,7 +63,7 @@ namespace GSTBLL
         /// </summary>
         public void AddObjEPC_TolstEPC()
         {
-            ObjLstCommon1.AddChild(lstEPC, ObjEPC);
+            ListAppender.Add(lstEPC, ObjEPC);
             ObjEPC = ObjCommon1.CreateNewInstanceObjEPC();
         }
 
@@ -74,7 +74,7 @@ namespace GSTBLL
         public bool InsertKMPRegister(out BrasatiaException.BrasatiaException webexception)
         {
             bool Result = CommonConstants.INSERT_FAIL;
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
@@ -116,7 +116,7 @@ namespace GSTBLL
         public DataSet GetKMPDataById(long KMPId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
 
@@ -156,7 +156,7 @@ namespace GSTBLL
         public DataSet GetKMPDataByAssesseeId(double AssesseeId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
 
@@ -193,7 +193,7 @@ namespace GSTBLL
         public DataSet GetKMPDataKMPList(ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
 
@@ -235,7 +235,7 @@ namespace GSTBLL
             {
                 // Reset on every pass, so a retried attempt does not report an error left over
                 // from the previous attempt.
-                webexception = ObjWebExcepCommon1.get_webexcept();
+                webexception = ExceptionFactory.GetException();
                 try
                 {
                     bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
@@ -274,7 +274,7 @@ namespace GSTBLL
             {
                 // Reset on every pass, so only the error from the last attempt is returned to the
                 // caller.
-                webexception = ObjWebExcepCommon1.get_webexcept();
+                webexception = ExceptionFactory.GetException();
                 try
                 {
                     bool flagCon = ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);

@@ -23,7 +23,7 @@ namespace GSTBLL
         /// </summary>
         public DataSet LoadUserPermission(long global_UserId, ref BrasatiaException.BrasatiaException webex)
         {
-            webex = ObjWebExcepCommon1.get_webexcept();
+            webex = ExceptionFactory.GetException();
 
             DataSet DttbLocal = ObjCommon1.returnDataSet();
             do
@@ -63,7 +63,7 @@ namespace GSTBLL
         /// </summary>
         public bool SaveUserPermission(int id, int wgst, int eway, int staging, int userID, ref BrasatiaException.BrasatiaException webex)
         {
-            webex = ObjWebExcepCommon1.get_webexcept();
+            webex = ExceptionFactory.GetException();
 
             // Stays INSERT_FAIL unless the save call returns.
             bool Result = CommonConstants.INSERT_FAIL;

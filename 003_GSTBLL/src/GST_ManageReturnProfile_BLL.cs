@@ -42,7 +42,7 @@ namespace GSTBLL
         /// </summary>
         public void AddGSTRecord()
         {           
-            ObjLstCommon1.AddChild(lstEPC, ObjEPC);
+            ListAppender.Add(lstEPC, ObjEPC);
             ObjEPC = ObjCommon1.CreateNewInstanceObjEPC();
         }
 
@@ -52,7 +52,7 @@ namespace GSTBLL
         {
             // Stays INSERT_FAIL unless the save call returns a result.
             bool Result = CommonConstants.INSERT_FAIL;
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
@@ -94,7 +94,7 @@ namespace GSTBLL
         public DataSet GetData_ManageReturnProfile(long AssesseeId, long PremiseId, int Fyear, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try

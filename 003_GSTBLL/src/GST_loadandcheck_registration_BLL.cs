@@ -55,7 +55,7 @@ namespace GSTBLL
         public DataSet loadandcheck_registrationGetData(long GSTAsseessId, long GSTPremiseId, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try

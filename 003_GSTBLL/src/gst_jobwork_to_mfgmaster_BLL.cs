@@ -42,7 +42,7 @@ namespace GSTBLL
         /// </summary>
         public void AddObjEPC_TolstEPC()
         {
-            ObjLstCommon1.AddChild(lstEPC, ObjEPC);
+            ListAppender.Add(lstEPC, ObjEPC);
             ObjEPC = ObjCommon1.CreateNewInstanceObjEPC();
         }
         #endregion
@@ -53,7 +53,7 @@ namespace GSTBLL
             // Stays INSERT_FAIL if the save call never returns, because the value is assigned only
             // from that call.
             bool Result = CommonConstants.INSERT_FAIL;
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
@@ -98,7 +98,7 @@ namespace GSTBLL
         public DataSet GetDataJobWorkToMfg(long AssesseeId, long PremiseId, int Fyear, int MonthId, int Newold, int ITC04FillingPrd, out BrasatiaException.BrasatiaException webexception)
         {
             DataSet DttbLocal = ObjCommon1.returnDataSet();
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
             do
             {
                 try
@@ -136,7 +136,7 @@ namespace GSTBLL
         {
 
             bool Result = CommonConstants.DELETE_FAIL;
-            webexception = ObjWebExcepCommon1.get_webexcept();
+            webexception = ExceptionFactory.GetException();
 
             do
             {
