@@ -65,10 +65,10 @@ namespace TBUtility
 			StringBuilder sb = new StringBuilder();
 			sb.Append(EmbeddedResources.asa(10846));
 			sb.Append(EmbeddedResources.asa(10879));
-			sb.Append(EmbeddedResources.asa(10904) + TextNormalizer.dnu(this.txtServer.Text) + EmbeddedResources.asa(10925));
-			sb.Append(EmbeddedResources.asa(10948) + TextNormalizer.dnu(this.txtDatabase.Text) + EmbeddedResources.asa(10977));
-			sb.Append(EmbeddedResources.asa(11008) + TextNormalizer.dnu(this.txtUser.Text) + EmbeddedResources.asa(11029));
-			sb.Append(EmbeddedResources.asa(11052) + InstanceHolder362.cfl(TextNormalizer.dnu(this.txtPassword.Text)) + EmbeddedResources.asa(11073));
+			sb.Append(EmbeddedResources.asa(10904) + TextHelper.Normalize(this.txtServer.Text) + EmbeddedResources.asa(10925));
+			sb.Append(EmbeddedResources.asa(10948) + TextHelper.Normalize(this.txtDatabase.Text) + EmbeddedResources.asa(10977));
+			sb.Append(EmbeddedResources.asa(11008) + TextHelper.Normalize(this.txtUser.Text) + EmbeddedResources.asa(11029));
+			sb.Append(EmbeddedResources.asa(11052) + NavisionPasswordCipher.Encode(TextHelper.Normalize(this.txtPassword.Text)) + EmbeddedResources.asa(11073));
 			sb.Append(EmbeddedResources.asa(11096));
 			sb.Append(EmbeddedResources.asa(11123));
 			try
@@ -130,7 +130,7 @@ namespace TBUtility
 				node = doc.SelectSingleNode(EmbeddedResources.asa(11461));
 				if (node != null)
 				{
-					this.txtPassword.Text = InstanceHolder384.chd(Convert.ToString(node.InnerText));
+					this.txtPassword.Text = NavisionPasswordCipher.Decode(Convert.ToString(node.InnerText));
 				}
 			}
 			catch (Exception)

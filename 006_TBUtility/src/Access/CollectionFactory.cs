@@ -11,6 +11,5 @@ namespace TBUtility
     internal static class CollectionFactory
     {
         public static ArrayList CreateArrayList() { return new ArrayList(); }
-        public static ArrayList dav() { return new ArrayList(); }
     }
 }

@@ -10,6 +10,6 @@ namespace TBUtility
     /// <summary>Member-access proxy of the Tally import: shows an error message.</summary>
     internal static class ErrorDialog
     {
-        public static void cpr(string message) { System.Windows.Forms.MessageBox.Show(message, Tally.GlobalVeriable.ApplicationName); }
+        public static void Show(string message) { System.Windows.Forms.MessageBox.Show(message, Tally.GlobalVeriable.ApplicationName); }
     }
 }

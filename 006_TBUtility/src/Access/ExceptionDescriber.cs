@@ -10,6 +10,6 @@ namespace TBUtility
     /// <summary>Member-access proxy of the Tally import: describes an exception for a message.</summary>
     internal static class ExceptionDescriber
     {
-        public static string det(Exception ex) { return ex == null ? "" : ex.Message; }
+        public static string Describe(Exception ex) { return ex == null ? "" : ex.Message; }
     }
 }

@@ -11,6 +11,5 @@ namespace TBUtility
     internal static class FilterBuilder
     {
         public static string Combine(string first, string value, string last) { return string.Concat(first, value, last); }
-        public static string ctb(string first, string value, string last) { return string.Concat(first, value, last); }
     }
 }

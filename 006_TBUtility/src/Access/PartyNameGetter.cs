@@ -11,6 +11,5 @@ namespace TBUtility
     internal static class PartyNameGetter
     {
         public static string GetPartyName(SaleVoucherMaster voucher) { return voucher.PartyName; }
-        public static string dph(SaleVoucherMaster voucher) { return voucher.PartyName; }
     }
 }

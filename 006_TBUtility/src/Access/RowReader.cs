@@ -11,6 +11,5 @@ namespace TBUtility
     internal static class RowReader
     {
         public static object GetValue(DataRow row, string column) { return row[column]; }
-        public static object cnp(DataRow row, string column) { return row[column]; }
     }
 }

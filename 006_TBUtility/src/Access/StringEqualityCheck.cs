@@ -10,6 +10,6 @@ namespace TBUtility
     /// <summary>Member-access proxy of the Tally import: compares two texts (ordinal).</summary>
     internal static class StringEqualityCheck
     {
-        public static bool dbx(string first, string second) { return string.Equals(first, second); }
+        public static bool AreEqual(string first, string second) { return string.Equals(first, second); }
     }
 }

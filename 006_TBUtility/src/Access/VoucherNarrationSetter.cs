@@ -11,6 +11,5 @@ namespace TBUtility
     internal static class VoucherNarrationSetter
     {
         public static void SetNarration(SaleVoucherMaster target, string value) { target.Narration = value; }
-        public static void cov(SaleVoucherMaster target, string value) { target.Narration = value; }
     }
 }

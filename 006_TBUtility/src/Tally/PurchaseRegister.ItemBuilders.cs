@@ -32,7 +32,7 @@ namespace TBUtility.Tally
                 {
                 DataRow dataRow = resultDataRowsList[i];
 
-                purchaseItemDetail = AddPurchaseDetail.GetInstance();
+                purchaseItemDetail = PurchaseItemFactory.Create();
                 purchaseItemDetail.Quantity = Convert.ToDecimal(dataRow["GODOWNQTY"]) * -1;
                 purchaseItemDetail.InvoiceQuantity = Convert.ToDecimal(dataRow["GODOWNQTY"]) * -1;
 
@@ -157,7 +157,7 @@ namespace TBUtility.Tally
                 {
                 DataRow dataRow = resultDataRowsList[i];
 
-                purchaseItemDetail = AddPurchaseDetail.GetInstance();
+                purchaseItemDetail = PurchaseItemFactory.Create();
                 purchaseItemDetail.Quantity = Convert.ToDecimal(dataRow["GODOWNQTY"]) * -1;
                 purchaseItemDetail.InvoiceQuantity = Convert.ToDecimal(dataRow["GODOWNQTY"]) * -1;
 
@@ -299,7 +299,7 @@ namespace TBUtility.Tally
                 int lineCount = 0;
                 DataRow dataRow = resultDataRowsList[i];
 
-                purchaseItemDetail = AddPurchaseDetail.GetInstance();
+                purchaseItemDetail = PurchaseItemFactory.Create();
                 purchaseItemDetail.InvoiceItemCode = Convert.ToString(dataRow["ITEMALIAS"]);
                 purchaseItemDetail.InvoiceQuantity = Convert.ToDecimal(dataRow["ACTUALQTY"]) * -1;
                 // Source quantities and amounts are stored with the opposite sign, so each one is
@@ -425,7 +425,7 @@ namespace TBUtility.Tally
                 int lineCount = 0;
                 DataRow dataRow = resultDataRowsList[i];
 
-                purchaseItemDetail = AddPurchaseDetail.GetInstance();
+                purchaseItemDetail = PurchaseItemFactory.Create();
 
                 // A row whose ISFREEQTY is neither "NO" nor "YES" gets no InvoiceQuantity or tax
                 // values here and does not advance taxLineCount.

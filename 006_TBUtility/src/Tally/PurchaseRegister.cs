@@ -90,7 +90,7 @@ namespace TBUtility.Tally
             string request = EmbeddedResources.asa(29866);
             // An extra fragment is inserted only when this setting differs from the resource
             // value. The other pieces keep the same order either way.
-            if (InstanceHolder090.bkh() != EmbeddedResources.asa(14099))
+            if (InstallationKindReader.GetValue() != EmbeddedResources.asa(14099))
             {
                 request = request + EmbeddedResources.asa(14118);
             }
@@ -113,7 +113,7 @@ namespace TBUtility.Tally
         private string BuildGstRequest(string FromDate, string Todate)
         {
             string request = EmbeddedResources.asa(30295);
-            if (InstanceHolder090.bkh() != EmbeddedResources.asa(14099))
+            if (InstallationKindReader.GetValue() != EmbeddedResources.asa(14099))
             {
                 request = request + EmbeddedResources.asa(14118);
             }
@@ -166,7 +166,7 @@ namespace TBUtility.Tally
                     // this throws inside the try, and ItemLedgerNames stays an empty list.
                     foreach (XmlNode item in ItemLedgerXml.SelectNodes(EmbeddedResources.asa(30700)))
                     {
-                        ItemLedgerNames.Add(NodeTextReader.dbp(item));
+                        ItemLedgerNames.Add(XmlNodeAccess.GetText(item));
                     }
                 }
                 catch (Exception)
@@ -177,7 +177,7 @@ namespace TBUtility.Tally
                 if (DayBook == null)
                     lstfinalLedgerString = FetchVoucherResponses();
                 else
-                    lstfinalLedgerString.Add(InstanceHolder392.cht(DayBook));
+                    lstfinalLedgerString.Add(XmlTextGetter.GetOuterXml(DayBook));
 
                 LoadFromFileList(lstfinalLedgerString);
             }
@@ -422,11 +422,11 @@ namespace TBUtility.Tally
                             // A row is kept when its value lies inside either of the two ranges.
                             // The inner checks drop it only when it is also outside the second
                             // range.
-                            if (InstanceHolder409.cjb(Masters[EmbeddedResources.asa(31627)]) < ResourceHolder.dqo(7620) || InstanceHolder409.cjb(Masters[EmbeddedResources.asa(31627)]) > ResourceHolder.dqo(7628))
+                            if (ValueConverter.ToDouble(Masters[EmbeddedResources.asa(31627)]) < ResourceHolder.dqo(7620) || ValueConverter.ToDouble(Masters[EmbeddedResources.asa(31627)]) > ResourceHolder.dqo(7628))
                             {
-                                if (InstanceHolder409.cjb(Masters[EmbeddedResources.asa(31627)]) < ResourceHolder.dqo(7636))
+                                if (ValueConverter.ToDouble(Masters[EmbeddedResources.asa(31627)]) < ResourceHolder.dqo(7636))
                                     continue;
-                                if (InstanceHolder409.cjb(Masters[EmbeddedResources.asa(31627)]) > ResourceHolder.dqo(7644))
+                                if (ValueConverter.ToDouble(Masters[EmbeddedResources.asa(31627)]) > ResourceHolder.dqo(7644))
                                     continue;
                             }
                             string guid = Convert.ToString(Masters[EmbeddedResources.asa(17367)]);
@@ -452,9 +452,9 @@ namespace TBUtility.Tally
                                     // Otherwise the normalised value is used, with one specific
                                     // normalised value mapped to a fixed replacement.
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = Convert.ToString(BillRef[0][EmbeddedResources.asa(17573)].ToString()).Length > 0
-                                        ? (InstanceHolder238.bvw(Convert.ToString(BillRef[0][EmbeddedResources.asa(17606)].ToString())) == EmbeddedResources.asa(17625)
+                                        ? (TextHelper.ToUpper(Convert.ToString(BillRef[0][EmbeddedResources.asa(17606)].ToString())) == EmbeddedResources.asa(17625)
                                             ? EmbeddedResources.asa(17644)
-                                            : InstanceHolder238.bvw(Convert.ToString(BillRef[0][EmbeddedResources.asa(17606)].ToString())))
+                                            : TextHelper.ToUpper(Convert.ToString(BillRef[0][EmbeddedResources.asa(17606)].ToString())))
                                         : EmbeddedResources.asa(14915);
                                 }
                                 purchase.Items = CollectPurchaseItems(Convert.ToString(Masters[EmbeddedResources.asa(17367)]), ref purchase);
@@ -490,11 +490,11 @@ namespace TBUtility.Tally
                                 // When the normalised value equals the marker resource, a fixed
                                 // value is stored in place of the raw column. The state name just
                                 // below follows the same rule.
-                                if (InstanceHolder113.bmd(Convert.ToString(Masters[EmbeddedResources.asa(15647)])).ToString() == EmbeddedResources.asa(18070))
+                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(15647)])).ToString() == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = EmbeddedResources.asa(18101);
                                 else
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = Convert.ToString(Masters[EmbeddedResources.asa(15647)].ToString());
-                                if (InstanceHolder113.bmd(Convert.ToString(Masters[EmbeddedResources.asa(13572)])).ToString() == EmbeddedResources.asa(18070))
+                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(13572)])).ToString() == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.StateName = EmbeddedResources.asa(18101);
                                 else
                                     purchase.PurchaseVoucherMaster.StateName = Convert.ToString(Masters[EmbeddedResources.asa(13572)].ToString());
@@ -532,11 +532,11 @@ namespace TBUtility.Tally
                                 purchase.PurchaseVoucherMaster.ReferenceDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
                                 purchase.PurchaseVoucherMaster.PartyName = Convert.ToString(Masters[EmbeddedResources.asa(15607)].ToString());
                                 purchase.PurchaseVoucherMaster.PartyGstin = Convert.ToString(Masters[EmbeddedResources.asa(17986)].ToString());
-                                if (InstanceHolder113.bmd(Convert.ToString(Masters[EmbeddedResources.asa(15647)])).ToString() == EmbeddedResources.asa(18070))
+                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(15647)])).ToString() == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = EmbeddedResources.asa(18101);
                                 else
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = Convert.ToString(Masters[EmbeddedResources.asa(15647)].ToString());
-                                if (InstanceHolder113.bmd(Convert.ToString(Masters[EmbeddedResources.asa(13572)])).ToString() == EmbeddedResources.asa(18070))
+                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(13572)])).ToString() == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.StateName = EmbeddedResources.asa(18101);
                                 else
                                     purchase.PurchaseVoucherMaster.StateName = Convert.ToString(Masters[EmbeddedResources.asa(13572)].ToString());
@@ -552,7 +552,7 @@ namespace TBUtility.Tally
                     // Unlike the other import types, failures here are reported in a message box
                     // and not rethrown. Entries added before the failure stay in PurchaseEntries
                     // and the caller still gets the partial list.
-                    System.Windows.Forms.DialogResult result = System.Windows.Forms.MessageBox.Show(EmbeddedResources.asa(16833) + ExceptionDescriber.det(ex));
+                    System.Windows.Forms.DialogResult result = System.Windows.Forms.MessageBox.Show(EmbeddedResources.asa(16833) + ExceptionDescriber.Describe(ex));
                 }
             }
         }

@@ -18,37 +18,37 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> BuildSaleItems(string vendorbilnumber, ref GSTEntity.Tally.SaleRegister ObjSaleRegister)
         {
-            List<SaleItemDetail> lstItemDetail = InstanceHolder353.CreateItemList();
+            List<SaleItemDetail> lstItemDetail = SaleItemListAccess.Create();
             ArrayList arrUnderName = CollectionFactory.CreateArrayList();
             ArrayList arrlstGrpNameLedgers = CollectionFactory.CreateArrayList();
 
             // Only rows whose filter column matches vendorbilnumber are read. No rows gives an
             // empty item part; the ledger part below still runs.
-            DataRow[] rowSRDetail = InstanceHolder176.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(18592), vendorbilnumber, EmbeddedResources.GetString(7799)));
+            DataRow[] rowSRDetail = RowSelector.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(18592), vendorbilnumber, EmbeddedResources.GetString(7799)));
             int inx = ResourceHolder.GetInt(9964);
             for (; inx < rowSRDetail.Length; inx += ResourceHolder.GetInt(9988))
             {
                 DataRow rowSRDetailInx = rowSRDetail[inx];
                 // arrUnderName is checked here and by count in the ledger loop below. Its contents
                 // decide both whether an item row is taken and whether ledger rows are kept.
-                if (!InstanceHolder322.Contains(arrUnderName, InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18625)))))
+                if (!CollectionReader.Contains(arrUnderName, ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18625)))))
                 {
                     // A row whose amount column reads as zero gives no item at all, so zero lines
                     // never reach the list.
-                    if (!InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18683))), decimal.Zero))
+                    if (!AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18683))), decimal.Zero))
                     {
                         int itemIndex = ResourceHolder.GetInt(9968);
-                        SaleItemDetail objSaleItemDetail = InstanceHolder332.CreateItem();
-                        InstanceHolder375.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18660))));
+                        SaleItemDetail objSaleItemDetail = SaleItemListAccess.CreateItem();
+                        LedgerSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18660))));
                         // Only when the text of that column matches the given value is the ledger
                         // group name looked up. It overwrites the name set just above, and only if
                         // a group row is found; otherwise the name from the row stays.
-                        if (InstanceHolder148.AreEqual(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18683))), EmbeddedResources.GetString(8417)))
+                        if (StringEqualityCheck.AreEqual(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18683))), EmbeddedResources.GetString(8417)))
                         {
-                            DataRow[] rowGroup = InstanceHolder176.SelectRows(TableSource.GetTable(InstanceHolder084.GetTables(LedgerDataSet), EmbeddedResources.GetString(18692)), FilterBuilder.Combine(EmbeddedResources.GetString(18711), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18728))), EmbeddedResources.GetString(7799)));
+                            DataRow[] rowGroup = RowSelector.SelectRows(TableSource.GetTable(DataSetTablesGetter.GetTables(LedgerDataSet), EmbeddedResources.GetString(18692)), FilterBuilder.Combine(EmbeddedResources.GetString(18711), ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18728))), EmbeddedResources.GetString(7799)));
                             if (rowGroup.Length != 0)
                             {
-                                InstanceHolder375.SetValue(objSaleItemDetail, InstanceHolder446.ToText(InstanceHolder403.ToText(RowReader.GetValue(rowGroup[ResourceHolder.GetInt(9972)], EmbeddedResources.GetString(17553)))));
+                                LedgerSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowGroup[ResourceHolder.GetInt(9972)], EmbeddedResources.GetString(17553)))));
                             }
                         }
 
@@ -56,64 +56,64 @@ namespace TBUtility.Tally
                         // value of -1500 is kept as 1500. The same sign flip is used for the tax
                         // amounts below; keep the two in step or totals and taxes will disagree in
                         // sign.
-                        InstanceHolder032.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18735))), decimal.MinusOne));
+                        TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18735))), decimal.MinusOne));
                         // The second amount field starts as the same negated value and may be
                         // replaced just below.
-                        InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18735))), decimal.MinusOne));
+                        InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18735))), decimal.MinusOne));
                         // When the value read back is zero, Calculate fills it from the other
                         // amounts of the item. This is a fallback for rows that carry no figure of
                         // their own.
-                        if (InstanceHolder198.AreEqual(InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)), decimal.Zero))
+                        if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)), decimal.Zero))
                         {
-                            InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder010.Calculate(InstanceHolder227.GetAmounts(objSaleItemDetail)));
+                            InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
                         }
                         // This copy runs after the fallback, so it always receives the final
                         // value, whether read from the row or calculated. Moving it above the zero
                         // check would copy the zero.
-                        InstanceHolder433.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)));
-                        InstanceHolder311.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18489))));
+                        TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
+                        ItemNameSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18489))));
 
                         // The text is normalized before it is compared, so differences that
                         // Normalize removes do not change the outcome. The match picks the first
                         // pair of supply-type and class values; any other value, empty included,
                         // gives the second pair.
-                        if (InstanceHolder148.AreEqual(TextNormalizer.Normalize(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18766)))), EmbeddedResources.GetString(18128)))
+                        if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18766)))), EmbeddedResources.GetString(18128)))
                         {
-                            InstanceHolder290.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15591));
-                            InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
+                            SupplyTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15591));
+                            SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
                         }
                         else
                         {
-                            InstanceHolder290.SetValue(objSaleItemDetail, EmbeddedResources.GetString(18422));
-                            InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
+                            SupplyTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(18422));
+                            SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
                         }
 
                         // Both allowed tax types fill the same two rate and amount pairs with one
                         // rate column and one amount column. Each pair therefore gets the full row
                         // rate and the full negated amount. Any other type, empty included, fills
                         // only the third pair.
-                        if (InstanceHolder148.AreEqual(InstanceHolder238.Transform(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18795)))), EmbeddedResources.GetString(18442)) ||
-                            InstanceHolder148.AreEqual(InstanceHolder238.Transform(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18795)))), EmbeddedResources.GetString(18451)))
+                        if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18795)))), EmbeddedResources.GetString(18442)) ||
+                            StringEqualityCheck.AreEqual(TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18795)))), EmbeddedResources.GetString(18451)))
                         {
-                            InstanceHolder386.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18832))));
-                            InstanceHolder364.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18843))), decimal.MinusOne));
-                            InstanceHolder321.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18832))));
-                            InstanceHolder237.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18843))), decimal.MinusOne));
+                            CgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18832))));
+                            CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18843))), decimal.MinusOne));
+                            SgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18832))));
+                            SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18843))), decimal.MinusOne));
                         }
                         else
                         {
-                            InstanceHolder430.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18832))));
-                            InstanceHolder408.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18843))), decimal.MinusOne));
+                            IgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18832))));
+                            IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18843))), decimal.MinusOne));
                         }
 
                         // This number is set for every item line taken from an item row. The
                         // ledger loop gives its own lines other numbers, so the two kinds can be
                         // told apart.
-                        InstanceHolder206.SetValue(objSaleItemDetail, ResourceHolder.GetInt(9976));
-                        InstanceHolder185.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18864))));
+                        SaleItemCountSetter.SetValue(objSaleItemDetail, ResourceHolder.GetInt(9976));
+                        HsnSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18864))));
                         // The voucher field is overwritten by every item row taken, so the last
                         // such row decides its value.
-                        InstanceHolder396.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986))));
+                        PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986))));
                         // itemIndex is set from a fixed value just above, so this test gives the
                         // same result for every row.
                         if (itemIndex == ResourceHolder.GetInt(9980))
@@ -122,28 +122,28 @@ namespace TBUtility.Tally
                             // One given value of it is swapped for another fixed text, and any
                             // other value is passed through Transform. Text no longer than that
                             // length gives a fixed default.
-                            InstanceHolder440.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister),
-                                InstanceHolder451.GetLength(InstanceHolder446.ToText(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17573))))) > ResourceHolder.GetInt(9984)
-                                    ? (InstanceHolder148.AreEqual(InstanceHolder238.Transform(InstanceHolder446.ToText(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(17625))
+                            PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister),
+                                TextHelper.GetLength(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17573))))) > ResourceHolder.GetInt(9984)
+                                    ? (StringEqualityCheck.AreEqual(TextHelper.ToUpper(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(17625))
                                         ? EmbeddedResources.GetString(17644)
-                                        : InstanceHolder238.Transform(InstanceHolder446.ToText(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))))
+                                        : TextHelper.ToUpper(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))))
                                     : EmbeddedResources.GetString(14915));
                         }
 
-                        InstanceHolder143.Add(lstItemDetail, objSaleItemDetail);
+                        SaleItemListAccess.Add(lstItemDetail, objSaleItemDetail);
                     }
                 }
             }
 
             // The same bill filter is used on the ledger table, so these rows belong to the same
             // bill as the item rows above.
-            rowSRDetail = InstanceHolder176.SelectRows(TableSource.GetTable(InstanceHolder084.GetTables(LedgerDataSet), EmbeddedResources.GetString(32827)), FilterBuilder.Combine(EmbeddedResources.GetString(18592), vendorbilnumber, EmbeddedResources.GetString(7799)));
+            rowSRDetail = RowSelector.SelectRows(TableSource.GetTable(DataSetTablesGetter.GetTables(LedgerDataSet), EmbeddedResources.GetString(32827)), FilterBuilder.Combine(EmbeddedResources.GetString(18592), vendorbilnumber, EmbeddedResources.GetString(7799)));
             inx = ResourceHolder.GetInt(9992);
             for (; inx < rowSRDetail.Length; inx += ResourceHolder.GetInt(10044))
             {
                 DataRow rowLedger = rowSRDetail[inx];
-                SaleItemDetail objLedgerItem = InstanceHolder332.CreateItem();
-                decimal accountValue = InstanceHolder409.ToDecimal(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(31627)));
+                SaleItemDetail objLedgerItem = SaleItemListAccess.CreateItem();
+                decimal accountValue = ValueConverter.ToDecimal(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(31627)));
                 // Only rows whose account value lies within the outer bounds, both inclusive, are
                 // considered. Anything outside them is skipped without creating an item.
                 if (accountValue >= ResourceHolder.GetDecimal(9996) && accountValue <= ResourceHolder.GetDecimal(10004))
@@ -152,59 +152,59 @@ namespace TBUtility.Tally
                     // kept only when the marker column equals the given value and arrUnderName is
                     // empty. Every other such row is skipped by the two continue statements.
                     if (accountValue < ResourceHolder.GetDecimal(10012) || accountValue > ResourceHolder.GetDecimal(10020) ||
-                        InstanceHolder322.Contains(arrlstGrpNameLedgers, InstanceHolder403.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(31627)))))
+                        CollectionReader.Contains(arrlstGrpNameLedgers, ValueConverter.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(31627)))))
                     {
-                        if (!InstanceHolder148.AreEqual(InstanceHolder403.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(39941))), EmbeddedResources.GetString(32470)))
+                        if (!StringEqualityCheck.AreEqual(ValueConverter.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(39941))), EmbeddedResources.GetString(32470)))
                         {
                             continue;
                         }
-                        if (ItemValueReader.GetCount(arrUnderName) != 0)
+                        if (CollectionReader.Count(arrUnderName) != 0)
                         {
                             continue;
                         }
                         // The number set here is replaced unconditionally further down, so it
                         // never outlives this block.
-                        InstanceHolder206.SetValue(objLedgerItem, ResourceHolder.GetInt(10028));
+                        SaleItemCountSetter.SetValue(objLedgerItem, ResourceHolder.GetInt(10028));
                     }
 
                     // The group lookup uses the account value as text. With no match, the item
                     // keeps no group name.
-                    DataRow[] rowGroup = InstanceHolder176.SelectRows(TableSource.GetTable(InstanceHolder084.GetTables(LedgerDataSet), EmbeddedResources.GetString(18692)), FilterBuilder.Combine(EmbeddedResources.GetString(18711), InstanceHolder446.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(31627))), EmbeddedResources.GetString(7799)));
+                    DataRow[] rowGroup = RowSelector.SelectRows(TableSource.GetTable(DataSetTablesGetter.GetTables(LedgerDataSet), EmbeddedResources.GetString(18692)), FilterBuilder.Combine(EmbeddedResources.GetString(18711), ValueConverter.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(31627))), EmbeddedResources.GetString(7799)));
                     if (rowGroup.Length != 0)
                     {
-                        InstanceHolder375.SetValue(objLedgerItem, InstanceHolder446.ToText(InstanceHolder403.ToText(RowReader.GetValue(rowGroup[ResourceHolder.GetInt(10032)], EmbeddedResources.GetString(17553)))));
+                        LedgerSetter.SetValue(objLedgerItem, ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowGroup[ResourceHolder.GetInt(10032)], EmbeddedResources.GetString(17553)))));
                     }
                     // Ledger amounts are negated the same way as item amounts, so both kinds of
                     // line carry the same sign.
-                    InstanceHolder032.SetValue(InstanceHolder227.GetAmounts(objLedgerItem), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(32842))), decimal.MinusOne));
+                    TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objLedgerItem), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(32842))), decimal.MinusOne));
                     // Ledger lines always get the second supply-type and class pair. The first
                     // pair is never given to them.
-                    InstanceHolder290.SetValue(objLedgerItem, EmbeddedResources.GetString(18422));
-                    InstanceHolder269.SetValue(objLedgerItem, EmbeddedResources.GetString(15594));
-                    InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objLedgerItem), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(32842))), decimal.MinusOne));
+                    SupplyTypeSetter.SetValue(objLedgerItem, EmbeddedResources.GetString(18422));
+                    SaleItemTypeSetter.SetValue(objLedgerItem, EmbeddedResources.GetString(15594));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objLedgerItem), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(32842))), decimal.MinusOne));
                     // Same zero fallback as for item rows. It must run before the copy on the next
                     // lines.
-                    if (InstanceHolder198.AreEqual(InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objLedgerItem)), decimal.Zero))
+                    if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objLedgerItem)), decimal.Zero))
                     {
-                        InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objLedgerItem), InstanceHolder010.Calculate(InstanceHolder227.GetAmounts(objLedgerItem)));
+                        InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objLedgerItem), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(objLedgerItem)));
                     }
-                    InstanceHolder433.SetValue(InstanceHolder227.GetAmounts(objLedgerItem), InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objLedgerItem)));
+                    TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objLedgerItem), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objLedgerItem)));
                     // This number is set for every kept ledger line. Only a marked row with an
                     // empty arrUnderName has it replaced just below.
-                    InstanceHolder206.SetValue(objLedgerItem, ResourceHolder.GetInt(10036));
-                    if (InstanceHolder148.AreEqual(InstanceHolder403.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(39941))), EmbeddedResources.GetString(32470)))
+                    SaleItemCountSetter.SetValue(objLedgerItem, ResourceHolder.GetInt(10036));
+                    if (StringEqualityCheck.AreEqual(ValueConverter.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(39941))), EmbeddedResources.GetString(32470)))
                     {
                         // When a marked ledger row is found and arrUnderName is empty, the
                         // voucher's party and narration are both set to the same fixed default
                         // text. Any value written earlier is overwritten.
-                        if (ItemValueReader.GetCount(arrUnderName) == 0)
+                        if (CollectionReader.Count(arrUnderName) == 0)
                         {
-                            InstanceHolder440.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), EmbeddedResources.GetString(14915));
-                            VoucherNarrationSetter.SetNarration(InstanceHolder310.GetVoucher(ObjSaleRegister), EmbeddedResources.GetString(14915));
-                            InstanceHolder206.SetValue(objLedgerItem, ResourceHolder.GetInt(10040));
+                            PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), EmbeddedResources.GetString(14915));
+                            VoucherNarrationSetter.SetNarration(VoucherMasterGetter.GetVoucher(ObjSaleRegister), EmbeddedResources.GetString(14915));
+                            SaleItemCountSetter.SetValue(objLedgerItem, ResourceHolder.GetInt(10040));
                         }
                     }
-                    InstanceHolder143.Add(lstItemDetail, objLedgerItem);
+                    SaleItemListAccess.Add(lstItemDetail, objLedgerItem);
                 }
             }
             return lstItemDetail;
@@ -216,72 +216,72 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> BuildSaleItemsByVoucher(string vendorbilnumber, ref GSTEntity.Tally.SaleRegister ObjSaleRegister)
         {
-            List<SaleItemDetail> lstItemDetail = InstanceHolder353.CreateItemList();
+            List<SaleItemDetail> lstItemDetail = SaleItemListAccess.Create();
             ArrayList arrUnderName = CollectionFactory.CreateArrayList();
 
             // This filter uses a different column name from BuildSaleItems, so the two methods can
             // select different rows for the same bill number.
-            DataRow[] rowSRDetailSale = InstanceHolder176.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(32659), vendorbilnumber, EmbeddedResources.GetString(7799)));
+            DataRow[] rowSRDetailSale = RowSelector.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(32659), vendorbilnumber, EmbeddedResources.GetString(7799)));
             for (int inx = ResourceHolder.GetInt(10048); inx < rowSRDetailSale.Length; inx += ResourceHolder.GetInt(10064))
             {
                 DataRow rowSRDetailSaleInx = rowSRDetailSale[inx];
-                if (!InstanceHolder322.Contains(arrUnderName, InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(20330)))))
+                if (!CollectionReader.Contains(arrUnderName, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(20330)))))
                 {
                     int itemIndex = ResourceHolder.GetInt(10052);
-                    SaleItemDetail objSaleItemDetail = InstanceHolder332.CreateItem();
-                    InstanceHolder375.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19258))));
+                    SaleItemDetail objSaleItemDetail = SaleItemListAccess.CreateItem();
+                    LedgerSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19258))));
                     // Unlike BuildSaleItems, these values are not negated. The row must already
                     // hold them with the sign the report expects.
-                    InstanceHolder032.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(20355))));
-                    InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18922))));
-                    if (InstanceHolder198.AreEqual(InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)), decimal.Zero))
+                    TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(20355))));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18922))));
+                    if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)), decimal.Zero))
                     {
-                        InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder010.Calculate(InstanceHolder227.GetAmounts(objSaleItemDetail)));
+                        InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
                     }
-                    InstanceHolder433.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)));
-                    InstanceHolder311.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18489))));
+                    TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
+                    ItemNameSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18489))));
                     // The supply type is read from the row here rather than derived. The class
                     // below depends on it, so this line must run first.
-                    InstanceHolder290.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15574))));
-                    InstanceHolder164.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19292))));
+                    SupplyTypeSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15574))));
+                    SaleRemarkSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19292))));
                     // A supply type equal to the given value gets the first class. Anything else,
                     // empty or unknown included, gets the second.
-                    if (InstanceHolder148.AreEqual(InstanceHolder419.GetValue(objSaleItemDetail), EmbeddedResources.GetString(15591)))
+                    if (StringEqualityCheck.AreEqual(SaleSupplyTypeReader.GetValue(objSaleItemDetail), EmbeddedResources.GetString(15591)))
                     {
-                        InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
+                        SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
                     }
                     else
                     {
-                        InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
+                        SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
                     }
                     // All three rate and amount pairs are filled from their own columns, whatever
                     // the supply type. Missing columns give whatever ToDecimal returns for them.
-                    InstanceHolder386.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13640))));
-                    InstanceHolder364.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13657))));
-                    InstanceHolder321.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13676))));
-                    InstanceHolder237.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13693))));
-                    InstanceHolder430.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13604))));
-                    InstanceHolder408.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13621))));
-                    InstanceHolder206.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10056));
-                    InstanceHolder185.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(32725))));
+                    CgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13640))));
+                    CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13657))));
+                    SgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13676))));
+                    SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13693))));
+                    IgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13604))));
+                    IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13621))));
+                    SaleItemCountSetter.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10056));
+                    HsnSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(32725))));
                     if (itemIndex == ResourceHolder.GetInt(10060))
                     {
-                        InstanceHolder440.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13572))));
+                        PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13572))));
                     }
                     // The party fields are written only while the voucher's party name is empty.
                     // So the first row that sets a non-empty name wins, and later rows leave the
                     // voucher alone. If every row has an empty party name, each row overwrites the
                     // last.
-                    if (InstanceHolder218.IsEmpty(PartyNameGetter.GetPartyName(InstanceHolder310.GetVoucher(ObjSaleRegister))))
+                    if (TextHelper.IsEmpty(PartyNameGetter.GetPartyName(VoucherMasterGetter.GetVoucher(ObjSaleRegister))))
                     {
-                        InstanceHolder034.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15607))));
-                        InstanceHolder396.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15626))));
-                        VoucherNarrationSetter.SetNarration(InstanceHolder310.GetVoucher(ObjSaleRegister), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15647))));
+                        SaleVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15607))));
+                        PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15626))));
+                        VoucherNarrationSetter.SetNarration(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15647))));
                         // The last field joins two column values with a fixed separator, in that
                         // order.
-                        InstanceHolder078.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), InstanceHolder446.ToText(InstanceHolder041.Combine(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15668)), EmbeddedResources.GetString(15685), RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19396)))));
+                        SaleAddressSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(TextJoiner.Combine(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15668)), EmbeddedResources.GetString(15685), RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19396)))));
                     }
-                    InstanceHolder143.Add(lstItemDetail, objSaleItemDetail);
+                    SaleItemListAccess.Add(lstItemDetail, objSaleItemDetail);
                 }
             }
             return lstItemDetail;
@@ -294,74 +294,74 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> BuildSaleItemsWithTable(string vendorbilnumber, DataTable dtSalesAcctHierarchy, ref GSTEntity.Tally.SaleRegister ObjSaleRegister)
         {
-            List<SaleItemDetail> lstItemDetail = InstanceHolder353.CreateItemList();
+            List<SaleItemDetail> lstItemDetail = SaleItemListAccess.Create();
             // Holds the last narration found. It is only read inside the loop.
             string strNarration = string.Empty;
             string strVoucherName = string.Empty;
 
-            DataRow[] rowSRDetailSale = InstanceHolder176.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(31306), vendorbilnumber, EmbeddedResources.GetString(7799)));
+            DataRow[] rowSRDetailSale = RowSelector.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(31306), vendorbilnumber, EmbeddedResources.GetString(7799)));
             for (int inx = ResourceHolder.GetInt(10068); inx < rowSRDetailSale.Length; inx += ResourceHolder.GetInt(10092))
             {
                 DataRow rowSRDetailSaleInx = rowSRDetailSale[inx];
                 int itemIndex = ResourceHolder.GetInt(10072);
-                SaleItemDetail objSaleItemDetail = InstanceHolder332.CreateItem();
-                InstanceHolder375.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(32563))));
-                InstanceHolder032.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(20355))));
-                InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18922))));
-                if (InstanceHolder198.AreEqual(InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)), decimal.Zero))
+                SaleItemDetail objSaleItemDetail = SaleItemListAccess.CreateItem();
+                LedgerSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(32563))));
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(20355))));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18922))));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)), decimal.Zero))
                 {
-                    InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder010.Calculate(InstanceHolder227.GetAmounts(objSaleItemDetail)));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
                 }
-                InstanceHolder433.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)));
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
                 // The name is the row's first text and second text joined by a fixed separator, so
                 // an empty second text still leaves the separator in place.
-                InstanceHolder311.SetValue(objSaleItemDetail, FilterBuilder.Combine(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18489))), EmbeddedResources.GetString(18889), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18892)))));
-                InstanceHolder290.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15574))));
-                InstanceHolder164.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19292))));
-                if (InstanceHolder148.AreEqual(InstanceHolder419.GetValue(objSaleItemDetail), EmbeddedResources.GetString(15591)))
+                ItemNameSetter.SetValue(objSaleItemDetail, FilterBuilder.Combine(ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18489))), EmbeddedResources.GetString(18889), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(18892)))));
+                SupplyTypeSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15574))));
+                SaleRemarkSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19292))));
+                if (StringEqualityCheck.AreEqual(SaleSupplyTypeReader.GetValue(objSaleItemDetail), EmbeddedResources.GetString(15591)))
                 {
-                    InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
+                    SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
                 }
                 else
                 {
-                    InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
+                    SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
                 }
-                InstanceHolder386.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13640))));
-                InstanceHolder364.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13657))));
-                InstanceHolder321.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13676))));
-                InstanceHolder237.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13693))));
-                InstanceHolder430.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13604))));
-                InstanceHolder408.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13621))));
-                InstanceHolder206.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10076));
-                InstanceHolder185.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(32725))));
+                CgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13640))));
+                CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13657))));
+                SgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13676))));
+                SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13693))));
+                IgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13604))));
+                IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13621))));
+                SaleItemCountSetter.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10076));
+                HsnSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(32725))));
                 if (itemIndex == ResourceHolder.GetInt(10080))
                 {
                     // The lookup key is normalized first and then transformed, so
                     // dtSalesAcctHierarchy must hold keys in that same form or nothing matches. No
                     // match leaves the voucher name as it was.
-                    DataRow[] rowHierarchy = InstanceHolder176.SelectRows(dtSalesAcctHierarchy, FilterBuilder.Combine(EmbeddedResources.GetString(19313), InstanceHolder113.Transform(TextNormalizer.Normalize(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(7799)));
+                    DataRow[] rowHierarchy = RowSelector.SelectRows(dtSalesAcctHierarchy, FilterBuilder.Combine(EmbeddedResources.GetString(19313), TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(7799)));
                     if (rowHierarchy.Length != 0)
                     {
-                        strVoucherName = InstanceHolder446.ToText(RowReader.GetValue(rowHierarchy[ResourceHolder.GetInt(10084)], EmbeddedResources.GetString(19332)));
-                        InstanceHolder440.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), strVoucherName);
+                        strVoucherName = ValueConverter.ToText(RowReader.GetValue(rowHierarchy[ResourceHolder.GetInt(10084)], EmbeddedResources.GetString(19332)));
+                        PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), strVoucherName);
                     }
                 }
                 // Same rule as in BuildSaleItemsByVoucher: the party is taken only while the
                 // voucher's party name is still empty.
-                if (InstanceHolder218.IsEmpty(PartyNameGetter.GetPartyName(InstanceHolder310.GetVoucher(ObjSaleRegister))))
+                if (TextHelper.IsEmpty(PartyNameGetter.GetPartyName(VoucherMasterGetter.GetVoucher(ObjSaleRegister))))
                 {
-                    InstanceHolder034.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15607))));
-                    InstanceHolder396.SetValue(InstanceHolder310.GetVoucher(ObjSaleRegister), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15626))));
+                    SaleVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15607))));
+                    PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15626))));
                     // The narration comes from dtSalesAcctHierarchy, using the same key form as
                     // the voucher name. Without a match the narration is left unchanged.
-                    DataRow[] rowNarration = InstanceHolder176.SelectRows(dtSalesAcctHierarchy, FilterBuilder.Combine(EmbeddedResources.GetString(19313), InstanceHolder113.Transform(TextNormalizer.Normalize(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15647))))), EmbeddedResources.GetString(7799)));
+                    DataRow[] rowNarration = RowSelector.SelectRows(dtSalesAcctHierarchy, FilterBuilder.Combine(EmbeddedResources.GetString(19313), TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15647))))), EmbeddedResources.GetString(7799)));
                     if (rowNarration.Length != 0)
                     {
-                        strNarration = InstanceHolder446.ToText(RowReader.GetValue(rowNarration[ResourceHolder.GetInt(10088)], EmbeddedResources.GetString(19332)));
-                        VoucherNarrationSetter.SetNarration(InstanceHolder310.GetVoucher(ObjSaleRegister), strNarration);
+                        strNarration = ValueConverter.ToText(RowReader.GetValue(rowNarration[ResourceHolder.GetInt(10088)], EmbeddedResources.GetString(19332)));
+                        VoucherNarrationSetter.SetNarration(VoucherMasterGetter.GetVoucher(ObjSaleRegister), strNarration);
                     }
                 }
-                InstanceHolder143.Add(lstItemDetail, objSaleItemDetail);
+                SaleItemListAccess.Add(lstItemDetail, objSaleItemDetail);
             }
             return lstItemDetail;
         }
@@ -372,108 +372,108 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> BuildSaleItemsFromLedger(string vendorbilnumber, ref GSTEntity.Tally.SaleRegister ObjSaleRegister)
         {
-            List<SaleItemDetail> lstItemDetail = InstanceHolder353.CreateItemList();
-            DataRow[] rowSRDetail = InstanceHolder176.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(39913), vendorbilnumber, EmbeddedResources.GetString(7799)));
+            List<SaleItemDetail> lstItemDetail = SaleItemListAccess.Create();
+            DataRow[] rowSRDetail = RowSelector.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(39913), vendorbilnumber, EmbeddedResources.GetString(7799)));
             for (int inx = ResourceHolder.GetInt(10096); inx < rowSRDetail.Length; inx += ResourceHolder.GetInt(10120))
             {
                 DataRow rowSRDetailInx = rowSRDetail[inx];
                 // The tax type is transformed once and reused for both the filter and the rate
                 // branch, so the two always agree.
-                string strTaxType = InstanceHolder238.Transform(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18425))));
-                if (!InstanceHolder148.AreEqual(strTaxType, EmbeddedResources.GetString(18442)) &&
-                    !InstanceHolder148.AreEqual(strTaxType, EmbeddedResources.GetString(18451)) &&
-                    !InstanceHolder148.AreEqual(strTaxType, EmbeddedResources.GetString(18480)))
+                string strTaxType = TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18425))));
+                if (!StringEqualityCheck.AreEqual(strTaxType, EmbeddedResources.GetString(18442)) &&
+                    !StringEqualityCheck.AreEqual(strTaxType, EmbeddedResources.GetString(18451)) &&
+                    !StringEqualityCheck.AreEqual(strTaxType, EmbeddedResources.GetString(18480)))
                 {
                     continue;
                 }
 
-                SaleItemDetail objSaleItemDetail = InstanceHolder332.CreateItem();
+                SaleItemDetail objSaleItemDetail = SaleItemListAccess.CreateItem();
                 // Amounts are negated, as in BuildSaleItems.
-                InstanceHolder032.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18378))), decimal.MinusOne));
-                InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18378))), decimal.MinusOne));
-                if (InstanceHolder198.AreEqual(InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)), decimal.Zero))
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18378))), decimal.MinusOne));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18378))), decimal.MinusOne));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)), decimal.Zero))
                 {
-                    InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder010.Calculate(InstanceHolder227.GetAmounts(objSaleItemDetail)));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
                 }
-                InstanceHolder433.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)));
-                InstanceHolder311.SetValue(objSaleItemDetail, FilterBuilder.Combine(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18489))), EmbeddedResources.GetString(18889), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18892)))));
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
+                ItemNameSetter.SetValue(objSaleItemDetail, FilterBuilder.Combine(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18489))), EmbeddedResources.GetString(18889), ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18892)))));
                 // The text is normalized before the compare, as in BuildSaleItems, so the two
                 // methods pick the same pair for the same input.
-                if (InstanceHolder148.AreEqual(TextNormalizer.Normalize(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18389)))), EmbeddedResources.GetString(18128)))
+                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18389)))), EmbeddedResources.GetString(18128)))
                 {
-                    InstanceHolder290.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15591));
-                    InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
+                    SupplyTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15591));
+                    SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
                 }
                 else
                 {
-                    InstanceHolder290.SetValue(objSaleItemDetail, EmbeddedResources.GetString(18422));
-                    InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
+                    SupplyTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(18422));
+                    SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
                 }
 
                 // The first two tax types write the same rate and negated amount into both of the
                 // first two pairs. The third type writes only the third pair.
-                if (InstanceHolder148.AreEqual(strTaxType, EmbeddedResources.GetString(18442)) || InstanceHolder148.AreEqual(strTaxType, EmbeddedResources.GetString(18451)))
+                if (StringEqualityCheck.AreEqual(strTaxType, EmbeddedResources.GetString(18442)) || StringEqualityCheck.AreEqual(strTaxType, EmbeddedResources.GetString(18451)))
                 {
-                    InstanceHolder386.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))));
-                    InstanceHolder364.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18469))), decimal.MinusOne));
-                    InstanceHolder321.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))));
-                    InstanceHolder237.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18469))), decimal.MinusOne));
+                    CgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))));
+                    CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18469))), decimal.MinusOne));
+                    SgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))));
+                    SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18469))), decimal.MinusOne));
                 }
-                else if (InstanceHolder148.AreEqual(strTaxType, EmbeddedResources.GetString(18480)))
+                else if (StringEqualityCheck.AreEqual(strTaxType, EmbeddedResources.GetString(18480)))
                 {
-                    InstanceHolder430.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))));
-                    InstanceHolder408.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18469))), decimal.MinusOne));
+                    IgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))));
+                    IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18469))), decimal.MinusOne));
                 }
 
                 // Looks up the rate and amount of a matching row in the same bill. The list
                 // returned always has two entries, and both stay zero when nothing matches.
-                List<decimal> lstTaxTotals = GetTaxTotals(rowSRDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(15534))), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18489))), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18378))), "");
+                List<decimal> lstTaxTotals = GetTaxTotals(rowSRDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(15534))), ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18489))), ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18378))), "");
                 // The extra rate and amount are set only when both totals are non-zero. A zero
                 // rate or a zero amount leaves them unset.
-                if (InstanceHolder219.AreNotEqual(InstanceHolder282.GetAt(lstTaxTotals, ResourceHolder.GetInt(10100)), decimal.Zero) &&
-                    InstanceHolder219.AreNotEqual(InstanceHolder282.GetAt(lstTaxTotals, ResourceHolder.GetInt(10104)), decimal.Zero))
+                if (AmountCalculator.AreNotEqual(DecimalListAccess.GetAt(lstTaxTotals, ResourceHolder.GetInt(10100)), decimal.Zero) &&
+                    AmountCalculator.AreNotEqual(DecimalListAccess.GetAt(lstTaxTotals, ResourceHolder.GetInt(10104)), decimal.Zero))
                 {
-                    InstanceHolder069.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder282.GetAt(lstTaxTotals, ResourceHolder.GetInt(10108)));
+                    CessRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), DecimalListAccess.GetAt(lstTaxTotals, ResourceHolder.GetInt(10108)));
                     // The looked-up amount is negated like the row amounts, so all amounts of the
                     // item share one sign.
-                    InstanceHolder025.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder282.GetAt(lstTaxTotals, ResourceHolder.GetInt(10112)), decimal.MinusOne));
+                    CessAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(DecimalListAccess.GetAt(lstTaxTotals, ResourceHolder.GetInt(10112)), decimal.MinusOne));
                 }
-                InstanceHolder206.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10116));
-                InstanceHolder185.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(15534))));
+                SaleItemCountSetter.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10116));
+                HsnSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(15534))));
 
                 // A row with a zero rate is classed by how many rows of the bill share that rate.
                 // If they all do, it gets the given value; if any row differs, it gets an empty
                 // string. The two checks below may then replace it with the marker value.
-                if (InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero))
+                if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero))
                 {
                     // CopyToDataTable throws on an empty sequence. rowSRDetail cannot be empty
                     // here because the loop body only runs while it has rows.
-                    DataRow[] rowSameRate = InstanceHolder176.SelectRows(rowSRDetail.CopyToDataTable(), InstanceHolder277.Combine(EmbeddedResources.GetString(39930), (object)InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460)))));
+                    DataRow[] rowSameRate = RowSelector.SelectRows(rowSRDetail.CopyToDataTable(), TextJoiner.Combine(EmbeddedResources.GetString(39930), (object)ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460)))));
                     // Count() on the array is the same as its Length, so this compares the number
                     // of rows in the bill with the number that share the rate.
                     if (rowSRDetail.Count() != rowSameRate.Length)
                     {
-                        InstanceHolder164.SetValue(objSaleItemDetail, "");
+                        SaleRemarkSetter.SetValue(objSaleItemDetail, "");
                     }
                     else
                     {
-                        InstanceHolder164.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32451));
+                        SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32451));
                     }
                 }
-                if (InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
-                         InstanceHolder148.AreEqual(InstanceHolder446.ToText(InstanceHolder113.Transform(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(14915)) &&
-                         InstanceHolder451.GetLength(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
+                if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
+                         StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(14915)) &&
+                         TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
                 {
-                    InstanceHolder164.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
+                    SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
                 }
-                if (InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
-                         InstanceHolder451.GetLength(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))) == 0 &&
-                         InstanceHolder451.GetLength(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
+                if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
+                         TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))) == 0 &&
+                         TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
                 {
-                    InstanceHolder164.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
+                    SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
                 }
 
-                InstanceHolder143.Add(lstItemDetail, objSaleItemDetail);
+                SaleItemListAccess.Add(lstItemDetail, objSaleItemDetail);
             }
             return lstItemDetail;
         }
@@ -489,11 +489,11 @@ namespace TBUtility.Tally
             context.FirstText = firstText;
             context.SecondText = secondText;
             context.ThirdText = thirdText;
-            List<decimal> lstTotals = DecimalListFactory.Create();
+            List<decimal> lstTotals = DecimalListAccess.Create();
             // Two zero entries are added first so the list has fixed positions to overwrite; SetAt
             // below needs them to exist.
-            DecimalListWriter.Add(lstTotals, decimal.Zero);
-            DecimalListWriter.Add(lstTotals, decimal.Zero);
+            DecimalListAccess.Add(lstTotals, decimal.Zero);
+            DecimalListAccess.Add(lstTotals, decimal.Zero);
 
             // Where keeps the order of rows, so "first" means the first match in the bill's row
             // order.
@@ -501,9 +501,9 @@ namespace TBUtility.Tally
             if (rowMatches != null && rowMatches.Length != 0)
             {
                 // Writes a line built from the first match before the values are copied.
-                InstanceHolder432.Write(InstanceHolder190.Combine(EmbeddedResources.GetString(40154), InstanceHolder403.ToText(RowReader.GetValue(rowMatches[ResourceHolder.GetInt(10124)], EmbeddedResources.GetString(17975)))));
-                InstanceHolder115.SetAt(lstTotals, ResourceHolder.GetInt(10128), InstanceHolder258.ToDecimal(RowReader.GetValue(rowMatches[ResourceHolder.GetInt(10132)], EmbeddedResources.GetString(18460))));
-                InstanceHolder115.SetAt(lstTotals, ResourceHolder.GetInt(10136), InstanceHolder258.ToDecimal(RowReader.GetValue(rowMatches[ResourceHolder.GetInt(10140)], EmbeddedResources.GetString(18469))));
+                LogWriter.Write(TextJoiner.Combine(EmbeddedResources.GetString(40154), ValueConverter.ToText(RowReader.GetValue(rowMatches[ResourceHolder.GetInt(10124)], EmbeddedResources.GetString(17975)))));
+                DecimalListAccess.SetAt(lstTotals, ResourceHolder.GetInt(10128), ValueConverter.ToDecimal(RowReader.GetValue(rowMatches[ResourceHolder.GetInt(10132)], EmbeddedResources.GetString(18460))));
+                DecimalListAccess.SetAt(lstTotals, ResourceHolder.GetInt(10136), ValueConverter.ToDecimal(RowReader.GetValue(rowMatches[ResourceHolder.GetInt(10140)], EmbeddedResources.GetString(18469))));
             }
             return lstTotals;
         }
@@ -514,77 +514,77 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> BuildSaleItemsByAmount(string vendorbilnumber, ref GSTEntity.Tally.SaleRegister ObjSaleRegister)
         {
-            List<SaleItemDetail> lstItemDetail = InstanceHolder353.CreateItemList();
-            DataRow[] rowSRDetail = InstanceHolder176.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(39913), vendorbilnumber, EmbeddedResources.GetString(7799)));
+            List<SaleItemDetail> lstItemDetail = SaleItemListAccess.Create();
+            DataRow[] rowSRDetail = RowSelector.SelectRows(saleTable, FilterBuilder.Combine(EmbeddedResources.GetString(39913), vendorbilnumber, EmbeddedResources.GetString(7799)));
             for (int inx = ResourceHolder.GetInt(10144); inx < rowSRDetail.Length; inx += ResourceHolder.GetInt(10156))
             {
                 DataRow rowSRDetailInx = rowSRDetail[inx];
-                SaleItemDetail objSaleItemDetail = InstanceHolder332.CreateItem();
+                SaleItemDetail objSaleItemDetail = SaleItemListAccess.CreateItem();
                 // Amounts are negated, as in the other ledger-based builders.
-                InstanceHolder032.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19672))), decimal.MinusOne));
-                InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19672))), decimal.MinusOne));
-                if (InstanceHolder198.AreEqual(InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)), decimal.Zero))
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19672))), decimal.MinusOne));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19672))), decimal.MinusOne));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)), decimal.Zero))
                 {
-                    InstanceHolder452.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder010.Calculate(InstanceHolder227.GetAmounts(objSaleItemDetail)));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
                 }
-                InstanceHolder433.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder455.GetValue(InstanceHolder227.GetAmounts(objSaleItemDetail)));
-                InstanceHolder311.SetValue(objSaleItemDetail, FilterBuilder.Combine(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18489))), EmbeddedResources.GetString(18889), InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18892)))));
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail)));
+                ItemNameSetter.SetValue(objSaleItemDetail, FilterBuilder.Combine(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18489))), EmbeddedResources.GetString(18889), ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18892)))));
                 // Unlike BuildSaleItemsFromLedger, this compare does not normalize the text. So
                 // values that only Normalize would make equal pick the second pair here.
-                if (InstanceHolder148.AreEqual(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18389))), EmbeddedResources.GetString(18128)))
+                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18389))), EmbeddedResources.GetString(18128)))
                 {
-                    InstanceHolder290.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15591));
-                    InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
+                    SupplyTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15591));
+                    SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(8655));
                 }
                 else
                 {
-                    InstanceHolder290.SetValue(objSaleItemDetail, EmbeddedResources.GetString(18422));
-                    InstanceHolder269.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
+                    SupplyTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(18422));
+                    SaleItemTypeSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(15594));
                 }
 
                 // The rate is read through ToInt for these tests but stored with ToDecimal. The
                 // branch taken therefore depends on the integer form, while the stored rate keeps
                 // its fraction.
-                if (InstanceHolder254.ToInt(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13640))) > ResourceHolder.GetInt(10148))
+                if (ValueConverter.ToInt(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13640))) > ResourceHolder.GetInt(10148))
                 {
-                    InstanceHolder386.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13640))));
-                    InstanceHolder364.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19685))), decimal.MinusOne));
-                    InstanceHolder321.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13676))));
-                    InstanceHolder237.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19700))), decimal.MinusOne));
+                    CgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13640))));
+                    CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19685))), decimal.MinusOne));
+                    SgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13676))));
+                    SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19700))), decimal.MinusOne));
                 }
                 // This is a separate if, not else. A row can fill neither block when the integer
                 // rate is neither zero nor above the given bound.
-                if (InstanceHolder254.ToInt(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13640))) == 0)
+                if (ValueConverter.ToInt(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13640))) == 0)
                 {
-                    InstanceHolder430.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13604))));
-                    InstanceHolder408.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19715))), decimal.MinusOne));
+                    IgstRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13604))));
+                    IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19715))), decimal.MinusOne));
                 }
                 // The extra rate and amount are always taken from their own columns. Unlike
                 // BuildSaleItemsFromLedger, there is no lookup and no non-zero check.
-                InstanceHolder069.SetValue(InstanceHolder248.GetRates(objSaleItemDetail), InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19730))));
-                InstanceHolder025.SetValue(InstanceHolder227.GetAmounts(objSaleItemDetail), InstanceHolder005.Multiply(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19747))), decimal.MinusOne));
-                InstanceHolder206.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10152));
-                InstanceHolder185.SetValue(objSaleItemDetail, InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(15534))));
+                CessRateSetter.SetValue(ItemRatesGetter.GetRates(objSaleItemDetail), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19730))));
+                CessAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(objSaleItemDetail), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(19747))), decimal.MinusOne));
+                SaleItemCountSetter.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10152));
+                HsnSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(15534))));
 
                 // True only when both rate columns read as zero. It gates the three blocks below.
-                bool blnNoRates = InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13640))), decimal.Zero) &&
-                                  InstanceHolder198.AreEqual(InstanceHolder258.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13604))), decimal.Zero);
+                bool blnNoRates = AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13640))), decimal.Zero) &&
+                                  AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13604))), decimal.Zero);
                 // Sets the default class for rate-free rows. The two blocks below may overwrite
                 // it, so they must stay after this one.
                 if (blnNoRates)
                 {
-                    InstanceHolder164.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32451));
+                    SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32451));
                 }
                 if (blnNoRates)
                 {
                     // Either of two given party values, with an empty second field after
                     // normalizing, replaces the default class with the other value.
-                    if (InstanceHolder148.AreEqual(InstanceHolder446.ToText(InstanceHolder113.Transform(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(14915)) ||
-                        InstanceHolder148.AreEqual(InstanceHolder446.ToText(InstanceHolder113.Transform(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(40199)))
+                    if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(14915)) ||
+                        StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(40199)))
                     {
-                        if (InstanceHolder451.GetLength(TextNormalizer.Normalize(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986))))) == 0)
+                        if (TextHelper.GetLength(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986))))) == 0)
                         {
-                            InstanceHolder164.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
+                            SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
                         }
                     }
                 }
@@ -592,13 +592,13 @@ namespace TBUtility.Tally
                 {
                     // An empty party and an empty second field, both taken after normalizing, also
                     // replace the class. When both blocks match, they write the same value.
-                    if (InstanceHolder451.GetLength(InstanceHolder446.ToText(InstanceHolder113.Transform(TextNormalizer.Normalize(InstanceHolder403.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))))) == 0 &&
-                        InstanceHolder451.GetLength(TextNormalizer.Normalize(InstanceHolder446.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986))))) == 0)
+                    if (TextHelper.GetLength(ValueConverter.ToText(TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))))) == 0 &&
+                        TextHelper.GetLength(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986))))) == 0)
                     {
-                        InstanceHolder164.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
+                        SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
                     }
                 }
-                InstanceHolder143.Add(lstItemDetail, objSaleItemDetail);
+                SaleItemListAccess.Add(lstItemDetail, objSaleItemDetail);
             }
             return lstItemDetail;
         }

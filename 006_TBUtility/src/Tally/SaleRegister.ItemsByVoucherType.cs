@@ -16,86 +16,86 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> GetTaxableSaleItems(string voucherType, ref GSTEntity.Tally.SaleRegister register)
         {
-            var items = InstanceHolder353.cet();
+            var items = SaleItemListAccess.Create();
             DataRow[] rows = null;
             // The filter text is built around the voucher type, so the rows are limited to this
             // voucher type before the loop starts. GetTaxTotals and the match count below reuse
             // this same row set.
-            rows = InstanceHolder176.bqz(this.saleTable, FilterBuilder.ctb(EmbeddedResources.asa(39913), voucherType, EmbeddedResources.asa(7799)));
+            rows = RowSelector.SelectRows(this.saleTable, FilterBuilder.Combine(EmbeddedResources.asa(39913), voucherType, EmbeddedResources.asa(7799)));
             DataRow[] source = rows;
             for (int index = ResourceHolder.are(9736); index < source.Length; index += ResourceHolder.are(9788))
             {
                 DataRow row = source[index];
-                string typeField = InstanceHolder238.bvw(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(18425))));
+                string typeField = TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18425))));
                 // A row must match one of the three tax-type values to become an item. The first
                 // two values take the split-tax branch below and the third takes the single-tax
                 // branch.
-                if (!InstanceHolder148.bov(typeField, EmbeddedResources.asa(18442)) &&
-                    !InstanceHolder148.bov(typeField, EmbeddedResources.asa(18451)) &&
-                    !InstanceHolder148.bov(typeField, EmbeddedResources.asa(18480)))
+                if (!StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18442)) &&
+                    !StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18451)) &&
+                    !StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18480)))
                 {
                     continue;
                 }
-                SaleItemDetail item = InstanceHolder332.cdd();
-                InstanceHolder032.bft(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18378))));
+                SaleItemDetail item = SaleItemListAccess.CreateItem();
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18378))));
                 // The same row value is written twice. The second write is the one that may be
                 // replaced by the fallback on the next line when the check against zero holds.
-                InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18378))));
-                if (InstanceHolder198.bsr(InstanceHolder455.cmp(InstanceHolder227.bux(item)), decimal.Zero))
-                    InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder010.bdz(InstanceHolder227.bux(item)));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18378))));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)), decimal.Zero))
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(item)));
                 // This copies the value only after the fallback has had its chance to replace it.
                 // Moving this line above the check would carry the unreplaced value instead.
-                InstanceHolder433.ckx(InstanceHolder227.bux(item), InstanceHolder455.cmp(InstanceHolder227.bux(item)));
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)));
                 // The item label joins two row fields with a separator.
-                InstanceHolder311.cbn(item, FilterBuilder.ctb(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18489))), EmbeddedResources.asa(18889), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18892)))));
+                ItemNameSetter.SetValue(item, FilterBuilder.Combine(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18489))), EmbeddedResources.asa(18889), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18892)))));
                 // The normalized row field decides which pair of values is written to the item.
                 // Both fields are always set, so no item leaves this block with either one unset.
-                if (InstanceHolder148.bov(TextNormalizer.dnu(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18389)))), EmbeddedResources.asa(18128)))
+                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18389)))), EmbeddedResources.asa(18128)))
                 {
-                    InstanceHolder290.bzx(item, EmbeddedResources.asa(15591));
-                    InstanceHolder269.byh(item, EmbeddedResources.asa(8655));
+                    SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(15591));
+                    SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(8655));
                 }
                 else
                 {
-                    InstanceHolder290.bzx(item, EmbeddedResources.asa(18422));
-                    InstanceHolder269.byh(item, EmbeddedResources.asa(15594));
+                    SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(18422));
+                    SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(15594));
                 }
                 // The split branch writes two tax pairs from the same two row fields. Each amount
                 // is combined with a resource number, so both halves are derived from one source
                 // column.
-                if (InstanceHolder148.bov(typeField, EmbeddedResources.asa(18442)) || InstanceHolder148.bov(typeField, EmbeddedResources.asa(18451)))
+                if (StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18442)) || StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18451)))
                 {
-                    InstanceHolder386.chh(InstanceHolder248.bwr(item), InstanceHolder345.ced(InstanceHolder367.cfv(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), new decimal(ResourceHolder.are(9740))), ResourceHolder.are(9744)));
-                    InstanceHolder364.cfp(InstanceHolder227.bux(item), InstanceHolder367.cfv(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18469))), new decimal(ResourceHolder.are(9748))));
-                    InstanceHolder321.cch(InstanceHolder248.bwr(item), InstanceHolder345.ced(InstanceHolder367.cfv(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), new decimal(ResourceHolder.are(9752))), ResourceHolder.are(9756)));
-                    InstanceHolder237.bvt(InstanceHolder227.bux(item), InstanceHolder367.cfv(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18469))), new decimal(ResourceHolder.are(9760))));
+                    CgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), AmountCalculator.Round(AmountCalculator.Divide(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), new decimal(ResourceHolder.are(9740))), ResourceHolder.are(9744)));
+                    CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Divide(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18469))), new decimal(ResourceHolder.are(9748))));
+                    SgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), AmountCalculator.Round(AmountCalculator.Divide(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), new decimal(ResourceHolder.are(9752))), ResourceHolder.are(9756)));
+                    SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Divide(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18469))), new decimal(ResourceHolder.are(9760))));
                 }
-                else if (InstanceHolder148.bov(typeField, EmbeddedResources.asa(18480)))
+                else if (StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18480)))
                 {
                     // The single-tax branch uses the row fields without the split applied to the
                     // split branch.
-                    InstanceHolder430.ckr(InstanceHolder248.bwr(item), InstanceHolder345.ced(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), ResourceHolder.are(9764)));
-                    InstanceHolder408.ciz(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18469))));
+                    IgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), AmountCalculator.Round(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), ResourceHolder.are(9764)));
+                    IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18469))));
                 }
                 // The totals are taken over the whole voucher-type row set and keyed by three
                 // fields of the current row. An empty string goes in the last argument.
                 List<decimal> totals = this.GetTaxTotals(rows,
-                    InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(15534))),
-                    InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18489))),
-                    InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18378))), "");
+                    ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(15534))),
+                    ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18489))),
+                    ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18378))), "");
                 // The extra amounts from the totals list are applied only when both tested entries
                 // pass the check against zero. Otherwise they stay unset on the item.
-                if (InstanceHolder219.buh(InstanceHolder282.bzh(totals, ResourceHolder.are(9768)), decimal.Zero) &&
-                    InstanceHolder219.buh(InstanceHolder282.bzh(totals, ResourceHolder.are(9772)), decimal.Zero))
+                if (AmountCalculator.AreNotEqual(DecimalListAccess.GetAt(totals, ResourceHolder.are(9768)), decimal.Zero) &&
+                    AmountCalculator.AreNotEqual(DecimalListAccess.GetAt(totals, ResourceHolder.are(9772)), decimal.Zero))
                 {
-                    InstanceHolder069.bir(InstanceHolder248.bwr(item), InstanceHolder282.bzh(totals, ResourceHolder.are(9776)));
-                    InstanceHolder025.bff(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder282.bzh(totals, ResourceHolder.are(9780)), decimal.MinusOne));
+                    CessRateSetter.SetValue(ItemRatesGetter.GetRates(item), DecimalListAccess.GetAt(totals, ResourceHolder.are(9776)));
+                    CessAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(DecimalListAccess.GetAt(totals, ResourceHolder.are(9780)), decimal.MinusOne));
                 }
-                InstanceHolder206.bth(item, ResourceHolder.are(9784));
-                InstanceHolder185.brr(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(15534))));
+                SaleItemCountSetter.SetValue(item, ResourceHolder.are(9784));
+                HsnSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(15534))));
                 SetRateLabels(item, row, rows);
                 // The item is added even when neither label branch assigned anything.
-                InstanceHolder143.bol(items, item);
+                SaleItemListAccess.Add(items, item);
             }
             return items;
         }
@@ -107,68 +107,68 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> GetExemptSaleItems(string voucherType, ref GSTEntity.Tally.SaleRegister register)
         {
-            var items = InstanceHolder353.cet();
+            var items = SaleItemListAccess.Create();
             DataRow[] rows = null;
 
-            rows = InstanceHolder176.bqz(this.saleTable, FilterBuilder.ctb(EmbeddedResources.asa(39913), voucherType, EmbeddedResources.asa(7799)));
+            rows = RowSelector.SelectRows(this.saleTable, FilterBuilder.Combine(EmbeddedResources.asa(39913), voucherType, EmbeddedResources.asa(7799)));
             DataRow[] source = rows;
             for (int index = ResourceHolder.are(9792); index < source.Length; index += ResourceHolder.are(9836))
             {
                 DataRow row = source[index];
-                string typeField = InstanceHolder238.bvw(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(18425))));
-                if (!InstanceHolder148.bov(typeField, EmbeddedResources.asa(18442)) &&
-                    !InstanceHolder148.bov(typeField, EmbeddedResources.asa(18451)) &&
-                    !InstanceHolder148.bov(typeField, EmbeddedResources.asa(18480)))
+                string typeField = TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18425))));
+                if (!StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18442)) &&
+                    !StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18451)) &&
+                    !StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18480)))
                 {
                     continue;
                 }
-                SaleItemDetail item = InstanceHolder332.cdd();
-                InstanceHolder032.bft(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18378))));
-                InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18378))));
-                if (InstanceHolder198.bsr(InstanceHolder455.cmp(InstanceHolder227.bux(item)), decimal.Zero))
-                    InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder010.bdz(InstanceHolder227.bux(item)));
-                InstanceHolder433.ckx(InstanceHolder227.bux(item), InstanceHolder455.cmp(InstanceHolder227.bux(item)));
-                InstanceHolder311.cbn(item, FilterBuilder.ctb(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18489))), EmbeddedResources.asa(18889), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18892)))));
-                if (InstanceHolder148.bov(TextNormalizer.dnu(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18389)))), EmbeddedResources.asa(18128)))
+                SaleItemDetail item = SaleItemListAccess.CreateItem();
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18378))));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18378))));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)), decimal.Zero))
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(item)));
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)));
+                ItemNameSetter.SetValue(item, FilterBuilder.Combine(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18489))), EmbeddedResources.asa(18889), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18892)))));
+                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18389)))), EmbeddedResources.asa(18128)))
                 {
-                    InstanceHolder290.bzx(item, EmbeddedResources.asa(15591));
-                    InstanceHolder269.byh(item, EmbeddedResources.asa(8655));
+                    SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(15591));
+                    SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(8655));
                 }
                 else
                 {
-                    InstanceHolder290.bzx(item, EmbeddedResources.asa(18422));
-                    InstanceHolder269.byh(item, EmbeddedResources.asa(15594));
+                    SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(18422));
+                    SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(15594));
                 }
-                if (InstanceHolder148.bov(typeField, EmbeddedResources.asa(18442)) || InstanceHolder148.bov(typeField, EmbeddedResources.asa(18451)))
+                if (StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18442)) || StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18451)))
                 {
                     // Unlike the taxable variant, no multiplier is applied before the rounding
                     // call.
-                    InstanceHolder386.chh(InstanceHolder248.bwr(item), InstanceHolder345.ced(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), ResourceHolder.are(9796)));
-                    InstanceHolder364.cfp(InstanceHolder227.bux(item), InstanceHolder367.cfv(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18469))), new decimal(ResourceHolder.are(9800))));
-                    InstanceHolder321.cch(InstanceHolder248.bwr(item), InstanceHolder345.ced(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), ResourceHolder.are(9804)));
-                    InstanceHolder237.bvt(InstanceHolder227.bux(item), InstanceHolder367.cfv(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18469))), new decimal(ResourceHolder.are(9808))));
+                    CgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), AmountCalculator.Round(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), ResourceHolder.are(9796)));
+                    CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Divide(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18469))), new decimal(ResourceHolder.are(9800))));
+                    SgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), AmountCalculator.Round(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), ResourceHolder.are(9804)));
+                    SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Divide(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18469))), new decimal(ResourceHolder.are(9808))));
                 }
-                else if (InstanceHolder148.bov(typeField, EmbeddedResources.asa(18480)))
+                else if (StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18480)))
                 {
-                    InstanceHolder430.ckr(InstanceHolder248.bwr(item), InstanceHolder345.ced(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), ResourceHolder.are(9812)));
-                    InstanceHolder408.ciz(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18469))));
+                    IgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), AmountCalculator.Round(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), ResourceHolder.are(9812)));
+                    IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18469))));
                 }
                 // Totals are keyed exactly as in the taxable variant so the two lists stay
                 // comparable.
                 List<decimal> totals = this.GetTaxTotals(rows,
-                    InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(15534))),
-                    InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18489))),
-                    InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18378))), "");
-                if (InstanceHolder219.buh(InstanceHolder282.bzh(totals, ResourceHolder.are(9816)), decimal.Zero) &&
-                    InstanceHolder219.buh(InstanceHolder282.bzh(totals, ResourceHolder.are(9820)), decimal.Zero))
+                    ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(15534))),
+                    ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18489))),
+                    ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18378))), "");
+                if (AmountCalculator.AreNotEqual(DecimalListAccess.GetAt(totals, ResourceHolder.are(9816)), decimal.Zero) &&
+                    AmountCalculator.AreNotEqual(DecimalListAccess.GetAt(totals, ResourceHolder.are(9820)), decimal.Zero))
                 {
-                    InstanceHolder069.bir(InstanceHolder248.bwr(item), InstanceHolder282.bzh(totals, ResourceHolder.are(9824)));
-                    InstanceHolder025.bff(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder282.bzh(totals, ResourceHolder.are(9828)), decimal.MinusOne));
+                    CessRateSetter.SetValue(ItemRatesGetter.GetRates(item), DecimalListAccess.GetAt(totals, ResourceHolder.are(9824)));
+                    CessAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(DecimalListAccess.GetAt(totals, ResourceHolder.are(9828)), decimal.MinusOne));
                 }
-                InstanceHolder206.bth(item, ResourceHolder.are(9832));
-                InstanceHolder185.brr(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(15534))));
+                SaleItemCountSetter.SetValue(item, ResourceHolder.are(9832));
+                HsnSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(15534))));
                 SetRateLabels(item, row, rows);
-                InstanceHolder143.bol(items, item);
+                SaleItemListAccess.Add(items, item);
             }
             return items;
         }
@@ -182,18 +182,18 @@ namespace TBUtility.Tally
             // When the check on this amount holds, the label depends on whether every row in
             // the set shares the same value. A mixed set gets an empty label, and a uniform
             // set gets the resource label.
-            if (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero))
+            if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), decimal.Zero))
             {
                 // CopyToDataTable throws on an empty sequence. It is safe to call here because
                 // the row set holds this row.
-                DataRow[] matches = InstanceHolder176.bqz(rows.CopyToDataTable(), InstanceHolder277.byx(EmbeddedResources.asa(39930), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460)))));
+                DataRow[] matches = RowSelector.SelectRows(rows.CopyToDataTable(), TextJoiner.Combine(EmbeddedResources.asa(39930), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460)))));
                 if (rows.Count() != matches.Length)
                 {
-                    InstanceHolder164.bqb(item, "");
+                    SaleRemarkSetter.SetValue(item, "");
                 }
                 else
                 {
-                    InstanceHolder164.bqb(item, EmbeddedResources.asa(32451));
+                    SaleRemarkSetter.SetValue(item, EmbeddedResources.asa(32451));
                 }
             }
             // Then this flag tests the tax-class field against a fixed label and checks that a
@@ -201,15 +201,15 @@ namespace TBUtility.Tally
             // or the fallback test with both fields at 0 sets the second label in place of the
             // first.
             bool byStandardValue =
-                InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                InstanceHolder148.bov(InstanceHolder446.clx(InstanceHolder113.bmd(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
-                InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0;
+                AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
+                StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
+                TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(17986)))) == 0;
             if (byStandardValue ||
-                (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                 InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(13572)))) == 0 &&
-                 InstanceHolder451.cmh(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(17986)))) == 0))
+                (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
+                 TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(13572)))) == 0 &&
+                 TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(17986)))) == 0))
             {
-                InstanceHolder164.bqb(item, EmbeddedResources.asa(32470));
+                SaleRemarkSetter.SetValue(item, EmbeddedResources.asa(32470));
             }
         }
 
@@ -220,105 +220,105 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> GetAdjustedSaleItems(string voucherType, ref GSTEntity.Tally.SaleRegister register)
         {
-            var items = InstanceHolder353.cet();
+            var items = SaleItemListAccess.Create();
             // The first set is probed to skip rows and counted to gate ledger rows. The second set
             // is probed in the ledger loop to decide whether a row takes the restricted path.
-            var seenIds = CollectionFactory.dav();
-            var excludedIds = CollectionFactory.dav();
+            var seenIds = CollectionFactory.CreateArrayList();
+            var excludedIds = CollectionFactory.CreateArrayList();
 
-            DataRow[] rows = InstanceHolder176.bqz(this.saleTable, FilterBuilder.ctb(EmbeddedResources.asa(18592), voucherType, EmbeddedResources.asa(7799)));
+            DataRow[] rows = RowSelector.SelectRows(this.saleTable, FilterBuilder.Combine(EmbeddedResources.asa(18592), voucherType, EmbeddedResources.asa(7799)));
 
             int index = ResourceHolder.are(9840);
             for (; index < rows.Length; index += ResourceHolder.are(9864))
             {
                 DataRow row = rows[index];
                 // A row whose id is already in the probed set is skipped before any item is built.
-                if (InstanceHolder322.ccj(seenIds, InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(18625)))))
+                if (CollectionReader.Contains(seenIds, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18625)))))
                 {
                     continue;
                 }
                 // Rows that fail the amount check produce no item.
-                if (InstanceHolder198.bsr(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18683))), decimal.Zero))
+                if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18683))), decimal.Zero))
                 {
                     continue;
                 }
                 int lineIndex = ResourceHolder.are(9844);
-                SaleItemDetail item = InstanceHolder332.cdd();
+                SaleItemDetail item = SaleItemListAccess.CreateItem();
                 // The label starts as the row's own field. It is replaced by the ledger lookup
                 // below only when the field matches the fixed value and a ledger row is found.
-                InstanceHolder375.cgl(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18660))));
-                if (InstanceHolder148.bov(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(18683))), EmbeddedResources.asa(8417)))
+                LedgerSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18660))));
+                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18683))), EmbeddedResources.asa(8417)))
                 {
-                    DataRow[] ledgerRows = InstanceHolder176.bqz(TableSource.dmv(InstanceHolder084.bjv(this.LedgerDataSet), EmbeddedResources.asa(18692)),
-                        FilterBuilder.ctb(EmbeddedResources.asa(18711), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18728))), EmbeddedResources.asa(7799)));
+                    DataRow[] ledgerRows = RowSelector.SelectRows(TableSource.GetTable(DataSetTablesGetter.GetTables(this.LedgerDataSet), EmbeddedResources.asa(18692)),
+                        FilterBuilder.Combine(EmbeddedResources.asa(18711), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18728))), EmbeddedResources.asa(7799)));
                     // When no ledger row is found, the label from the voucher row is kept.
                     if (ledgerRows.Length != 0)
                     {
-                        InstanceHolder375.cgl(item, InstanceHolder446.clx(InstanceHolder403.cip(RowReader.cnp(ledgerRows[ResourceHolder.are(9848)], EmbeddedResources.asa(17553)))));
+                        LedgerSetter.SetValue(item, ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(ledgerRows[ResourceHolder.are(9848)], EmbeddedResources.asa(17553)))));
                     }
                 }
                 // Quantity-side values are passed with decimal.MinusOne, so these lines are stored
                 // with the opposite sign convention to the voucher rows used by the other methods.
-                InstanceHolder032.bft(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18735))), decimal.MinusOne));
-                InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18735))), decimal.MinusOne));
-                if (InstanceHolder198.bsr(InstanceHolder455.cmp(InstanceHolder227.bux(item)), decimal.Zero))
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18735))), decimal.MinusOne));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18735))), decimal.MinusOne));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)), decimal.Zero))
                 {
-                    InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder010.bdz(InstanceHolder227.bux(item)));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(item)));
                 }
-                InstanceHolder433.ckx(InstanceHolder227.bux(item), InstanceHolder455.cmp(InstanceHolder227.bux(item)));
-                InstanceHolder311.cbn(item, FilterBuilder.ctb(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18489))), EmbeddedResources.asa(18889), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18892)))));
-                if (InstanceHolder148.bov(TextNormalizer.dnu(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18766)))), EmbeddedResources.asa(18128)))
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)));
+                ItemNameSetter.SetValue(item, FilterBuilder.Combine(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18489))), EmbeddedResources.asa(18889), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18892)))));
+                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18766)))), EmbeddedResources.asa(18128)))
                 {
-                    InstanceHolder290.bzx(item, EmbeddedResources.asa(15591));
-                    InstanceHolder269.byh(item, EmbeddedResources.asa(8655));
+                    SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(15591));
+                    SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(8655));
                 }
                 else
                 {
-                    InstanceHolder290.bzx(item, EmbeddedResources.asa(18422));
-                    InstanceHolder269.byh(item, EmbeddedResources.asa(15594));
+                    SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(18422));
+                    SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(15594));
                 }
                 // The tax type here is read from a different column than in the other methods. Any
                 // value outside the two split values, including an empty one, falls into the
                 // single-tax branch.
-                string typeField = InstanceHolder238.bvw(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(18795))));
-                if (InstanceHolder148.bov(typeField, EmbeddedResources.asa(18442)) || InstanceHolder148.bov(typeField, EmbeddedResources.asa(18451)))
+                string typeField = TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18795))));
+                if (StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18442)) || StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18451)))
                 {
-                    InstanceHolder386.chh(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18832))));
-                    InstanceHolder364.cfp(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18843))), decimal.MinusOne));
-                    InstanceHolder321.cch(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18832))));
-                    InstanceHolder237.bvt(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18843))), decimal.MinusOne));
+                    CgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18832))));
+                    CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18843))), decimal.MinusOne));
+                    SgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18832))));
+                    SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18843))), decimal.MinusOne));
                 }
                 else
                 {
-                    InstanceHolder430.ckr(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18832))));
-                    InstanceHolder408.ciz(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18843))), decimal.MinusOne));
+                    IgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18832))));
+                    IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18843))), decimal.MinusOne));
                 }
-                InstanceHolder206.bth(item, ResourceHolder.are(9852));
-                InstanceHolder185.brr(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18864))));
+                SaleItemCountSetter.SetValue(item, ResourceHolder.are(9852));
+                HsnSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18864))));
                 // The tax class is written to the register only on the matching line position. If
                 // the numeric field is not above the threshold, the class falls back to the fixed
                 // label. A matching class value is swapped for a second fixed label.
                 if (lineIndex == ResourceHolder.are(9856))
                 {
-                    string taxClass = InstanceHolder238.bvw(InstanceHolder446.clx(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(13572)))));
-                    InstanceHolder440.cll(InstanceHolder310.cbl(register),
-                        InstanceHolder451.cmh(InstanceHolder446.clx(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(17573))))) > ResourceHolder.are(9860)
-                            ? (InstanceHolder148.bov(taxClass, EmbeddedResources.asa(17625)) ? EmbeddedResources.asa(17644) : taxClass)
+                    string taxClass = TextHelper.ToUpper(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(13572)))));
+                    PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(register),
+                        TextHelper.GetLength(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(17573))))) > ResourceHolder.are(9860)
+                            ? (StringEqualityCheck.AreEqual(taxClass, EmbeddedResources.asa(17625)) ? EmbeddedResources.asa(17644) : taxClass)
                             : EmbeddedResources.asa(14915));
                 }
-                InstanceHolder143.bol(items, item);
+                SaleItemListAccess.Add(items, item);
             }
 
             // The second pass reads the ledger table of the LedgerDataSet, filtered by the same
             // voucher type as the first pass.
-            rows = InstanceHolder176.bqz(TableSource.dmv(InstanceHolder084.bjv(this.LedgerDataSet), EmbeddedResources.asa(32827)),
-                FilterBuilder.ctb(EmbeddedResources.asa(18592), voucherType, EmbeddedResources.asa(7799)));
+            rows = RowSelector.SelectRows(TableSource.GetTable(DataSetTablesGetter.GetTables(this.LedgerDataSet), EmbeddedResources.asa(32827)),
+                FilterBuilder.Combine(EmbeddedResources.asa(18592), voucherType, EmbeddedResources.asa(7799)));
             index = ResourceHolder.are(9868);
             for (; index < rows.Length; index += ResourceHolder.are(9920))
             {
                 DataRow row = rows[index];
-                SaleItemDetail item = InstanceHolder332.cdd();
-                var ledgerCode = InstanceHolder409.cjb(RowReader.cnp(row, EmbeddedResources.asa(31627)));
+                SaleItemDetail item = SaleItemListAccess.CreateItem();
+                var ledgerCode = ValueConverter.ToDouble(RowReader.GetValue(row, EmbeddedResources.asa(31627)));
                 // The ledger code must fall inside the outer range, or the row is dropped.
                 if (ledgerCode < ResourceHolder.dqo(9872) || ledgerCode > ResourceHolder.dqo(9880))
                 {
@@ -328,49 +328,49 @@ namespace TBUtility.Tally
                 // the flag field matches and the probed set is empty. Those rows get a distinct
                 // line value.
                 if (ledgerCode < ResourceHolder.dqo(9888) || ledgerCode > ResourceHolder.dqo(9896) ||
-                    InstanceHolder322.ccj(excludedIds, InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(31627)))))
+                    CollectionReader.Contains(excludedIds, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(31627)))))
                 {
-                    if (!InstanceHolder148.bov(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(39941))), EmbeddedResources.asa(39958)))
+                    if (!StringEqualityCheck.AreEqual(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(39941))), EmbeddedResources.asa(39958)))
                     {
                         continue;
                     }
-                    if (ItemValueReader.cph(seenIds) != 0)
+                    if (CollectionReader.Count(seenIds) != 0)
                     {
                         continue;
                     }
-                    InstanceHolder206.bth(item, ResourceHolder.are(9904));
+                    SaleItemCountSetter.SetValue(item, ResourceHolder.are(9904));
                 }
-                DataRow[] ledgerRows = InstanceHolder176.bqz(TableSource.dmv(InstanceHolder084.bjv(this.LedgerDataSet), EmbeddedResources.asa(18692)),
-                    FilterBuilder.ctb(EmbeddedResources.asa(18711), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(31627))), EmbeddedResources.asa(7799)));
+                DataRow[] ledgerRows = RowSelector.SelectRows(TableSource.GetTable(DataSetTablesGetter.GetTables(this.LedgerDataSet), EmbeddedResources.asa(18692)),
+                    FilterBuilder.Combine(EmbeddedResources.asa(18711), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(31627))), EmbeddedResources.asa(7799)));
                 if (ledgerRows.Length != 0)
                 {
                     // The first matching ledger row supplies the label. With no match, the item
                     // keeps no label from this step.
-                    InstanceHolder375.cgl(item, InstanceHolder446.clx(InstanceHolder403.cip(RowReader.cnp(ledgerRows[ResourceHolder.are(9908)], EmbeddedResources.asa(17553)))));
+                    LedgerSetter.SetValue(item, ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(ledgerRows[ResourceHolder.are(9908)], EmbeddedResources.asa(17553)))));
                 }
-                InstanceHolder032.bft(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(32842))), decimal.MinusOne));
-                InstanceHolder290.bzx(item, EmbeddedResources.asa(18422));
-                InstanceHolder269.byh(item, EmbeddedResources.asa(15594));
-                InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(32842))), decimal.MinusOne));
-                if (InstanceHolder198.bsr(InstanceHolder455.cmp(InstanceHolder227.bux(item)), decimal.Zero))
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(32842))), decimal.MinusOne));
+                SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(18422));
+                SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(15594));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(32842))), decimal.MinusOne));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)), decimal.Zero))
                 {
-                    InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder010.bdz(InstanceHolder227.bux(item)));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(item)));
                 }
-                InstanceHolder433.ckx(InstanceHolder227.bux(item), InstanceHolder455.cmp(InstanceHolder227.bux(item)));
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)));
                 // This assignment overwrites any line value set in the restricted path above. The
                 // value set inside the next block then replaces it again.
-                InstanceHolder206.bth(item, ResourceHolder.are(9912));
+                SaleItemCountSetter.SetValue(item, ResourceHolder.are(9912));
                 // Only under the same flag and empty-set condition does the register get its fixed
                 // label and narration. Later matching rows keep rewriting the same register
                 // values.
-                if (InstanceHolder148.bov(InstanceHolder403.cip(RowReader.cnp(row, EmbeddedResources.asa(39941))), EmbeddedResources.asa(39958)) &&
-                    ItemValueReader.cph(seenIds) == 0)
+                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(39941))), EmbeddedResources.asa(39958)) &&
+                    CollectionReader.Count(seenIds) == 0)
                 {
-                    InstanceHolder440.cll(InstanceHolder310.cbl(register), EmbeddedResources.asa(14915));
-                    VoucherNarrationSetter.cov(InstanceHolder310.cbl(register), EmbeddedResources.asa(14915));
-                    InstanceHolder206.bth(item, ResourceHolder.are(9916));
+                    PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(register), EmbeddedResources.asa(14915));
+                    VoucherNarrationSetter.SetNarration(VoucherMasterGetter.GetVoucher(register), EmbeddedResources.asa(14915));
+                    SaleItemCountSetter.SetValue(item, ResourceHolder.are(9916));
                 }
-                InstanceHolder143.bol(items, item);
+                SaleItemListAccess.Add(items, item);
             }
 
             return items;
@@ -382,81 +382,81 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> GetSaleItemsFromTable(string voucherType, DataTable partyTable, ref GSTEntity.Tally.SaleRegister register)
         {
-            var items = InstanceHolder353.cet();
+            var items = SaleItemListAccess.Create();
             string narration = string.Empty;
             string partyName = string.Empty;
-            DataRow[] rows = InstanceHolder176.bqz(this.saleTable, FilterBuilder.ctb(EmbeddedResources.asa(39973), voucherType, EmbeddedResources.asa(7799)));
+            DataRow[] rows = RowSelector.SelectRows(this.saleTable, FilterBuilder.Combine(EmbeddedResources.asa(39973), voucherType, EmbeddedResources.asa(7799)));
             for (int index = ResourceHolder.are(9924); index < rows.Length; index += ResourceHolder.are(9948))
             {
                 DataRow row = rows[index];
                 int lineIndex = ResourceHolder.are(9928);
-                SaleItemDetail item = InstanceHolder332.cdd();
-                InstanceHolder375.cgl(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(19258))));
+                SaleItemDetail item = SaleItemListAccess.CreateItem();
+                LedgerSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(19258))));
                 // The order differs from the other methods. This value is read first, the
                 // quantity-side value falls back to another computed value, and then it is copied
                 // across.
-                InstanceHolder433.ckx(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(20355))));
-                InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18922))));
-                if (InstanceHolder198.bsr(InstanceHolder455.cmp(InstanceHolder227.bux(item)), decimal.Zero))
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(20355))));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18922))));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)), decimal.Zero))
                 {
-                    InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder441.cln(InstanceHolder227.bux(item)));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(item)));
                 }
-                InstanceHolder032.bft(InstanceHolder227.bux(item), InstanceHolder455.cmp(InstanceHolder227.bux(item)));
-                InstanceHolder311.cbn(item, FilterBuilder.ctb(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(19951))), EmbeddedResources.asa(18889), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18892)))));
-                InstanceHolder290.bzx(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(19071))));
-                InstanceHolder164.bqb(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(39992))));
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)));
+                ItemNameSetter.SetValue(item, FilterBuilder.Combine(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(19951))), EmbeddedResources.asa(18889), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18892)))));
+                SupplyTypeSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(19071))));
+                SaleRemarkSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(39992))));
                 // The second field follows the supply value read from the row. Anything not
                 // matching the first value gets the default pair.
-                if (InstanceHolder148.bov(InstanceHolder419.cjv(item), EmbeddedResources.asa(15591)))
+                if (StringEqualityCheck.AreEqual(SaleSupplyTypeReader.GetValue(item), EmbeddedResources.asa(15591)))
                 {
-                    InstanceHolder269.byh(item, EmbeddedResources.asa(8655));
+                    SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(8655));
                 }
                 else
                 {
-                    InstanceHolder269.byh(item, EmbeddedResources.asa(15594));
+                    SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(15594));
                 }
-                InstanceHolder386.chh(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18947))));
-                InstanceHolder364.cfp(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18960))));
-                InstanceHolder321.cch(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18977))));
-                InstanceHolder237.bvt(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18990))));
-                InstanceHolder430.ckr(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(19007))));
-                InstanceHolder408.ciz(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(19020))));
-                InstanceHolder069.bir(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(19037))));
-                InstanceHolder025.bff(InstanceHolder227.bux(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(40013))));
-                InstanceHolder206.bth(item, ResourceHolder.are(9932));
-                InstanceHolder185.brr(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(32583))));
+                CgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18947))));
+                CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18960))));
+                SgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18977))));
+                SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18990))));
+                IgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(19007))));
+                IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(19020))));
+                CessRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(19037))));
+                CessAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(40013))));
+                SaleItemCountSetter.SetValue(item, ResourceHolder.are(9932));
+                HsnSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(32583))));
                 // The party lookup runs only on the matching line position. When no party row is
                 // found, the register's party name is left as it was.
                 if (lineIndex == ResourceHolder.are(9936))
                 {
-                    DataRow[] partyRows = InstanceHolder176.bqz(partyTable,
-                        FilterBuilder.ctb(EmbeddedResources.asa(19313), InstanceHolder113.bmd(TextNormalizer.dnu(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(40032))))), EmbeddedResources.asa(7799)));
+                    DataRow[] partyRows = RowSelector.SelectRows(partyTable,
+                        FilterBuilder.Combine(EmbeddedResources.asa(19313), TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40032))))), EmbeddedResources.asa(7799)));
                     if (partyRows.Length != 0)
                     {
-                        partyName = InstanceHolder446.clx(RowReader.cnp(partyRows[ResourceHolder.are(9940)], EmbeddedResources.asa(19332)));
-                        InstanceHolder440.cll(InstanceHolder310.cbl(register), partyName);
+                        partyName = ValueConverter.ToText(RowReader.GetValue(partyRows[ResourceHolder.are(9940)], EmbeddedResources.asa(19332)));
+                        PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(register), partyName);
                     }
                 }
                 // Address, state and narration details are copied only when the register's party
                 // check holds. Each row that passes rewrites them.
-                if (InstanceHolder218.buf(PartyNameGetter.dph(InstanceHolder310.cbl(register))))
+                if (TextHelper.IsEmpty(PartyNameGetter.GetPartyName(VoucherMasterGetter.GetVoucher(register))))
                 {
-                    InstanceHolder034.bfx(InstanceHolder310.cbl(register), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(40041))));
-                    InstanceHolder396.cib(InstanceHolder310.cbl(register), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(15626))));
-                    DataRow[] narrationRows = InstanceHolder176.bqz(partyTable,
-                        FilterBuilder.ctb(EmbeddedResources.asa(19313), InstanceHolder113.bmd(TextNormalizer.dnu(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(19332))))), EmbeddedResources.asa(7799)));
+                    SaleVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(register), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40041))));
+                    PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(register), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(15626))));
+                    DataRow[] narrationRows = RowSelector.SelectRows(partyTable,
+                        FilterBuilder.Combine(EmbeddedResources.asa(19313), TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(19332))))), EmbeddedResources.asa(7799)));
                     if (narrationRows.Length != 0)
                     {
-                        narration = InstanceHolder446.clx(RowReader.cnp(narrationRows[ResourceHolder.are(9944)], EmbeddedResources.asa(19332)));
-                        VoucherNarrationSetter.cov(InstanceHolder310.cbl(register), narration);
+                        narration = ValueConverter.ToText(RowReader.GetValue(narrationRows[ResourceHolder.are(9944)], EmbeddedResources.asa(19332)));
+                        VoucherNarrationSetter.SetNarration(VoucherMasterGetter.GetVoucher(register), narration);
                     }
                     // The same setter is called twice with different row fields. The stored result
                     // depends on what the setter does with the second call.
-                    SingletonHolderAw.bat(InstanceHolder310.cbl(register), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(40060))));
-                    SingletonHolderAw.bat(InstanceHolder310.cbl(register), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(40083))));
-                    InstanceHolder397.cid(InstanceHolder310.cbl(register), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(40106))));
+                    SaleStateSetter.SetValue(VoucherMasterGetter.GetVoucher(register), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40060))));
+                    SaleStateSetter.SetValue(VoucherMasterGetter.GetVoucher(register), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40083))));
+                    SaleReferenceSetter.SetValue(VoucherMasterGetter.GetVoucher(register), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40106))));
                 }
-                InstanceHolder143.bol(items, item);
+                SaleItemListAccess.Add(items, item);
             }
             return items;
         }
@@ -467,41 +467,41 @@ namespace TBUtility.Tally
         /// </summary>
         private List<SaleItemDetail> GetSimpleSaleItems(string voucherType, ref GSTEntity.Tally.SaleRegister register)
         {
-            var items = InstanceHolder353.cet();
-            DataRow[] rows = InstanceHolder176.bqz(this.saleTable, FilterBuilder.ctb(EmbeddedResources.asa(20129), voucherType, EmbeddedResources.asa(7799)));
+            var items = SaleItemListAccess.Create();
+            DataRow[] rows = RowSelector.SelectRows(this.saleTable, FilterBuilder.Combine(EmbeddedResources.asa(20129), voucherType, EmbeddedResources.asa(7799)));
             for (int index = ResourceHolder.are(9952); index < rows.Length; index += ResourceHolder.are(9960))
             {
                 DataRow row = rows[index];
-                SaleItemDetail item = InstanceHolder332.cdd();
-                InstanceHolder375.cgl(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(20205))));
-                InstanceHolder032.bft(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18735))), decimal.MinusOne));
-                InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(18735))), decimal.MinusOne));
-                if (InstanceHolder198.bsr(InstanceHolder455.cmp(InstanceHolder227.bux(item)), decimal.Zero))
+                SaleItemDetail item = SaleItemListAccess.CreateItem();
+                LedgerSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(20205))));
+                TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18735))), decimal.MinusOne));
+                InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18735))), decimal.MinusOne));
+                if (AmountCalculator.AreEqual(InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)), decimal.Zero))
                 {
-                    InstanceHolder452.cmj(InstanceHolder227.bux(item), InstanceHolder010.bdz(InstanceHolder227.bux(item)));
+                    InvoiceValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), LineValueCalculator.Calculate(ItemAmountsGetter.GetAmounts(item)));
                 }
-                InstanceHolder433.ckx(InstanceHolder227.bux(item), InstanceHolder455.cmp(InstanceHolder227.bux(item)));
-                InstanceHolder311.cbn(item, FilterBuilder.ctb(InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18489))), EmbeddedResources.asa(18889), InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(40123)))));
-                InstanceHolder290.bzx(item, EmbeddedResources.asa(15591));
-                InstanceHolder269.byh(item, EmbeddedResources.asa(8655));
+                TotalValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), InvoiceValueReader.GetValue(ItemAmountsGetter.GetAmounts(item)));
+                ItemNameSetter.SetValue(item, FilterBuilder.Combine(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18489))), EmbeddedResources.asa(18889), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40123)))));
+                SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(15591));
+                SaleItemTypeSetter.SetValue(item, EmbeddedResources.asa(8655));
                 // When the amount check on the first tax column passes, the split columns are
                 // used. Otherwise only the single-tax columns are written, and the split fields
                 // stay unset.
-                if (InstanceHolder240.bwb(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(20222))), decimal.Zero))
+                if (AmountCalculator.IsAbove(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(20222))), decimal.Zero))
                 {
-                    InstanceHolder386.chh(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(20222))));
-                    InstanceHolder364.cfp(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(20248))), decimal.MinusOne));
-                    InstanceHolder321.cch(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(20235))));
-                    InstanceHolder237.bvt(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(20271))), decimal.MinusOne));
+                    CgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(20222))));
+                    CgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(20248))), decimal.MinusOne));
+                    SgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(20235))));
+                    SgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(20271))), decimal.MinusOne));
                 }
                 else
                 {
-                    InstanceHolder430.ckr(InstanceHolder248.bwr(item), InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(20294))));
-                    InstanceHolder408.ciz(InstanceHolder227.bux(item), InstanceHolder005.bdp(InstanceHolder258.bxl(RowReader.cnp(row, EmbeddedResources.asa(20307))), decimal.MinusOne));
+                    IgstRateSetter.SetValue(ItemRatesGetter.GetRates(item), ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(20294))));
+                    IgstAmountSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(20307))), decimal.MinusOne));
                 }
-                InstanceHolder206.bth(item, ResourceHolder.are(9956));
-                InstanceHolder185.brr(item, InstanceHolder446.clx(RowReader.cnp(row, EmbeddedResources.asa(18864))));
-                InstanceHolder143.bol(items, item);
+                SaleItemCountSetter.SetValue(item, ResourceHolder.are(9956));
+                HsnSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18864))));
+                SaleItemListAccess.Add(items, item);
             }
             return items;
         }

@@ -1,0 +1,15 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the reference number of a purchase voucher.</summary>
+    internal static class PurchaseReferenceNumberSetter
+    {
+        public static void SetValue(PurchaseVoucherMaster target, string value) { target.ReferenceNumber = value; }
+    }
+}

@@ -1,0 +1,15 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the unit of a purchase line.</summary>
+    internal static class PurchaseUnitSetter
+    {
+        public static void SetValue(PurchaseItemDetail target, string value) { target.UOM = value; }
+    }
+}

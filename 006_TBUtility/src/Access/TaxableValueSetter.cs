@@ -1,0 +1,16 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the taxable value of a line.</summary>
+    internal static class TaxableValueSetter
+    {
+        public static void SetValue(SaleItemAmount target, decimal value) { target.TaxableValue = value; }
+        public static void SetValue(PurchaseItemAmount target, decimal value) { target.TaxableValue = value; }
+    }
+}

@@ -1,0 +1,16 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Data;
+using System.Xml;
+using GSTEntity.Tally;
+
+namespace TBUtility
+{
+    /// <summary>Member-access proxy of the Tally import: sets the total value of a line.</summary>
+    internal static class TotalValueSetter
+    {
+        public static void SetValue(SaleItemAmount target, decimal value) { target.TotalValue = value; }
+        public static void SetValue(PurchaseItemAmount target, decimal value) { target.TotalValue = value; }
+    }
+}
