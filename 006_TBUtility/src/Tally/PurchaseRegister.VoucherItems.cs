@@ -169,9 +169,9 @@ namespace TBUtility.Tally
 								// field without a null check.
 								PurchaseTaxNatureSetter.SetValue(detail, "");
 							}
-							else if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
+							else if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
 							{
-								if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
+								if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
 								{
 									PurchaseTaxNatureSetter.SetValue(detail, XmlNodeAccess.GetText(valueNode));
 								}
@@ -325,9 +325,9 @@ namespace TBUtility.Tally
 								SupplyTypeSetter.SetValue(detail, ResourceHolder.are(8768));
 								PurchaseTaxNatureSetter.SetValue(detail, "");
 							}
-							else if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
+							else if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
 							{
-								if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
+								if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
 								{
 									PurchaseTaxNatureSetter.SetValue(detail, XmlNodeAccess.GetText(valueNode));
 								}
@@ -494,9 +494,9 @@ namespace TBUtility.Tally
 								SupplyTypeSetter.SetValue(detail, ResourceHolder.are(8784));
 								PurchaseTaxNatureSetter.SetValue(detail, "");
 							}
-							else if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
+							else if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
 							{
-								if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
+								if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
 								{
 									PurchaseTaxNatureSetter.SetValue(detail, XmlNodeAccess.GetText(valueNode));
 								}
@@ -653,9 +653,9 @@ namespace TBUtility.Tally
 								SupplyTypeSetter.SetValue(detail, ResourceHolder.are(8800));
 								PurchaseTaxNatureSetter.SetValue(detail, "");
 							}
-							else if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
+							else if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
 							{
-								if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
+								if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
 								{
 									PurchaseTaxNatureSetter.SetValue(detail, XmlNodeAccess.GetText(valueNode));
 								}
@@ -800,9 +800,9 @@ namespace TBUtility.Tally
 								SupplyTypeSetter.SetValue(detail, ResourceHolder.are(8816));
 								PurchaseTaxNatureSetter.SetValue(detail, "");
 							}
-							else if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
+							else if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), ""))
 							{
-								if (Support.StringComparer.dan(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
+								if (StringEqualityCheck.AreEqual(TextHelper.ToUpper(TextHelper.Normalize(XmlNodeAccess.GetText(valueNode))), EmbeddedResources.asa(22420)))
 								{
 									PurchaseTaxNatureSetter.SetValue(detail, XmlNodeAccess.GetText(valueNode));
 								}
