@@ -4,7 +4,7 @@ using System.Globalization;
 namespace TBUtility.Tally
 {
     /// <summary>Reads the dates and values of Tally's voucher register reply.</summary>
-    internal static class bl
+    internal static class VoucherRegisterReader
     {
         private static readonly string[] DateFormats = { "d-MMM-yy", "d-MMM-yyyy", "yyyyMMdd", "dd-MM-yyyy", "dd/MM/yyyy" };
 
