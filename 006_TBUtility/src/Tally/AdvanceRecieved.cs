@@ -360,13 +360,11 @@ namespace TBUtility.Tally
 					int num = 0;
 					while (true)
 					{
-						int num2 = num;
-						DataRow[] array2 = array;
-						if (num2 >= array2.Length)
+						if (num >= array.Length)
 						{
 							break;
 						}
-						DataRow dataRow = array2[num];
+						DataRow dataRow = array[num];
 						string valueFromTag = GetValidCharValue(dataRow["GROUPINVOICENUMBER"]);
 						if (!arrayList.Contains(valueFromTag))
 						{
@@ -402,13 +400,11 @@ namespace TBUtility.Tally
 			int num = 0;
 			while (true)
 			{
-				int num2 = num;
-				DataRow[] array2 = array;
-				if (num2 >= array2.Length)
+				if (num >= array.Length)
 				{
 					break;
 				}
-				DataRow dataRow = array2[num];
+				DataRow dataRow = array[num];
 				// This stays 1, so every matching row sets the invoice type, and the last row
 				// wins.
 				int num3 = 1;

@@ -382,15 +382,9 @@ namespace TBUtility.Tally
             // first SerNo that has no rows.
             if (strUnitType.Trim() != "")
             {
-                DataTable temptable = dt;
-                string tempstr = strUnitType;
-                char[] tempchar = { '@' };
-                strUnitType = JoinColumnValues(temptable, tempstr.TrimEnd(tempchar));
+                strUnitType = JoinColumnValues(dt, strUnitType.TrimEnd('@'));
             }
-            string tempstr2 = string.Concat(strUnitType, "@", Specification);
-            char[] tempchar2 = { '@' };
-            strUnitType = tempstr2.TrimEnd(tempchar2);
-            return strUnitType;
+            return string.Concat(strUnitType, "@", Specification).TrimEnd('@');
         }
         /// <summary>
         /// This doubles single quotes so the value can sit inside a quoted DataTable.Select filter
