@@ -61,7 +61,7 @@ namespace TBUtility.Tally
                                 // The date text is parsed, then formatted with a fixed pattern
                                 // before it is stored. This gives every voucher the same date
                                 // layout whatever the source culture.
-                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(dr, EmbeddedResources.asa(14770)))));
+                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(dr, EmbeddedResources.asa(14770))));
                                 PurchaseVoucherDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                                 PurchaseReferenceNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(dr, EmbeddedResources.asa(16655)))));
@@ -69,7 +69,7 @@ namespace TBUtility.Tally
                                 voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
                                 // The second date is parsed again from the same column, so both
                                 // dates on the master always match.
-                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(dr, EmbeddedResources.asa(14770)))));
+                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(dr, EmbeddedResources.asa(14770))));
                                 PurchaseReferenceDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                                 PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(dr, EmbeddedResources.asa(15607))));
@@ -167,11 +167,11 @@ namespace TBUtility.Tally
                             GSTEntity.Tally.PurchaseVoucherMaster voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
                             // Same parse-then-format step as the first branch. Both dates are read
                             // from one column.
-                            DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15461))))));
+                            DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15461))));
                             PurchaseVoucherDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                             voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                            voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15461))))));
+                            voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15461))));
                             PurchaseReferenceDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                             // Items are looked up by the same column that gave the key.
@@ -213,7 +213,7 @@ namespace TBUtility.Tally
                             PurchaseVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15446))));
 
                             GSTEntity.Tally.PurchaseVoucherMaster voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                            DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15461))))));
+                            DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15461))));
                             // This branch sets only the first date. It sets no reference and no
                             // second date.
                             PurchaseVoucherDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
@@ -347,7 +347,7 @@ namespace TBUtility.Tally
                                 PurchaseVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17367))));
 
                                 GSTEntity.Tally.PurchaseVoucherMaster voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17444))))));
+                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17444))));
                                 PurchaseVoucherDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                                 // The reference and the second date come from their own columns,
@@ -355,26 +355,26 @@ namespace TBUtility.Tally
                                 PurchaseReferenceNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(31685))));
 
                                 voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(31728))))));
+                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(31728))));
                                 PurchaseReferenceDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                                 // Party fields are set only when a matching voucher row exists.
                                 // Only the first matching row is read.
                                 if (_RowsVoucher.Length != 0)
                                 {
-                                    PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7888)], EmbeddedResources.asa(17553)))));
+                                    PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7888)], EmbeddedResources.asa(17553))));
 
-                                    PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7892)], EmbeddedResources.asa(17562)))));
+                                    PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7892)], EmbeddedResources.asa(17562))));
 
                                     // If the first field's numeric value is above the threshold,
                                     // the second field is used. One particular value of that field
                                     // is mapped to a fixed replacement. If the value is not above
                                     // the threshold, a fixed default is used.
                                     PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister),
-                                        TextHelper.GetLength(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7896)], EmbeddedResources.asa(17573))))) > ResourceHolder.are(7900)
-                                            ? (StringEqualityCheck.AreEqual(TextHelper.ToUpper(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7904)], EmbeddedResources.asa(17606))))), EmbeddedResources.asa(17625))
+                                        TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7896)], EmbeddedResources.asa(17573)))) > ResourceHolder.are(7900)
+                                            ? (StringEqualityCheck.AreEqual(TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7904)], EmbeddedResources.asa(17606)))), EmbeddedResources.asa(17625))
                                                 ? EmbeddedResources.asa(17644)
-                                                : TextHelper.ToUpper(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7908)], EmbeddedResources.asa(17606))))))
+                                                : TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(_RowsVoucher[ResourceHolder.are(7908)], EmbeddedResources.asa(17606)))))
                                             : EmbeddedResources.asa(14915));
                                 }
 
@@ -415,7 +415,7 @@ namespace TBUtility.Tally
                                 PurchaseVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17975))));
 
                                 GSTEntity.Tally.PurchaseVoucherMaster voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17997))))));
+                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17997))));
                                 PurchaseVoucherDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                                 PurchaseReferenceNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18012))));
@@ -423,32 +423,32 @@ namespace TBUtility.Tally
                                 voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
                                 // The second date is read without the conversion applied to the
                                 // first date.
-                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18039)))));
+                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18039))));
                                 PurchaseReferenceDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
-                                PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15607)))));
+                                PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15607))));
 
-                                PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17986)))));
+                                PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17986))));
 
                                 // When the trimmed value equals the marker text, a fixed
                                 // replacement is stored instead of the raw value.
-                                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647))))), EmbeddedResources.asa(18070)))
+                                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647)))), EmbeddedResources.asa(18070)))
                                 {
                                     PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), EmbeddedResources.asa(18101));
                                 }
                                 else
                                 {
-                                    PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647)))));
+                                    PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647))));
                                 }
 
                                 // The same marker rule applies to this second party field.
-                                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(18070)))
+                                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572)))), EmbeddedResources.asa(18070)))
                                 {
                                     PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), EmbeddedResources.asa(18101));
                                 }
                                 else
                                 {
-                                    PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572)))));
+                                    PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572))));
                                 }
 
                                 // Items are matched by the challan value that was also used as the
@@ -487,35 +487,35 @@ namespace TBUtility.Tally
                                 PurchaseVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17975))));
 
                                 GSTEntity.Tally.PurchaseVoucherMaster voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17997))))));
+                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17997))));
                                 PurchaseVoucherDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                                 PurchaseReferenceNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18012))));
 
                                 voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18039)))));
+                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18039))));
                                 PurchaseReferenceDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
-                                PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15607)))));
+                                PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15607))));
 
-                                PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17986)))));
+                                PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17986))));
 
-                                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647))))), EmbeddedResources.asa(18070)))
+                                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647)))), EmbeddedResources.asa(18070)))
                                 {
                                     PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), EmbeddedResources.asa(18101));
                                 }
                                 else
                                 {
-                                    PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647)))));
+                                    PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647))));
                                 }
 
-                                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(18070)))
+                                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572)))), EmbeddedResources.asa(18070)))
                                 {
                                     PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), EmbeddedResources.asa(18101));
                                 }
                                 else
                                 {
-                                    PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572)))));
+                                    PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572))));
                                 }
 
                                 // The challan passed here is the reference-column value, not the
@@ -553,35 +553,35 @@ namespace TBUtility.Tally
                                 PurchaseVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17975))));
 
                                 GSTEntity.Tally.PurchaseVoucherMaster voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17997))))));
+                                DateTime voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17997))));
                                 PurchaseVoucherDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
                                 PurchaseReferenceNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18012))));
 
                                 voucherMaster = VoucherMasterGetter.GetVoucher(objPurchaseRegister);
-                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18039)))));
+                                voucherDate = DateFormatter.Parse(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(18039))));
                                 PurchaseReferenceDateSetter.SetValue(voucherMaster, ValueConverter.ToDecimal(DateFormatter.Format(ref voucherDate, EmbeddedResources.asa(15476))));
 
-                                PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15607)))));
+                                PurchaseReferenceNoSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15607))));
 
-                                PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17986)))));
+                                PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(17986))));
 
-                                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647))))), EmbeddedResources.asa(18070)))
+                                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647)))), EmbeddedResources.asa(18070)))
                                 {
                                     PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), EmbeddedResources.asa(18101));
                                 }
                                 else
                                 {
-                                    PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647)))));
+                                    PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(15647))));
                                 }
 
-                                if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(18070)))
+                                if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572)))), EmbeddedResources.asa(18070)))
                                 {
                                     PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), EmbeddedResources.asa(18101));
                                 }
                                 else
                                 {
-                                    PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572)))));
+                                    PurchaseStateSetter.SetValue(VoucherMasterGetter.GetVoucher(objPurchaseRegister), ValueConverter.ToText(RowReader.GetValue(r, EmbeddedResources.asa(13572))));
                                 }
 
                                 PurchaseItemsSetter.SetValue(objPurchaseRegister, BuildItemsForLedger(thisChallan, ref objPurchaseRegister));
@@ -717,7 +717,7 @@ namespace TBUtility.Tally
                 // A zero-rate row of the fixed tax class then takes the second label instead.
                 if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(_Rows_item, EmbeddedResources.asa(18460))), decimal.Zero))
                 {
-                    if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(_Rows_item, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)))
+                    if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(_Rows_item, EmbeddedResources.asa(13572)))), EmbeddedResources.asa(14915)))
                     {
                         PurchaseTaxNatureSetter.SetValue(objPurchaseVoucherDetail, EmbeddedResources.asa(32470));
                     }

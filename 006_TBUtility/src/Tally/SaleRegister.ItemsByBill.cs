@@ -48,7 +48,7 @@ namespace TBUtility.Tally
                             DataRow[] rowGroup = RowSelector.SelectRows(TableSource.GetTable(DataSetTablesGetter.GetTables(LedgerDataSet), EmbeddedResources.GetString(18692)), FilterBuilder.Combine(EmbeddedResources.GetString(18711), ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18728))), EmbeddedResources.GetString(7799)));
                             if (rowGroup.Length != 0)
                             {
-                                LedgerSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowGroup[ResourceHolder.GetInt(9972)], EmbeddedResources.GetString(17553)))));
+                                LedgerSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowGroup[ResourceHolder.GetInt(9972)], EmbeddedResources.GetString(17553))));
                             }
                         }
 
@@ -123,10 +123,10 @@ namespace TBUtility.Tally
                             // other value is passed through Transform. Text no longer than that
                             // length gives a fixed default.
                             PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister),
-                                TextHelper.GetLength(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17573))))) > ResourceHolder.GetInt(9984)
-                                    ? (StringEqualityCheck.AreEqual(TextHelper.ToUpper(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(17625))
+                                TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17573)))) > ResourceHolder.GetInt(9984)
+                                    ? (StringEqualityCheck.AreEqual(TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))), EmbeddedResources.GetString(17625))
                                         ? EmbeddedResources.GetString(17644)
-                                        : TextHelper.ToUpper(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))))
+                                        : TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))))
                                     : EmbeddedResources.GetString(14915));
                         }
 
@@ -172,7 +172,7 @@ namespace TBUtility.Tally
                     DataRow[] rowGroup = RowSelector.SelectRows(TableSource.GetTable(DataSetTablesGetter.GetTables(LedgerDataSet), EmbeddedResources.GetString(18692)), FilterBuilder.Combine(EmbeddedResources.GetString(18711), ValueConverter.ToText(RowReader.GetValue(rowLedger, EmbeddedResources.GetString(31627))), EmbeddedResources.GetString(7799)));
                     if (rowGroup.Length != 0)
                     {
-                        LedgerSetter.SetValue(objLedgerItem, ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(rowGroup[ResourceHolder.GetInt(10032)], EmbeddedResources.GetString(17553)))));
+                        LedgerSetter.SetValue(objLedgerItem, ValueConverter.ToText(RowReader.GetValue(rowGroup[ResourceHolder.GetInt(10032)], EmbeddedResources.GetString(17553))));
                     }
                     // Ledger amounts are negated the same way as item amounts, so both kinds of
                     // line carry the same sign.
@@ -339,7 +339,7 @@ namespace TBUtility.Tally
                     // The lookup key is normalized first and then transformed, so
                     // dtSalesAcctHierarchy must hold keys in that same form or nothing matches. No
                     // match leaves the voucher name as it was.
-                    DataRow[] rowHierarchy = RowSelector.SelectRows(dtSalesAcctHierarchy, FilterBuilder.Combine(EmbeddedResources.GetString(19313), TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(7799)));
+                    DataRow[] rowHierarchy = RowSelector.SelectRows(dtSalesAcctHierarchy, FilterBuilder.Combine(EmbeddedResources.GetString(19313), TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(13572)))), EmbeddedResources.GetString(7799)));
                     if (rowHierarchy.Length != 0)
                     {
                         strVoucherName = ValueConverter.ToText(RowReader.GetValue(rowHierarchy[ResourceHolder.GetInt(10084)], EmbeddedResources.GetString(19332)));
@@ -354,7 +354,7 @@ namespace TBUtility.Tally
                     PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15626))));
                     // The narration comes from dtSalesAcctHierarchy, using the same key form as
                     // the voucher name. Without a match the narration is left unchanged.
-                    DataRow[] rowNarration = RowSelector.SelectRows(dtSalesAcctHierarchy, FilterBuilder.Combine(EmbeddedResources.GetString(19313), TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15647))))), EmbeddedResources.GetString(7799)));
+                    DataRow[] rowNarration = RowSelector.SelectRows(dtSalesAcctHierarchy, FilterBuilder.Combine(EmbeddedResources.GetString(19313), TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15647)))), EmbeddedResources.GetString(7799)));
                     if (rowNarration.Length != 0)
                     {
                         strNarration = ValueConverter.ToText(RowReader.GetValue(rowNarration[ResourceHolder.GetInt(10088)], EmbeddedResources.GetString(19332)));
@@ -461,7 +461,7 @@ namespace TBUtility.Tally
                     }
                 }
                 if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
-                         StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(14915)) &&
+                         StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))), EmbeddedResources.GetString(14915)) &&
                          TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
                 {
                     SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
@@ -579,8 +579,8 @@ namespace TBUtility.Tally
                 {
                     // Either of two given party values, with an empty second field after
                     // normalizing, replaces the default class with the other value.
-                    if (StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(14915)) ||
-                        StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))), EmbeddedResources.GetString(40199)))
+                    if (StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))), EmbeddedResources.GetString(14915)) ||
+                        StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))), EmbeddedResources.GetString(40199)))
                     {
                         if (TextHelper.GetLength(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986))))) == 0)
                         {
@@ -592,7 +592,7 @@ namespace TBUtility.Tally
                 {
                     // An empty party and an empty second field, both taken after normalizing, also
                     // replace the class. When both blocks match, they write the same value.
-                    if (TextHelper.GetLength(ValueConverter.ToText(TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))))) == 0 &&
+                    if (TextHelper.GetLength(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572))))) == 0 &&
                         TextHelper.GetLength(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986))))) == 0)
                     {
                         SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));

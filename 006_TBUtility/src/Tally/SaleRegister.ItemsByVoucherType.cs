@@ -202,7 +202,7 @@ namespace TBUtility.Tally
             // first.
             bool byStandardValue =
                 AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
-                StringEqualityCheck.AreEqual(ValueConverter.ToText(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(13572))))), EmbeddedResources.asa(14915)) &&
+                StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(13572)))), EmbeddedResources.asa(14915)) &&
                 TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(17986)))) == 0;
             if (byStandardValue ||
                 (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(18460))), decimal.Zero) &&
@@ -254,7 +254,7 @@ namespace TBUtility.Tally
                     // When no ledger row is found, the label from the voucher row is kept.
                     if (ledgerRows.Length != 0)
                     {
-                        LedgerSetter.SetValue(item, ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(ledgerRows[ResourceHolder.are(9848)], EmbeddedResources.asa(17553)))));
+                        LedgerSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(ledgerRows[ResourceHolder.are(9848)], EmbeddedResources.asa(17553))));
                     }
                 }
                 // Quantity-side values are passed with decimal.MinusOne, so these lines are stored
@@ -300,9 +300,9 @@ namespace TBUtility.Tally
                 // label. A matching class value is swapped for a second fixed label.
                 if (lineIndex == ResourceHolder.are(9856))
                 {
-                    string taxClass = TextHelper.ToUpper(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(13572)))));
+                    string taxClass = TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(13572))));
                     PartyNameSetter.SetValue(VoucherMasterGetter.GetVoucher(register),
-                        TextHelper.GetLength(ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(17573))))) > ResourceHolder.are(9860)
+                        TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(17573)))) > ResourceHolder.are(9860)
                             ? (StringEqualityCheck.AreEqual(taxClass, EmbeddedResources.asa(17625)) ? EmbeddedResources.asa(17644) : taxClass)
                             : EmbeddedResources.asa(14915));
                 }
@@ -346,7 +346,7 @@ namespace TBUtility.Tally
                 {
                     // The first matching ledger row supplies the label. With no match, the item
                     // keeps no label from this step.
-                    LedgerSetter.SetValue(item, ValueConverter.ToText(ValueConverter.ToText(RowReader.GetValue(ledgerRows[ResourceHolder.are(9908)], EmbeddedResources.asa(17553)))));
+                    LedgerSetter.SetValue(item, ValueConverter.ToText(RowReader.GetValue(ledgerRows[ResourceHolder.are(9908)], EmbeddedResources.asa(17553))));
                 }
                 TaxableValueSetter.SetValue(ItemAmountsGetter.GetAmounts(item), AmountCalculator.Multiply(ValueConverter.ToDecimal(RowReader.GetValue(row, EmbeddedResources.asa(32842))), decimal.MinusOne));
                 SupplyTypeSetter.SetValue(item, EmbeddedResources.asa(18422));
@@ -430,7 +430,7 @@ namespace TBUtility.Tally
                 if (lineIndex == ResourceHolder.are(9936))
                 {
                     DataRow[] partyRows = RowSelector.SelectRows(partyTable,
-                        FilterBuilder.Combine(EmbeddedResources.asa(19313), TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40032))))), EmbeddedResources.asa(7799)));
+                        FilterBuilder.Combine(EmbeddedResources.asa(19313), TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40032)))), EmbeddedResources.asa(7799)));
                     if (partyRows.Length != 0)
                     {
                         partyName = ValueConverter.ToText(RowReader.GetValue(partyRows[ResourceHolder.are(9940)], EmbeddedResources.asa(19332)));
@@ -444,7 +444,7 @@ namespace TBUtility.Tally
                     SaleVoucherNumberSetter.SetValue(VoucherMasterGetter.GetVoucher(register), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(40041))));
                     PartyGstinSetter.SetValue(VoucherMasterGetter.GetVoucher(register), ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(15626))));
                     DataRow[] narrationRows = RowSelector.SelectRows(partyTable,
-                        FilterBuilder.Combine(EmbeddedResources.asa(19313), TextHelper.Normalize(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(19332))))), EmbeddedResources.asa(7799)));
+                        FilterBuilder.Combine(EmbeddedResources.asa(19313), TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(19332)))), EmbeddedResources.asa(7799)));
                     if (narrationRows.Length != 0)
                     {
                         narration = ValueConverter.ToText(RowReader.GetValue(narrationRows[ResourceHolder.are(9944)], EmbeddedResources.asa(19332)));
