@@ -22,10 +22,9 @@ namespace TBUtility.Tally
             // voucher type before the loop starts. GetTaxTotals and the match count below reuse
             // this same row set.
             rows = RowSelector.SelectRows(this.saleTable, FilterBuilder.Combine(EmbeddedResources.asa(39913), voucherType, EmbeddedResources.asa(7799)));
-            DataRow[] source = rows;
-            for (int index = ResourceHolder.are(9736); index < source.Length; index += ResourceHolder.are(9788))
+            for (int index = ResourceHolder.are(9736); index < rows.Length; index += ResourceHolder.are(9788))
             {
-                DataRow row = source[index];
+                DataRow row = rows[index];
                 string typeField = TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18425))));
                 // A row must match one of the three tax-type values to become an item. The first
                 // two values take the split-tax branch below and the third takes the single-tax
@@ -111,10 +110,9 @@ namespace TBUtility.Tally
             DataRow[] rows = null;
 
             rows = RowSelector.SelectRows(this.saleTable, FilterBuilder.Combine(EmbeddedResources.asa(39913), voucherType, EmbeddedResources.asa(7799)));
-            DataRow[] source = rows;
-            for (int index = ResourceHolder.are(9792); index < source.Length; index += ResourceHolder.are(9836))
+            for (int index = ResourceHolder.are(9792); index < rows.Length; index += ResourceHolder.are(9836))
             {
-                DataRow row = source[index];
+                DataRow row = rows[index];
                 string typeField = TextHelper.ToUpper(ValueConverter.ToText(RowReader.GetValue(row, EmbeddedResources.asa(18425))));
                 if (!StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18442)) &&
                     !StringEqualityCheck.AreEqual(typeField, EmbeddedResources.asa(18451)) &&
