@@ -48,12 +48,12 @@ namespace TBUtility.Tally
                     int SrNo_Rim = 0;
                     PurchaseItemDetail objPID = new PurchaseItemDetail();
 
-                    objPID.SupplierName = Convert.ToString(drv["PARTY_NAME"].ToString());
+                    objPID.SupplierName = drv["PARTY_NAME"].ToString();
                     if (drv["COMP_CODE"].ToString() == "050")
                     {
                         DataRow[] drPartyOld = BusyDataSet.Tables["PartyMaster"].Select("PARTY_CODE='" + Convert.ToString(drv["PARTY_CODE"]) + "'");
                         if (drPartyOld.Length > 0)
-                            objPID.SupplierName = Convert.ToString(drPartyOld[0]["PARTY_NAME"].ToString());
+                            objPID.SupplierName = drPartyOld[0]["PARTY_NAME"].ToString();
                     }
                     // BILL_AMT is stored with the opposite sign, so a bill of 1000 becomes -1000
                     // for both the inward and person amounts.
@@ -103,8 +103,8 @@ namespace TBUtility.Tally
                         // A non-empty GSTIN column decides whether the party counts as registered,
                         // but the value written comes from GST_NO. An empty GSTIN or a GST_NO of
                         // "NA" gives "Unregistered".
-                        objP.PurchaseVoucherMasters.PartyGSTIN = Convert.ToString(drv["GSTIN"].ToString()).Length > 0
-                            ? (Convert.ToString(drv["GST_NO"].ToString()).Trim() == "NA" ? "Unregistered" : Convert.ToString(drv["GST_NO"].ToString()).Trim())
+                        objP.PurchaseVoucherMasters.PartyGSTIN = drv["GSTIN"].ToString().Length > 0
+                            ? (drv["GST_NO"].ToString().Trim() == "NA" ? "Unregistered" : drv["GST_NO"].ToString().Trim())
                             : "Unregistered";
                     }
                     lstPIDetail.Add(objPID);
@@ -138,7 +138,7 @@ namespace TBUtility.Tally
                     PurchaseItemDetail objPID = new PurchaseItemDetail();
                     DataRow[] drPartyOld = BusyDataSet.Tables["PartyMaster"].Select("PARTY_CODE='" + Convert.ToString(drv["SER_COMPO_TOT"]) + "'");
                     if (drPartyOld.Length > 0)
-                        objPID.SupplierName = Convert.ToString(drPartyOld[0]["PARTY_NAME"].ToString());
+                        objPID.SupplierName = drPartyOld[0]["PARTY_NAME"].ToString();
 
                     // Service bill entries are always credit entries, and their amount is SER_AMT
                     // with its sign flipped.
@@ -239,7 +239,7 @@ namespace TBUtility.Tally
                         objP.PurchaseVoucherMasters.BillReferenceNoP = Convert.ToString(dr["BILL_REF_NO"]);
                         // Convert.ToDateTime throws on an empty or unparseable BILL_DATE, which
                         // aborts the whole collection.
-                        DateTime billDate = Convert.ToDateTime(Convert.ToString(dr["BILL_DATE"].ToString()));
+                        DateTime billDate = Convert.ToDateTime(dr["BILL_DATE"].ToString());
                         // The date is stored as a yyyyMMdd number, so 5 March 2024 becomes
                         // 20240305.
                         objP.PurchaseVoucherMasters.BillReferenceDateP = Convert.ToDecimal(billDate.ToString("yyyyMMdd"));

@@ -129,7 +129,7 @@ namespace TBUtility.Tally
                     }
                 else if (Convert.ToDecimal(dataRow["RATE"]) != 0)
                     {
-                    if (Convert.ToString(dataRow["PARTYGSTIN"].ToString()).ToUpper() == "UNREGISTERED")
+                    if (dataRow["PARTYGSTIN"].ToString().ToUpper() == "UNREGISTERED")
                         {
                         purchaseItemDetail.TaxOption = "2";
                         }
@@ -241,7 +241,7 @@ namespace TBUtility.Tally
                     }
                 else if (Convert.ToDecimal(dataRow["RATE"]) != 0)
                     {
-                    if (Convert.ToString(dataRow["PARTYGSTIN"].ToString()).ToUpper() == "UNREGISTERED")
+                    if (dataRow["PARTYGSTIN"].ToString().ToUpper() == "UNREGISTERED")
                         {
                         purchaseItemDetail.TaxOption = "2";
                         }
@@ -571,7 +571,7 @@ namespace TBUtility.Tally
                     // a yyyyMMdd number, so 5 March of a year Y becomes Y*10000 + 305, which keeps
                     // the keys in date order.
                     DateTime voucherDate =
-                        Convert.ToDateTime(Convert.ToString(Convert.ToString(dataRow["VOUCHERDATE"].ToString())));
+                        Convert.ToDateTime(dataRow["VOUCHERDATE"].ToString());
                     voucherMaster.VoucherDateKey = Convert.ToDecimal(voucherDate.ToString("yyyyMMdd"));
                     }
 

@@ -354,9 +354,9 @@ namespace TBUtility.Tally
                                 {
                                     GSTEntity.Tally.PurchaseRegister purchase = new GSTEntity.Tally.PurchaseRegister();
                                     purchase.PurchaseVoucherMaster.VoucherNumber = Convert.ToString(Masters[EmbeddedResources.asa(15446)]);
-                                    DateTime voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(15461)].ToString()));
+                                    DateTime voucherDate = Convert.ToDateTime(Masters[EmbeddedResources.asa(15461)].ToString());
                                     purchase.PurchaseVoucherMaster.VoucherDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
-                                    voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(15461)].ToString()));
+                                    voucherDate = Convert.ToDateTime(Masters[EmbeddedResources.asa(15461)].ToString());
                                     purchase.PurchaseVoucherMaster.ReferenceDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
                                     // Item lines are matched on the voucher number column, which
                                     // is the same column used as the de-duplication key.
@@ -390,7 +390,7 @@ namespace TBUtility.Tally
                         {
                             GSTEntity.Tally.PurchaseRegister purchase = new GSTEntity.Tally.PurchaseRegister();
                             purchase.PurchaseVoucherMaster.VoucherNumber = Convert.ToString(Masters[EmbeddedResources.asa(15446)]);
-                            DateTime voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(15461)].ToString()));
+                            DateTime voucherDate = Convert.ToDateTime(Masters[EmbeddedResources.asa(15461)].ToString());
                             purchase.PurchaseVoucherMaster.VoucherDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
                             // This branch sets no reference number or reference date, so those
                             // keep whatever the entity starts with.
@@ -439,22 +439,22 @@ namespace TBUtility.Tally
                                 DataRow[] BillRef = BusyDataSet.Tables[EmbeddedResources.asa(17413)].Select(EmbeddedResources.asa(17420) + ledgername + EmbeddedResources.asa(7799));
                                 GSTEntity.Tally.PurchaseRegister purchase = new GSTEntity.Tally.PurchaseRegister();
                                 purchase.PurchaseVoucherMaster.VoucherNumber = Convert.ToString(Masters[EmbeddedResources.asa(17367)]);
-                                DateTime voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(17444)].ToString()));
+                                DateTime voucherDate = Convert.ToDateTime(Masters[EmbeddedResources.asa(17444)].ToString());
                                 purchase.PurchaseVoucherMaster.VoucherDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
                                 purchase.PurchaseVoucherMaster.ReferenceNumber = Convert.ToString(Masters[EmbeddedResources.asa(31685)]);
-                                voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(31728)].ToString()));
+                                voucherDate = Convert.ToDateTime(Masters[EmbeddedResources.asa(31728)].ToString());
                                 purchase.PurchaseVoucherMaster.ReferenceDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
                                 if (BillRef.Length != 0)
                                 {
-                                    purchase.PurchaseVoucherMaster.PartyName = Convert.ToString(BillRef[0][EmbeddedResources.asa(17553)].ToString());
-                                    purchase.PurchaseVoucherMaster.PartyGstin = Convert.ToString(BillRef[0][EmbeddedResources.asa(17562)].ToString());
+                                    purchase.PurchaseVoucherMaster.PartyName = BillRef[0][EmbeddedResources.asa(17553)].ToString();
+                                    purchase.PurchaseVoucherMaster.PartyGstin = BillRef[0][EmbeddedResources.asa(17562)].ToString();
                                     // An empty source column gives the fixed default resource.
                                     // Otherwise the normalised value is used, with one specific
                                     // normalised value mapped to a fixed replacement.
-                                    purchase.PurchaseVoucherMaster.PlaceOfSupply = Convert.ToString(BillRef[0][EmbeddedResources.asa(17573)].ToString()).Length > 0
-                                        ? (TextHelper.ToUpper(Convert.ToString(BillRef[0][EmbeddedResources.asa(17606)].ToString())) == EmbeddedResources.asa(17625)
+                                    purchase.PurchaseVoucherMaster.PlaceOfSupply = BillRef[0][EmbeddedResources.asa(17573)].ToString().Length > 0
+                                        ? (TextHelper.ToUpper(BillRef[0][EmbeddedResources.asa(17606)].ToString()) == EmbeddedResources.asa(17625)
                                             ? EmbeddedResources.asa(17644)
-                                            : TextHelper.ToUpper(Convert.ToString(BillRef[0][EmbeddedResources.asa(17606)].ToString())))
+                                            : TextHelper.ToUpper(BillRef[0][EmbeddedResources.asa(17606)].ToString()))
                                         : EmbeddedResources.asa(14915);
                                 }
                                 purchase.Items = CollectPurchaseItems(Convert.ToString(Masters[EmbeddedResources.asa(17367)]), ref purchase);
@@ -480,24 +480,24 @@ namespace TBUtility.Tally
                             if (!Master_ID.Contains(guid))
                             {
                                 purchase.PurchaseVoucherMaster.VoucherNumber = Convert.ToString(Masters[EmbeddedResources.asa(17975)]);
-                                DateTime voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(17997)].ToString()));
+                                DateTime voucherDate = Convert.ToDateTime(Masters[EmbeddedResources.asa(17997)].ToString());
                                 purchase.PurchaseVoucherMaster.VoucherDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
                                 purchase.PurchaseVoucherMaster.ReferenceNumber = Convert.ToString(Masters[EmbeddedResources.asa(18012)]);
                                 voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(18039)]));
                                 purchase.PurchaseVoucherMaster.ReferenceDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
-                                purchase.PurchaseVoucherMaster.PartyName = Convert.ToString(Masters[EmbeddedResources.asa(15607)].ToString());
-                                purchase.PurchaseVoucherMaster.PartyGstin = Convert.ToString(Masters[EmbeddedResources.asa(17986)].ToString());
+                                purchase.PurchaseVoucherMaster.PartyName = Masters[EmbeddedResources.asa(15607)].ToString();
+                                purchase.PurchaseVoucherMaster.PartyGstin = Masters[EmbeddedResources.asa(17986)].ToString();
                                 // When the normalised value equals the marker resource, a fixed
                                 // value is stored in place of the raw column. The state name just
                                 // below follows the same rule.
                                 if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(15647)])).ToString() == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = EmbeddedResources.asa(18101);
                                 else
-                                    purchase.PurchaseVoucherMaster.PlaceOfSupply = Convert.ToString(Masters[EmbeddedResources.asa(15647)].ToString());
+                                    purchase.PurchaseVoucherMaster.PlaceOfSupply = Masters[EmbeddedResources.asa(15647)].ToString();
                                 if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(13572)])).ToString() == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.StateName = EmbeddedResources.asa(18101);
                                 else
-                                    purchase.PurchaseVoucherMaster.StateName = Convert.ToString(Masters[EmbeddedResources.asa(13572)].ToString());
+                                    purchase.PurchaseVoucherMaster.StateName = Masters[EmbeddedResources.asa(13572)].ToString();
                                 // The entry is added before its GUID is recorded, unlike the other
                                 // branches. The order makes no difference to de-duplication,
                                 // because both calls happen together.
@@ -525,21 +525,21 @@ namespace TBUtility.Tally
                             if (!Master_ID.Contains(guid))
                             {
                                 purchase.PurchaseVoucherMaster.VoucherNumber = Convert.ToString(Masters[EmbeddedResources.asa(17975)]);
-                                DateTime voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(17997)].ToString()));
+                                DateTime voucherDate = Convert.ToDateTime(Masters[EmbeddedResources.asa(17997)].ToString());
                                 purchase.PurchaseVoucherMaster.VoucherDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
                                 purchase.PurchaseVoucherMaster.ReferenceNumber = Convert.ToString(Masters[EmbeddedResources.asa(18012)]);
                                 voucherDate = Convert.ToDateTime(Convert.ToString(Masters[EmbeddedResources.asa(18039)]));
                                 purchase.PurchaseVoucherMaster.ReferenceDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
-                                purchase.PurchaseVoucherMaster.PartyName = Convert.ToString(Masters[EmbeddedResources.asa(15607)].ToString());
-                                purchase.PurchaseVoucherMaster.PartyGstin = Convert.ToString(Masters[EmbeddedResources.asa(17986)].ToString());
+                                purchase.PurchaseVoucherMaster.PartyName = Masters[EmbeddedResources.asa(15607)].ToString();
+                                purchase.PurchaseVoucherMaster.PartyGstin = Masters[EmbeddedResources.asa(17986)].ToString();
                                 if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(15647)])).ToString() == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = EmbeddedResources.asa(18101);
                                 else
-                                    purchase.PurchaseVoucherMaster.PlaceOfSupply = Convert.ToString(Masters[EmbeddedResources.asa(15647)].ToString());
+                                    purchase.PurchaseVoucherMaster.PlaceOfSupply = Masters[EmbeddedResources.asa(15647)].ToString();
                                 if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(13572)])).ToString() == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.StateName = EmbeddedResources.asa(18101);
                                 else
-                                    purchase.PurchaseVoucherMaster.StateName = Convert.ToString(Masters[EmbeddedResources.asa(13572)].ToString());
+                                    purchase.PurchaseVoucherMaster.StateName = Masters[EmbeddedResources.asa(13572)].ToString();
                                 purchase.Items = BuildItemDetails(guid, ref purchase);
                                 PurchaseEntries.Add(purchase);
                                 Master_ID.Add(guid);
