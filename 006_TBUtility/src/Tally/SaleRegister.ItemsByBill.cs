@@ -448,7 +448,7 @@ namespace TBUtility.Tally
                 {
                     // CopyToDataTable throws on an empty sequence. rowSRDetail cannot be empty
                     // here because the loop body only runs while it has rows.
-                    DataRow[] rowSameRate = RowSelector.SelectRows(rowSRDetail.CopyToDataTable(), TextJoiner.Combine(EmbeddedResources.GetString(39930), (object)ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460)))));
+                    DataRow[] rowSameRate = RowSelector.SelectRows(rowSRDetail.CopyToDataTable(), TextJoiner.Combine(EmbeddedResources.GetString(39930), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460)))));
                     // Count() on the array is the same as its Length, so this compares the number
                     // of rows in the bill with the number that share the rate.
                     if (rowSRDetail.Count() != rowSameRate.Length)
