@@ -115,22 +115,22 @@ namespace TBUtility
 				XmlNode node = doc.SelectSingleNode(EmbeddedResources.asa(11252));
 				if (node != null)
 				{
-					this.txtServer.Text = Convert.ToString(node.InnerText);
+					this.txtServer.Text = node.InnerText;
 				}
 				node = doc.SelectSingleNode(EmbeddedResources.asa(11319));
 				if (node != null)
 				{
-					this.txtDatabase.Text = Convert.ToString(node.InnerText);
+					this.txtDatabase.Text = node.InnerText;
 				}
 				node = doc.SelectSingleNode(EmbeddedResources.asa(11394));
 				if (node != null)
 				{
-					this.txtUser.Text = Convert.ToString(node.InnerText);
+					this.txtUser.Text = node.InnerText;
 				}
 				node = doc.SelectSingleNode(EmbeddedResources.asa(11461));
 				if (node != null)
 				{
-					this.txtPassword.Text = NavisionPasswordCipher.Decode(Convert.ToString(node.InnerText));
+					this.txtPassword.Text = NavisionPasswordCipher.Decode(node.InnerText);
 				}
 			}
 			catch (Exception)

@@ -1511,7 +1511,7 @@ namespace TBUtility.Tally
                                             _Node = _objNode.SelectSingleNode("DEBITCREDITNOTEMASTER.PARTYGSTREGISTRATIONTYPE", xnm);
                                             if (_Node != null)
                                             {
-                                                objGSTPurchaseRegister.DebitCreditNoteMaster.GSTRegistrationType = Convert.ToString(_Node.InnerText);
+                                                objGSTPurchaseRegister.DebitCreditNoteMaster.GSTRegistrationType = _Node.InnerText;
                                             }
                                         }
                                         if ((objGSTPurchaseRegister.DebitCreditNoteMaster.ELDABEX ?? "").Trim() == "")
@@ -1519,7 +1519,7 @@ namespace TBUtility.Tally
                                             _Node = _objNode.SelectSingleNode("DEBITCREDITNOTEMASTER.PARTYGSTIN", xnm);
                                             if (_Node != null)
                                             {
-                                                objGSTPurchaseRegister.DebitCreditNoteMaster.ELDABEX = Convert.ToString(_Node.InnerText);
+                                                objGSTPurchaseRegister.DebitCreditNoteMaster.ELDABEX = _Node.InnerText;
                                             }
                                         }
                                         _names.Add(_DebitCreditNoteNumber);
@@ -1609,7 +1609,7 @@ namespace TBUtility.Tally
                             XmlNode _SupplyNode = _XMLRoundOff.SelectSingleNode("GSTTYPEOFSUPPLY", xnm);
                             if (_SupplyNode != null)
                             {
-                                _ObjItemData.SupplyType = Convert.ToString(_SupplyNode.InnerText);
+                                _ObjItemData.SupplyType = _SupplyNode.InnerText;
                             }
                         }
                         ReadTaxDetail(_ObjItemData, _XMLRoundOff, "GSTDETAILS/CGSTRATE", "GSTDETAILS/SGSTRATE", "GSTDETAILS/IGSTRATE", "GSTDETAILS/CESSRATE", "GSTDETAILS/CGSTAMOUNT", "GSTDETAILS/SGSTAMOUNT", "GSTDETAILS/IGSTAMOUNT", "GSTDETAILS/CESSAMOUNT", "GSTDETAILS/GSTCATEGORY", "GSTDETAILS/ITEMNAME", "GSTDETAILS/ISREVERSECHARGEAPPLICABLE");
@@ -1662,7 +1662,7 @@ namespace TBUtility.Tally
             {
                 _ObjItemData.ReverseCharge = "";
             }
-            else if (Convert.ToString(_Node.InnerText).ToLower().Contains("yes"))
+            else if (_Node.InnerText.ToLower().Contains("yes"))
             {
                 _ObjItemData.ReverseCharge = "Y";
             }

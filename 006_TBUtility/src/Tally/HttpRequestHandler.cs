@@ -919,7 +919,7 @@ namespace TBUtility.Tally
                                 objTaxClassification = new TaxClassification();
                                 string LedgerCountrytaxClassification = "";
 
-                                objTaxClassification.sClassify = Convert.ToString(objNode.Attributes["GUID"].InnerText);
+                                objTaxClassification.sClassify = objNode.Attributes["GUID"].InnerText;
                                 if (objNode.SelectNodes("LEDGERCOUNTRYISDCODE").Count > 0)
                                 {
                                     LedgerCountrytaxClassification = objNode.SelectNodes("LEDGERCOUNTRYISDCODE")[0].InnerText;

@@ -541,14 +541,14 @@ namespace TBUtility.Tally
                                             {
                                                 rcmNode = XN.SelectSingleNode("PARTYLEDGERMASTERID", this.namespaceManager);
                                                 if (rcmNode != null)
-                                                    OIM.PurchaseVoucherMaster.PartyMasterId = Convert.ToString(rcmNode.InnerText);
+                                                    OIM.PurchaseVoucherMaster.PartyMasterId = rcmNode.InnerText;
                                             }
 
                                             if (OIM.PurchaseVoucherMaster.GSTNo.Trim() == "")
                                             {
                                                 rcmNode = XN.SelectSingleNode("CONSIGNEEGSTIN", this.namespaceManager);
                                                 if (rcmNode != null)
-                                                    OIM.PurchaseVoucherMaster.GSTNo = Convert.ToString(rcmNode.InnerText);
+                                                    OIM.PurchaseVoucherMaster.GSTNo = rcmNode.InnerText;
                                             }
 
                                             OIM.PurchaseVoucherMaster.Summary.TotalInvoiceValue = GetInvoiceTotalValue(XN);
