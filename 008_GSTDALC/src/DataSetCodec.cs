@@ -5,7 +5,7 @@ using System.Collections;
 using GSTUtility;
 using System.Data;
 using System.IO;
-using Web.Ziper.BZip2;
+using ICSharpCode.SharpZipLib.BZip2;
 using System.Xml.Serialization;
 
 namespace GSTDALC
@@ -21,7 +21,7 @@ namespace GSTDALC
             BinaryFormatter bf = new BinaryFormatter();
 
             MemoryStream ms = new MemoryStream();
-            WebBinaryZipOutStream zos = new WebBinaryZipOutStream(ms);
+            BZip2OutputStream zos = new BZip2OutputStream(ms);
 
             bf.Serialize(zos, ds);
             zos.Flush();
@@ -36,7 +36,7 @@ namespace GSTDALC
 
             BinaryFormatter bf = new BinaryFormatter();
 
-            WebBinaryZipInStream zip = new WebBinaryZipInStream(new MemoryStream(bytDs));
+            BZip2InputStream zip = new BZip2InputStream(new MemoryStream(bytDs));
 
             return (DataSet)(bf.Deserialize(zip));
         }
@@ -46,7 +46,7 @@ namespace GSTDALC
             BinaryFormatter bf = new BinaryFormatter();
 
             MemoryStream ms = new MemoryStream();
-            WebBinaryZipOutStream zos = new WebBinaryZipOutStream(ms);
+            BZip2OutputStream zos = new BZip2OutputStream(ms);
 
             bf.Serialize(zos, arrList);
             zos.Flush();
@@ -59,7 +59,7 @@ namespace GSTDALC
         {
             BinaryFormatter bf = new BinaryFormatter();
 
-            WebBinaryZipInStream zip = new WebBinaryZipInStream(new MemoryStream(bData));
+            BZip2InputStream zip = new BZip2InputStream(new MemoryStream(bData));
             return (ArrayList)(bf.Deserialize(zip));
         }
     }

@@ -9,7 +9,7 @@ using GSTUtil;
 using GSTEntity;
 using WebtelException;
 using reg;
-using Web.Ziper;
+using ICSharpCode.SharpZipLib;
 using Ionic.Zip;
 using System.ServiceProcess;
 using MySql.Data.MySqlClient;

@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Data;
 using WebM.Entities;
 using WebtelException;
-using Web.Ziper;
+using ICSharpCode.SharpZipLib;
 
 using System.Windows.Forms;
 using WebGSTUtil;

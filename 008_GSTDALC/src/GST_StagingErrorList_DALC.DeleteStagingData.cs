@@ -6,7 +6,7 @@ using SD = System.Data;
 using SC = System.Collections;
 using SDS = System.Data.SqlClient;
 using MyS = MySql.Data.MySqlClient;
-using Web.Ziper;
+using ICSharpCode.SharpZipLib;
 using BrasatiaException;
 
 namespace GSTDALC

@@ -5,7 +5,6 @@ namespace WebtelLog { }
 namespace BLL_GST_ASP { }
 namespace GSTUtil { }
 namespace RegistrationCommn { }
-namespace Web.Ziper { }
 namespace Oracle.ManagedDataAccess.Client { }
 namespace GSTDALC.Invoice { }
 namespace GSTDALC.Challan { }

@@ -11,7 +11,7 @@ using GSTDALC;
 using GSTEntity;
 using Oracle.ManagedDataAccess.Client;
 using Ionic.Zip;
-using Ziper = Web.Ziper;
+using Ziper = ICSharpCode.SharpZipLib;
 
 namespace GSTDALC
 {
