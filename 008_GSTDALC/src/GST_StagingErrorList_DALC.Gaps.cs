@@ -18,25 +18,21 @@ namespace GSTDALC
         {
             /// <summary>The provider name as compared: trimmed, upper case.</summary>
             public static string Normalize(string text) { return (text ?? string.Empty).Trim().ToUpperInvariant(); }
-            public static string hty(string text) { return Normalize(text); }
         }
 
         private static class StringEquality
         {
             public static bool AreEqual(string first, string second) { return string.Equals(first, second, StringComparison.OrdinalIgnoreCase); }
-            public static bool gbw(string first, string second) { return AreEqual(first, second); }
         }
 
         private static class Joiner
         {
             public static string Join(string[] parts) { return string.Concat(parts); }
-            public static string fgf(string[] parts) { return string.Concat(parts); }
         }
 
         private static class StringConcatenator
         {
-            public static string Concat(string first, string second) { return string.Concat(first, second); }
-            public static string fuk(params object[] parts) { return string.Concat(parts); }
+            public static string Concat(params object[] parts) { return string.Concat(parts); }
         }
 
         private static class FileChecker
@@ -226,28 +222,28 @@ namespace GSTDALC
 
         private static class FilterBuilder
         {
-            public static string ezb(string prefix, object value, string suffix) { return string.Concat(prefix, value, suffix); }
+            public static string Build(string prefix, object value, string suffix) { return string.Concat(prefix, value, suffix); }
         }
 
         private static class StringFormatter
         {
-            public static string fnx(string format, params object[] values) { return string.Format(format, values); }
+            public static string Format(string format, params object[] values) { return string.Format(format, values); }
         }
 
         private static class StringLength
         {
-            public static int euj(string text) { return text == null ? 0 : text.Length; }
+            public static int Of(string text) { return text == null ? 0 : text.Length; }
         }
 
         private static class Matcher
         {
-            public static bool efr(string text, string part) { return text != null && part != null && text.IndexOf(part, StringComparison.OrdinalIgnoreCase) >= 0; }
+            public static bool Contains(string text, string part) { return text != null && part != null && text.IndexOf(part, StringComparison.OrdinalIgnoreCase) >= 0; }
         }
 
         private static class Replacer
         {
             /// <summary>The text with the part replaced, the suffix appended.</summary>
-            public static string ezn(string text, string part, string replacement, string suffix) { return (text ?? string.Empty).Replace(part, replacement) + suffix; }
+            public static string ReplaceAndAppend(string text, string part, string replacement, string suffix) { return (text ?? string.Empty).Replace(part, replacement) + suffix; }
         }
 
         private bool TryInsertErrorRecord<T>(string statement, ref T error) where T : WebtelException.WebtelException, new()

@@ -10,7 +10,7 @@ namespace Support
             return text == null ? string.Empty : text.Trim();
         }
 
-        public static string gmz(object value)
+        public static string ToTrimmedText(object value)
         {
             return Normalize(Convert.ToString(value));
         }
