@@ -22,7 +22,7 @@ namespace Support
         }
 
         /// <summary>The Access company data file's folder.</summary>
-        public static string fyc()
+        public static string GetDataDirectory()
         {
             return Path.Combine(Application.StartupPath, "Data");
         }

@@ -45,7 +45,7 @@ namespace GSTDALC
                 // the same fixed condition.
                 csnWhereConditionCol.Add(EncodedResourceLoaderSecondary.cbv(580406), EncodedResourceLoaderSecondary.cbv(580455));
 
-                ds_select = InstanceHolder094.idn(this, csnWhereConditionCol, ref webexception);
+                ds_select = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 
@@ -57,7 +57,7 @@ namespace GSTDALC
                 // Errors are logged and swallowed, and the caller receives the empty data set
                 // created above.
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1009));
-                ErrorLogger.dub(WebtelError, ExceptionFormatter.dev(ex));
+                ErrorLogger.Log(WebtelError, ExceptionFormatter.Format(ex));
             }
 
             return ds_select;

@@ -60,7 +60,7 @@ namespace GSTDALC
 
                 // The helper receives this instance and the built conditions; failures it reports
                 // come back through webexception.
-                ds_selectModuleMaster = InstanceHolder094.idn(this, csnWhereConditionCol, ref webexception);
+                ds_selectModuleMaster = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 
@@ -73,7 +73,7 @@ namespace GSTDALC
                 // Exceptions are logged and swallowed, so the caller gets the empty data set and
                 // must check webexception or the row count.
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1009));
-                ErrorLogger.dub(WebtelError, ExceptionFormatter.dev(ex));
+                ErrorLogger.Log(WebtelError, ExceptionFormatter.Format(ex));
 
 
             }
@@ -101,7 +101,7 @@ namespace GSTDALC
                 }
 
                 // Runs even when no condition was added above.
-                ds_SelectCreditDbitNSoteDetails = InstanceHolder094.idn(this, csnWhereConditionCol, ref webexception);
+                ds_SelectCreditDbitNSoteDetails = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 
                 #endregion
@@ -111,7 +111,7 @@ namespace GSTDALC
             {
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1009));
-                ErrorLogger.dub(WebtelError, ExceptionFormatter.dev(ex));
+                ErrorLogger.Log(WebtelError, ExceptionFormatter.Format(ex));
 
 
             }

@@ -45,7 +45,7 @@ namespace GSTDALC
 
         private static class InstanceHolder094
         {
-            public static DataSet idn<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
+            public static DataSet ExecuteDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
         }
 
         private static partial class WebTelLogger

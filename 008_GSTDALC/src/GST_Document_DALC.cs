@@ -40,7 +40,7 @@ namespace GSTDALC
             {
                 csnWhereConditionCol.Add(EncodedResourceLoaderSecondary.cbv(580111), EncodedResourceLoaderSecondary.cbv(580136) + Assesseeid + EncodedResourceLoaderSecondary.cbv(7208) + PremiseId + EncodedResourceLoaderSecondary.cbv(500090));
 
-                ds_select = InstanceHolder094.idn(this, csnWhereConditionCol, ref webexception);
+                ds_select = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 
@@ -50,7 +50,7 @@ namespace GSTDALC
             catch (Exception ex)
             {
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1009));
-                ErrorLogger.dub(WebtelError, ExceptionFormatter.dev(ex));
+                ErrorLogger.Log(WebtelError, ExceptionFormatter.Format(ex));
             }
 
             return ds_select;
@@ -70,7 +70,7 @@ namespace GSTDALC
             {
                 csnWhereConditionCol.Add(EncodedResourceLoaderSecondary.cbv(580111), EncodedResourceLoaderSecondary.cbv(580227) + DocId + EncodedResourceLoaderSecondary.cbv(580302));
 
-                ds_select = InstanceHolder094.idn(this, csnWhereConditionCol, ref webexception);
+                ds_select = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 
@@ -80,7 +80,7 @@ namespace GSTDALC
             catch (Exception ex)
             {
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1009));
-                ErrorLogger.dub(WebtelError, ExceptionFormatter.dev(ex));
+                ErrorLogger.Log(WebtelError, ExceptionFormatter.Format(ex));
             }
 
             return ds_select;

@@ -15,7 +15,7 @@ namespace GSTDALC
         public DataSet GSTR2DumpGetInvoiceMonthlyList(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             SummaryCacheDalc summaryDalc = new SummaryCacheDalc(obj_GSTApplicatationClass);
-            return summaryDalc.coo(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return summaryDalc.GSTR2DumpGetInvoiceMonthlyList(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         /// <summary>
@@ -24,7 +24,7 @@ namespace GSTDALC
         public DataSet GSTR2DumpGetInvoiceMonthlyListNew(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception, int IsFrom2A2B = 0)
         {
             ReportCacheDalc3 reportDalc = new ReportCacheDalc3(obj_GSTApplicatationClass);
-            return reportDalc.coe(AssesseeId, PremiseId, Fyear, MonthId, ref webexception, IsFrom2A2B);
+            return reportDalc.GSTR2DumpGetInvoiceMonthlyListNew(AssesseeId, PremiseId, Fyear, MonthId, ref webexception, IsFrom2A2B);
         }
 
         /// <summary>
@@ -33,12 +33,12 @@ namespace GSTDALC
         /// </summary>
         public DataSet GSTR2BGetInvoiceListForMonthlyApproval(double AssesseeId, double PremiseId, int Fyear, int MonthId, int formType, int IsISD, ref WebtelException.WebtelException webexception, int[] distinctReturnPrd_2B)
         {
-            DataSet ds_select = DataSetFactory.ejn();
+            DataSet ds_select = DataSetFactory.Create();
             SummaryCacheDalc summaryDalc = new SummaryCacheDalc(obj_GSTApplicatationClass);
             // The summary object above is built whatever the form type, even when it is not used.
             if (formType == 0)
             {
-                ds_select = summaryDalc.coi(AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception, distinctReturnPrd_2B);
+                ds_select = summaryDalc.GSTR2BGetInvoiceListForMonthlyApproval(AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception, distinctReturnPrd_2B);
             }
             return ds_select;
         }
@@ -48,11 +48,11 @@ namespace GSTDALC
         /// </summary>
         public DataSet DALC_GetGSTR2BDrCrListMonthly(double AssesseeId, double PremiseId, int Fyear, int Monthid, int formType, int IsISD, ref WebtelException.WebtelException webexception, int[] distinctReturnPrd_2B)
         {
-            DataSet ds_select = DataSetFactory.ejn();
+            DataSet ds_select = DataSetFactory.Create();
             SummaryCacheDalc summaryDalc = new SummaryCacheDalc(obj_GSTApplicatationClass);
             if (formType == 0)
             {
-                ds_select = summaryDalc.coj(AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref webexception, distinctReturnPrd_2B);
+                ds_select = summaryDalc.DALC_GetGSTR2BDrCrListMonthly(AssesseeId, PremiseId, Fyear, Monthid, IsISD, ref webexception, distinctReturnPrd_2B);
             }
             return ds_select;
         }
@@ -63,24 +63,24 @@ namespace GSTDALC
         /// </summary>
         public bool SaleRegisterMasterEinv_DALC_InsertSaleEinv(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityInserter.fzg(PurchaseConnectionFactory.fnn(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityInserter.Submit(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         public DataSet SaleRegisterMasterEinv_DALC_GetInvoiceList(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder091.idh(InstanceHolder204.imb(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return InstanceHolder091.GetInvoicelist(InstanceHolder204.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public DataSet SaleRegisterMasterEinv_DALC_GetSaleMaster(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder317.iuu(InstanceHolder204.imb(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return InstanceHolder317.GetSaleRegisterMasterData(InstanceHolder204.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public bool GST_DebitCreditNoteMasterEinv_DALC_InsertCrDr(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityInserter.fzg(DebitCreditConnectionFactory.ejt(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityInserter.Submit(DebitCreditConnectionFactory.Create(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         /// <summary>
@@ -88,17 +88,17 @@ namespace GSTDALC
         /// </summary>
         public bool GST_DebitCreditNoteMasterEinv_DALC_InsertCrDr2(List<EntityPChild> CrDrlst, ref WebtelException.WebtelException webexception)
         {
-            return EntityInserter.fzg(DebitCreditConnectionFactory.ejt(obj_GSTApplicatationClass), CrDrlst, ref webexception);
+            return EntityInserter.Submit(DebitCreditConnectionFactory.Create(obj_GSTApplicatationClass), CrDrlst, ref webexception);
         }
 
         public DataSet GST_DebitCreditNoteMasterEinv_DALC_GetDbCrList(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return DebitCreditListQuery.enn(DebitCreditConnectionFactory.ejt(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return DebitCreditListQuery.GetDbCrList(DebitCreditConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public DataSet GST_DebitCreditNoteMasterEinv_DALC_GetDrCrNoteMaster(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return DebitCreditMasterQuery.erh(DebitCreditConnectionFactory.ejt(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return DebitCreditMasterQuery.GetDebitCreditNoteMasterData(DebitCreditConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         /// <summary>
@@ -107,33 +107,33 @@ namespace GSTDALC
         /// </summary>
         public DataSet PurchageRegisterMaster_DALC_GetGSTR3BValidationDataQuarterly(long Assesseeid, long PremiseId, int Fyear, string MonthId, string StateCode, ref WebtelException.WebtelException webexception)
         {
-            return GstrValidationQuery.evb(Gstr2ConnectionFactory.don(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
+            return GstrValidationQuery.GetGSTR3BValidationDataQuarterly(Gstr2ConnectionFactory.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, StateCode, ref webexception);
         }
 
         public DataSet InwsupfromISD_DALC_GetDataPartylist_Quarterly(double Assesseeid, double PremiseId, string Monthid, int Fyear, ref WebtelException.WebtelException webexception)
         {
-            return PartyListQuery.eyv(InstanceHolder027.hyj(obj_GSTApplicatationClass), Assesseeid, PremiseId, Monthid, Fyear, ref webexception);
+            return PartyListQuery.GetDataPartylistQuarterly(InstanceHolder027.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, Monthid, Fyear, ref webexception);
         }
 
         public DataSet GSTR3BAmmendment_remote_Quarterly(int Fyear, string Month, string ProcName, double GSTAsseessId, double GSTPremiseId, string Premisestatecode, ref WebtelException.WebtelException webexception)
         {
-            return Gstr3bAmendmentQuery.fcp(InstanceHolder027.hyj(obj_GSTApplicatationClass), Fyear, Month, ProcName, GSTAsseessId, GSTPremiseId, Premisestatecode, ref webexception);
+            return Gstr3bAmendmentQuery.GSTR3BAmmendment_DALC_Quarterly(InstanceHolder027.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, GSTAsseessId, GSTPremiseId, Premisestatecode, ref webexception);
         }
 
         public DataSet DALC_GetAdjustmentOfITCDataQuarterly(long AssesseeId, long PremiseID, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
         {
-            return ItcAdjustmentQuery.fgh(InstanceHolder138.igz(obj_GSTApplicatationClass), AssesseeId, PremiseID, Fyear, MonthId, ref webexception);
+            return ItcAdjustmentQuery.GetDataQuarterly(InstanceHolder138.Create(obj_GSTApplicatationClass), AssesseeId, PremiseID, Fyear, MonthId, ref webexception);
         }
 
         public DataSet GetGSTR_ISDCredit_DALC_GetISD_Quarterly(double Assesseeid, double PremiseId, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
         {
             // Also passes a fixed resource value as the final argument.
-            return IsdCreditQuery.fjz(IsdConnectionFactory.div(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, ref webexception, EncodedResourceLoader.cbe(58924));
+            return IsdCreditQuery.GetGSTRISDListQuarterly(IsdConnectionFactory.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, ref webexception, EncodedResourceLoader.cbe(58924));
         }
 
         public DataSet GST_GSTR8_DALC_GetCurrentMonthData(long AssesseeId, long PremiseId, int Fyear, int Monthid, ref WebtelException.WebtelException webexception)
         {
-            return Gstr8Query.fnr(Gstr8ConnectionFactory.frk(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
+            return Gstr8Query.GetCurrentMonthData(Gstr8ConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, Monthid, ref webexception);
         }
 
         /// <summary>
@@ -141,35 +141,35 @@ namespace GSTDALC
         /// </summary>
         public bool GST_GSTR8_DALC(byte[] Gstr8Data, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(Gstr8Data);
-            return EntityInserter.fzg(Gstr8ConnectionFactory.frk(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(Gstr8Data);
+            return EntityInserter.Submit(Gstr8ConnectionFactory.Create(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         public bool GST_UserLockSettingMaster_DALC_InsertGST_SettingMaster(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityInserter.fzg(UserLockConnectionFactory.fvc(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityInserter.Submit(UserLockConnectionFactory.Create(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         public DataSet GST_UserLockSettingMaster_DALC_GetDataGST_SettingMasterList(long UserID, long pmb_AssessId, long pmb_PremiseId, int Fyear, int Monthid, ref WebtelException.WebtelException webexception)
         {
-            return SettingMasterQuery.fyu(UserLockConnectionFactory.fvc(obj_GSTApplicatationClass), UserID, pmb_AssessId, pmb_PremiseId, Fyear, Monthid, ref webexception);
+            return SettingMasterQuery.GetDataGST_UserLockMasterList(UserLockConnectionFactory.Create(obj_GSTApplicatationClass), UserID, pmb_AssessId, pmb_PremiseId, Fyear, Monthid, ref webexception);
         }
 
         public DataSet GST_UserUnlockSettingMaster_DALC_GetDataGST_SettingMasterList(long UserID, int Fyear, int Monthid, ref WebtelException.WebtelException webexception)
         {
-            return UserUnlockQuery.gco(UserLockConnectionFactory.fvc(obj_GSTApplicatationClass), UserID, Fyear, Monthid, ref webexception);
+            return UserUnlockQuery.GetDataGST_UserUnLockMasterList(UserLockConnectionFactory.Create(obj_GSTApplicatationClass), UserID, Fyear, Monthid, ref webexception);
         }
 
         public DataSet GST_UserUnlockSettingMaster_DALC_GetDataGST_getUserList(ref WebtelException.WebtelException webexception)
         {
-            return UserListQuery.ggh(UserLockConnectionFactory.fvc(obj_GSTApplicatationClass), ref webexception);
+            return UserListQuery.GetDataGST_GetUserList(UserLockConnectionFactory.Create(obj_GSTApplicatationClass), ref webexception);
         }
 
         public bool PurchaseIMPG_DALC_InsertPurchageIMPG_2BData(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityInserter.fzg(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityInserter.Submit(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         /// <summary>
@@ -178,19 +178,19 @@ namespace GSTDALC
         /// </summary>
         public bool PurchaseIMPG_DALC_UpdatePurchaseIMPG2B_Data(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityUpdater.dvt(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityUpdater.Update(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         public DataSet PurchaseIMPG2B_DALC_GetPurchaseIMPG2bList(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return PurchaseImpg2bQuery.gnt(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return PurchaseImpg2bQuery.GetPurchageIMPG_2BList(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public bool GST_EwayOutwardSupply_DALC_InsertEwayOutwardSupply(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityInserter.fzg(EwayConnectionFactory.grn(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityInserter.Submit(EwayConnectionFactory.Create(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         /// <summary>
@@ -199,8 +199,8 @@ namespace GSTDALC
         /// </summary>
         public bool GST_EwayOutwardSupply_UpdateEwayOutwardSupply(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityUpdater.dvt(EwayConnectionFactory.grn(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityUpdater.Update(EwayConnectionFactory.Create(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         /// <summary>
@@ -208,22 +208,22 @@ namespace GSTDALC
         /// </summary>
         public DataSet GST_EwayOutwardSupply_UpdateEwayOutwardSupply(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return EwayUpdateQuery.gvf(EwayConnectionFactory.grn(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return EwayUpdateQuery.GetDataEwaylist(EwayConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public DataSet GST_EwayOutwardSupply_GetDataEwayMonthly(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return EwayMonthlyQuery.hdb(EwayConnectionFactory.grn(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return EwayMonthlyQuery.GetDataEwayMonthly(EwayConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public DataSet CHECKDATACDNB2B2B(long AssesseeId, long PremiseId, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
         {
-            return CdnB2bCheckQuery.dfr(InstanceHolder027.hyj(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return CdnB2bCheckQuery.CHECKDATACDNB2B2B(InstanceHolder027.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public DataSet CHECKDATACDNB2B2BAcct(long AssesseeId, long PremiseId, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
         {
-            return CdnB2bAcctCheckQuery.djl(InstanceHolder027.hyj(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return CdnB2bAcctCheckQuery.CHECKDATACDNB2B2BAcct(InstanceHolder027.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         /// <summary>
@@ -232,12 +232,12 @@ namespace GSTDALC
         /// </summary>
         public DataSet GST2BPurchage_DALC_Get2BInvoiceListMonthlyComparision(long Assesseeid, long PremiseId, int Fyear, int MonthId, int IsISD, int Carry2BData, int Carry2BDate, ref WebtelException.WebtelException webexception)
         {
-            return Gstr2BComparisonQuery.dnf(Gstr2BConnectionFactory.hjl(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, IsISD, ref webexception, Carry2BData, Carry2BDate);
+            return Gstr2BComparisonQuery.Get2BInvoiceListMonthlyComparision(Gstr2BConnectionFactory.GetDALClass(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, IsISD, ref webexception, Carry2BData, Carry2BDate);
         }
 
         public DataSet GST2BPurchage_DALC_Get2BDrCrListMonthlyComparision(long Assesseeid, long PremiseId, int Fyear, int MonthId, int IsISD, int Carry2BData, int Carry2BDate, ref WebtelException.WebtelException webexception)
         {
-            return Gstr2BDrCrComparisonQuery.dqz(Gstr2BConnectionFactory.hjl(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, IsISD, ref webexception, Carry2BData, Carry2BDate);
+            return Gstr2BDrCrComparisonQuery.Get2BDrCrListMonthlyComparision(Gstr2BConnectionFactory.GetDALClass(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, IsISD, ref webexception, Carry2BData, Carry2BDate);
         }
 
         /// <summary>
@@ -246,8 +246,8 @@ namespace GSTDALC
         /// </summary>
         public bool GST2BPurchage_DALC_InsertGeneric(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<GST_GenericInsertQuery> queryList = GenericQueryDeserializer.hun(bData);
-            return GenericQueryExecutor.dut(Gstr2BConnectionFactory.hjl(obj_GSTApplicatationClass), queryList, ref webexception);
+            List<GST_GenericInsertQuery> queryList = GenericQueryDeserializer.Deserialize_List_GenericQuery(bData);
+            return GenericQueryExecutor.Get2BInsertPurchaseDynamicQrydata(Gstr2BConnectionFactory.GetDALClass(obj_GSTApplicatationClass), queryList, ref webexception);
         }
 
         /// <summary>
@@ -255,28 +255,28 @@ namespace GSTDALC
         /// </summary>
         public DataSet GST2BPurchage_DALC_InvoiceListForMonthlyApprovalItem(double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, ref WebtelException.WebtelException webexception, int Carry2AData, int Carry2ADate)
         {
-            return Invoice2AItemQuery.dyn(Gstr2BConnectionFactory.hjl(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception, Carry2AData, Carry2ADate);
+            return Invoice2AItemQuery.Get2BInvoicelistForApprovalItems(Gstr2BConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception, Carry2AData, Carry2ADate);
         }
 
         public DataSet GST2BPurchage_DALC_DrCrListForMonthlyApprovalItem(double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, ref WebtelException.WebtelException webexception, int Carry2AData, int Carry2ADate)
         {
-            return DrCr2AItemQuery.ech(Gstr2BConnectionFactory.hjl(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception, Carry2AData, Carry2ADate);
+            return DrCr2AItemQuery.Get2BDrCrlistForApprovalItems(Gstr2BConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception, Carry2AData, Carry2ADate);
         }
 
         public DataSet GST2BPurchage_DALC_Get2B_SettledInvoices(double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, ref WebtelException.WebtelException webexception)
         {
-            return Settled2BInvoiceQuery.egb(Gstr2BConnectionFactory.hjl(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception);
+            return Settled2BInvoiceQuery.Get2B_SettledInvoices(Gstr2BConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception);
         }
 
         public DataSet GST2BPurchage_DALC_Get2B_SettledNotes(long AssesseeId, long PremiseId, int Fyear, int MonthId, int IsISD, ref WebtelException.WebtelException webexception)
         {
-            return Settled2BNoteQuery.hlx(Gstr2BConnectionFactory.hjl(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception);
+            return Settled2BNoteQuery.Get2B_SettledNotes(Gstr2BConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref webexception);
         }
 
         public bool GST2BPurchage_DALC_UpdatePurchaseRegister2B(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityUpdater.dvt(Gstr2BConnectionFactory.hjl(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityUpdater.Update(Gstr2BConnectionFactory.GetDALClass(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         /// <summary>
@@ -285,12 +285,12 @@ namespace GSTDALC
         public DataSet TemplateUtility_DALC_GetDynamicReportData(int queryType, ref WebtelException.WebtelException webexception)
         {
             DatabaseInitializer databaseInitializer = new DatabaseInitializer(obj_GSTApplicatationClass);
-            return databaseInitializer.crz(queryType, ref webexception);
+            return databaseInitializer.GetDynamicReportData(queryType, ref webexception);
         }
 
         public DataSet PurchageRegisterMaster_DALC_GetGSTR2ADataAnnualyIMPGSEZ(long Assesseeid, long PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
         {
-            return Gstr2AAnnualQuery.hur(Gstr2ConnectionFactory.don(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, ref webexception);
+            return Gstr2AAnnualQuery.GetGSTR2ADataAnnualyIMPGSEZ(Gstr2ConnectionFactory.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, ref webexception);
         }
 
         /// <summary>
@@ -298,33 +298,33 @@ namespace GSTDALC
         /// </summary>
         public DataSet PurchaseIMPG_DALC_GetPurchageIMPGSEZAnnually(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder093.idl(PurchaseConnectionFactory.fnn(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
+            return InstanceHolder093.GetPurchageIMPGSEZAnnually(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
         }
 
         public DataSet Get2PurchageDataAnnualActionsIMPGSEZ(long AssesseeId, long PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder206.imf(PurchaseConnectionFactory.fnn(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, ref webexception);
+            return InstanceHolder206.Get2PurchageDataAnnualActionsIMPGSEZ(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet PurchaseIMPG_DALC_Get2PurchageDataCompAnnuallyIMPGSEZ(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder319.iuy(PurchaseConnectionFactory.fnn(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
+            return InstanceHolder319.Get2PurchageDataCompAnnuallyIMPGSEZ(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
         }
 
         public bool GST_ReportTemplate_DALC_InsertReportBytes(byte[] bData, ref WebtelException.WebtelException webexception)
         {
-            List<EntityPChild> entityList = EntityListDeserializer.gwh(bData);
-            return EntityInserter.fzg(ReportTemplateConnectionFactory.ejx(obj_GSTApplicatationClass), entityList, ref webexception);
+            List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
+            return EntityInserter.Submit(ReportTemplateConnectionFactory.Create(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         public bool GST_ReportTemplate_DALC_InsertReport(List<EntityPChild> ReportTemplateList, ref WebtelException.WebtelException webexception)
         {
-            return EntityInserter.fzg(ReportTemplateConnectionFactory.ejx(obj_GSTApplicatationClass), ReportTemplateList, ref webexception);
+            return EntityInserter.Submit(ReportTemplateConnectionFactory.Create(obj_GSTApplicatationClass), ReportTemplateList, ref webexception);
         }
 
         public DataSet GST_ReportTemplate_DALC_GetReportData(long AssesseeId, long PremiseId, int QueryType, int ReportType, ref WebtelException.WebtelException webexception)
         {
-            return ReportDataQuery.enr(ReportTemplateConnectionFactory.ejx(obj_GSTApplicatationClass), AssesseeId, PremiseId, QueryType, ReportType, ref webexception);
+            return ReportDataQuery.GetReportData(ReportTemplateConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, QueryType, ReportType, ref webexception);
         }
 
         /// <summary>
@@ -332,7 +332,7 @@ namespace GSTDALC
         /// </summary>
         public DataSet GST_ReportTemplate_DALC_GetReportDataProc(long AssesseeId, long PremiseId, int Fyear, int MonthId, string ProcName, int QueryType, int ReportType, ref WebtelException.WebtelException webexception)
         {
-            return ReportDataProcQuery.erl(ReportTemplateConnectionFactory.ejx(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ProcName, QueryType, ReportType, ref webexception);
+            return ReportDataProcQuery.GetReportDataProc(ReportTemplateConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ProcName, QueryType, ReportType, ref webexception);
         }
     }
 }

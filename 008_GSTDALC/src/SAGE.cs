@@ -205,7 +205,7 @@ namespace Support
         private GSTDALC.clsOledbDatabaseUtil oledbDatabaseUtil;
         public DatabaseInitializer(GSTDALC.GSTApplicatationClass applicationClass)
         {
-            bool connected = GSTDALC.clsOledbDatabaseUtil.BuildAndRegisterConnection(AppDataPaths.fyc(),
+            bool connected = GSTDALC.clsOledbDatabaseUtil.BuildAndRegisterConnection(AppDataPaths.GetDataDirectory(),
                           GSTDALC.GSTApplicatationClass.Accessdbusername
                       , GSTDALC.GSTApplicatationClass.AccessDbPassword
                                                           , GSTDALC.GSTApplicatationClass.Accessdbcomp);

@@ -21,7 +21,7 @@ namespace GSTDALC
             {
                 if (disposing)
                 {
-                    Support.ConnectionPoolCleaner.eun();
+                    Support.ConnectionPoolCleaner.ClearAllPools();
                 }
                 strSQL = null;
             }

@@ -6,7 +6,7 @@ namespace Support
     /// <summary>InwsupfromISD_DALC.CHECKDATACDNB2B2BAcct, the query the facade reaches under this name.</summary>
     public static class CdnB2bAcctCheckQuery
     {
-        public static DataSet djl(InwsupfromISD_DALC dalc, long AssesseeId, long PremiseId, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
+        public static DataSet CHECKDATACDNB2B2BAcct(InwsupfromISD_DALC dalc, long AssesseeId, long PremiseId, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException error = webexception as BrasatiaException.BrasatiaException ?? new BrasatiaException.BrasatiaException();
             DataSet result = dalc.CHECKDATACDNB2B2BAcct(AssesseeId, PremiseId, Fyear, MonthId, ref error);

@@ -5,11 +5,6 @@ namespace Support
     /// <summary>Clears the pooled MySQL connections.</summary>
     public static class ConnectionPoolCleaner
     {
-        public static void eun()
-        {
-            ClearAllPools();
-        }
-
         public static void ClearAllPools()
         {
             MySqlConnection.ClearAllPools();

@@ -5,6 +5,6 @@ namespace Support
     /// <summary>The empty data set a facade member returns when it runs no query.</summary>
     public static class DataSetFactory
     {
-        public static DataSet ejn() { return new DataSet(); }
+        public static DataSet Create() { return new DataSet(); }
     }
 }

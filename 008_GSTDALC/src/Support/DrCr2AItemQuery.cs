@@ -6,7 +6,7 @@ namespace Support
     /// <summary>PurchageRegisterMaster2B_DALC.Get2BDrCrlistForApprovalItems, the query the facade reaches under this name.</summary>
     public static class DrCr2AItemQuery
     {
-        public static DataSet ech(PurchageRegisterMaster2B_DALC dalc, double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, ref WebtelException.WebtelException webexception, int Carry2AData, int Carry2ADate)
+        public static DataSet Get2BDrCrlistForApprovalItems(PurchageRegisterMaster2B_DALC dalc, double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, ref WebtelException.WebtelException webexception, int Carry2AData, int Carry2ADate)
         {
             BrasatiaException.BrasatiaException error = webexception as BrasatiaException.BrasatiaException ?? new BrasatiaException.BrasatiaException();
             DataSet result = dalc.Get2BDrCrlistForApprovalItems(AssesseeId, PremiseId, Fyear, MonthId, IsISD, ref error, Carry2AData, Carry2ADate);

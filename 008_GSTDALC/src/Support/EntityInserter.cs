@@ -17,7 +17,6 @@ namespace Support
 
         public static bool Insert<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Submit(dalc, entities, ref webexception); }
         public static bool InsertData<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Submit(dalc, entities, ref webexception); }
-        public static bool fzg<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Submit(dalc, entities, ref webexception); }
         public static bool InsertEcomSaleRegisterMaster<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Submit(dalc, entities, ref webexception); }
     }
 }

@@ -19,6 +19,5 @@ namespace Support
 
         public static List<EntityPChild> ReadFromBinaryFormat(byte[] data) { return Deserialize(data); }
         public static List<EntityPChild> GetObjectValue(byte[] data) { return Deserialize(data); }
-        public static List<EntityPChild> gwh(byte[] data) { return Deserialize(data); }
     }
 }

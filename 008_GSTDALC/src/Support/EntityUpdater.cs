@@ -19,7 +19,6 @@ namespace Support
         public static bool InsertOrDeleteData<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Update(dalc, entities, ref webexception); }
         public static bool InsertOrDeleteData<T>(BaseDALC dalc, ref T webexception, List<EntityPChild> entities) where T : WebtelException.WebtelException { return Update(dalc, entities, ref webexception); }
 
-        public static bool dvt<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Update(dalc, entities, ref webexception); }
         public static bool UpdateSaleRegisterMaster<T>(BaseDALC dalc, List<EntityPChild> entities, ref T webexception) where T : WebtelException.WebtelException { return Update(dalc, entities, ref webexception); }
     }
 }

@@ -18,11 +18,6 @@ namespace Support
             error.AddDetailException(text);
         }
 
-        public static void dub(WebtelException.WebtelException error, string text)
-        {
-            error.AddDetailException(text);
-        }
-
         public static void SetError(WebtelException.WebtelException error, string text)
         {
             error.AddDetailException(text);

@@ -19,10 +19,5 @@ namespace Support
         {
             return Format(e);
         }
-
-        public static string dev(Exception e)
-        {
-            return Format(e);
-        }
     }
 }

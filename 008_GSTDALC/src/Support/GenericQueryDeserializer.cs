@@ -14,6 +14,5 @@ namespace Support
                 return (List<GST_GenericInsertQuery>)new BinaryFormatter().Deserialize(ms);
         }
 
-        public static List<GST_GenericInsertQuery> hun(byte[] data) { return Deserialize_List_GenericQuery(data); }
     }
 }

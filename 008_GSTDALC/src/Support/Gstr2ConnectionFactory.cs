@@ -7,7 +7,6 @@ namespace Support
     {
         public static PurchageRegisterMaster_DALC Create(GSTApplicatationClass app) { return new PurchageRegisterMaster_DALC(app); }
         public static PurchageRegisterMaster_DALC GetDALClass(GSTApplicatationClass app) { return new PurchageRegisterMaster_DALC(app); }
-        public static PurchageRegisterMaster_DALC don(GSTApplicatationClass app) { return new PurchageRegisterMaster_DALC(app); }
         public static PurchageRegisterMaster_DALC GetGSTApplication(GSTApplicatationClass app) { return new PurchageRegisterMaster_DALC(app); }
     }
 }

@@ -6,7 +6,7 @@ namespace Support
     /// <summary>InwsupfromISD_DALC.GSTR3BAmmendment_DALC_Quarterly, the query the facade reaches under this name.</summary>
     public static class Gstr3bAmendmentQuery
     {
-        public static DataSet fcp(InwsupfromISD_DALC dalc, int Fyear, string Month, string ProcName, double AssesseeId, double PremiseId, string PremiseStateCode, ref WebtelException.WebtelException webexception)
+        public static DataSet GSTR3BAmmendment_DALC_Quarterly(InwsupfromISD_DALC dalc, int Fyear, string Month, string ProcName, double AssesseeId, double PremiseId, string PremiseStateCode, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException error = webexception as BrasatiaException.BrasatiaException ?? new BrasatiaException.BrasatiaException();
             DataSet result = dalc.GSTR3BAmmendment_DALC_Quarterly(Fyear, Month, ProcName, AssesseeId, PremiseId, PremiseStateCode, ref error);

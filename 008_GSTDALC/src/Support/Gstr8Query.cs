@@ -6,7 +6,7 @@ namespace Support
     /// <summary>GST_GSTR8_DALC.GetCurrentMonthData, the query the facade reaches under this name.</summary>
     public static class Gstr8Query
     {
-        public static DataSet fnr(GST_GSTR8_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
+        public static DataSet GetCurrentMonthData(GST_GSTR8_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             BrasatiaException.BrasatiaException error = webexception as BrasatiaException.BrasatiaException ?? new BrasatiaException.BrasatiaException();
             DataSet result = dalc.GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref error);

@@ -5,6 +5,6 @@ namespace Support
     /// <summary>A new InwsupfromISD_DALC on the caller's application object (its company database).</summary>
     public static class InstanceHolder027
     {
-        public static InwsupfromISD_DALC hyj(GSTApplicatationClass app) { return new InwsupfromISD_DALC(app); }
+        public static InwsupfromISD_DALC Create(GSTApplicatationClass app) { return new InwsupfromISD_DALC(app); }
     }
 }

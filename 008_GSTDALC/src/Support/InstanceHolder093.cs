@@ -6,7 +6,7 @@ namespace Support
     /// <summary>PurchaseIMPG_DALC.GetPurchageIMPGSEZAnnually, the query the facade reaches under this name.</summary>
     public static class InstanceHolder093
     {
-        public static DataSet idl(PurchaseIMPG_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref WebtelException.WebtelException webexception)
+        public static DataSet GetPurchageIMPGSEZAnnually(PurchaseIMPG_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref WebtelException.WebtelException webexception)
         {
             return dalc.GetPurchageIMPGSEZAnnually(AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
         }

@@ -5,6 +5,6 @@ namespace Support
     /// <summary>A new GST_SaleRegisterMasterEinv_DALC on the caller's application object (its company database).</summary>
     public static class InstanceHolder204
     {
-        public static GST_SaleRegisterMasterEinv_DALC imb(GSTApplicatationClass app) { return new GST_SaleRegisterMasterEinv_DALC(app); }
+        public static GST_SaleRegisterMasterEinv_DALC Create(GSTApplicatationClass app) { return new GST_SaleRegisterMasterEinv_DALC(app); }
     }
 }

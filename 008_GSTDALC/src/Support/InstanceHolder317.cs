@@ -6,6 +6,6 @@ namespace Support
     /// <summary>GST_SaleRegisterMasterEinv_DALC.GetSaleRegisterMasterData, the query the facade reaches under this name.</summary>
     public static class InstanceHolder317
     {
-        public static DataSet iuu(GST_SaleRegisterMasterEinv_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception) { return dalc.GetSaleRegisterMasterData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception); }
+        public static DataSet GetSaleRegisterMasterData(GST_SaleRegisterMasterEinv_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception) { return dalc.GetSaleRegisterMasterData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception); }
     }
 }

@@ -6,6 +6,5 @@ namespace Support
     public static class PurchaseConnectionFactory
     {
         public static PurchaseIMPG_DALC GetDALClass(GSTApplicatationClass app) { return new PurchaseIMPG_DALC(app); }
-        public static PurchaseIMPG_DALC fnn(GSTApplicatationClass app) { return new PurchaseIMPG_DALC(app); }
     }
 }

@@ -16,7 +16,7 @@ namespace Support
     internal sealed partial class ReportCacheDalc3
     {
         /// <summary>GSTR2DumpGetInvoiceMonthlyListNew: the monthly list of the 2A (or, with IsFrom2A2B, 2B) dump.</summary>
-        public DataSet coe(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception, int IsFrom2A2B)
+        public DataSet GSTR2DumpGetInvoiceMonthlyListNew(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception, int IsFrom2A2B)
         {
             throw NotPartOfSource("GSTR-2 dump monthly invoice list");
         }

@@ -5,6 +5,6 @@ namespace Support
     /// <summary>A new GST_ReportTemplate_DALC on the caller's application object (its company database).</summary>
     public static class ReportTemplateConnectionFactory
     {
-        public static GST_ReportTemplate_DALC ejx(GSTApplicatationClass app) { return new GST_ReportTemplate_DALC(app); }
+        public static GST_ReportTemplate_DALC Create(GSTApplicatationClass app) { return new GST_ReportTemplate_DALC(app); }
     }
 }

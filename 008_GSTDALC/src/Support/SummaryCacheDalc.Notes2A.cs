@@ -13,19 +13,19 @@ namespace Support
     internal sealed partial class SummaryCacheDalc
     {
         /// <summary>GSTR2DumpGetInvoiceMonthlyList: the monthly list of the 2A dump.</summary>
-        public DataSet coo(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
+        public DataSet GSTR2DumpGetInvoiceMonthlyList(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
             throw NotPartOfSource("GSTR-2 dump monthly invoice list");
         }
 
         /// <summary>GSTR2BGetInvoiceListForMonthlyApproval: the 2B invoices of the month for approval.</summary>
-        public DataSet coi(double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, ref WebtelException.WebtelException webexception, int[] distinctReturnPrd_2B)
+        public DataSet GSTR2BGetInvoiceListForMonthlyApproval(double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsISD, ref WebtelException.WebtelException webexception, int[] distinctReturnPrd_2B)
         {
             throw NotPartOfSource("GSTR-2B monthly approval invoice list");
         }
 
         /// <summary>DALC_GetGSTR2BDrCrListMonthly: the 2B debit and credit notes of the month for approval.</summary>
-        public DataSet coj(double AssesseeId, double PremiseId, int Fyear, int Monthid, int IsISD, ref WebtelException.WebtelException webexception, int[] distinctReturnPrd_2B)
+        public DataSet DALC_GetGSTR2BDrCrListMonthly(double AssesseeId, double PremiseId, int Fyear, int Monthid, int IsISD, ref WebtelException.WebtelException webexception, int[] distinctReturnPrd_2B)
         {
             throw NotPartOfSource("GSTR-2B monthly debit/credit note list");
         }

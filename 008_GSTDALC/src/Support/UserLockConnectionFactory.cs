@@ -5,6 +5,6 @@ namespace Support
     /// <summary>A new GST_UserLockMaster_DALC on the caller's application object (its company database).</summary>
     public static class UserLockConnectionFactory
     {
-        public static GST_UserLockMaster_DALC fvc(GSTApplicatationClass app) { return new GST_UserLockMaster_DALC(app); }
+        public static GST_UserLockMaster_DALC Create(GSTApplicatationClass app) { return new GST_UserLockMaster_DALC(app); }
     }
 }
