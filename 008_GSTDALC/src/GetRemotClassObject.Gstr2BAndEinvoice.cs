@@ -69,12 +69,12 @@ namespace GSTDALC
 
         public DataSet SaleRegisterMasterEinv_DALC_GetInvoiceList(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder091.GetInvoicelist(InstanceHolder204.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return EinvoiceListQuery.GetInvoicelist(SaleRegisterEinvConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public DataSet SaleRegisterMasterEinv_DALC_GetSaleMaster(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder317.GetSaleRegisterMasterData(InstanceHolder204.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return EinvoiceSaleRegisterQuery.GetSaleRegisterMasterData(SaleRegisterEinvConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public bool GST_DebitCreditNoteMasterEinv_DALC_InsertCrDr(byte[] bData, ref WebtelException.WebtelException webexception)
@@ -112,17 +112,17 @@ namespace GSTDALC
 
         public DataSet InwsupfromISD_DALC_GetDataPartylist_Quarterly(double Assesseeid, double PremiseId, string Monthid, int Fyear, ref WebtelException.WebtelException webexception)
         {
-            return PartyListQuery.GetDataPartylistQuarterly(InstanceHolder027.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, Monthid, Fyear, ref webexception);
+            return PartyListQuery.GetDataPartylistQuarterly(InwsupfromIsdConnectionFactory.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, Monthid, Fyear, ref webexception);
         }
 
         public DataSet GSTR3BAmmendment_remote_Quarterly(int Fyear, string Month, string ProcName, double GSTAsseessId, double GSTPremiseId, string Premisestatecode, ref WebtelException.WebtelException webexception)
         {
-            return Gstr3bAmendmentQuery.GSTR3BAmmendment_DALC_Quarterly(InstanceHolder027.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, GSTAsseessId, GSTPremiseId, Premisestatecode, ref webexception);
+            return Gstr3bAmendmentQuery.GSTR3BAmmendment_DALC_Quarterly(InwsupfromIsdConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, GSTAsseessId, GSTPremiseId, Premisestatecode, ref webexception);
         }
 
         public DataSet DALC_GetAdjustmentOfITCDataQuarterly(long AssesseeId, long PremiseID, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
         {
-            return ItcAdjustmentQuery.GetDataQuarterly(InstanceHolder138.Create(obj_GSTApplicatationClass), AssesseeId, PremiseID, Fyear, MonthId, ref webexception);
+            return ItcAdjustmentQuery.GetDataQuarterly(AdjustmentOfItcConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseID, Fyear, MonthId, ref webexception);
         }
 
         public DataSet GetGSTR_ISDCredit_DALC_GetISD_Quarterly(double Assesseeid, double PremiseId, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
@@ -218,12 +218,12 @@ namespace GSTDALC
 
         public DataSet CHECKDATACDNB2B2B(long AssesseeId, long PremiseId, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
         {
-            return CdnB2bCheckQuery.CHECKDATACDNB2B2B(InstanceHolder027.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return CdnB2bCheckQuery.CHECKDATACDNB2B2B(InwsupfromIsdConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public DataSet CHECKDATACDNB2B2BAcct(long AssesseeId, long PremiseId, int Fyear, string MonthId, ref WebtelException.WebtelException webexception)
         {
-            return CdnB2bAcctCheckQuery.CHECKDATACDNB2B2BAcct(InstanceHolder027.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return CdnB2bAcctCheckQuery.CHECKDATACDNB2B2BAcct(InwsupfromIsdConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         /// <summary>
@@ -298,17 +298,17 @@ namespace GSTDALC
         /// </summary>
         public DataSet PurchaseIMPG_DALC_GetPurchageIMPGSEZAnnually(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder093.GetPurchageIMPGSEZAnnually(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
+            return PurchaseImpgSezAnnualQuery.GetPurchageIMPGSEZAnnually(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
         }
 
         public DataSet Get2PurchageDataAnnualActionsIMPGSEZ(long AssesseeId, long PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder206.Get2PurchageDataAnnualActionsIMPGSEZ(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, ref webexception);
+            return PurchaseImpgSezAnnualActionsQuery.Get2PurchageDataAnnualActionsIMPGSEZ(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet PurchaseIMPG_DALC_Get2PurchageDataCompAnnuallyIMPGSEZ(long AssesseeId, long PremiseId, int Fyear, int MonthFrom, int MonthTo, ref WebtelException.WebtelException webexception)
         {
-            return InstanceHolder319.Get2PurchageDataCompAnnuallyIMPGSEZ(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
+            return PurchaseImpgSezCompAnnualQuery.Get2PurchageDataCompAnnuallyIMPGSEZ(PurchaseConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthFrom, MonthTo, ref webexception);
         }
 
         public bool GST_ReportTemplate_DALC_InsertReportBytes(byte[] bData, ref WebtelException.WebtelException webexception)

@@ -131,7 +131,7 @@ namespace GSTDALC
         /// </summary>
         public DataSet LoadUserPermission_DALC(long global_UserId, ref BrasatiaException.BrasatiaException webex )
         {
-            return Support.InstanceHolder089.LoadUserPermission_DALC(Support.UserPermissionProvider.GetDALClass(obj_GSTApplicatationClass), global_UserId, ref webex);
+            return Support.UserPermissionQuery.LoadUserPermission_DALC(Support.UserPermissionProvider.GetDALClass(obj_GSTApplicatationClass), global_UserId, ref webex);
         }
 
         public DataSet GST_Get2ASingleClick_DALC_GetAssignedPremiseMaster(Int64 userID, ref BrasatiaException.BrasatiaException webexception, string formType = "", int Fyear = 0, int MonthId = 0)
@@ -153,7 +153,7 @@ namespace GSTDALC
         public bool GST_B2CSA_DALC(byte[] bData, ref BrasatiaException.BrasatiaException webexception)
         {
             List<GSTEntity.EntityPChild> obj_B2CSA = Support.EntityListDeserializer.Deserialize(bData);
-            return Support.EntityInserter.Submit(Support.InstanceHolder202.GetDALClass(obj_GSTApplicatationClass), obj_B2CSA, ref webexception);
+            return Support.EntityInserter.Submit(Support.B2csAmendedConnectionFactory.GetDALClass(obj_GSTApplicatationClass), obj_B2CSA, ref webexception);
         }
 
         /// <summary>
@@ -161,7 +161,7 @@ namespace GSTDALC
         /// </summary>
         public DataSet GST_B2CSA_DALC_GetCurrentMonthData(double AssesseeId, double PremiseId, int Fyear, int Monthid,ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.InstanceHolder315.GST_B2CSA_DALC_GetCurrentMonthData(Support.InstanceHolder202.GetDALClass(obj_GSTApplicatationClass), AssesseeId,PremiseId, Fyear, Monthid,ref webexception);
+            return Support.B2csAmendedMonthQuery.GST_B2CSA_DALC_GetCurrentMonthData(Support.B2csAmendedConnectionFactory.GetDALClass(obj_GSTApplicatationClass), AssesseeId,PremiseId, Fyear, Monthid,ref webexception);
         }
         //////////////////////////////End GST_B2CSA//////////////////////////////
 

@@ -15,25 +15,25 @@ namespace GSTDALC
         #region GST_AdvanceAdjustment_DALC
         public DataSet GST_AdvanceAdjustment_DALC_GetDataAdvanceTaxAdjustment(int Fyear, int MonthId, double Assesseeid, double PremiseId, double PartyMasterId, int FormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.AdvanceTaxAdjustmentQuery.GetDataAdvanceTaxAdjustment(Support.InstanceHolder289.Create(obj_GSTApplicatationClass), Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, FormType, ref webexception);
+            return Support.AdvanceTaxAdjustmentQuery.GetDataAdvanceTaxAdjustment(Support.AdvanceAdjustmentConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, MonthId, Assesseeid, PremiseId, PartyMasterId, FormType, ref webexception);
         }
         public bool GST_AdvanceAdjustment_DALC_DeletebyId(Int64 AdjustId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.AdvanceAdjustmentDeleter.DeletebyId(Support.InstanceHolder289.Create(obj_GSTApplicatationClass), AdjustId, ref webexception);
+            return Support.AdvanceAdjustmentDeleter.DeletebyId(Support.AdvanceAdjustmentConnectionFactory.Create(obj_GSTApplicatationClass), AdjustId, ref webexception);
         }
         public bool gst_advanceadjustment_DALC_Update(Byte[] bData, ref BrasatiaException.BrasatiaException webexception)
         {
             List<EntityPChild> ds_XMLData = Support.EntityListDeserializer.ReadFromBinaryFormat(bData);
-            return Support.EntityUpdater.Update(Support.InstanceHolder289.Create(obj_GSTApplicatationClass), ds_XMLData, ref webexception);
+            return Support.EntityUpdater.Update(Support.AdvanceAdjustmentConnectionFactory.Create(obj_GSTApplicatationClass), ds_XMLData, ref webexception);
         }
         public DataSet gst_advanceadjustment_DALC_IsDocumentAdjusted(double Assesseeid, double PremiseId, string DocumentNo, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.DocumentAdjustmentChecker.IsDocumentAdjusted(Support.InstanceHolder289.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, DocumentNo, ref webexception);
+            return Support.DocumentAdjustmentChecker.IsDocumentAdjusted(Support.AdvanceAdjustmentConnectionFactory.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, DocumentNo, ref webexception);
         }
 
         public DataSet GST_AdvanceAdjustment_DALC_GetAdvanceTaxSaleProc(Int64 Assesseeid, Int64 PremiseId, int Fyear, int MonthId, int masterType, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.AdvanceTaxSaleQuery.GetAdvanceTaxSaleProc(Support.InstanceHolder289.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, masterType, ref webexception);
+            return Support.AdvanceTaxSaleQuery.GetAdvanceTaxSaleProc(Support.AdvanceAdjustmentConnectionFactory.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, Fyear, MonthId, masterType, ref webexception);
         }
 
         #endregion GST_AdvanceAdjustment_DALC
@@ -163,27 +163,27 @@ namespace GSTDALC
         public bool GST_AdvanceTaxR2_DALC_InsertRegMaster(Byte[] bData, ref BrasatiaException.BrasatiaException webexception)
         {
             List<EntityPChild> ds_XMLData = Support.EntityListDeserializer.ReadFromBinaryFormat(bData);
-            return Support.EntityInserter.Insert(Support.InstanceHolder065.Create(obj_GSTApplicatationClass), ds_XMLData, ref webexception);
+            return Support.EntityInserter.Insert(Support.AdvanceTaxR2ConnectionFactory.Create(obj_GSTApplicatationClass), ds_XMLData, ref webexception);
         }
 
         public bool GST_AdvanceTaxR2_DALC_DeleteAdvanceTaxRegister(ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.InstanceHolder178.DeleteAdvanceTaxRegister(Support.InstanceHolder065.Create(obj_GSTApplicatationClass), ref webexception);
+            return Support.AdvanceTaxR2Deleter.DeleteAdvanceTaxRegister(Support.AdvanceTaxR2ConnectionFactory.Create(obj_GSTApplicatationClass), ref webexception);
         }
 
         public DataSet DALC_GetAdvanceTaxR2InvoiceData(Int64 InvoiceId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.InstanceHolder291.GetAdvanceTaxR2InvoiceData(Support.InstanceHolder065.Create(obj_GSTApplicatationClass), InvoiceId, ref webexception);
+            return Support.AdvanceTaxR2InvoiceQuery.GetAdvanceTaxR2InvoiceData(Support.AdvanceTaxR2ConnectionFactory.Create(obj_GSTApplicatationClass), InvoiceId, ref webexception);
         }
         public DataSet DALC_GetAdvanceTaxR2List(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.AdvanceTaxListQuery.GetAdvanceTaxR2List(Support.InstanceHolder065.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return Support.AdvanceTaxListQuery.GetAdvanceTaxR2List(Support.AdvanceTaxR2ConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public bool GST_AdvanceTaxR2_DALC_UpdateAdvanceTaxRegister(Byte[] bData, ref BrasatiaException.BrasatiaException webexception)
         {
             List<EntityPChild> ds_XMLData = Support.EntityListDeserializer.ReadFromBinaryFormat(bData);
-            return Support.EntityUpdater.Update(Support.InstanceHolder065.Create(obj_GSTApplicatationClass), ds_XMLData, ref webexception);
+            return Support.EntityUpdater.Update(Support.AdvanceTaxR2ConnectionFactory.Create(obj_GSTApplicatationClass), ds_XMLData, ref webexception);
         }
         #endregion GST_AdvanceTaxR2_DALC
                                  
@@ -401,15 +401,15 @@ namespace GSTDALC
         }
         public DataSet PartyMaster_DALC_GetDataPartylistByPartyNewSEZ(long Assesseeid, long PremiseId, String PartyName,String ColumnName,String PartyGSTIN, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.InstanceHolder067.GetDataPartylistByPartyNewSEZ(Support.PartyMasterContextResolver.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, PartyName,ColumnName, PartyGSTIN, ref webexception);
+            return Support.PartySezListQuery.GetDataPartylistByPartyNewSEZ(Support.PartyMasterContextResolver.Create(obj_GSTApplicatationClass), Assesseeid, PremiseId, PartyName,ColumnName, PartyGSTIN, ref webexception);
         }
         public DataSet GST2PurchageRegisterMaster_DALC_GetInvoicelistForTransfer(Int64 AssesseeId, Int64 PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.InstanceHolder180.GetInvoicelistForTransfer(Support.CompositionProvider.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return Support.TransferInvoiceListQuery.GetInvoicelistForTransfer(Support.CompositionProvider.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
         public DataSet GST2PurchageRegisterMaster_DALC_GetCheckInvoiceList(Int64 AssesseeId, Int64 PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.InstanceHolder293.GetCheckInvoiceList(Support.CompositionProvider.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, ref webexception);
+            return Support.CheckInvoiceListQuery.GetCheckInvoiceList(Support.CompositionProvider.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, ref webexception);
         }
         public DataSet GST2PurchageRegisterMaster_DALC_GetDataInvoicesHSNDetails(double AssesseeId, double PremiseId, int Fyear, int MonthId, GSTUtility.ReturnType objReturnType, ref BrasatiaException.BrasatiaException webexception)
         {

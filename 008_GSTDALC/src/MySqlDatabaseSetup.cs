@@ -75,7 +75,7 @@ namespace GSTDALC
                             }
                             // The enum is cast to int and compared with a configured value, so
                             // only that one DB type gets blank-string handling.
-                            if ((int)InstanceHolder345.GetDbType(objEntityBase) == EncodedResourceLoader.GetInt(160872))
+                            if ((int)CursorPropertyMySqlTypeReader.GetDbType(objEntityBase) == EncodedResourceLoader.GetInt(160872))
                             {
                                 // For the DB type matched here, a value that normalises to zero
                                 // length is replaced by an empty string before binding.
@@ -97,7 +97,7 @@ namespace GSTDALC
                             // Each parameter takes its name from the same prefix and field name
                             // used for the placeholder in the values list. Renaming either side
                             // alone leaves a placeholder that has no parameter bound to it.
-                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), InstanceHolder250.GetFieldName(objEntityBase)), objParamValue, InstanceHolder345.GetDbType(objEntityBase)));
+                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), InstanceHolder250.GetFieldName(objEntityBase)), objParamValue, CursorPropertyMySqlTypeReader.GetDbType(objEntityBase)));
                         }
                     }
                     while (EntityNextChecker.MoveNext(objEntityBase));
@@ -212,7 +212,7 @@ namespace GSTDALC
                                 objParts[EncodedResourceLoader.GetInt(160944)] = InstanceHolder250.GetFieldName(objEntityBase);
                                 sbInsert.Append(string.Concat(objParts));
                             }
-                            if ((int)InstanceHolder345.GetDbType(objEntityBase) == EncodedResourceLoader.GetInt(160948))
+                            if ((int)CursorPropertyMySqlTypeReader.GetDbType(objEntityBase) == EncodedResourceLoader.GetInt(160948))
                             {
                                 // A value counts as blank when either helper reports it empty or
                                 // when its normalised string is empty. Blank values bind as an
@@ -231,7 +231,7 @@ namespace GSTDALC
                             {
                                 objParamValue = InstanceHolder252.GetValue(objEntityBase);
                             }
-                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), InstanceHolder250.GetFieldName(objEntityBase)), objParamValue, InstanceHolder345.GetDbType(objEntityBase)));
+                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), InstanceHolder250.GetFieldName(objEntityBase)), objParamValue, CursorPropertyMySqlTypeReader.GetDbType(objEntityBase)));
                         }
                     }
                     while (EntityNextChecker.MoveNext(objEntityBase));
@@ -317,7 +317,7 @@ namespace GSTDALC
                             // The DB type is looked up again by property name for every field. The
                             // same lookup must agree with the one passed to CreateParameter below,
                             // or the blank check and the parameter type disagree.
-                            if ((int)InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(160976))
+                            if ((int)MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(160976))
                             {
                                 if (Converter.Normalize(Convert.ToString(EntityValueReader.GetValue(objEntityBase))).Length == 0)
                                 {
@@ -332,7 +332,7 @@ namespace GSTDALC
                             {
                                 objParamValue = EntityValueReader.GetValue(objEntityBase);
                             }
-                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
+                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
                         }
                     }
                     while (EntityNextChecker.MoveNext(objEntityBase));
@@ -436,7 +436,7 @@ namespace GSTDALC
                                 }
                                 // Blank handling applies only to the one configured DB type. Other
                                 // types bind their raw value.
-                                if ((int)InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(161036))
+                                if ((int)MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(161036))
                                 {
                                     if (EmptyChecker.IsEmpty(ParameterValueHelper.GetText(EntityValueReader.GetValue(objEntityBase))) || Converter.Normalize(Convert.ToString(EntityValueReader.GetValue(objEntityBase))).Length == 0)
                                     {
@@ -455,7 +455,7 @@ namespace GSTDALC
                                 {
                                     objParamValue = EntityValueReader.GetValue(objEntityBase);
                                 }
-                                objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
+                                objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
                             }
                         }
                         while (EntityNextChecker.MoveNext(objEntityBase));
@@ -496,7 +496,7 @@ namespace GSTDALC
                                 {
                                     sbInsert.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(557423), PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(1547722), PropertyNameGetter.GetPropertyName(objEntityBase)));
                                 }
-                                if ((int)InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(161060))
+                                if ((int)MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(161060))
                                 {
                                     if (EmptyChecker.IsEmpty(ParameterValueHelper.GetText(EntityValueReader.GetValue(objEntityBase))) || Converter.Normalize(Convert.ToString(EntityValueReader.GetValue(objEntityBase))).Length == 0)
                                     {
@@ -511,7 +511,7 @@ namespace GSTDALC
                                 {
                                     objParamValue = EntityValueReader.GetValue(objEntityBase);
                                 }
-                                objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
+                                objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
                             }
                         }
                         while (EntityNextChecker.MoveNext(objEntityBase));
@@ -665,7 +665,7 @@ namespace GSTDALC
                                     sbValues.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(1547613), PropertyNameGetter.GetPropertyName(objEntityBase)));
                                 }
                             }
-                            if ((int)InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(161132))
+                            if ((int)MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(161132))
                             {
                                 if (Converter.Normalize(Convert.ToString(EntityValueReader.GetValue(objEntityBase))).Length == 0)
                                 {
@@ -680,7 +680,7 @@ namespace GSTDALC
                             {
                                 objParamValue = EntityValueReader.GetValue(objEntityBase);
                             }
-                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
+                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
                         }
                     }
                     while (EntityNextChecker.MoveNext(objEntityBase));
@@ -732,7 +732,7 @@ namespace GSTDALC
                                 }
                                 sbInsert.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(557423), PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(1547722), PropertyNameGetter.GetPropertyName(objEntityBase)));
                             }
-                            if ((int)InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(161160))
+                            if ((int)MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase)) == EncodedResourceLoader.GetInt(161160))
                             {
                                 if (EmptyChecker.IsEmpty(ParameterValueHelper.GetText(EntityValueReader.GetValue(objEntityBase))) || Converter.Normalize(Convert.ToString(EntityValueReader.GetValue(objEntityBase))).Length == 0)
                                 {
@@ -749,7 +749,7 @@ namespace GSTDALC
                             {
                                 objParamValue = EntityValueReader.GetValue(objEntityBase);
                             }
-                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, InstanceHolder254.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
+                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, MySqlTypeMapper.GetDbType(objEntityBase, PropertyNameGetter.GetPropertyName(objEntityBase))));
                         }
                     }
                     while (EntityNextChecker.MoveNext(objEntityBase));

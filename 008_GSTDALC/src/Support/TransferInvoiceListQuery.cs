@@ -4,7 +4,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>GST2PurchageRegisterMaster_DALC.GetInvoicelistForTransfer, the call the facade reaches under this name.</summary>
-    public static class InstanceHolder180
+    public static class TransferInvoiceListQuery
     {
         public static DataSet GetInvoicelistForTransfer(GST2PurchageRegisterMaster_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {

@@ -4,7 +4,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>PurchaseIMPG_DALC.Get2PurchageDataAnnualActionsIMPGSEZ, the query the facade reaches under this name.</summary>
-    public static class InstanceHolder206
+    public static class PurchaseImpgSezAnnualActionsQuery
     {
         public static DataSet Get2PurchageDataAnnualActionsIMPGSEZ(PurchaseIMPG_DALC dalc, long AssesseeId, long PremiseId, int Fyear, ref WebtelException.WebtelException webexception)
         {

@@ -4,7 +4,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>GST2PurchageRegisterMaster_DALC.GetCheckInvoiceList, the call the facade reaches under this name.</summary>
-    public static class InstanceHolder293
+    public static class CheckInvoiceListQuery
     {
         public static DataSet GetCheckInvoiceList(GST2PurchageRegisterMaster_DALC dalc, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {

@@ -8,7 +8,7 @@ namespace Support
     /// The MySQL type of the named property: the entity's SQL Server type
     /// (EntityBaseNew.getPropertyDataType) mapped to its MySQL counterpart.
     /// </summary>
-    public static class InstanceHolder254
+    public static class MySqlTypeMapper
     {
         public static MySqlDbType GetDbType(EntityBaseNew entity, string name)
         {

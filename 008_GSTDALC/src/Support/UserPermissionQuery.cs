@@ -4,7 +4,7 @@ using GSTDALC;
 namespace Support
 {
     /// <summary>GST_ManagePremiumUsers_DALC.LoadUserPermission_DALC, the query the facade reaches under this name.</summary>
-    public static class InstanceHolder089
+    public static class UserPermissionQuery
     {
         public static DataSet LoadUserPermission_DALC(GST_ManagePremiumUsers_DALC dalc, long global_UserId, ref BrasatiaException.BrasatiaException webex)
         {
