@@ -53,25 +53,25 @@ namespace GSTDALC
                     {
                         // Fields whose value is null are skipped entirely. They add no column and
                         // no parameter, so the database default applies to them.
-                        if (InstanceHolder252.GetValue(objEntityBase) != null)
+                        if (EntityValueReader.GetValue(objEntityBase) != null)
                         {
                             // A master field is written with a leading separator and a trailing
                             // closing piece whatever the value of intFieldCount.
                             if (EntityIsMasterChecker.Check(objEntityBase))
                             {
-                                sbInsert.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(557423), InstanceHolder250.GetFieldName(objEntityBase), EncodedResourceLoaderSecondary.GetString(557416)));
-                                sbValues.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(1547613), InstanceHolder250.GetFieldName(objEntityBase), EncodedResourceLoaderSecondary.GetString(557416)));
+                                sbInsert.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(557423), PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(557416)));
+                                sbValues.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(1547613), PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(557416)));
                             }
                             else if (intFieldCount == 0)
                             {
-                                sbInsert.Append(string.Concat(InstanceHolder250.GetFieldName(objEntityBase), EncodedResourceLoaderSecondary.GetString(557439)));
-                                sbValues.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), InstanceHolder250.GetFieldName(objEntityBase), EncodedResourceLoaderSecondary.GetString(557439)));
+                                sbInsert.Append(string.Concat(PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(557439)));
+                                sbValues.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(557439)));
                                 intFieldCount += EncodedResourceLoader.GetInt(160868);
                             }
                             else
                             {
-                                sbInsert.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(557423), InstanceHolder250.GetFieldName(objEntityBase)));
-                                sbValues.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(1547613), InstanceHolder250.GetFieldName(objEntityBase)));
+                                sbInsert.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(557423), PropertyNameGetter.GetPropertyName(objEntityBase)));
+                                sbValues.Append(string.Concat(EncodedResourceLoaderSecondary.GetString(1547613), PropertyNameGetter.GetPropertyName(objEntityBase)));
                             }
                             // The enum is cast to int and compared with a configured value, so
                             // only that one DB type gets blank-string handling.
@@ -81,23 +81,23 @@ namespace GSTDALC
                                 // length is replaced by an empty string before binding.
                                 // Whitespace-only text is therefore stored as empty rather than as
                                 // the raw value.
-                                if (Converter.Normalize(Convert.ToString(InstanceHolder252.GetValue(objEntityBase))).Length == 0)
+                                if (Converter.Normalize(Convert.ToString(EntityValueReader.GetValue(objEntityBase))).Length == 0)
                                 {
                                     objParamValue = "";
                                 }
                                 else
                                 {
-                                    objParamValue = InstanceHolder252.GetValue(objEntityBase);
+                                    objParamValue = EntityValueReader.GetValue(objEntityBase);
                                 }
                             }
                             else
                             {
-                                objParamValue = InstanceHolder252.GetValue(objEntityBase);
+                                objParamValue = EntityValueReader.GetValue(objEntityBase);
                             }
                             // Each parameter takes its name from the same prefix and field name
                             // used for the placeholder in the values list. Renaming either side
                             // alone leaves a placeholder that has no parameter bound to it.
-                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), InstanceHolder250.GetFieldName(objEntityBase)), objParamValue, CursorPropertyMySqlTypeReader.GetDbType(objEntityBase)));
+                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, CursorPropertyMySqlTypeReader.GetDbType(objEntityBase)));
                         }
                     }
                     while (EntityNextChecker.MoveNext(objEntityBase));
@@ -134,9 +134,9 @@ namespace GSTDALC
                         // The field whose normalised name equals this resource string supplies
                         // lngId and is never written as a SET column. Every other field falls
                         // through to the name check below.
-                        if (string.Equals(PropertyNameReader.Read(Convert.ToString(InstanceHolder250.GetFieldName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
+                        if (string.Equals(PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
                         {
-                            lngId = Convert.ToInt64(InstanceHolder252.GetValue(objEntityBase));
+                            lngId = Convert.ToInt64(EntityValueReader.GetValue(objEntityBase));
                         }
                         else
                         {
@@ -144,9 +144,9 @@ namespace GSTDALC
                             // single column is appended and the walk stops at once. This branch
                             // therefore updates at most one column, and fields after the match are
                             // not visited.
-                            if (string.Equals(PropertyNameReader.Read(EntityNameReader.GetName(objEntityBase)), PropertyNameReader.Read(Convert.ToString(InstanceHolder250.GetFieldName(objEntityBase)))))
+                            if (string.Equals(PropertyNameReader.Read(EntityNameReader.GetName(objEntityBase)), PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase)))))
                             {
-                                sbInsert.Append(string.Concat(InstanceHolder250.GetFieldName(objEntityBase), EncodedResourceLoaderSecondary.GetString(1547645)));
+                                sbInsert.Append(string.Concat(PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(1547645)));
                                 // The break leaves the do/while without calling MoveNext, so the
                                 // entity stays on the matched field.
                                 break;
@@ -185,9 +185,9 @@ namespace GSTDALC
                 {
                     do
                     {
-                        if (string.Equals(PropertyNameReader.Read(Convert.ToString(InstanceHolder250.GetFieldName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
+                        if (string.Equals(PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
                         {
-                            lngId = Convert.ToInt64(InstanceHolder252.GetValue(objEntityBase));
+                            lngId = Convert.ToInt64(EntityValueReader.GetValue(objEntityBase));
                         }
                         else
                         {
@@ -196,7 +196,7 @@ namespace GSTDALC
                             // before this check.
                             if (intFieldCount == 0)
                             {
-                                sbInsert.Append(string.Concat(InstanceHolder250.GetFieldName(objEntityBase), EncodedResourceLoaderSecondary.GetString(1547722), InstanceHolder250.GetFieldName(objEntityBase)));
+                                sbInsert.Append(string.Concat(PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(1547722), PropertyNameGetter.GetPropertyName(objEntityBase)));
                                 intFieldCount += EncodedResourceLoader.GetInt(160924);
                             }
                             else
@@ -207,9 +207,9 @@ namespace GSTDALC
                                 // separator relative to the column text.
                                 object[] objParts = new object[EncodedResourceLoader.GetInt(160928)];
                                 objParts[EncodedResourceLoader.GetInt(160932)] = EncodedResourceLoaderSecondary.GetString(557423);
-                                objParts[EncodedResourceLoader.GetInt(160936)] = InstanceHolder250.GetFieldName(objEntityBase);
+                                objParts[EncodedResourceLoader.GetInt(160936)] = PropertyNameGetter.GetPropertyName(objEntityBase);
                                 objParts[EncodedResourceLoader.GetInt(160940)] = EncodedResourceLoaderSecondary.GetString(1547722);
-                                objParts[EncodedResourceLoader.GetInt(160944)] = InstanceHolder250.GetFieldName(objEntityBase);
+                                objParts[EncodedResourceLoader.GetInt(160944)] = PropertyNameGetter.GetPropertyName(objEntityBase);
                                 sbInsert.Append(string.Concat(objParts));
                             }
                             if ((int)CursorPropertyMySqlTypeReader.GetDbType(objEntityBase) == EncodedResourceLoader.GetInt(160948))
@@ -218,20 +218,20 @@ namespace GSTDALC
                                 // when its normalised string is empty. Blank values bind as an
                                 // empty string, and everything else binds as its string form
                                 // rather than the raw object.
-                                if (EmptyChecker.IsEmpty(ParameterValueHelper.GetText(InstanceHolder252.GetValue(objEntityBase))) || Converter.Normalize(Convert.ToString(InstanceHolder252.GetValue(objEntityBase))).Length == 0)
+                                if (EmptyChecker.IsEmpty(ParameterValueHelper.GetText(EntityValueReader.GetValue(objEntityBase))) || Converter.Normalize(Convert.ToString(EntityValueReader.GetValue(objEntityBase))).Length == 0)
                                 {
                                     objParamValue = "";
                                 }
                                 else
                                 {
-                                    objParamValue = Convert.ToString(InstanceHolder252.GetValue(objEntityBase));
+                                    objParamValue = Convert.ToString(EntityValueReader.GetValue(objEntityBase));
                                 }
                             }
                             else
                             {
-                                objParamValue = InstanceHolder252.GetValue(objEntityBase);
+                                objParamValue = EntityValueReader.GetValue(objEntityBase);
                             }
-                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), InstanceHolder250.GetFieldName(objEntityBase)), objParamValue, CursorPropertyMySqlTypeReader.GetDbType(objEntityBase)));
+                            objCommand.Parameters.Add(CreateParameter(string.Concat(EncodedResourceLoaderSecondary.GetString(1547632), PropertyNameGetter.GetPropertyName(objEntityBase)), objParamValue, CursorPropertyMySqlTypeReader.GetDbType(objEntityBase)));
                         }
                     }
                     while (EntityNextChecker.MoveNext(objEntityBase));
