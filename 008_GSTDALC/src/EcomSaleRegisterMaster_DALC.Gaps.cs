@@ -20,7 +20,7 @@ namespace GSTDALC
             public static Dictionary<string, string> InitializeConditionDictionary() { return new Dictionary<string, string>(); }
         }
 
-        private static class InstanceHolder094
+        private static class DataSetQuery
         {
             public static DataSet ExecuteDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
         }

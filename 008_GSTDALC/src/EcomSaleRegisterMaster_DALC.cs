@@ -45,7 +45,7 @@ namespace GSTDALC
                 // the same fixed condition.
                 csnWhereConditionCol.Add(EncodedResourceLoaderSecondary.cbv(580406), EncodedResourceLoaderSecondary.cbv(580455));
 
-                ds_select = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
+                ds_select = DataSetQuery.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 

@@ -16,7 +16,7 @@ namespace GSTDALC
             public const string GetDataForAnotherPremise = "#GetDataForAnotherPremise@";
         }
 
-        private static class InstanceHolder322
+        private static class ResourceReleaser
         {
             /// <summary>Nothing is held between calls, so there is nothing to release.</summary>
             public static void Release() { }

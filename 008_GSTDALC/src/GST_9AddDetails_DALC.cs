@@ -168,7 +168,7 @@ namespace GSTDALC
                     br.Close();
                     ConnectionPoolCleaner.ClearAllPools();
                     // These two calls run only after a successful read of an existing file.
-                    InstanceHolder322.Release();
+                    ResourceReleaser.Release();
                 }
             }
             catch (Exception ex)

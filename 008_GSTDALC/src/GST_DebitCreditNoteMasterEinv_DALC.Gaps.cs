@@ -25,7 +25,7 @@ namespace GSTDALC
             public const int i_ZERO = 0;
         }
 
-        private static class InstanceHolder094
+        private static class DataSetQuery
         {
             public static DataSet ExecuteDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
         }

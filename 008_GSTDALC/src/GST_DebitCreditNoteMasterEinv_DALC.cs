@@ -60,7 +60,7 @@ namespace GSTDALC
 
                 // The helper receives this instance and the built conditions; failures it reports
                 // come back through webexception.
-                ds_selectModuleMaster = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
+                ds_selectModuleMaster = DataSetQuery.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 
@@ -101,7 +101,7 @@ namespace GSTDALC
                 }
 
                 // Runs even when no condition was added above.
-                ds_SelectCreditDbitNSoteDetails = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
+                ds_SelectCreditDbitNSoteDetails = DataSetQuery.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 
                 #endregion

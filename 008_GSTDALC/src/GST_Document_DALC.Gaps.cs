@@ -43,7 +43,7 @@ namespace GSTDALC
             public static void HandleGenericExceptionDAL(Exception ex) { System.Diagnostics.Trace.TraceError(DalcLog.Format(ex)); }
         }
 
-        private static class InstanceHolder094
+        private static class DataSetQuery
         {
             public static DataSet ExecuteDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
         }

@@ -40,7 +40,7 @@ namespace GSTDALC
             {
                 csnWhereConditionCol.Add(EncodedResourceLoaderSecondary.cbv(580111), EncodedResourceLoaderSecondary.cbv(580136) + Assesseeid + EncodedResourceLoaderSecondary.cbv(7208) + PremiseId + EncodedResourceLoaderSecondary.cbv(500090));
 
-                ds_select = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
+                ds_select = DataSetQuery.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 
@@ -70,7 +70,7 @@ namespace GSTDALC
             {
                 csnWhereConditionCol.Add(EncodedResourceLoaderSecondary.cbv(580111), EncodedResourceLoaderSecondary.cbv(580227) + DocId + EncodedResourceLoaderSecondary.cbv(580302));
 
-                ds_select = InstanceHolder094.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
+                ds_select = DataSetQuery.ExecuteDataSet(this, csnWhereConditionCol, ref webexception);
 
                 WebTelLogger.Log(WebtelError, EncodedResourceLoaderSecondary.cbv(1100));
 

@@ -20,17 +20,17 @@ namespace GSTDALC
             public static Dictionary<string, string> Create() { return new Dictionary<string, string>(); }
         }
 
-        private static class InstanceHolder207
+        private static class DictionaryWriter
         {
             public static void Add(Dictionary<string, string> columns, string key, string value) { columns.Add(key, value); }
         }
 
-        private static class InstanceHolder320
+        private static class TextJoiner
         {
             public static string Concat(object[] parts) { return string.Concat(parts); }
         }
 
-        private static class InstanceHolder094
+        private static class DataSetQuery
         {
             public static DataSet ExecuteDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
         }

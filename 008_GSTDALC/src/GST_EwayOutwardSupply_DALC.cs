@@ -48,7 +48,7 @@ namespace GSTDALC
 					parts[EncodedResourceLoader.GetInt32(62408)] = PremiseId;
 					// Concat output is stored under one key. A null result is stored as an empty
 					// string, so the dictionary never holds null.
-					InstanceHolder207.Add(columns, columnKey, InstanceHolder320.Concat(parts) ?? "");
+					DictionaryWriter.Add(columns, columnKey, TextJoiner.Concat(parts) ?? "");
 				}
 				else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == EncodedResourceLoader.GetInt32(62412))
 				{
@@ -63,11 +63,11 @@ namespace GSTDALC
 					parts[EncodedResourceLoader.GetInt32(62440)] = Assesseeid;
 					parts[EncodedResourceLoader.GetInt32(62444)] = EncodedResourceLoaderSecondary.GetString(603605);
 					parts[EncodedResourceLoader.GetInt32(62448)] = PremiseId;
-					InstanceHolder207.Add(columns, columnKey, InstanceHolder320.Concat(parts) ?? "");
+					DictionaryWriter.Add(columns, columnKey, TextJoiner.Concat(parts) ?? "");
 				}
 				// Passing this lets the executor read the base connection settings. Database-side
 				// errors are reported through webexception rather than as exceptions.
-				dataSet = InstanceHolder094.ExecuteDataSet(this, this.clm, ref webexception);
+				dataSet = DataSetQuery.ExecuteDataSet(this, this.clm, ref webexception);
 				// Logged only after ExecuteDataSet returns without throwing.
 				ActivityLogger.Log(this.BrasatiaError, EncodedResourceLoaderSecondary.GetString(1100));
 			}
@@ -104,7 +104,7 @@ namespace GSTDALC
 					parts[EncodedResourceLoader.GetInt32(62480)] = Assesseeid;
 					parts[EncodedResourceLoader.GetInt32(62484)] = EncodedResourceLoaderSecondary.GetString(603605);
 					parts[EncodedResourceLoader.GetInt32(62488)] = PremiseId;
-					InstanceHolder207.Add(columns, columnKey, InstanceHolder320.Concat(parts) ?? "");
+					DictionaryWriter.Add(columns, columnKey, TextJoiner.Concat(parts) ?? "");
 				}
 				else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == EncodedResourceLoader.GetInt32(62492))
 				{
@@ -119,9 +119,9 @@ namespace GSTDALC
 					parts[EncodedResourceLoader.GetInt32(62520)] = Assesseeid;
 					parts[EncodedResourceLoader.GetInt32(62524)] = EncodedResourceLoaderSecondary.GetString(603605);
 					parts[EncodedResourceLoader.GetInt32(62528)] = PremiseId;
-					InstanceHolder207.Add(columns, columnKey, InstanceHolder320.Concat(parts) ?? "");
+					DictionaryWriter.Add(columns, columnKey, TextJoiner.Concat(parts) ?? "");
 				}
-				dataSet = InstanceHolder094.ExecuteDataSet(this, this.clm, ref webexception);
+				dataSet = DataSetQuery.ExecuteDataSet(this, this.clm, ref webexception);
 				ActivityLogger.Log(this.BrasatiaError, EncodedResourceLoaderSecondary.GetString(1100));
 			}
 			catch (Exception ex)

@@ -146,7 +146,7 @@ namespace GSTDALC
             public const string EXECUTED_SUCCESSFULLY = "EXECUTED_SUCCESSFULLY";
         }
 
-        private static class InstanceHolder094
+        private static class DataSetQuery
         {
             public static DataSet Execute_Dataset<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
         }

@@ -199,7 +199,7 @@ namespace GSTDALC
                     }
                 }
 
-                dsData = InstanceHolder094.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
 
             }
             catch (Exception ex)
@@ -392,7 +392,7 @@ namespace GSTDALC
                                                                       dbNames.CounterIsEligibleFilter,IsEligible});
                 }
 
-                dsData = InstanceHolder094.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
 
                 ActivityLogger.setLogInfo(BrasatiaError, Resource_Class.EXECUTED_SUCCESSFULLY);
             }
@@ -425,7 +425,7 @@ namespace GSTDALC
                                                                       ,dbNames.PendingIsActive,IsEligible,dbNames.SubDivisionPartyID});
                 }
 
-                dsData = InstanceHolder094.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
 
                 ActivityLogger.setLogInfo(BrasatiaError, Resource_Class.EXECUTED_SUCCESSFULLY);
             }
@@ -560,7 +560,7 @@ namespace GSTDALC
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.MonthIdFilter,Monthid,dbNames.DrIsEligibleFilter,IsEligible});
 
-                dsData = InstanceHolder094.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
             }
             catch (Exception ex)
             {
@@ -684,7 +684,7 @@ namespace GSTDALC
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.DocTypeFilter,DocType,dbNames.ReturnType});
 
-                dsData = InstanceHolder094.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
 
                 ActivityLogger.setLogInfo(BrasatiaError, Resource_Class.EXECUTED_SUCCESSFULLY);
             }
@@ -723,7 +723,7 @@ namespace GSTDALC
                                                                       ,dbNames.MonthlyPremise_id,Premiseid,dbNames.FyearFilter,Fyear,dbNames.MonthIdFilter,
                                                                     Monthid,dbNames.IsEligibleFilter,IsEligible});
 
-                dsData = InstanceHolder094.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
 
                 ActivityLogger.setLogInfo(BrasatiaError, Resource_Class.EXECUTED_SUCCESSFULLY);
             }
@@ -750,7 +750,7 @@ namespace GSTDALC
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.MonthIdFilter,Monthid,dbNames.IsEligibleFilter,IsEligible});
 
-                dsData = InstanceHolder094.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
             }
             catch (Exception ex)
             {
@@ -817,7 +817,7 @@ namespace GSTDALC
                     }
                 }
 
-                dsData = InstanceHolder094.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
             }
             catch (Exception ex)
             {

@@ -16,7 +16,7 @@ namespace GSTDALC
             public const string ERROR_CUSTOM_MESSAGE = "ERROR_CUSTOM_MESSAGE";
         }
 
-        private static class InstanceHolder322
+        private static class UpdatePause
         {
             /// <summary>A short pause between two update files.</summary>
             public static void Sleep() { System.Threading.Thread.Sleep(100); }

@@ -161,10 +161,10 @@ namespace GSTDALC
                     // The length is cast to int, so this read is limited to files under 2 GB.
                     bt = br.ReadBytes(Convert.ToInt32(br.BaseStream.Length));
                     br.Close();
-                    // Connection pools are cleared and InstanceHolder322.Sleep() is called after
+                    // Connection pools are cleared and UpdatePause.Sleep() is called after
                     // every successful read.
                     ConnectionPoolCleaner.ClearAllPools();
-                    InstanceHolder322.Sleep();
+                    UpdatePause.Sleep();
 
                     ActivityLogger.SetStatus(webexception, ErrorUtility.SUCCESS_MESSAGE);
 
@@ -206,7 +206,7 @@ namespace GSTDALC
                     bt = br.ReadBytes(Convert.ToInt32(br.BaseStream.Length));
                     br.Close();
                     ConnectionPoolCleaner.ClearAllPools();
-                    InstanceHolder322.Sleep();
+                    UpdatePause.Sleep();
 
                     // A missing archive sets no status and just returns null.
                     ActivityLogger.SetStatus(webexception, ErrorUtility.SUCCESS_MESSAGE);

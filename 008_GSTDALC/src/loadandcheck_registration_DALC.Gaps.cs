@@ -37,7 +37,7 @@ namespace GSTDALC
             }
         }
 
-        private static class InstanceHolder094
+        private static class DataSetQuery
         {
             public static DataSet FillDataSet<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new()
             {

@@ -290,7 +290,7 @@
                     #endregion
                     // FillDataSet receives every query keyed by name. Each key is expected to
                     // identify its table in the result.
-                    ds = InstanceHolder094.FillDataSet(this, dictNonCachedQueries, ref webexception);
+                    ds = DataSetQuery.FillDataSet(this, dictNonCachedQueries, ref webexception);
                     // Success is set only if FillDataSet returns without throwing.
                     ActivityLogger.SetStatus(WebtelError, ErrorUtility.SUCCESS_MESSAGE);
                 }
