@@ -130,7 +130,7 @@ namespace Support
 
     /// <summary>
     /// The GSTR-4 annual 2A summary; GetRemotClassObject.OnlineGstr1Gstr2.cs reaches it through its field
-    /// GetGSTR_4ADataAnnualy2A (GetRemotClassObject.Calls2.cs).
+    /// GetGSTR_4ADataAnnualy2A (GetRemotClassObject.Gstr4AAnnualQuery.cs).
     /// </summary>
     public sealed class Gstr4AAnnualQuery
     {
