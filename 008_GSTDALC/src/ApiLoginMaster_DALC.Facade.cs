@@ -16,57 +16,49 @@ namespace GSTDALC
         public bool ApiLoginMaster_DALC_InsertApiLoginMaster(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet DALC_GetApiLoginMasterlist(ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetApiLoginMasterlist(ref e);
-            return result;
+            return GetApiLoginMasterlist(ref e);
         }
 
         public bool GST_DALC_ApiLoginMaster_IsExistUserName(string UserName, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = IsExistUserName(UserName, ref e);
-            return result;
+            return IsExistUserName(UserName, ref e);
         }
 
         public bool GST_DALC_ApiLoginMaster_Update_user_pwd_Data(string username, string pwd, long ROWID, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = update_user_pwd_Data(username, pwd, ROWID, ref e);
-            return result;
+            return update_user_pwd_Data(username, pwd, ROWID, ref e);
         }
 
         public bool GST_DALC_ApiLoginMaster_Update_mobnoData(string mobno, long ROWID, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = update_mobnoData(mobno, ROWID, ref e);
-            return result;
+            return update_mobnoData(mobno, ROWID, ref e);
         }
 
         public bool GST_DALC_ApiLoginMaster_Update_EmailidData(string EmailID, long ROWID, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = update_EmailIdData(EmailID, ROWID, ref e);
-            return result;
+            return update_EmailIdData(EmailID, ROWID, ref e);
         }
 
         public bool GST_DALC_ApiLoginMaster_update_cdkey_Data(string cdkey, long ROWID, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = update_cdkey_Data(cdkey, ROWID, ref e);
-            return result;
+            return update_cdkey_Data(cdkey, ROWID, ref e);
         }
 
         public DataSet DALC_GetEWAYApiLoginMasterById(long AssesseeId, long PremiseId, long Id, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetEWayApiLoginMasterById(AssesseeId, PremiseId, Id, ref e);
-            return result;
+            return GetEWayApiLoginMasterById(AssesseeId, PremiseId, Id, ref e);
         }
     }
 }

@@ -16,50 +16,43 @@ namespace GSTDALC
         public bool Challan_DALC_InsertChallanMaster(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public bool Challan_DALC_UpdateChallan(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = UpdateNew(entities, ref e);
-            return result;
+            return UpdateNew(entities, ref e);
         }
 
         public bool Challan_DALC_DeletChallan(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = Delete(entities, ref e);
-            return result;
+            return Delete(entities, ref e);
         }
 
         public DataSet GSTR2GetChallanList(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetChallanlist(AssesseeId, PremiseId, Fyear, MonthId, ref e);
-            return result;
+            return GetChallanlist(AssesseeId, PremiseId, Fyear, MonthId, ref e);
         }
 
         public DataSet GSTR2GetChallanList1(double AssesseeId, double PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetChallanlist1(AssesseeId, PremiseId, Fyear, ref e);
-            return result;
+            return GetChallanlist1(AssesseeId, PremiseId, Fyear, ref e);
         }
 
         public DataSet GetLastChallanDetail(double AssesseeId, double PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetDataGST_LastChallanDetail(AssesseeId, PremiseId, Fyear, ref e);
-            return result;
+            return GetDataGST_LastChallanDetail(AssesseeId, PremiseId, Fyear, ref e);
         }
 
         public DataSet DALC_GetChallanData(long ChallanId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetChallanData(ChallanId, ref e);
-            return result;
+            return GetChallanData(ChallanId, ref e);
         }
     }
 }

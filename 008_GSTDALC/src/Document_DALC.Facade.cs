@@ -16,29 +16,25 @@ namespace GSTDALC
         public bool Document_DALC_InsertDocument(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet Dodument_GetDataDocumentlist(double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetDataGST_GstDocumentList(Assesseeid, PremiseId, ref e);
-            return result;
+            return GetDataGST_GstDocumentList(Assesseeid, PremiseId, ref e);
         }
 
         public DataSet Dodument_GetDataDocumentById(double DocId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetDataGST_GstDocumentById(DocId, ref e);
-            return result;
+            return GetDataGST_GstDocumentById(DocId, ref e);
         }
 
         public bool Document_DeleteDocumentById(double DocId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = DeleteGstDocumentById(DocId, ref e);
-            return result;
+            return DeleteGstDocumentById(DocId, ref e);
         }
     }
 }

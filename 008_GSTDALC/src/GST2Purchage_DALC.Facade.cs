@@ -14,8 +14,7 @@ namespace GSTDALC
         public bool GST2PurchageRegisterMaster_DALC_InsertPurchageRegisterMasterDump(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST2PurchageRegisterMaster_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST2PurchageRegisterMaster_DALC(app).InsertNew(entities, ref e);
         }
     }
 }

@@ -19,15 +19,13 @@ namespace GSTDALC
         public bool GST_1RHSNSummary_OutSup_DALC_UpdateHSNSummary(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_1RHSNSummary_OutSup_DALC(app).UpdateNew(entities, ref e);
-            return result;
+            return new GST_1RHSNSummary_OutSup_DALC(app).UpdateNew(entities, ref e);
         }
 
         public bool GST_1RHSNSummary_OutSup_DALC_InsertGST_1RHSNSummary_OutSup(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_1RHSNSummary_OutSup_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_1RHSNSummary_OutSup_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet GST_1RHSNSummary_OutSup_DALC_GetDataGST_1RHSNSummary_OutSupList(GSTApplicatationClass app, int pm_ReturnType, int pm_Month, int pm_Fyear, double pm_AssesseeId, double pm_PremiseId, ref BrasatiaException.BrasatiaException webexception)

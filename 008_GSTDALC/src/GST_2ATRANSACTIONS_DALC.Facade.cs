@@ -13,8 +13,7 @@ namespace GSTDALC
         public bool GST_2ATRANSACTIONS_DALC_Insert(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_2ATransactions_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_2ATransactions_DALC(app).InsertNew(stc, ref e);
         }
 
         public DataSet GST_2ATRANSACTIONS_DALC_Get2ATransData(GSTApplicatationClass app, double AssesseeId, double PremiseId, int Fyear, int Monthid, GSTUtility.ReturnType obj_ReturnType, GSTUtility.ReturnModule obj_ReturnModule, ref BrasatiaException.BrasatiaException webexception)

@@ -11,15 +11,13 @@ namespace GSTDALC
         public bool GST_API_Authentication_DALC_API_AuthenticationRegister(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet DALC_GetData_API_Authentication(long AssesseeID, long PremiseID, string GSTIN, string UserID, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetData(AssesseeID, PremiseID, GSTIN, UserID, ref e);
-            return result;
+            return GetData(AssesseeID, PremiseID, GSTIN, UserID, ref e);
         }
     }
 }

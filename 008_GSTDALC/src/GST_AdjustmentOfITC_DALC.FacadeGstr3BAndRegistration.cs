@@ -19,8 +19,7 @@ namespace GSTDALC
         public bool GST_AdjustmentOfITC_DALC_AdjustmentOfITCRegister(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
     }
 }

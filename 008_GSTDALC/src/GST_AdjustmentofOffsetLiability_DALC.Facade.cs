@@ -18,8 +18,7 @@ namespace GSTDALC
         public bool GST_AdjustmentofOffsetLiability_DALC_InsertGST_AdjustmentofOffsetLiability(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_AdjustmentofOffsetLiability_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_AdjustmentofOffsetLiability_DALC(app).InsertNew(stc, ref e);
         }
 
         public DataSet GST_AdjustmentofOffsetLiability_DALC_GetDataGST_AdjustmentofOffsetLiabilityList(GSTApplicatationClass app, double AssesseeID, double PremiseId, int FYear, int MonthId, ref BrasatiaException.BrasatiaException webexception)

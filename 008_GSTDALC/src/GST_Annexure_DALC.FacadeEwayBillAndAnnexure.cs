@@ -17,206 +17,172 @@ namespace GSTDALC
     {
         public DataSet GetCurrentYearData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, int TableId, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetCurrentYearData(AssesseeId, PremiseId, Fyear, TableId, objFormType, ref webexception);
-            return result;
+            return GetCurrentYearData(AssesseeId, PremiseId, Fyear, TableId, objFormType, ref webexception);
         }
 
         public bool InsertData(GSTApplicatationClass connection, List<EntityPChild> Lst, byte[] File, string FileName, ref BrasatiaException.BrasatiaException webexception)
         {
-            bool result = InsertData(Lst, File, FileName, ref webexception);
-            return result;
+            return InsertData(Lst, File, FileName, ref webexception);
         }
 
         public DataSet GetAllTableData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetAllTableData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetAllTableData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJsonNew(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJsonNew(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJsonNew(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson_1(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson_1(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson_1(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson1(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson1(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson1(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson1New(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson1New(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson1New(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson1_1(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson1_1(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson1_1(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson2(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson2(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson2(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson2New(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson2New(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson2New(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson2_2(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson2_2(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson2_2(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson3(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson3(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson3(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson3New(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson3New(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson3New(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetPendingJson4(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetPendingJson4(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetPendingJson4(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetGSTR9Json(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR9Json(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetGSTR9Json(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetGSTR9JsonNew(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR9JsonNew(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetGSTR9JsonNew(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetAnnexureData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetAnnexureData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetAnnexureData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetExpenseWiseReportData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetExpenseWiseReportData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetExpenseWiseReportData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetratewisedataData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ReturnType objReturnType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetratewisedataData(AssesseeId, PremiseId, Fyear, objFormType, objReturnType, ref webexception);
-            return result;
+            return GetratewisedataData(AssesseeId, PremiseId, Fyear, objFormType, objReturnType, ref webexception);
         }
 
         public DataSet GetAllTableData_AnnualReport(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, string cellindexes, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetAllTableData_AnnualReport(AssesseeId, PremiseId, Fyear, objFormType, cellindexes, ref webexception);
-            return result;
+            return GetAllTableData_AnnualReport(AssesseeId, PremiseId, Fyear, objFormType, cellindexes, ref webexception);
         }
 
         public DataSet GetGSTR9OtherReversals(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR9OtherReversals(AssesseeId, PremiseId, Fyear, ref webexception);
-            return result;
+            return GetGSTR9OtherReversals(AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet GetAnnexureAutoData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetAnnexureAutoData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetAnnexureAutoData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetDataForComposition(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetDataForComposition(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetDataForComposition(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public bool ConvertJsonToBase64(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, string DbName, ref BrasatiaException.BrasatiaException webexception)
         {
-            bool result = ConvertJsonToBase64(AssesseeId, PremiseId, Fyear, DbName, ref webexception);
-            return result;
+            return ConvertJsonToBase64(AssesseeId, PremiseId, Fyear, DbName, ref webexception);
         }
 
         public DataSet GetGSTR1B2BDataCurrYear(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR1B2BDataCurrYear(AssesseeId, PremiseId, Fyear, ref webexception);
-            return result;
+            return GetGSTR1B2BDataCurrYear(AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet GetGSTR1B2BDataNextYear(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR1B2BDataNextYear(AssesseeId, PremiseId, Fyear, ref webexception);
-            return result;
+            return GetGSTR1B2BDataNextYear(AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet GetGSTR1CDNRData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR1CDNRData(AssesseeId, PremiseId, Fyear, ref webexception);
-            return result;
+            return GetGSTR1CDNRData(AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet GetGSTR1SummaryData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR1SummaryData(AssesseeId, PremiseId, Fyear, ref webexception);
-            return result;
+            return GetGSTR1SummaryData(AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet GetGSTR2ADataCurrYear(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR2ADataCurrYear(AssesseeId, PremiseId, Fyear, ref webexception);
-            return result;
+            return GetGSTR2ADataCurrYear(AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet GetGSTR2ADataNextYear(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR2ADataNextYear(AssesseeId, PremiseId, Fyear, ref webexception);
-            return result;
+            return GetGSTR2ADataNextYear(AssesseeId, PremiseId, Fyear, ref webexception);
         }
 
         public DataSet GetDataFor9CJson(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, long AuditorId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetDataFor9CJson(AssesseeId, PremiseId, Fyear, objFormType, AuditorId, ref webexception);
-            return result;
+            return GetDataFor9CJson(AssesseeId, PremiseId, Fyear, objFormType, AuditorId, ref webexception);
         }
 
         public DataSet GetDataFor9CUploadJson(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetDataFor9CUploadJson(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetDataFor9CUploadJson(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         public DataSet GetGSTR9CData(GSTApplicatationClass connection, long AssesseeId, long PremiseId, int Fyear, FormType objFormType, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetGSTR9CData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
-            return result;
+            return GetGSTR9CData(AssesseeId, PremiseId, Fyear, objFormType, ref webexception);
         }
 
         /// <summary>Saves the entity list in one transaction (BaseDALC.InsertNew).</summary>

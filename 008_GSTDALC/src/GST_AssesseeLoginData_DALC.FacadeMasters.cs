@@ -19,22 +19,19 @@ namespace GSTDALC
         public bool GST_AssesseeLoginData_DALC_InsertGST_AssesseeLoginData(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_AssesseeLoginData_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_AssesseeLoginData_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet GST_AssesseeLoginData_DALC_GetDataGST_AssesseeLoginDataList(GSTApplicatationClass app, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_AssesseeLoginData_DALC(app).GetDataGST_AssesseeLoginDataList(ref e);
-            return result;
+            return new GST_AssesseeLoginData_DALC(app).GetDataGST_AssesseeLoginDataList(ref e);
         }
 
         public DataSet GST_AssesseeLoginData_DALC_GetDataGST_AssesseeLoginDataById(GSTApplicatationClass app, double Id, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_AssesseeLoginData_DALC(app).GetDataGST_AssesseeLoginDataById(Id, ref e);
-            return result;
+            return new GST_AssesseeLoginData_DALC(app).GetDataGST_AssesseeLoginDataById(Id, ref e);
         }
     }
 }

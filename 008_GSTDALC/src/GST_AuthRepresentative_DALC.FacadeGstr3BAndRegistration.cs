@@ -11,22 +11,19 @@ namespace GSTDALC
         public bool GST_AuthRepresentative_DALC_InsertGST_AuthRepresentative(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet GST_AuthRepresentative_DALC_GetDataGST_AuthRepresentativeList(double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetDataGST_AuthRepresentativeList(Assesseeid, PremiseId, ref e);
-            return result;
+            return GetDataGST_AuthRepresentativeList(Assesseeid, PremiseId, ref e);
         }
 
         public DataSet GST_AuthRepresentative_DALC_GetDataGST_AuthRepresentativeById(double Id, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetDataGST_AuthRepresentativeById(Id, ref e);
-            return result;
+            return GetDataGST_AuthRepresentativeById(Id, ref e);
         }
     }
 }

@@ -18,15 +18,13 @@ namespace GSTDALC
         public bool GST_B2CS_DALC_Insert(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_B2CS_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_B2CS_DALC(app).InsertNew(stc, ref e);
         }
 
         public DataSet GST_B2CS_DALC_GetCurrentMonthData(GSTApplicatationClass app, double AssesseeId, double PremiseId, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            DataSet result = new GST_B2CS_DALC(app).GetCurrentMonthData(AssesseeId, PremiseId, Fyear, Monthid, ref e);
-            return result;
+            return new GST_B2CS_DALC(app).GetCurrentMonthData(AssesseeId, PremiseId, Fyear, Monthid, ref e);
         }
     }
 }

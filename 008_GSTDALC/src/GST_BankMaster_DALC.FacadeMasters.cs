@@ -19,22 +19,19 @@ namespace GSTDALC
         public bool GST_BankMaster_DALC_BankMasterRegister(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_BankMaster_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_BankMaster_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet GST_BankMaster_DALC_GetDataBankMaster(GSTApplicatationClass app, double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_BankMaster_DALC(app).GetData(AssesseeId, PremiseId, ref e);
-            return result;
+            return new GST_BankMaster_DALC(app).GetData(AssesseeId, PremiseId, ref e);
         }
 
         public bool GST_BankMaster_DALC_UpdateDelFlag(GSTApplicatationClass app, long BankId, int DelFlag, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_BankMaster_DALC(app).UpdateDelFlag(BankId, DelFlag, ref e);
-            return result;
+            return new GST_BankMaster_DALC(app).UpdateDelFlag(BankId, DelFlag, ref e);
         }
     }
 }

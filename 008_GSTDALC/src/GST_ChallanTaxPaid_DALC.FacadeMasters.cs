@@ -19,8 +19,7 @@ namespace GSTDALC
         public bool GST_ChallanTaxPaid_DALC_InsertGST_ChallanTaxPaid(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_ChallanTaxPaid_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_ChallanTaxPaid_DALC(app).InsertNew(entities, ref e);
         }
 
         public bool GST_ChallanTaxPaid_DALC_DeleteGST_ChallanTaxPaid(GSTApplicatationClass app, string Id, ref BrasatiaException.BrasatiaException webexception)

@@ -11,15 +11,13 @@ namespace GSTDALC
         public bool GST_ComputationListData_DALC_ComputationListDataRegister(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet DALC_GetComputationListData(long AssesseeId, long PremiseId, int Fyear, int MonthId, DealerType _DealerType, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetData(AssesseeId, PremiseId, Fyear, MonthId, _DealerType, ref e);
-            return result;
+            return GetData(AssesseeId, PremiseId, Fyear, MonthId, _DealerType, ref e);
         }
     }
 }

@@ -14,29 +14,25 @@ namespace GSTDALC
         public bool GST_CreditDistributionMaster_DALC_InsertCreditDistributionMaster(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_CreditDistribution_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_CreditDistribution_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet DALC_GetCreditDistributionData(GSTApplicatationClass app, double CrDistributionMasterId, double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_CreditDistribution_DALC(app).GetGetCreditDistributionData(CrDistributionMasterId, AssesseeId, PremiseId, ref e);
-            return result;
+            return new GST_CreditDistribution_DALC(app).GetGetCreditDistributionData(CrDistributionMasterId, AssesseeId, PremiseId, ref e);
         }
 
         public DataSet GST_CreditDistributionMaster_DALC_DeleteCreditDistributionChildData(GSTApplicatationClass app, double CrDistributionMasterId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_CreditDistribution_DALC(app).DeleteCreditDistributionChildData(CrDistributionMasterId, ref e);
-            return result;
+            return new GST_CreditDistribution_DALC(app).DeleteCreditDistributionChildData(CrDistributionMasterId, ref e);
         }
 
         public bool GST_CreditDistributionMaster_DALC_IsISDMasterUsed(GSTApplicatationClass app, long MasterId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_CreditDistribution_DALC(app).IsISDMasterUsed(MasterId, ref e);
-            return result;
+            return new GST_CreditDistribution_DALC(app).IsISDMasterUsed(MasterId, ref e);
         }
     }
 }

@@ -58,15 +58,13 @@ namespace GSTDALC
         public bool GST_FileToken_DALC_Insert(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_FileToken_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_FileToken_DALC(app).InsertNew(entities, ref e);
         }
 
         public bool GST_FileToken_DALC_Update(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_FileToken_DALC(app).UpdateNew(entities, ref e);
-            return result;
+            return new GST_FileToken_DALC(app).UpdateNew(entities, ref e);
         }
     }
 }

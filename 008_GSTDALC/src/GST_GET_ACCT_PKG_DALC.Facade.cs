@@ -13,8 +13,7 @@ namespace GSTDALC
     {
         public DataSet GST_GetAccountPkg(GSTApplicatationClass app, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = AccountPackages();
-            return result;
+            return AccountPackages();
         }
 
         private static DataSet AccountPackages()

@@ -34,8 +34,7 @@ namespace GSTDALC
         public bool GST_GSTINStatus_DALC_Insert(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_GSTINStatus_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_GSTINStatus_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet GST_GSTINStatus_GetDataSearchBulk(GSTApplicatationClass app, ref BrasatiaException.BrasatiaException webexception)

@@ -18,8 +18,7 @@ namespace GSTDALC
         public bool GST_GSTRFilingErrorMaster_DALC_InsertGST_GSTRFilingErrorMaster(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_GSTRFilingErrorMaster_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_GSTRFilingErrorMaster_DALC(app).InsertNew(stc, ref e);
         }
 
         public DataSet GST_GSTRFilingErrorMaster_DALC_GetDataGST_GSTRFilingErrorMasterList(GSTApplicatationClass app, ref BrasatiaException.BrasatiaException webexception)

@@ -18,8 +18,7 @@ namespace GSTDALC
         public bool GST_GSTRFilingModuleSteps_DALC_InsertGST_GSTRFilingModuleSteps(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_GSTRFilingModuleSteps_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_GSTRFilingModuleSteps_DALC(app).InsertNew(stc, ref e);
         }
 
         public bool GetSubmit_FilingStatus(GSTApplicatationClass app, long AsseesseID, long PremiseID, int MonthId, int Fyear, string ReturnType, out int Filed, out int Submit, ref BrasatiaException.BrasatiaException webexception)

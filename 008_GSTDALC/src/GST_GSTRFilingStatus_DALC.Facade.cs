@@ -18,15 +18,13 @@ namespace GSTDALC
         public bool GST_GSTRFilingStatus_DALC_InsertGST_GSTRFilingStatus(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_GSTRFilingStatus_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_GSTRFilingStatus_DALC(app).InsertNew(stc, ref e);
         }
 
         public bool GST_GSTRFilingStatus_DALC_UpdateGST_GSTRFilingStatus(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_GSTRFilingStatus_DALC(app).UpdateNew(stc, ref e);
-            return result;
+            return new GST_GSTRFilingStatus_DALC(app).UpdateNew(stc, ref e);
         }
 
         public DataSet GST_GSTRFilingStatus_DALC_GetDataGST_GSTRFilingStatusList(GSTApplicatationClass app, double AssesseeID, double PremiseID, int Fyear, int MonthID, string objReturnType, ref BrasatiaException.BrasatiaException webexception)

@@ -18,8 +18,7 @@ namespace GSTDALC
         public bool GST_GSTRFilingSteps_DALC_InsertGST_GSTRFilingSteps(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_GSTRFilingSteps_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_GSTRFilingSteps_DALC(app).InsertNew(stc, ref e);
         }
 
         public DataSet GST_GSTRFilingSteps_DALC_GetGST_GSTFillingStepallALL(GSTApplicatationClass app, int MonthId, int Fyear, ref BrasatiaException.BrasatiaException webexception)

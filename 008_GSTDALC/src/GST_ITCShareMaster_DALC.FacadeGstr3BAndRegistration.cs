@@ -11,15 +11,13 @@ namespace GSTDALC
         public DataSet GST_ITCShareMaster_DALC_GetITCPartyList(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = GetITCPartyList(AssesseeId, PremiseId, Fyear, MonthId, ref e);
-            return result;
+            return GetITCPartyList(AssesseeId, PremiseId, Fyear, MonthId, ref e);
         }
 
         public bool GST_ITCShareMaster_DALC_InsertITCShareMaster(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
     }
 }

@@ -11,8 +11,7 @@ namespace GSTDALC
         public bool GST_InputDistribution_DALC_InsertDistribution(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet GST_InputDistribution_DALC_GetDistributionList(double AssesseeId, double PremiseId, int Fyear, int MonthId, int IsEligible, ref BrasatiaException.BrasatiaException webexception, int FormOpenType)

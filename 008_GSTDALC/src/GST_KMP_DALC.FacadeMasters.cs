@@ -19,43 +19,37 @@ namespace GSTDALC
         public bool GST_KMP_DALC_InsertGST_KMP(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_KMP_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_KMP_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet GST_KMP_DALC_GetDataGST_KMPList(GSTApplicatationClass app, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_KMP_DALC(app).GetDataGST_KMPList(ref e);
-            return result;
+            return new GST_KMP_DALC(app).GetDataGST_KMPList(ref e);
         }
 
         public DataSet GST_KMP_DALC_GetDataGST_KMPListByAssesseeId(GSTApplicatationClass app, double AssesseeId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_KMP_DALC(app).GetDataGST_KMPListByAssesseeId(AssesseeId, ref e);
-            return result;
+            return new GST_KMP_DALC(app).GetDataGST_KMPListByAssesseeId(AssesseeId, ref e);
         }
 
         public DataSet GST_KMP_DALC_GetDataGST_KMPById(GSTApplicatationClass app, double Id, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_KMP_DALC(app).GetDataGST_KMPById(Id, ref e);
-            return result;
+            return new GST_KMP_DALC(app).GetDataGST_KMPById(Id, ref e);
         }
 
         public bool GST_KMP_DALC_UpdateDelFlag(GSTApplicatationClass app, long KMPId, int DelFlag, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_KMP_DALC(app).UpdateDelFlag(KMPId, DelFlag, ref e);
-            return result;
+            return new GST_KMP_DALC(app).UpdateDelFlag(KMPId, DelFlag, ref e);
         }
 
         public bool GST_KMP_DALC_IsPANExist(GSTApplicatationClass app, double AssesseeId, string PAN, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_KMP_DALC(app).IsPANExist(AssesseeId, PAN, ref e);
-            return result;
+            return new GST_KMP_DALC(app).IsPANExist(AssesseeId, PAN, ref e);
         }
     }
 }

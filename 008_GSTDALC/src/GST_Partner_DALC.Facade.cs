@@ -21,43 +21,37 @@ namespace GSTDALC
         public bool GST_Partner_DALC_InsertGST_Partner(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_Partner_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_Partner_DALC(app).InsertNew(stc, ref e);
         }
 
         public DataSet GST_Partner_DALC_GetDataGST_PartnerList(GSTApplicatationClass app, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            DataSet result = new GST_Partner_DALC(app).GetDataGST_PartnerList(ref e);
-            return result;
+            return new GST_Partner_DALC(app).GetDataGST_PartnerList(ref e);
         }
 
         public DataSet GST_Partner_DALC_GetDataGST_PartnerList(GSTApplicatationClass app, double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            DataSet result = new GST_Partner_DALC(app).GetDataGST_PartnerList(AssesseeId, PremiseId, ref e);
-            return result;
+            return new GST_Partner_DALC(app).GetDataGST_PartnerList(AssesseeId, PremiseId, ref e);
         }
 
         public DataSet GST_Partner_DALC_GetDataGST_PartnerById(GSTApplicatationClass app, double Id, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            DataSet result = new GST_Partner_DALC(app).GetDataGST_PartnerById(Id, ref e);
-            return result;
+            return new GST_Partner_DALC(app).GetDataGST_PartnerById(Id, ref e);
         }
 
         public bool GST_Partner_DALC_DeleteByAsseseeIdPremiseId(GSTApplicatationClass app, double AssesseeId, double PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_Partner_DALC(app).Delete_GST_PartnerByAsseseeIdPremiseId(AssesseeId, PremiseId, ref e);
-            return result;
+            return new GST_Partner_DALC(app).Delete_GST_PartnerByAsseseeIdPremiseId(AssesseeId, PremiseId, ref e);
         }
 
         public bool GST_Partner_DALC_DeleteByAsseseeIdPremiseIdKMPId(GSTApplicatationClass app, double AssesseeId, double PremiseId, double KMPId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_Partner_DALC(app).Delete_GST_PartneryByAsseseeIdPremiseIdKMPId(AssesseeId, PremiseId, KMPId, ref e);
-            return result;
+            return new GST_Partner_DALC(app).Delete_GST_PartneryByAsseseeIdPremiseIdKMPId(AssesseeId, PremiseId, KMPId, ref e);
         }
     }
 }

@@ -19,29 +19,25 @@ namespace GSTDALC
         public DataSet DALC_ChkPendingDetailsData(GSTApplicatationClass app, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_PendingMaster_DALC(app).CheckPendingData(AssesseeId, PremiseId, fyear, MonthId, ref e);
-            return result;
+            return new GST_PendingMaster_DALC(app).CheckPendingData(AssesseeId, PremiseId, fyear, MonthId, ref e);
         }
 
         public bool GST_PendingMaster_DALC_InsertPending(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_PendingMaster_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_PendingMaster_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet DALC_GetPendingMasterData(GSTApplicatationClass app, double AssesseeId, double PremiseId, int fyear, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_PendingMaster_DALC(app).GetPendingMasterData(AssesseeId, PremiseId, fyear, ref e);
-            return result;
+            return new GST_PendingMaster_DALC(app).GetPendingMasterData(AssesseeId, PremiseId, fyear, ref e);
         }
 
         public DataSet DALC_GetPendingDetailsData(GSTApplicatationClass app, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            DataSet result = new GST_PendingMaster_DALC(app).GetPendingData(AssesseeId, PremiseId, fyear, MonthId, ref e);
-            return result;
+            return new GST_PendingMaster_DALC(app).GetPendingData(AssesseeId, PremiseId, fyear, MonthId, ref e);
         }
 
         public void DALC_DeleteDetailsData(GSTApplicatationClass app, double AssesseeId, double PremiseId, int fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)

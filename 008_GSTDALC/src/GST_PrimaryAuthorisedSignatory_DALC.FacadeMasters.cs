@@ -19,8 +19,7 @@ namespace GSTDALC
         public bool GST_PrimaryAuthorisedSignatory_DALC_InsertGST_PrimaryAuthorisedSignatory(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_PrimaryAuthorisedSignatory_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_PrimaryAuthorisedSignatory_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet GST_PrimaryAuthorisedSignatory_DALC_GetDataGST_PrimaryAuthorisedSignatoryList(GSTApplicatationClass app, ref BrasatiaException.BrasatiaException webexception)

@@ -13,14 +13,12 @@ namespace GSTDALC
     {
         public Boolean ExecuteQuery(GSTApplicatationClass connection, ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
         {
-            Boolean result = ExecuteQuery(AL, ref webexception);
-            return result;
+            return ExecuteQuery(AL, ref webexception);
         }
 
         public Boolean ExecuteDuplicateQuery(GSTApplicatationClass connection, ArrayList AL, ref BrasatiaException.BrasatiaException webexception)
         {
-            Boolean result = ExecuteDuplicateQuery(AL, ref webexception);
-            return result;
+            return ExecuteDuplicateQuery(AL, ref webexception);
         }
 
         public DataSet GetDataSet(GSTApplicatationClass connection, ArrayList AL, ref BrasatiaException.BrasatiaException webexception)

@@ -19,8 +19,7 @@ namespace GSTDALC
         public bool GST_SettingMaster_DALC_InsertGST_SettingMaster(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_SettingMaster_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_SettingMaster_DALC(app).InsertNew(entities, ref e);
         }
 
         public DataSet GST_SettingMaster_DALC_GetDataGST_SettingMasterList(GSTApplicatationClass app, long pmb_AssessId, long pmb_PremiseId, ref BrasatiaException.BrasatiaException webexception)

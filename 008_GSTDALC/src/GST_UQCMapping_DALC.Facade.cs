@@ -29,8 +29,7 @@ namespace GSTDALC
         public bool GST_UQCMapping_DALC_Insert(GSTApplicatationClass app, List<EntityPChild> stc, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception;
-            bool result = new GST_UqcMapping_DALC(app).InsertNew(stc, ref e);
-            return result;
+            return new GST_UqcMapping_DALC(app).InsertNew(stc, ref e);
         }
     }
 }

@@ -19,8 +19,7 @@ namespace GSTDALC
         public bool GST_UserMaster_DALC_InsertUserMaster(GSTApplicatationClass app, List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = new GST_UserMaster_DALC(app).InsertNew(entities, ref e);
-            return result;
+            return new GST_UserMaster_DALC(app).InsertNew(entities, ref e);
         }
 
         public bool GST_UserMaster_DALC_IsExistUserName(GSTApplicatationClass app, string UserName, long UserId, string DomainName, ref BrasatiaException.BrasatiaException webexception)

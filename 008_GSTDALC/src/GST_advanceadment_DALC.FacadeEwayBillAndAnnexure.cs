@@ -11,8 +11,7 @@ namespace GSTDALC
     {
         public DataSet GetCurrentMonthData(GSTApplicatationClass connection, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
-            return result;
+            return GetCurrentMonthData(AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         /// <summary>Saves the entity list in one transaction (BaseDALC.InsertNew).</summary>

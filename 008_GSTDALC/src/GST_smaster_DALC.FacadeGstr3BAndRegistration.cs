@@ -11,8 +11,7 @@ namespace GSTDALC
         public bool GST_smaster_DALC_Insertsmaster(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet GST_smaster_DALC_GetDatasmaster(string CDKey_val, string RegID_val, ref BrasatiaException.BrasatiaException webexception)

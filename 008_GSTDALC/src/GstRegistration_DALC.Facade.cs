@@ -16,8 +16,7 @@ namespace GSTDALC
         public bool GstRegistration_DALC_InsertGST_GstRegistration(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet GstRegistration_DALC_GetDataRegistrationlist(double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)

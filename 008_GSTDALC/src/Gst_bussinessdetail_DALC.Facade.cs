@@ -16,8 +16,7 @@ namespace GSTDALC
         public bool Gst_bussinessdetail_DALC_InsertHSNdatalist(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet Gst_bussinessdetail_GetDatabussinessdetaillist(double Assesseeid, double PremiseId, ref BrasatiaException.BrasatiaException webexception)

@@ -11,8 +11,7 @@ namespace GSTDALC
         public bool InwsupfromISD_DALC_InsertInwsupfromISD(List<EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
         {
             WebtelException.WebtelException e = webexception ?? new BrasatiaException.BrasatiaException();
-            bool result = InsertNew(entities, ref e);
-            return result;
+            return InsertNew(entities, ref e);
         }
 
         public DataSet InwsupfromISD_DALC_GetDataPartylist(double Assesseeid, double PremiseId, int Monthid, int Fyear, ref BrasatiaException.BrasatiaException webexception)

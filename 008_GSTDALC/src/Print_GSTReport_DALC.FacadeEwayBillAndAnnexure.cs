@@ -13,8 +13,7 @@ namespace GSTDALC
     {
         public bool UpdateGSTR6Data(GSTApplicatationClass connection, long GSTAsseessId, long GSTPremiseId, int Fyear, int StartMonth, string TxnId, String ProcName, ref BrasatiaException.BrasatiaException webexception)
         {
-            bool result = UpdateGSTR6Data(GSTAsseessId, GSTPremiseId, Fyear, StartMonth, TxnId, ProcName, ref webexception);
-            return result;
+            return UpdateGSTR6Data(GSTAsseessId, GSTPremiseId, Fyear, StartMonth, TxnId, ProcName, ref webexception);
         }
 
         public DataSet GSTR6JsonGenerateNew(GSTApplicatationClass connection, int Fyear, int StartMonth, string ProcName, long GSTAsseessId, long GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)

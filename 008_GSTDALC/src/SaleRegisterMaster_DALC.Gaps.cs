@@ -174,8 +174,7 @@ namespace GSTDALC
         private DataSet Select<T>(IDictionary queries, ref T error) where T : WebtelException.WebtelException
         {
             WebtelException.WebtelException carrier = error;
-            DataSet ds = DalcQueryRunner.Select(this, queries, ref carrier);
-            return ds;
+            return DalcQueryRunner.Select(this, queries, ref carrier);
         }
 
         private bool Execute<T>(string statement, ref T error) where T : WebtelException.WebtelException

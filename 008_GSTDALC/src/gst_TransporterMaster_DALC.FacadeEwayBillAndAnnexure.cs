@@ -13,20 +13,17 @@ namespace GSTDALC
     {
         public DataSet GetInvNo_TransporterMaster(GSTApplicatationClass connection, long AssesseeId, long PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetInvNo_TransporterMaster(AssesseeId, PremiseId, ref webexception);
-            return result;
+            return GetInvNo_TransporterMaster(AssesseeId, PremiseId, ref webexception);
         }
 
         public DataSet GetDatagst_TransporterMasterList(GSTApplicatationClass connection, long AssesseeId, long PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetDatagst_TransporterMasterList(AssesseeId, PremiseId, ref webexception);
-            return result;
+            return GetDatagst_TransporterMasterList(AssesseeId, PremiseId, ref webexception);
         }
 
         public DataSet GetDataTransportMasterAndVehicleMasterBoth(GSTApplicatationClass connection, long AssesseeId, long PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet result = GetDataTransportMasterAndVehicleMasterBoth(AssesseeId, PremiseId, ref webexception);
-            return result;
+            return GetDataTransportMasterAndVehicleMasterBoth(AssesseeId, PremiseId, ref webexception);
         }
 
         public bool Insertgst_TransporterMaster(GSTApplicatationClass connection, System.Collections.Generic.List<GSTEntity.EntityPChild> entities, ref BrasatiaException.BrasatiaException webexception)
