@@ -533,7 +533,7 @@ namespace GSTDALC
         public int ExecuteDeleteQuery(MySqlCommand Command)
         {
             // Failure returns -9, as in ExecuteNonQuery, so it stays apart from deleting nothing.
-            int Flag = (int)0;
+            int Flag = 0;
             try
             {
                 Command.CommandTimeout = TimeOut;
@@ -556,7 +556,7 @@ namespace GSTDALC
         {
             // null means both failure and a query that returned no row. A database NULL arrives as
             // DBNull.Value instead.
-            object Flag = (object)null;
+            object Flag = null;
             try
             {
                 Command.CommandTimeout = TimeOut;
@@ -1204,7 +1204,7 @@ namespace GSTDALC
         /// <returns>Object of column returned</returns>
         public object ExecuteScalar(OleDbCommand Command)
         {
-            object ObjRet = (object)null;
+            object ObjRet = null;
             try
             {
                 Command.CommandTimeout = TimeOut;

@@ -183,12 +183,12 @@ namespace GSTDALC
             if (limit > Number(126828))
             {
                 filterClause = StringConcatenator.Concat(filterClause,
-                    StringEquality.AreEqual(targetFieldName, Text(49473)) ? "" : FilterBuilder.Build(Text(1232752), (object)limit, Text(53569)));
+                    StringEquality.AreEqual(targetFieldName, Text(49473)) ? "" : FilterBuilder.Build(Text(1232752), limit, Text(53569)));
             }
             if (limitFrom > Number(126832))
             {
                 filterClause = StringConcatenator.Concat(filterClause,
-                    StringEquality.AreEqual(targetFieldName, Text(49473)) ? "" : FilterBuilder.Build(Text(1232769), (object)limitFrom, Text(53569)));
+                    StringEquality.AreEqual(targetFieldName, Text(49473)) ? "" : FilterBuilder.Build(Text(1232769), limitFrom, Text(53569)));
             }
 
             if (StringEquality.AreEqual(targetFieldName, Text(1178408)))
