@@ -8,7 +8,7 @@ namespace GSTDALC
 {
 	public partial class GST_EwayOutwardSupply_DALC : BaseDALC
 	{
-		private Dictionary<string, string> clm;
+		private Dictionary<string, string> LstQuery;
 		public GST_EwayOutwardSupply_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass)
 		{
 		}
@@ -24,7 +24,7 @@ namespace GSTDALC
 			DataSet dataSet = DataSetFactory.Create();
 			// The field is replaced on every call. Parameters from an earlier call on this
 			// instance never carry over.
-			this.clm = DictionaryFactory.Create();
+			this.LstQuery = DictionaryFactory.Create();
 			try
 			{
 				// The two branches pick the command text by the registered database backend, and
@@ -32,7 +32,7 @@ namespace GSTDALC
 				// nothing is added and the dictionary stays empty when it reaches ExecuteDataSet.
 				if ((int)ApplicationRegistration_DALC.ApplicationDatatype == EncodedResourceLoader.GetInt32(62372))
 				{
-					Dictionary<string, string> columns = this.clm;
+					Dictionary<string, string> columns = this.LstQuery;
 					string columnKey = EncodedResourceLoaderSecondary.GetString(603240);
 					// The command text is built by concatenating fixed fragments and argument
 					// values in this order: month, financial year, assessee, premise. Each
@@ -52,7 +52,7 @@ namespace GSTDALC
 				}
 				else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == EncodedResourceLoader.GetInt32(62412))
 				{
-					Dictionary<string, string> columns = this.clm;
+					Dictionary<string, string> columns = this.LstQuery;
 					string columnKey = EncodedResourceLoaderSecondary.GetString(603240);
 					object[] parts = new object[EncodedResourceLoader.GetInt32(62416)];
 					parts[EncodedResourceLoader.GetInt32(62420)] = EncodedResourceLoaderSecondary.GetString(603283);
@@ -67,7 +67,7 @@ namespace GSTDALC
 				}
 				// Passing this lets the executor read the base connection settings. Database-side
 				// errors are reported through webexception rather than as exceptions.
-				dataSet = DataSetQuery.ExecuteDataSet(this, this.clm, ref webexception);
+				dataSet = DataSetQuery.ExecuteDataSet(this, this.LstQuery, ref webexception);
 				// Logged only after ExecuteDataSet returns without throwing.
 				ActivityLogger.Log(this.BrasatiaError, EncodedResourceLoaderSecondary.GetString(1100));
 			}
@@ -87,12 +87,12 @@ namespace GSTDALC
 		public DataSet GetDataEwayMonthly(long Assesseeid, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
 		{
 			DataSet dataSet = DataSetFactory.Create();
-			this.clm = DictionaryFactory.Create();
+			this.LstQuery = DictionaryFactory.Create();
 			try
 			{
 				if ((int)ApplicationRegistration_DALC.ApplicationDatatype == EncodedResourceLoader.GetInt32(62452))
 				{
-					Dictionary<string, string> columns = this.clm;
+					Dictionary<string, string> columns = this.LstQuery;
 					string columnKey = EncodedResourceLoaderSecondary.GetString(603240);
 					object[] parts = new object[EncodedResourceLoader.GetInt32(62456)];
 					// This leading fragment is the only part that differs from the list query.
@@ -108,7 +108,7 @@ namespace GSTDALC
 				}
 				else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == EncodedResourceLoader.GetInt32(62492))
 				{
-					Dictionary<string, string> columns = this.clm;
+					Dictionary<string, string> columns = this.LstQuery;
 					string columnKey = EncodedResourceLoaderSecondary.GetString(603240);
 					object[] parts = new object[EncodedResourceLoader.GetInt32(62496)];
 					parts[EncodedResourceLoader.GetInt32(62500)] = EncodedResourceLoaderSecondary.GetString(603642);
@@ -121,7 +121,7 @@ namespace GSTDALC
 					parts[EncodedResourceLoader.GetInt32(62528)] = PremiseId;
 					DictionaryWriter.Add(columns, columnKey, TextJoiner.Concat(parts) ?? "");
 				}
-				dataSet = DataSetQuery.ExecuteDataSet(this, this.clm, ref webexception);
+				dataSet = DataSetQuery.ExecuteDataSet(this, this.LstQuery, ref webexception);
 				ActivityLogger.Log(this.BrasatiaError, EncodedResourceLoaderSecondary.GetString(1100));
 			}
 			catch (Exception ex)

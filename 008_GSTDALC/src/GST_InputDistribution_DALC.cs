@@ -12,7 +12,7 @@ namespace GSTDALC
 {
     public    partial class GST_InputDistribution_DALC : BaseDALC
     {
-        Dictionary<string, string> cmv;
+        Dictionary<string, string> LstQuery;
         public GST_InputDistribution_DALC(GSTApplicatationClass obj_GSTApplicatationClass) : base(obj_GSTApplicatationClass) 
         { 
         }
@@ -20,7 +20,7 @@ namespace GSTDALC
         public DataSet GetInvoiceList(Double AsseseeId, Double Premiseid, int Fyear, int Monthid, int IsEligible, ref BrasatiaException.BrasatiaException webexception, int FormOpenType = 1)
         {
             DataSet dsData = new DataSet();
-            cmv = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
 
             try
             {
@@ -30,7 +30,7 @@ namespace GSTDALC
                     {
                         case (Int32)PartyLevelType.Division:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -40,7 +40,7 @@ namespace GSTDALC
                             }
                         case (Int32)PartyLevelType.Location:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -50,7 +50,7 @@ namespace GSTDALC
                             }
                         default:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -70,7 +70,7 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -81,7 +81,7 @@ namespace GSTDALC
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -99,7 +99,7 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -110,7 +110,7 @@ namespace GSTDALC
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -128,7 +128,7 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -139,7 +139,7 @@ namespace GSTDALC
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,
                                                                      dbNames.Partyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -157,14 +157,14 @@ namespace GSTDALC
 
                 }
 
-                cmv[dbNames.ByMonthTable] = string.Concat(new object[]{ dbNames.Proc_Invoice_ByMonth,AsseseeId,
+                LstQuery[dbNames.ByMonthTable] = string.Concat(new object[]{ dbNames.Proc_Invoice_ByMonth,AsseseeId,
                                                                       dbNames.Premise_id,Premiseid,dbNames.FyearFilter,Fyear,
                                                                       dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.ReturnType});
 
 
                 if (FormOpenType == 2)
                 {
-                    cmv[dbNames.FormStatusTable] = string.Concat(new object[]{ dbNames.Proc_GET_cnt_monthly_as_per_formstatus, AsseseeId
+                    LstQuery[dbNames.FormStatusTable] = string.Concat(new object[]{ dbNames.Proc_GET_cnt_monthly_as_per_formstatus, AsseseeId
                                                                      ,dbNames.Premise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.ReturnType});
                 }
@@ -172,34 +172,34 @@ namespace GSTDALC
 
                 if (IsEligible == 1)
                 {
-                    cmv[dbNames.EligibleTable] = string.Concat(new object[]{ dbNames.proc_invoicesummary_eligible,AsseseeId
+                    LstQuery[dbNames.EligibleTable] = string.Concat(new object[]{ dbNames.proc_invoicesummary_eligible,AsseseeId
                                                                       ,dbNames.EligiblePremiseid,Premiseid,
                                                                       dbNames.EligibleFyear,Fyear,
                                                                       dbNames.EligibleFromMonthId,Monthid,dbNames.EligibleToMonthId,Monthid,dbNames.EligibilityCreditID});
 
                     if (FormOpenType == 2)
                     {
-                        cmv[dbNames.EligibleCountTable] = string.Concat(new object[]{dbNames.proc_eligible_in_credit_count_for_chkfinalization,AsseseeId
+                        LstQuery[dbNames.EligibleCountTable] = string.Concat(new object[]{dbNames.proc_eligible_in_credit_count_for_chkfinalization,AsseseeId
                                                                       ,dbNames.EligiblePremise_id,Premiseid ,dbNames.EligibleFyear,Fyear,
                                                                       dbNames.EligibleMonthId,Monthid,dbNames.EligibleToMonthId,Monthid,dbNames.EligibilityCreditFlag});
                     }
                 }
                 else
                 {
-                    cmv[dbNames.EligibleTable] = string.Concat(new object[]{ dbNames.proc_invoicesummary_ineligible,AsseseeId
+                    LstQuery[dbNames.EligibleTable] = string.Concat(new object[]{ dbNames.proc_invoicesummary_ineligible,AsseseeId
                                                                       ,dbNames.EligiblePremiseid,Premiseid,
                                                                       dbNames.EligibleFyear,Fyear,
                                                                       dbNames.EligibleMonthId,Monthid,dbNames.EligibleToMonthId,Monthid,dbNames.EligibilityDebitID});
 
                     if (FormOpenType == 2)
                     {
-                        cmv[dbNames.EligibleCountTable] = string.Concat(new object[]{dbNames.proc_eligible_in_debit_count_for_chkfinalization,AsseseeId
+                        LstQuery[dbNames.EligibleCountTable] = string.Concat(new object[]{dbNames.proc_eligible_in_debit_count_for_chkfinalization,AsseseeId
                                                                       ,dbNames.EligiblePremise_id,Premiseid ,dbNames.EligibleFyear,Fyear,
                                                                       dbNames.EligibleMonthId,Monthid,dbNames.EligibleToMonthId,Monthid,dbNames.EligibilityDebitID});
                     }
                 }
 
-                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, LstQuery, ref webexception);
 
             }
             catch (Exception ex)
@@ -213,7 +213,7 @@ namespace GSTDALC
         public DataSet GetDistributionList(Double AsseseeId, Double Premiseid, int Fyear, int Monthid, int IsEligible, ref BrasatiaException.BrasatiaException webexception, int FormOpenType = 1)
         {
             DataSet dsData = new DataSet();
-            cmv = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
 
@@ -223,7 +223,7 @@ namespace GSTDALC
                     {
                         case (Int32)PartyLevelType.Division:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                      dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -234,7 +234,7 @@ namespace GSTDALC
                             }
                         case (Int32)PartyLevelType.Location:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                      dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -246,7 +246,7 @@ namespace GSTDALC
 
                         default:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{ dbNames.AssesseeSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                      dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -258,7 +258,7 @@ namespace GSTDALC
 
                     }
 
-                    cmv[dbNames.DistByMonthTable] = string.Concat(new object[]{ dbNames.Proc_Dist_ByMonth,AsseseeId,
+                    LstQuery[dbNames.DistByMonthTable] = string.Concat(new object[]{ dbNames.Proc_Dist_ByMonth,AsseseeId,
                                                                       dbNames.DistPremiseid,Premiseid,dbNames.DistFyear,Fyear,
                                                                       dbNames.IsActive,IsEligible,dbNames.DistMonthId,Monthid});
                 }
@@ -272,7 +272,7 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                      dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -283,7 +283,7 @@ namespace GSTDALC
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                      dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -301,7 +301,7 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                      dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -312,7 +312,7 @@ namespace GSTDALC
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                      dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -330,7 +330,7 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                      dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -341,7 +341,7 @@ namespace GSTDALC
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.BuyerSelect,Fyear,
                                                                      dbNames.MonthId,Monthid,
                                                                       dbNames.DistPartyid,AsseseeId
                                                                       ,dbNames.Premiseid,Premiseid,
@@ -357,42 +357,42 @@ namespace GSTDALC
                             }
                     }
 
-                    cmv[dbNames.DistByMonthTable] = string.Concat(new object[]{ dbNames.Proc_Dist_ByMonth_Buyer,AsseseeId,
+                    LstQuery[dbNames.DistByMonthTable] = string.Concat(new object[]{ dbNames.Proc_Dist_ByMonth_Buyer,AsseseeId,
                                                                       dbNames.DistPremiseid,Premiseid,dbNames.DistFyear,Fyear,
                                                                       dbNames.IsActive,IsEligible,dbNames.DistMonthId,Monthid});
                 }
 
-                cmv[dbNames.DistributionTable] = string.Concat(new object[] { dbNames.Proc_Distribution_By_monthlyData, AsseseeId
+                LstQuery[dbNames.DistributionTable] = string.Concat(new object[] { dbNames.Proc_Distribution_By_monthlyData, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id, Premiseid,dbNames.FyearFilter,Fyear,dbNames.MonthIdFilter,
                                                                     Monthid,dbNames.IsEligibleFilter,IsEligible});
 
                 if (FormOpenType == 2)
                 {
-                    cmv[dbNames.ObjectionTable] = string.Concat(new object[] { dbNames.Proc_Objection_By_Monthlydata, AsseseeId
+                    LstQuery[dbNames.ObjectionTable] = string.Concat(new object[] { dbNames.Proc_Objection_By_Monthlydata, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id, Premiseid,dbNames.FyearFilter,Fyear,dbNames.MonthIdFilter,
                                                                     Monthid,dbNames.IsEligibleFilter,IsEligible});
                 }
                 else
                 {
-                    cmv[dbNames.ObjectionTable] = string.Concat(new object[] { dbNames.Proc_Objection_By_Monthlydata, AsseseeId
+                    LstQuery[dbNames.ObjectionTable] = string.Concat(new object[] { dbNames.Proc_Objection_By_Monthlydata, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id, Premiseid,dbNames.FyearFilter,Fyear,dbNames.MonthIdFilter,
                                                                     Monthid,dbNames.IsEligibleFilterAll,IsEligible});
                 }
 
                 if (FormOpenType == 2)
                 {
-                    cmv[dbNames.CounterCreditTable] = string.Concat(new object[] { dbNames.Proc_CounterCredit, AsseseeId
+                    LstQuery[dbNames.CounterCreditTable] = string.Concat(new object[] { dbNames.Proc_CounterCredit, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id, Premiseid,dbNames.FyearFilter,Fyear,
                                                                       dbNames.IsEligibleFilter,IsEligible});
                 }
                 else
                 {
-                    cmv[dbNames.CounterCreditTable] = string.Concat(new object[] { dbNames.Proc_CounterCredit, AsseseeId
+                    LstQuery[dbNames.CounterCreditTable] = string.Concat(new object[] { dbNames.Proc_CounterCredit, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id, Premiseid,dbNames.FyearFilter,Fyear,
                                                                       dbNames.CounterIsEligibleFilter,IsEligible});
                 }
 
-                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, LstQuery, ref webexception);
 
                 ActivityLogger.setLogInfo(BrasatiaError, Resource_Class.EXECUTED_SUCCESSFULLY);
             }
@@ -408,24 +408,24 @@ namespace GSTDALC
             int Monthid, int IsEligible, ref BrasatiaException.BrasatiaException webexception, int FormOpenType = 1)
         {
             DataSet dsData = new DataSet();
-            cmv = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
 
             try
             {
                 if (FormOpenType == 1)
                 {
-                    cmv[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId
+                    LstQuery[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId
                                                                       ,dbNames.PendingPremiseid,Premiseid ,dbNames.PendingFyear,Fyear,dbNames.PendingMonthId,Monthid
                                                                       ,dbNames.PendingIsActive,IsEligible});
                 }
                 else
                 {
-                    cmv[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId
+                    LstQuery[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId
                                                                       ,dbNames.PendingPremiseid,Premiseid ,dbNames.PendingFyear,Fyear,dbNames.PendingMonthId,Monthid
                                                                       ,dbNames.PendingIsActive,IsEligible,dbNames.SubDivisionPartyID});
                 }
 
-                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, LstQuery, ref webexception);
 
                 ActivityLogger.setLogInfo(BrasatiaError, Resource_Class.EXECUTED_SUCCESSFULLY);
             }
@@ -440,7 +440,7 @@ namespace GSTDALC
         public DataSet GetDrCrList(long AsseseeId, long Premiseid, int Fyear, int Monthid, int IsEligible, string DocType, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = new DataSet();
-            cmv = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
 
             try
             {
@@ -449,19 +449,19 @@ namespace GSTDALC
                     {
                         case (Int32)PartyLevelType.Division:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,dbNames.FromMonthId,Monthid,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,dbNames.FromMonthId,Monthid,
                                                                      dbNames.ToMonthId,Monthid,dbNames.DrDistrictID});
                                 break;
                             }
                         case (Int32)PartyLevelType.Location:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list_range,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list_range,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.DrFromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.DivisionID,AsseseeId,dbNames.AssesseePartyType});
                                 break;
                             }
                         default:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.DrFromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.DivisionID,AsseseeId,dbNames.PremiseID,Premiseid,dbNames.AssesseePartyType});
                                 break;
                             }
@@ -477,13 +477,13 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.DistrictHead});
                                             break;
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.DistrictBranch});
                                             break;
                                         }
@@ -496,13 +496,13 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.BuyerDivisionID,AsseseeId,dbNames.DivisionHead});
                                             break;
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.BuyerDivisionID,AsseseeId,dbNames.DivisionBranch});
                                             break;
                                         }
@@ -515,13 +515,13 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{ dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{ dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.BuyerDivisionID,AsseseeId,dbNames.BuyerPremiseID,Premiseid,dbNames.ChargeHead});
                                             break;
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.Proc_Dr_List_division_head,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.BuyerDivisionID,AsseseeId,
                                                                       dbNames.BuyerPremiseID,Premiseid,dbNames.SubDivisionID});
                                             break;
@@ -533,34 +533,34 @@ namespace GSTDALC
 
                 }
 
-                cmv[dbNames.FormStatusTable] = string.Concat(new object[]{dbNames.Proc_GET_cnt_monthly_as_per_formstatus,AsseseeId,dbNames.Premise_id,Premiseid,dbNames.FyearFilter,Fyear,
+                LstQuery[dbNames.FormStatusTable] = string.Concat(new object[]{dbNames.Proc_GET_cnt_monthly_as_per_formstatus,AsseseeId,dbNames.Premise_id,Premiseid,dbNames.FyearFilter,Fyear,
                                                       dbNames.FromMonthId,Monthid,dbNames.ToMonthId,Monthid,dbNames.ReturnType });
 
                 if (IsEligible == 1)
                 {
-                    cmv[dbNames.EligibleCountTable] = string.Concat(new object[]{dbNames.proc_eligible_in_credit_count_for_chkfinalization,AsseseeId
+                    LstQuery[dbNames.EligibleCountTable] = string.Concat(new object[]{dbNames.proc_eligible_in_credit_count_for_chkfinalization,AsseseeId
                                                                       ,dbNames.EligiblePremise_id,Premiseid ,dbNames.EligibleFyear,Fyear,
                                                                       dbNames.EligibleMonthId,Monthid,dbNames.EligibleToMonthId,Monthid,dbNames.EligibilityCreditID});
                 }
                 else
                 {
-                    cmv[dbNames.EligibleCountTable] = string.Concat(new object[]{dbNames.proc_debit_count_for_chkfinalization,AsseseeId
+                    LstQuery[dbNames.EligibleCountTable] = string.Concat(new object[]{dbNames.proc_debit_count_for_chkfinalization,AsseseeId
                                                                       ,dbNames.EligiblePremise_id,Premiseid ,dbNames.EligibleFyear,Fyear,
                                                                       dbNames.EligibleMonthId,Monthid,dbNames.EligibleToMonthId,Monthid,dbNames.EligibilityDebitID});
                 }
 
-                cmv[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId,dbNames.PendingPremiseid,Premiseid ,dbNames.PendingFyear,Fyear,dbNames.PendingMonthId,Monthid,
+                LstQuery[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId,dbNames.PendingPremiseid,Premiseid ,dbNames.PendingFyear,Fyear,dbNames.PendingMonthId,Monthid,
                                                             dbNames.PendingIsActive,IsEligible,dbNames.PendingDocType,EscapeSqlText(DocType),dbNames.ReturnType});
 
-                cmv[dbNames.DistributionTable] = string.Concat(new object[]{dbNames.Proc_Dr_Distribution_By_monthlyData,AsseseeId
+                LstQuery[dbNames.DistributionTable] = string.Concat(new object[]{dbNames.Proc_Dr_Distribution_By_monthlyData,AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.MonthIdFilter,Monthid,dbNames.IsEligibleFilter,IsEligible});
 
-                cmv[dbNames.ObjectionTable] = string.Concat(new object[]{dbNames.Proc_Objection_By_Monthlydata,AsseseeId
+                LstQuery[dbNames.ObjectionTable] = string.Concat(new object[]{dbNames.Proc_Objection_By_Monthlydata,AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.MonthIdFilter,Monthid,dbNames.DrIsEligibleFilter,IsEligible});
 
-                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, LstQuery, ref webexception);
             }
             catch (Exception ex)
             {
@@ -573,7 +573,7 @@ namespace GSTDALC
         public DataSet GetDrCrDistributionList(long AsseseeId, long Premiseid, int Fyear, int Monthid, int IsEligible, string DocType, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = new DataSet();
-            cmv = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.AssesseeMaster)
@@ -581,19 +581,19 @@ namespace GSTDALC
                     {
                         case (Int32)PartyLevelType.Division:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,dbNames.MonthIdFilter,Monthid,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,dbNames.MonthIdFilter,Monthid,
                                                                      dbNames.DistDistrictID});
                                 break;
                             }
                         case (Int32)PartyLevelType.Location:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.MonthIdFilter,Monthid,dbNames.DistDivisionID,AsseseeId,dbNames.AssesseePartyType});
                                 break;
                             }
                         default:
                             {
-                                cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.gst_dr_list,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.MonthIdFilter,Monthid,dbNames.DistDivisionID,AsseseeId,dbNames.PremiseID,Premiseid,dbNames.AssesseePartyType});
                                 break;
                             }
@@ -609,13 +609,13 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.MonthIdFilter,Monthid,dbNames.DistDistrictHead});
                                             break;
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.MonthIdFilter,Monthid,dbNames.DistDistrictBranch});
                                             break;
                                         }
@@ -628,13 +628,13 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.MonthIdFilter,Monthid,dbNames.DistBuyerDivisionID,AsseseeId,dbNames.DivisionHead});
                                             break;
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.MonthIdFilter,Monthid,dbNames.DistBuyerDivisionID,AsseseeId,dbNames.DivisionBranch});
                                             break;
                                         }
@@ -647,13 +647,13 @@ namespace GSTDALC
                                 {
                                     case (Int32)ApplicationLevel.Head:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{ dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{ dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.MonthIdFilter,Monthid,dbNames.DistBuyerDivisionID,AsseseeId,dbNames.BuyerPremiseID,Premiseid,dbNames.ChargeHead});
                                             break;
                                         }
                                     case (Int32)ApplicationLevel.Branch:
                                         {
-                                            cmv[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
+                                            LstQuery[dbNames.ListTable] = string.Concat(new object[]{dbNames.proc_get_debit_distribution_list_division,Fyear,dbNames.PartyidFilter,AsseseeId,dbNames.PremiseidFilter,Premiseid,
                                                                      dbNames.MonthIdFilter,Monthid,dbNames.DistBuyerDivisionID,AsseseeId,
                                                                       dbNames.BuyerPremiseID,Premiseid,dbNames.SubDivisionID});
                                             break;
@@ -666,25 +666,25 @@ namespace GSTDALC
                 }
 
                 DocType = EscapeSqlText(DocType);
-                cmv[dbNames.DistributionTable] = string.Concat(new object[]{dbNames.Proc_Distribution_By_monthlyData,AsseseeId
+                LstQuery[dbNames.DistributionTable] = string.Concat(new object[]{dbNames.Proc_Distribution_By_monthlyData,AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.MonthIdFilter,Monthid,dbNames.IsEligibleFilter,IsEligible,
                                                                       dbNames.DocTypeFilter,DocType,dbNames.ReturnType});
 
-                cmv[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId
+                LstQuery[dbNames.PendingTable] = string.Concat(new object[]{dbNames.Proc_Dist_Penid_Event,AsseseeId
                                                                       ,dbNames.PendingPremiseid,Premiseid ,dbNames.PendingFyear,Fyear,
                                                                       dbNames.PendingMonthId,Monthid,dbNames.PendingIsActive,IsEligible,
                                                                       dbNames.PendingDocTypeFilter,DocType,dbNames.ReturnType});
 
-                cmv[dbNames.ObjectionTable] = string.Concat(new object[]{dbNames.Proc_Objection_By_Monthlydata,AsseseeId
+                LstQuery[dbNames.ObjectionTable] = string.Concat(new object[]{dbNames.Proc_Objection_By_Monthlydata,AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.MonthIdFilter,Monthid,dbNames.DocTypeFilter,DocType,dbNames.ReturnType});
 
-                cmv[dbNames.CounterCreditTable] = string.Concat(new object[]{dbNames.Proc_CounterCredit,AsseseeId
+                LstQuery[dbNames.CounterCreditTable] = string.Concat(new object[]{dbNames.Proc_CounterCredit,AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.DocTypeFilter,DocType,dbNames.ReturnType});
 
-                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, LstQuery, ref webexception);
 
                 ActivityLogger.setLogInfo(BrasatiaError, Resource_Class.EXECUTED_SUCCESSFULLY);
             }
@@ -700,30 +700,30 @@ namespace GSTDALC
         public DataSet GetDistributionSummary(Double AsseseeId, Double Premiseid, int Fyear, int Monthid, int IsEligible, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = new DataSet();
-            cmv = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
-                cmv[dbNames.DistributionTable] = string.Concat(new object[] { dbNames.Proc_Distribution_By_monthlyData, AsseseeId
+                LstQuery[dbNames.DistributionTable] = string.Concat(new object[] { dbNames.Proc_Distribution_By_monthlyData, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id, Premiseid,dbNames.FyearFilter,Fyear,dbNames.MonthIdFilter,
                                                                     Monthid,dbNames.IsEligibleFilter,IsEligible});
 
-                cmv[dbNames.PendingTable] = string.Concat(new object[] { dbNames.Proc_Dist_Penid_Event, AsseseeId
+                LstQuery[dbNames.PendingTable] = string.Concat(new object[] { dbNames.Proc_Dist_Penid_Event, AsseseeId
                                                                       ,dbNames.PendingPremiseid,Premiseid,dbNames.PendingFyear,Fyear,dbNames.PendingMonthId,
                                                                     Monthid,dbNames.PendingIsActive,IsEligible});
 
-                cmv[dbNames.ObjectionTable] = string.Concat(new object[] { dbNames.Proc_Objection_By_Monthlydata, AsseseeId
+                LstQuery[dbNames.ObjectionTable] = string.Concat(new object[] { dbNames.Proc_Objection_By_Monthlydata, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid,dbNames.FyearFilter,Fyear,dbNames.MonthIdFilter,
                                                                     Monthid,dbNames.IsEligibleFilter,IsEligible});
 
-                cmv[dbNames.CounterCreditTable] = string.Concat(new object[] { dbNames.Proc_Summary_CounterCredit, AsseseeId
+                LstQuery[dbNames.CounterCreditTable] = string.Concat(new object[] { dbNames.Proc_Summary_CounterCredit, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid,dbNames.FyearFilter,Fyear,
                                                                       dbNames.SummaryIsEligibleFilter,IsEligible,dbNames.COUNTEREFFECTFLAG});
 
-                cmv[dbNames.SummaryTable] = string.Concat(new object[] { dbNames.proc_objection_summary_for_eligible_ineligible, AsseseeId
+                LstQuery[dbNames.SummaryTable] = string.Concat(new object[] { dbNames.proc_objection_summary_for_eligible_ineligible, AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid,dbNames.FyearFilter,Fyear,dbNames.MonthIdFilter,
                                                                     Monthid,dbNames.IsEligibleFilter,IsEligible});
 
-                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, LstQuery, ref webexception);
 
                 ActivityLogger.setLogInfo(BrasatiaError, Resource_Class.EXECUTED_SUCCESSFULLY);
             }
@@ -738,19 +738,19 @@ namespace GSTDALC
         public DataSet GetDataForISDAdjustment(Double AsseseeId, Double Premiseid, int Fyear, int Monthid, int IsEligible, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = new DataSet();
-            cmv = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
-                cmv[dbNames.PendingTable] = string.Concat(new object[] { dbNames.proc_archive_invoicesummary_by_yearmonth_June, AsseseeId
+                LstQuery[dbNames.PendingTable] = string.Concat(new object[] { dbNames.proc_archive_invoicesummary_by_yearmonth_June, AsseseeId
                                                                 ,dbNames.ArchivePremiseid,Premiseid,
                                                                 dbNames.SummaryFyear,Fyear,dbNames.SummaryMonthId,Monthid,
                                                                 dbNames.EligibilityIndicator,IsEligible,dbNames.ISDCREDITINDI});
 
-                cmv[dbNames.ObjectionCreditTable] = string.Concat(new object[]{dbNames.proc_get_cnt_objection_credit_for_chkfinalization,AsseseeId
+                LstQuery[dbNames.ObjectionCreditTable] = string.Concat(new object[]{dbNames.proc_get_cnt_objection_credit_for_chkfinalization,AsseseeId
                                                                       ,dbNames.MonthlyPremise_id,Premiseid ,dbNames.FyearFilter,Fyear,
                                                                       dbNames.MonthIdFilter,Monthid,dbNames.IsEligibleFilter,IsEligible});
 
-                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, LstQuery, ref webexception);
             }
             catch (Exception ex)
             {
@@ -768,20 +768,20 @@ namespace GSTDALC
         public DataSet GetInvoiceSummary(long AsseseeId, long Premiseid, int Fyear, int Monthid, int IsEligible, int DocType, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dsData = new DataSet();
-            cmv = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (DocType == 7) // invoice summary
                 {
                     if (IsEligible == 1)
                     {
-                        cmv[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_invoicesummary_by_eligibility,AsseseeId
+                        LstQuery[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_invoicesummary_by_eligibility,AsseseeId
                                                                           ,dbNames.SummaryPremiseid,Premiseid ,dbNames.SummaryFyear,Fyear,
                                                               dbNames.SummaryMonthId,Monthid,dbNames.InvoiceEligibleFilter});
                     }
                     else
                     {
-                        cmv[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_invoicesummary_by_eligibility_ineligible,AsseseeId
+                        LstQuery[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_invoicesummary_by_eligibility_ineligible,AsseseeId
                                                                           ,dbNames.SummaryPremiseid,Premiseid ,dbNames.SummaryFyear,Fyear,
                                                               dbNames.SummaryMonthId,Monthid,dbNames.InvoiceIneligibleFilter});
                     }
@@ -790,13 +790,13 @@ namespace GSTDALC
                 {
                     if (IsEligible == 1)
                     {
-                        cmv[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_notesummary_by_eligibility,AsseseeId
+                        LstQuery[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_notesummary_by_eligibility,AsseseeId
                                                                           ,dbNames.SummaryPremiseid,Premiseid ,dbNames.SummaryFyear,Fyear,
                                                               dbNames.SummaryMonthId,Monthid,dbNames.CreditNoteEligibleFilter});
                     }
                     else
                     {
-                        cmv[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_notesummary_by_eligibility_ineligible,AsseseeId
+                        LstQuery[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_notesummary_by_eligibility_ineligible,AsseseeId
                                                                           ,dbNames.SummaryPremiseid,Premiseid ,dbNames.SummaryFyear,Fyear,
                                                               dbNames.SummaryMonthId,Monthid,dbNames.CreditNoteIneligibleFilter});
                     }
@@ -805,19 +805,19 @@ namespace GSTDALC
                 {
                     if (IsEligible == 1)
                     {
-                        cmv[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_notesummary_by_eligibility,AsseseeId
+                        LstQuery[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_notesummary_by_eligibility,AsseseeId
                                                                           ,dbNames.SummaryPremiseid,Premiseid ,dbNames.SummaryFyear,Fyear,
                                                               dbNames.SummaryMonthId,Monthid,dbNames.DebitNoteEligibleFilter});
                     }
                     else
                     {
-                        cmv[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_notesummary_by_eligibility_ineligible,AsseseeId
+                        LstQuery[dbNames.InvoiceSummaryTable] = string.Concat(new object[]{ dbNames.proc_notesummary_by_eligibility_ineligible,AsseseeId
                                                                           ,dbNames.SummaryPremiseid,Premiseid ,dbNames.SummaryFyear,Fyear,
                                                               dbNames.SummaryMonthId,Monthid,dbNames.DebitNoteIneligibleFilter});
                     }
                 }
 
-                dsData = DataSetQuery.Execute_Dataset(this, cmv, ref webexception);
+                dsData = DataSetQuery.Execute_Dataset(this, LstQuery, ref webexception);
             }
             catch (Exception ex)
             {

@@ -16,7 +16,7 @@ namespace GSTDALC
 {
     public partial class GST_PrimaryAuthorisedSignatory_DALC : BaseDALC
     {
-        private Dictionary<string, string> cns;
+        private Dictionary<string, string> LstQuery;
         private Dictionary<string, string> cnt;
 
         public GST_PrimaryAuthorisedSignatory_DALC(GSTApplicatationClass obj_GSTApplicatationClass)
@@ -30,13 +30,13 @@ namespace GSTDALC
             DataSet ds = new DataSet();
             // The parameter dictionary is a field and is replaced on every call, so no parameters
             // carry over from an earlier call.
-            cns = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // The stored query is chosen by name through the @p_queryname parameter, not by
                 // SQL text.
-                utility.SetParameter(cns, "@p_queryname", "forGetDataGST_PrimaryAuthorisedSignatoryList");
-                ds = da.FillDataset(this, cns, ref webexception);
+                utility.SetParameter(LstQuery, "@p_queryname", "forGetDataGST_PrimaryAuthorisedSignatoryList");
+                ds = da.FillDataset(this, LstQuery, ref webexception);
                 utility.logerror(BrasatiaError, "Get Record Deatil Success-Forget Record");
             }
             catch (Exception ex)

@@ -13,7 +13,7 @@ namespace GSTDALC
        /// This field is rebuilt on every call, so two calls overlapping on one instance would share
        /// it.
        /// </summary>
-       private Dictionary<string, string> cou;
+       private Dictionary<string, string> LstQuery;
        public GST_SaleRegisterMasterEinv_DALC(GSTApplicatationClass obj_GSTApplicatationClass)
             : base(obj_GSTApplicatationClass)
         {
@@ -24,7 +24,7 @@ namespace GSTDALC
         public DataSet GetInvoicelist(long AsseseeId, long Premiseid,  int Fyear ,int Monthid, ref WebtelException.WebtelException webexception)
         {
             DataSet dsSalesRegister = new DataSet();
-            cou = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
 
             try
             {
@@ -34,17 +34,17 @@ namespace GSTDALC
                 {
                     // The values are joined straight into the query text, so both procedure calls
                     // take the numbers exactly as given.
-                    cou.Add("InvoiceList", "pro_GetInvoicelist @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@monthid=" + Monthid + ",@IsCheckIRN=1");
-                    cou.Add("InvoiceListIRN", "pro_GetInvoicelistPeriod @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@monthid=" + Monthid + ",@IsCheckIRN=0");
+                    LstQuery.Add("InvoiceList", "pro_GetInvoicelist @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@monthid=" + Monthid + ",@IsCheckIRN=1");
+                    LstQuery.Add("InvoiceListIRN", "pro_GetInvoicelistPeriod @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@monthid=" + Monthid + ",@IsCheckIRN=0");
                 }
                 else
                 {
-                    cou.Add("InvoiceList", "pro_GetInvoicelist @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@IsCheckIRN=1");
-                    cou.Add("InvoiceListIRN", "pro_GetInvoicelistYear @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@IsCheckIRN=0");
+                    LstQuery.Add("InvoiceList", "pro_GetInvoicelist @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@IsCheckIRN=1");
+                    LstQuery.Add("InvoiceListIRN", "pro_GetInvoicelistYear @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@IsCheckIRN=0");
                 }
                 // The dictionary keys become the lookup names for the results, so InvoiceList and
                 // InvoiceListIRN must stay distinct.
-                dsSalesRegister = objBaseDALC.GetDataSet(this, cou, ref webexception);
+                dsSalesRegister = objBaseDALC.GetDataSet(this, LstQuery, ref webexception);
                 WriteInDB(WebtelError, Constants.constants.strErr0001);
 
             }
@@ -65,7 +65,7 @@ namespace GSTDALC
         {
             DataSet dsSalesRegister = new DataSet();
             
-            cou = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
 
             try
             {
@@ -74,10 +74,10 @@ namespace GSTDALC
                 // GetDataSet receives no query.
                 if((Fyear == 2022 && (Monthid == 1 || Monthid == 2 || Monthid == 3)) || Fyear > 2022)
                 {
-                    cou.Add("procName", "pro_GetSaleRegistereInvStatusUpdate @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@monthid=" + Monthid);
+                    LstQuery.Add("procName", "pro_GetSaleRegistereInvStatusUpdate @assesseeid=" + AsseseeId + ",@premiseid=" + Premiseid + ",@financialyear=" + Fyear + ",@monthid=" + Monthid);
                 }
                
-                dsSalesRegister = objBaseDALC.GetDataSet(this, cou, ref webexception);
+                dsSalesRegister = objBaseDALC.GetDataSet(this, LstQuery, ref webexception);
                
                 WriteInDB(WebtelError, Constants.constants.strErr0001);
 

@@ -28,7 +28,7 @@ namespace GSTDALC
             // Always returns a DataSet; on an exception it stays empty, so callers must check
             // tables rather than null.
             DataSet objAllDataSet = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // InvoiceId selects the lookup key: zero looks the invoice up by number and uses
@@ -39,14 +39,14 @@ namespace GSTDALC
                     // of the query is the same.
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == GSTUtility.PartyMasterType.Seller)
                     {
-                        cpu[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=0&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Spyown=1";
+                        LstQuery[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=0&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Spyown=1";
                     }
                     else
                     {
-                        cpu[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=1&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Spyown=1";
+                        LstQuery[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=1&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Spyown=1";
                     }
-                    cpu[PARAMETER_URL_2] = "Sale_Invoice_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Invno=" + InvoiceNo + "&Invfyear=" + InvFyear + "&MonthId=" + InvMonth;
-                    cpu[PARAMETER_URL_3] = "GST_SaleRegdetailsvlaue_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Invmonthid=" + InvMonth;
+                    LstQuery[PARAMETER_URL_2] = "Sale_Invoice_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Invno=" + InvoiceNo + "&Invfyear=" + InvFyear + "&MonthId=" + InvMonth;
+                    LstQuery[PARAMETER_URL_3] = "GST_SaleRegdetailsvlaue_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invno=" + InvoiceNo + "&Invmonthid=" + InvMonth;
                 }
                 // A negative InvoiceId matches neither branch, so only the TCS query below may be
                 // set.
@@ -54,29 +54,29 @@ namespace GSTDALC
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == GSTUtility.PartyMasterType.Seller)
                     {
-                        cpu[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=0&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Spyown=1";
+                        LstQuery[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=0&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Spyown=1";
                     }
                     else
                     {
-                        cpu[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=1&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Spyown=1";
+                        LstQuery[PARAMETER_URL] = "GST_PartyMaster_ByAssesseeId?PartyMasterType=1&Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Spyown=1";
                     }
-                    cpu[PARAMETER_URL_2] = "Sale_Invoice_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&InvId=" + InvoiceId + "&Invfyear=" + Fyear + "&MonthId=" + MonthId;
-                    cpu[PARAMETER_URL_3] = "GST_SaleRegdetailsvlaue_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Invmonthid=" + MonthId;
+                    LstQuery[PARAMETER_URL_2] = "Sale_Invoice_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&InvId=" + InvoiceId + "&Invfyear=" + Fyear + "&MonthId=" + MonthId;
+                    LstQuery[PARAMETER_URL_3] = "GST_SaleRegdetailsvlaue_Verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + Fyear + "&InvId=" + InvoiceId + "&Invmonthid=" + MonthId;
                 }
                 // The TCS query always keys on InvoiceNo, InvFyear and InvMonth, even when the
                 // invoice was selected by id; Seccion is 1 for MySql and 2 for SqlServer, and any
                 // other database type adds no TCS query.
                 if (AppDatabasetype == GSTUtility.DatabaseType.MySql)
                 {
-                    cpu[PARAMETER_URL_5] = "sale_Register_tcs_details_verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invmonthid=" + InvMonth + "&Invno=" + InvoiceNo + "&Seccion=1";
+                    LstQuery[PARAMETER_URL_5] = "sale_Register_tcs_details_verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invmonthid=" + InvMonth + "&Invno=" + InvoiceNo + "&Seccion=1";
                 }
                 else if (AppDatabasetype == GSTUtility.DatabaseType.MsSql)
                 {
-                    cpu[PARAMETER_URL_5] = "sale_Register_tcs_details_verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invmonthid=" + InvMonth + "&Invno=" + InvoiceNo + "&Seccion=2";
+                    LstQuery[PARAMETER_URL_5] = "sale_Register_tcs_details_verify?Assid=" + AssesseeId + "&Prmid=" + PremiseId + "&Fyear=" + InvFyear + "&Invmonthid=" + InvMonth + "&Invno=" + InvoiceNo + "&Seccion=2";
                 }
-                // All queries set in cpu go to the entity layer in one call; their results come
+                // All queries set in LstQuery go to the entity layer in one call; their results come
                 // back together in one DataSet.
-                objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, cpu, ref webexception);
+                objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, LstQuery, ref webexception);
             }
             catch (Exception ex)
             {
@@ -100,7 +100,7 @@ namespace GSTDALC
         {
             // On failure the empty DataSet is returned and the error is only logged.
             DataSet objAllDataSet = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // Seller reads the sale register, any other party type reads the purchase
@@ -109,18 +109,18 @@ namespace GSTDALC
                 {
                     // A Monthid of 0 leaves out the MonthId filter, so the query covers the whole
                     // financial year; e.g. Fyear 2023 with Monthid 0 sends no MonthId at all.
-                    cpu[PARAMETER_URL] = "Gst_saleregister_details_ByAssistId?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&RegisterType=1";
+                    LstQuery[PARAMETER_URL] = "Gst_saleregister_details_ByAssistId?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&RegisterType=1";
 
                 }
                 else
                 {
-                    cpu[PARAMETER_URL] = "Gst_Purchaseregister_details_ByAssistId?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&RegisterType=1";
+                    LstQuery[PARAMETER_URL] = "Gst_Purchaseregister_details_ByAssistId?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&RegisterType=1";
                 }
                 // Product type and product queries use the same year and month filter as the
                 // register query.
-                cpu[PARAMETER_URL_2] = "Get_GSTProductType?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&Spyown=1";
-                cpu[PARAMETER_URL_3] = "Get_GSTProductByID?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&Spyown=1";
-                objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, cpu, ref webexception);
+                LstQuery[PARAMETER_URL_2] = "Get_GSTProductType?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&Spyown=1";
+                LstQuery[PARAMETER_URL_3] = "Get_GSTProductByID?Assid=" + AsseseeId + "&Prmid=" + Premiseid + "&Fyear=" + Fyear + (Monthid == 0 ? "" : "&MonthId=" + Monthid) + "&Spyown=1";
+                objAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, LstQuery, ref webexception);
                 objLogFile.Log(ClassName, Constant.Successfull);
             }
             catch (Exception ex)
@@ -143,11 +143,11 @@ namespace GSTDALC
             // arguments.
             BrasatiaException.BrasatiaException webexception = null;
             DataSet dsAllDataSet = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
-                cpu[PARAMETER_SP_NAME] = "GST_EXCELREPORT?Function=30&Job=EMAILCheck&Request=" + s + "&SchType=Report";
-                dsAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, cpu, ref webexception);
+                LstQuery[PARAMETER_SP_NAME] = "GST_EXCELREPORT?Function=30&Job=EMAILCheck&Request=" + s + "&SchType=Report";
+                dsAllDataSet = objGSTEntityClass.GetDataSetFromTable(this, LstQuery, ref webexception);
                 // The ref values are changed only when the first table has at least one row;
                 // otherwise the caller's values stay as they were.
                 if (!(dsAllDataSet == null))

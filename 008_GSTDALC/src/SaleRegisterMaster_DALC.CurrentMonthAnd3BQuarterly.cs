@@ -17,7 +17,7 @@ namespace GSTDALC
         public DataSet GetCurrentMonthDataNew(double AssesseeId, double PremiseId, Int32 Fyear, String MonthId, ref BrasatiaException.BrasatiaException webexception,Int32 Type=0)
         {
             DataSet ds = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // MonthId is quoted as a string literal with single quotes doubled, so a value
@@ -27,7 +27,7 @@ namespace GSTDALC
                 // Each dictionary key stays with its statement and is handed to SelectCommand at
                 // the end. Renaming a key may change how callers find its result in the returned
                 // data set.
-                cpu["Compos"] = "DECLARE " 
+                LstQuery["Compos"] = "DECLARE " 
                                +"CURCOM SMALLINT; "
                                 +"CURSOR CUR1 IS SELECT . " + ".E_FLAG SO "
                                +"WHERE . " + ".ASSESSEE_ID=" + AssesseeId + " AND . " + ".PREMISES_ID= " + PremiseId + "  "
@@ -60,7 +60,7 @@ namespace GSTDALC
                     // the row.
                     if (Type == Convert.ToInt32(GstEnumSRType.B2B))
                     {
-                        cpu["A2"] = "SELECT SALE_INVOICE_LATER B "
+                        LstQuery["A2"] = "SELECT SALE_INVOICE_LATER B "
                                  +"WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " AND E_FLAG IN (0) "
                                  + sWhereBuyer6 + " AND nvl(BUYER_TURNOVER_FLAG,\'Y\')<>\'Q\' "
                                  +" AND RCS_FLAG<>\'Y\' ORDER BY INVOICE_DATE ";
@@ -69,7 +69,7 @@ namespace GSTDALC
                     {
                         // Two selects are joined with UNION ALL, E_FLAG 0 rows first and then the
                         // other E_FLAG rows. UNION ALL keeps duplicate rows.
-                        cpu["A2"] = "SELECT SALE_INVOICE B "
+                        LstQuery["A2"] = "SELECT SALE_INVOICE B "
                                  + "WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + "   AND E_FLAG IN (0) "
                                  + sWhereBuyer6 + "  AND nvl(BUYER_TURNOVER_FLAG,\'Y\')<>\'Q\' "
                                  +" ORDER BY INVOICE_DATE "
@@ -80,22 +80,22 @@ namespace GSTDALC
                     }
                     // sWhereBuyer6 never contains "#FILTER#", so the Replace call leaves the
                     // filter unchanged here and in the queries that follow.
-                    cpu["zpda"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + "  "
+                    LstQuery["zpda"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + "  "
                                 + sWhereBuyer6.Replace("#FILTER#", "");
-                    cpu["zpdvz"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
+                    LstQuery["zpdvz"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
                                     + sWhereBuyer6.Replace("#FILTER#", "");
                     // For B2C only BUYER_VATTYPE 3 rows are read. A NULL BUYER_VATTYPE counts as 0
                     // through nvl, so those rows are left out of both variants.
                     if (Type == Convert.ToInt32(GstEnumSRType.B2C))
                     {
-                        cpu["zpdqq"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
+                        LstQuery["zpdqq"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
                                        + sWhereBuyer6 + " AND nvl(BUYER_VATTYPE,0)=3 ORDER BY ABS(INVOICE_DATE),SERIAL_NO ";
                     }
                     else
                     {
                         // The non-B2C variant adds BUYER_VATTYPE 2 rows to the type 3 rows. The
                         // combined result is ordered by invoice date and then SERIAL_NO.
-                        cpu["zpdqq"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
+                        LstQuery["zpdqq"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
                                        + sWhereBuyer6 + " AND nvl(BUYER_VATTYPE,0)=3 "
                                        + "UNION ALL "
                                        + "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
@@ -109,33 +109,33 @@ namespace GSTDALC
                     // ordering starts with BUYER_REGID.
                     if (Type == Convert.ToInt32(GstEnumSRType.B2B))
                     {
-                        cpu["A2"] = "SELECT SALE_INVOICE_LATER B "
+                        LstQuery["A2"] = "SELECT SALE_INVOICE_LATER B "
                                   + "WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " AND E_FLAG IN (0) "
                                   + sWhereBuyer6 + " AND nvl(BUYER_TURNOVER_FLAG,\'Y\')<>\'Q\' AND RCS_FLAG<>\'Y\' ORDER BY BUYER_REGID,INVOICE_DATE ";
                     }
                     else
                     {
-                        cpu["A2"] = "SELECT SALE_INVOICE B "
+                        LstQuery["A2"] = "SELECT SALE_INVOICE B "
                                    + "WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + "  AND E_FLAG IN (0) "
                                    + sWhereBuyer6 + "  AND nvl(BUYER_TURNOVER_FLAG,\'Y\')<>\'Q\' "
                                    + "UNION ALL "
                                    + "SELECT SALE_INVOICE B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " AND E_FLAG not IN (0) "
                                    + sWhereBuyer6 + "  AND nvl(BUYER_TURNOVER_FLAG,\'Y\')<>\'Q\' ORDER BY BUYER_REGID,INVOICE_DATE ";
                     }
-                    cpu["zpda"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
+                    LstQuery["zpda"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
                                 + sWhereBuyer6.Replace("#FILTER#", "");
-                    cpu["zpdvz"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
+                    LstQuery["zpdvz"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
                                     + sWhereBuyer6.Replace("#FILTER#", "");
                     if (Type == Convert.ToInt32(GstEnumSRType.B2C))
                     {
                         // ABS(BUYER_REGID) asks Oracle for a numeric conversion of the
                         // registration id, so the sort is numeric rather than text.
-                        cpu["zpdqq"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
+                        LstQuery["zpdqq"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
                                       + sWhereBuyer6 + " AND nvl(BUYER_VATTYPE,0)=3 ORDER BY ABS(BUYER_REGID),INVOICE_DATE,SERIAL_NO ";
                     }
                     else
                     {
-                        cpu["zpdqq"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
+                        LstQuery["zpdqq"] = "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
                                       + sWhereBuyer6 + " AND nvl(BUYER_VATTYPE,0)=3 "
                                       + "UNION ALL "
                                       + "SELECT SALE_INVOICE_VAT B WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId + " "
@@ -143,9 +143,9 @@ namespace GSTDALC
                                       + "ORDER BY ABS(BUYER_REGID),INVOICE_DATE,SERIAL_NO ";
                     }
                 }
-                // All statements in cpu go to the database in one SelectCommand call. Errors
+                // All statements in LstQuery go to the database in one SelectCommand call. Errors
                 // reported through webexception come back to the caller by ref.
-                ds = SelectCommand(cpu, ref webexception);
+                ds = SelectCommand(LstQuery, ref webexception);
                 ErrorLog.WriteLog(BrasatiaError, Constants.MethodEnd);
             }
             catch (Exception e)
@@ -165,60 +165,60 @@ namespace GSTDALC
         public DataSet GetComparisonOf3bQuterly(Double AssesseeId, Double PremiseId, Int32 Fyear, String MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet ds = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // The month is quoted like in GetCurrentMonthDataNew and wrapped in to_number. A
                 // value that is not numeric, including an empty string from a null MonthId, is
                 // left to Oracle's conversion.
                 String monthId = (MonthId ?? "").Replace("'", "''");
-                cpu["str1"] = "select \'SALE_INVOICE_LATER\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str1"] = "select \'SALE_INVOICE_LATER\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID= " + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND SALE_INVOICE_LATER.INVOICE_NO>0 ";
                 // str2 and str4 use the same rule: a negative TAX_AMT on an invoice whose
                 // INV_VALUE is 50000 or more.
-                cpu["str2"] = "select \'SALE_INVOICE_LATER\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str2"] = "select \'SALE_INVOICE_LATER\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID= " + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND SALE_INVOICE_LATER.TAX_AMT<0 AND INV_VALUE>=50000 ";
-                cpu["str3"] = "select \'SALE_INVOICE_VAT\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str3"] = "select \'SALE_INVOICE_VAT\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID=" + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND SALE_INVOICE_VAT.INVOICE_NO>0 ";
-                cpu["str4"] = "select \'SALE_INVOICE_VAT\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str4"] = "select \'SALE_INVOICE_VAT\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID=" + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND TAX_AMT<0 AND INV_VALUE>=50000 ";
-                cpu["str5"] = "select \'ANNEX3\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str5"] = "select \'ANNEX3\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID=" + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND ANNEX3.BUYER_REGID IS NOT NULL ";
-                cpu["str6"] = "select \'ANNEX1\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str6"] = "select \'ANNEX1\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID=" + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND ANNEX1.INVOICE_NO is not null ";
-                cpu["str7"] = "select \'ANNEX1\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str7"] = "select \'ANNEX1\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID=" + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND ANNEX1.TAX_AMT<0 ";
                 // str8 needs TRAN_TYPE plus at least one of CPP_AMT, INPUT_SEZ_AMT or
                 // INPUT_IMP_AMT to be present. str14 and str17 instead look for a negative
                 // CPP_AMT.
-                cpu["str8"] = "select \'X3BSUMMARY 5.A\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str8"] = "select \'X3BSUMMARY 5.A\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NOT NULL AND (CPP_AMT IS NOT NULL "
                             + "OR INPUT_SEZ_AMT IS NOT NULL OR INPUT_IMP_AMT IS NOT NULL) ";
-                cpu["str9"] = "select \'X3BSUMMARY 5.B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str9"] = "select \'X3BSUMMARY 5.B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NOT NULL ";
-                cpu["str10"] = "select \'X3BSUMMARY 6.A\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str10"] = "select \'X3BSUMMARY 6.A\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NOT NULL ";
-                cpu["str11"] = "select \'X3BSUMMARY 6.B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str11"] = "select \'X3BSUMMARY 6.B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NOT NULL ";
-                cpu["str12"] = "select \'X3BSUMMARY 8\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str12"] = "select \'X3BSUMMARY 8\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NOT NULL ";
-                cpu["str13"] = "select \'FILE_OF_31B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str13"] = "select \'FILE_OF_31B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NOT NULL ";
-                cpu["str14"] = "select \'X3BSUMMARY 5.A\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str14"] = "select \'X3BSUMMARY 5.A\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NOT NULL AND CPP_AMT<0 ";
-                cpu["str15"] = "select \'X3BSUMMARY 3.A\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str15"] = "select \'X3BSUMMARY 3.A\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID=" + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND X3BSUMMARY.TRAN_TYPE IS NOT NULL ";
                 // str16 is the only check that requires TRAN_TYPE to be NULL. It is the
                 // counterpart of str13 for the same section.
-                cpu["str16"] = "select \'FILE_OF_31B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str16"] = "select \'FILE_OF_31B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NULL ";
-                cpu["str17"] = "select \'X3BSUMMARY 5.B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str17"] = "select \'X3BSUMMARY 5.B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND MONTH_ID=to_number(\'" + monthId + "\') AND FYEAR_ID=" + Fyear + " AND TRAN_TYPE IS NOT NULL AND CPP_AMT<0 ";
-                cpu["str18"] = "Select \'X3BSUMMARY 3.B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
+                LstQuery["str18"] = "Select \'X3BSUMMARY 3.B\' ORDERS FROM DUAL WHERE ASSESSEE_ID=" + AssesseeId + " AND PREMISES_ID= " + PremiseId
                             + " AND FYEAR_ID=" + Fyear + " AND MONTH_ID=to_number(\'" + monthId + "\') AND X3BSUMMARY.TRAN_TYPE IS NOT NULL ";
                 // The keys str1 to str18 are sent together. Their order and names matter if
                 // callers read the results by position or by key.
-                ds = SelectCommand(cpu, ref webexception);
+                ds = SelectCommand(LstQuery, ref webexception);
                 ErrorLog.WriteLog(BrasatiaError, Constants.MethodEnd);
             }
             catch (Exception e)

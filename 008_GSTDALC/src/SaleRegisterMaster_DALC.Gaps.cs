@@ -18,7 +18,7 @@ namespace GSTDALC
     public partial class SaleRegisterMaster_DALC
     {
         /// <summary>The query collection the pieces fill (key = table name, value = SQL).</summary>
-        private Dictionary<string, string> cpu;
+        private Dictionary<string, string> LstQuery;
 
         /// <summary>The class name the file log writes its lines under.</summary>
         private string ClassName { get { return GetType().Name; } }

@@ -21,7 +21,7 @@ namespace GSTDALC
             DataSet Dset = new DataSet();
             // The query map is rebuilt on every call so keys from an earlier call with a different
             // return type or data type cannot leak into this run.
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 #region "Common Material DC & SaleReturn"
@@ -36,28 +36,28 @@ namespace GSTDALC
                         case (int)ReturnTypeEnum.GSTR1:  //Sales
                             // Each key becomes one query in the returned set; the key names are
                             // what callers look up, so renaming a key changes the result shape.
-                            cpu["QRYMaterial"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterial"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
                             // This key reuses the financial year and month as the FromDate and
                             // ToDate values, so the query receives the year number as a date bound
                             // and the month number as the other.
-                            cpu["QRY_B2C_SALESORDER"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=";
-                            cpu["QRYMaterialDocument"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
+                            LstQuery["QRY_B2C_SALESORDER"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterialDocument"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
                             // This key passes the same year and month under the ficyr and mthnm2
                             // names rather than Fyear and MonthNo, so the parameter names differ
                             // per key and must match what the named query reads.
-                            cpu["QRYMaterialRCM_NOGST"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterialRCM_NOGST"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=";
                             // The same parameter block is appended several times; the count of
                             // repeats differs per key and must be kept as is, since the query text
                             // decides how the repeated values are consumed.
-                            cpu["QRYDCMaterialWithoutInvError"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=";
-                            cpu["QRYMaterialGroup"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=";
+                            LstQuery["QRYDCMaterialWithoutInvError"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterialGroup"] = @"GSTR1_HSN_Material_DC_SALE_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=";
                             break;
 
 
                         // Purchases build only the material query, so a purchase result holds one
                         // table while a sales result holds several.
                         case (int)ReturnTypeEnum.GSTR2:  //Purchase
-                            cpu["QRYMaterial"] = @"GSTR2_HSN_Material_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterial"] = @"GSTR2_HSN_Material_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
                             break;
 
                     }
@@ -69,20 +69,20 @@ namespace GSTDALC
                     switch (ReturnType)
                     {
                         case (int)ReturnTypeEnum.GSTR1:  //Sales
-                            cpu["QRYMaterial"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
-                            cpu["QRYMaterialDocument"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterial"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterialDocument"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
                             // In this branch the date-range keys carry one parameter block, unlike
                             // the three blocks in the material branch.
-                            cpu["QRY_B2C_SALESORDER"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=";
-                            cpu["QRYMaterialGroup"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=";
-                            cpu["QRYMaterialRCM_NOGST"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=";
-                            cpu["QRYDCMaterialWithoutInvError"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=";
+                            LstQuery["QRY_B2C_SALESORDER"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterialGroup"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&FromDate=" + Fyear + "&ToDate=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterialRCM_NOGST"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=";
+                            LstQuery["QRYDCMaterialWithoutInvError"] = @"GSTR1_HSN_SE1_MATERIAL_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&ficyr=" + Fyear + "&mthnm2=" + MonthId + "&Type=";
 
                             break;
 
 
                         case (int)ReturnTypeEnum.GSTR2:  //Purchase
-                            cpu["QRYMaterial"] = @"GSTR2_HSN_Material_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
+                            LstQuery["QRYMaterial"] = @"GSTR2_HSN_Material_QRY?" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=" + "AssesseeId" + "=" + AssesseeId + "&PremiseId=" + PremiseId + "&Fyear=" + Fyear + "&MonthNo=" + MonthId + "&Type=";
                             break;
 
                     }        
@@ -91,7 +91,7 @@ namespace GSTDALC
 
                 #endregion
                 
-                Dset =DataBaseExecuteClass.SelectQueryDS(this, cpu, ref webexception);
+                Dset =DataBaseExecuteClass.SelectQueryDS(this, LstQuery, ref webexception);
                 
                 // The success message is logged after execution whether or not the call reported
                 // an error through the reference argument.

@@ -237,13 +237,13 @@ namespace GSTDALC
         {
             DataSet ds = new DataSet();
             
-            // cpu is a shared field and is replaced on every call. Dictionary.Add throws on a
+            // LstQuery is a shared field and is replaced on every call. Dictionary.Add throws on a
             // repeated key, so a leftover "@root/proc" from an earlier call would fail this call.
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
 
             try
             {
-                // Only the SQL Server branch fills cpu. On any other engine, GetDataSet receives
+                // Only the SQL Server branch fills LstQuery. On any other engine, GetDataSet receives
                 // an empty dictionary.
                 if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)DBTypes.SQLSERVER)
                 {
@@ -255,17 +255,17 @@ namespace GSTDALC
                         // The value is a comma-separated list: procedure name, a marker, then
                         // name/value pairs. The dates are inserted as given, so a comma inside any
                         // value would split a pair.
-                        cpu.Add("@root/proc", $@"STR_SP_SRJ_GET_SEARCH_LOG_APPDATA.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId },PFromDate,{ FromDate },PToDate,{ ToDate }");
+                        LstQuery.Add("@root/proc", $@"STR_SP_SRJ_GET_SEARCH_LOG_APPDATA.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId },PFromDate,{ FromDate },PToDate,{ ToDate }");
                     }
                     else
                     {
                         // This is the only form that passes ModuleName to the procedure.
-                        cpu.Add("@root/proc", $@"STR_SP_SRJ_GET_SEARCH_LOG.LOG,L,PAssesseeId,{AssesseeId},PPremId,{ PremiseId },PFromDate,{ FromDate },PToDate,{ ToDate },ModuleName,{ ModuleName }");
+                        LstQuery.Add("@root/proc", $@"STR_SP_SRJ_GET_SEARCH_LOG.LOG,L,PAssesseeId,{AssesseeId},PPremId,{ PremiseId },PFromDate,{ FromDate },PToDate,{ ToDate },ModuleName,{ ModuleName }");
                     }
 
                 }
 
-                ds = DB_Service.GetDataSet(this, cpu, ref webexception);
+                ds = DB_Service.GetDataSet(this, LstQuery, ref webexception);
                 // This success status is written after any GetDataSet return, including one that
                 // filled webexception without throwing.
                 ProgressStart(BrasatiaError, RegCommon.INITIALIZE_SUCCESS);
@@ -285,7 +285,7 @@ namespace GSTDALC
         public DataSet LoadDeletedLogData(string FromDate, string ToDate, Int32 Fyear, Int32 MonthId, Int64 AssesseeId, Int64 PremiseId, ref BrasatiaException.BrasatiaException webexception, string ModuleName)
         {
             DataSet ds = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // A null ModuleName throws here and the caller gets an empty DataSet. The match is
@@ -296,43 +296,43 @@ namespace GSTDALC
                     {
                         // The segments are concatenated with no separator between them. Each
                         // procedure name follows the last value of the segment before it.
-                        cpu.Add("@root/proc", $@"STR_SP_GET_SRJ_DATA_TO_LOAD_AFTER_INVOICE_REVERSE.LOG,L"
+                        LstQuery.Add("@root/proc", $@"STR_SP_GET_SRJ_DATA_TO_LOAD_AFTER_INVOICE_REVERSE.LOG,L"
                             + $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
                             + $@"STR_SP_GET_INVOICE_LOG_PREMISE.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId }"
                             + $@"STR_GET_INVOICE_SALES_DETAILS_BETWEEN_MONTH.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId },PFinancialYear,{ Fyear },PMonthId,{ MonthId },PFromDate,{ FromDate },PToDate,{ ToDate },SortColName,TransactionDate ASC,SortOrder,ASC");
                         // The invoices to delete use a second dictionary key. They are filtered
                         // only by date range, not by assessee or premise.
-                        cpu.Add("REVERSE_INVOICE_DELETE", $@"STR_SP_GET_REVERSE_INVOICE_FOR_DELETE.LOG,L,PFromDate,{ FromDate },PToDate,{ ToDate }");
+                        LstQuery.Add("REVERSE_INVOICE_DELETE", $@"STR_SP_GET_REVERSE_INVOICE_FOR_DELETE.LOG,L,PFromDate,{ FromDate },PToDate,{ ToDate }");
                     }
                     else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)DBTypes.MYSQL)
                     {
-                        cpu.Add("@root/proc", $@"STR_SP_GET_SRJ_DATA_TO_LOAD_AFTER_INVOICE_REVERSE.LOG,L"
+                        LstQuery.Add("@root/proc", $@"STR_SP_GET_SRJ_DATA_TO_LOAD_AFTER_INVOICE_REVERSE.LOG,L"
                             + $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
                             + $@"STR_SP_GET_INVOICE_LOG_PREMISE.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId }"
                             + $@"STR_GET_INVOICE_SALES_DETAILS_BETWEEN_MONTH.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId },PFinancialYear,{ Fyear },PMonthId,{ MonthId },PFromDate,{ FromDate },PToDate,{ ToDate },SortColName,TransactionDate ASC,SortOrder,ASC");
-                        cpu.Add("REVERSE_INVOICE_DELETE", $@"STR_SP_GET_REVERSE_INVOICE_FOR_DELETE.LOG,L,PFromDate,{ FromDate },PToDate,{ ToDate }");
+                        LstQuery.Add("REVERSE_INVOICE_DELETE", $@"STR_SP_GET_REVERSE_INVOICE_FOR_DELETE.LOG,L,PFromDate,{ FromDate },PToDate,{ ToDate }");
                     }
 
                     // These two role keys are added for both engines, but only inside the
                     // "ReversedLog" branch. Their value is the fixed text "dummy". Adding either
                     // key twice would throw.
-                    cpu.Add("@role/SRJ", "dummy");
-                    cpu.Add("@role/SRJ_REVERSE", "dummy");
+                    LstQuery.Add("@role/SRJ", "dummy");
+                    LstQuery.Add("@role/SRJ_REVERSE", "dummy");
                 }
                 else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)DBTypes.SQLSERVER)
                 {
-                    cpu.Add("@root/proc", $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
+                    LstQuery.Add("@root/proc", $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
                         + $@"STR_SP_GET_INVOICE_LOG_PREMISE.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId }"
                         + $@"STR_SP_GET_SRJ_REVERSE_INVOICE_LOG_DATA_FOR_EXPORT.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId },PFinancialYear,{ Fyear },PMonthId,{ MonthId },PModuleName,{ ModuleName },PFromDate,{ FromDate },PToDate,{ ToDate }");
                 }
                 else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)DBTypes.MYSQL)
                 {
-                    cpu.Add("@root/proc", $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
+                    LstQuery.Add("@root/proc", $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
                         + $@"STR_SP_GET_INVOICE_LOG_PREMISE.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId }"
                         + $@"STR_SP_GET_SRJ_REVERSE_INVOICE_LOG_DATA_FOR_EXPORT.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId },PFinancialYear,{ Fyear },PMonthId,{ MonthId },PModuleName,{ ModuleName },PFromDate,{ FromDate },PToDate,{ ToDate }");
                 }
 
-                ds = DB_Service.GetDataSet(this, cpu, ref webexception);
+                ds = DB_Service.GetDataSet(this, LstQuery, ref webexception);
                 ProgressStart(BrasatiaError, RegCommon.INITIALIZE_SUCCESS);
             }
             catch (Exception ex)
@@ -354,7 +354,7 @@ namespace GSTDALC
 
             DataSet ds = new DataSet();
             
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
 
             try
             {
@@ -362,18 +362,18 @@ namespace GSTDALC
                 {
  
                     // The three segments are joined with no separator, as in LoadDeletedLogData.
-                    cpu.Add("@root/proc", $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
+                    LstQuery.Add("@root/proc", $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
                         + $@"STR_SP_GET_INVOICE_LOG_PREMISE.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId }"
                         + $@"STR_SP_GET_SRJ_REVERSE_INVOICE_LOG_DATA_FOR_EXPORT_ALL.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId },PFinancialYear,{ Fyear },PMonthId,{ MonthId },PModuleName,{ ModuleName },PFromDate,{ FromDate },PToDate,{ ToDate }");
                 }
                 else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)DBTypes.MYSQL)
                 {
-                    cpu.Add("@root/proc", $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
+                    LstQuery.Add("@root/proc", $@"STR_SP_GET_INVOICE_LOG_ASSESS.LOG,L,PAssesseeId,{ AssesseeId }"
                         + $@"STR_SP_GET_INVOICE_LOG_PREMISE.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId }"
                         + $@"STR_SP_GET_SRJ_REVERSE_INVOICE_LOG_DATA_FOR_EXPORT_ALL.LOG,L,PAssesseeId,{ AssesseeId },PPremId,{ PremiseId },PFinancialYear,{ Fyear },PMonthId,{ MonthId },PModuleName,{ ModuleName },PFromDate,{ FromDate },PToDate,{ ToDate }");
                 }
 
-                ds = DB_Service.GetDataSet(this, cpu, ref webexception);
+                ds = DB_Service.GetDataSet(this, LstQuery, ref webexception);
                 ProgressStart(BrasatiaError, RegCommon.INITIALIZE_SUCCESS);
             }
             catch (Exception ex)

@@ -14,7 +14,7 @@ namespace GSTDALC
         #region Methods
 
         /// <summary>
-        /// Builds one or more SQL statements into the shared cpu dictionary, keyed by CommonData
+        /// Builds one or more SQL statements into the shared LstQuery dictionary, keyed by CommonData
         /// names, and runs them together through SelectRecordscommon. The key decides which result
         /// a caller reads, so a renamed key means the caller finds no table.
         /// </summary>
@@ -22,10 +22,10 @@ namespace GSTDALC
         {
 
             DataSet dataset = new DataSet();
-            // cpu is a field shared by every method in the class, so each call replaces it before
+            // LstQuery is a field shared by every method in the class, so each call replaces it before
             // adding. Dictionary.Add throws on a repeated key, and a fresh dictionary is what
             // keeps each key to one Add per call.
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 string sqlstring = "";
@@ -125,22 +125,22 @@ namespace GSTDALC
 
                 // The statements below are added after the switch, so they run in every data type
                 // and party type case.
-                cpu.Add(CommonData.MasterStoreproc, sqlstring);
+                LstQuery.Add(CommonData.MasterStoreproc, sqlstring);
 
                 if (_IsParty == 1)
                 {
-                    cpu.Add(CommonData.TotalParamStr, sqlstring2);
+                    LstQuery.Add(CommonData.TotalParamStr, sqlstring2);
                 }
 
                 // Only a Monthid of exactly zero drops the month filter here. A negative Monthid,
                 // which the main list treats as the whole year, is added as "monthId=-N".
-                cpu.Add(CommonData.StoredProc_I_AC_PR_FY_MMIDparam, String.Concat(new object[] { " select saleRegisterMasterID from saleregistermaster where assesseeId = ", AsseseeId, " and premiseId=", Premiseid, " and fYear=", Fyear, Monthid == 0 ? "" : String.Concat(" and monthId=", Monthid), " " }));
+                LstQuery.Add(CommonData.StoredProc_I_AC_PR_FY_MMIDparam, String.Concat(new object[] { " select saleRegisterMasterID from saleregistermaster where assesseeId = ", AsseseeId, " and premiseId=", Premiseid, " and fYear=", Fyear, Monthid == 0 ? "" : String.Concat(" and monthId=", Monthid), " " }));
 
                 // This total covers rows of any status and any invoice type. The main list keeps
                 // status 1 and the listed types only, so the two can differ.
-                cpu.Add(CommonData.DetailStoreproc, String.Concat(new object[] { " select sum(invoiceValue) as invoiceValue from saleregistermaster where assesseeId = ", AsseseeId, " and premiseId=", Premiseid, " and fYear = ", Fyear, Monthid == 0 ? "" : String.Concat(" and monthId=", Monthid), " " }));
+                LstQuery.Add(CommonData.DetailStoreproc, String.Concat(new object[] { " select sum(invoiceValue) as invoiceValue from saleregistermaster where assesseeId = ", AsseseeId, " and premiseId=", Premiseid, " and fYear = ", Fyear, Monthid == 0 ? "" : String.Concat(" and monthId=", Monthid), " " }));
 
-                dataset = SelectRecordscommon(cpu, ref webexception);
+                dataset = SelectRecordscommon(LstQuery, ref webexception);
 
 
                 // METHODEND is logged only when no exception was thrown.
@@ -165,7 +165,7 @@ namespace GSTDALC
         {
 
             DataSet dataset = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 string sqlstring = "";
@@ -175,7 +175,7 @@ namespace GSTDALC
                 {
                     // This branch fills only DetailStoreproc. The result has no MasterStoreproc
                     // table, so callers of this type must read the detail key.
-                    cpu.Add(CommonData.DetailStoreproc, "Select ED2NDGOODS, ED2NDGOODSAMT from cenvat_secondgoods_president where InvoiceId=" + InvoiceID + "");
+                    LstQuery.Add(CommonData.DetailStoreproc, "Select ED2NDGOODS, ED2NDGOODSAMT from cenvat_secondgoods_president where InvoiceId=" + InvoiceID + "");
                 }
                 else
                 {
@@ -207,10 +207,10 @@ namespace GSTDALC
                                 break;
                         }
                     }
-                    cpu.Add(CommonData.MasterStoreproc, sqlstring);
+                    LstQuery.Add(CommonData.MasterStoreproc, sqlstring);
                 }
 
-                dataset = SelectRecordscommon(cpu, ref webexception);
+                dataset = SelectRecordscommon(LstQuery, ref webexception);
 
 
                 WriteMessage(BrasatiaError, "METHODEND");
@@ -231,7 +231,7 @@ namespace GSTDALC
         {
 
             DataSet dataset = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
 
@@ -309,16 +309,16 @@ namespace GSTDALC
         public DataSet GetInvoicelistForCompare(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet dataset = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // The same query is stored under two keys so the result can be read under either
                 // key.
-                cpu.Add(CommonData.MasterStoreproc, "Select invoiceNo, DATE_FORMAT(invoiceDate,'%d/%m/%Y') as invoiceDate from saleregistermaster WHERE assesseeId = " + AsseseeId + " and premiseId = " + Premiseid + " and fYear = " + Fyear + " and monthid = " + Monthid + " order by saleregistermasterID");
-                cpu.Add(CommonData.WhereClauseReplace, "Select invoiceNo, DATE_FORMAT(invoiceDate,'%d/%m/%Y') as invoiceDate from saleregistermaster WHERE assesseeId = " + AsseseeId + " and premiseId = " + Premiseid + " and fYear = " + Fyear + " and monthid = " + Monthid + " order by saleregistermasterID ");
+                LstQuery.Add(CommonData.MasterStoreproc, "Select invoiceNo, DATE_FORMAT(invoiceDate,'%d/%m/%Y') as invoiceDate from saleregistermaster WHERE assesseeId = " + AsseseeId + " and premiseId = " + Premiseid + " and fYear = " + Fyear + " and monthid = " + Monthid + " order by saleregistermasterID");
+                LstQuery.Add(CommonData.WhereClauseReplace, "Select invoiceNo, DATE_FORMAT(invoiceDate,'%d/%m/%Y') as invoiceDate from saleregistermaster WHERE assesseeId = " + AsseseeId + " and premiseId = " + Premiseid + " and fYear = " + Fyear + " and monthid = " + Monthid + " order by saleregistermasterID ");
 
 
-                dataset = SelectRecordscommon(cpu, ref webexception);
+                dataset = SelectRecordscommon(LstQuery, ref webexception);
                 WriteMessage(BrasatiaError, "METHODEND");
             }
             catch (Exception exp)
@@ -337,11 +337,11 @@ namespace GSTDALC
         {
 
             DataSet dataset = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
-                cpu.Add(CommonData.MasterStoreproc, "Select monthid,sum(invoicevalue) as TotalValue from saleregistermaster where assesseeId = " + AsseseeId + " and premiseId = " + Premiseid + " and fYear = " + Fyear + " group by monthid");
-                dataset = SelectRecordscommon(cpu, ref webexception);
+                LstQuery.Add(CommonData.MasterStoreproc, "Select monthid,sum(invoicevalue) as TotalValue from saleregistermaster where assesseeId = " + AsseseeId + " and premiseId = " + Premiseid + " and fYear = " + Fyear + " group by monthid");
+                dataset = SelectRecordscommon(LstQuery, ref webexception);
                 WriteMessage(BrasatiaError, "METHODEND");
             }
             catch (Exception exp)
@@ -356,12 +356,12 @@ namespace GSTDALC
         {
 
             DataSet dataset = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // No ORDER BY is given, so the database sets the row order.
-                cpu.Add(CommonData.MasterStoreproc, "Select invoiceId,invoiceno,DATE_FORMAT(invoiceDate,'%d/%m/%Y') as invoiceDate,invoicevalue from saleregistermaster where assesseeId = " + AsseseeId + " and premiseId = " + Premiseid + " and fYear = " + Fyear + " and monthid = " + monthid + " ");
-                dataset = SelectRecordscommon(cpu, ref webexception);
+                LstQuery.Add(CommonData.MasterStoreproc, "Select invoiceId,invoiceno,DATE_FORMAT(invoiceDate,'%d/%m/%Y') as invoiceDate,invoicevalue from saleregistermaster where assesseeId = " + AsseseeId + " and premiseId = " + Premiseid + " and fYear = " + Fyear + " and monthid = " + monthid + " ");
+                dataset = SelectRecordscommon(LstQuery, ref webexception);
                 WriteMessage(BrasatiaError, "METHODEND");
             }
             catch (Exception exp)
@@ -381,14 +381,14 @@ namespace GSTDALC
         {
 
             DataSet dataset = new DataSet();
-            cpu = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // The same query is also added under WhereClauseReplace, as in
                 // GetInvoicelistForCompare.
-                cpu.Add(CommonData.MasterStoreproc, "select max(monthid) as monthid from saleregistermaster where assesseeid = " + AssesseeId + " and premiseid = " + PremiseId + " and fyear = " + Fyear + " and monthid <= " + MonthId);
-                cpu.Add(CommonData.WhereClauseReplace, "select max(monthid) as monthid from saleregistermaster where assesseeid = " + AssesseeId + " and premiseid =" + PremiseId + " and fyear = " + Fyear + " and monthid <= " + MonthId);
-                dataset = SelectRecordscommon(cpu, ref webexception);
+                LstQuery.Add(CommonData.MasterStoreproc, "select max(monthid) as monthid from saleregistermaster where assesseeid = " + AssesseeId + " and premiseid = " + PremiseId + " and fyear = " + Fyear + " and monthid <= " + MonthId);
+                LstQuery.Add(CommonData.WhereClauseReplace, "select max(monthid) as monthid from saleregistermaster where assesseeid = " + AssesseeId + " and premiseid =" + PremiseId + " and fyear = " + Fyear + " and monthid <= " + MonthId);
+                dataset = SelectRecordscommon(LstQuery, ref webexception);
                 WriteMessage(BrasatiaError, "METHODEND");
             }
             catch (Exception exp)

@@ -5,7 +5,7 @@ namespace Support
 {
     internal sealed partial class LookupDataAccess : BaseDALC
     {
-        private Dictionary<string, string> crd;
+        private Dictionary<string, string> LstQuery;
 
         /// <summary>
         /// All setup is left to the base class, built from the context.
