@@ -17,7 +17,7 @@ namespace GSTDALC
             public static void logerror(WebtelException.WebtelException error, object text) { DalcLog.Info(error, text); }
         }
 
-        private static class wf
+        private static class FailureLog
         {
             public static void log(WebtelException.WebtelException error, object text) { DalcLog.Error(error, text); }
             public static string getexceptionstring(Exception ex) { return DalcLog.Format(ex); }

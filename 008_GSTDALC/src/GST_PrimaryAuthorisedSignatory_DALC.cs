@@ -42,7 +42,7 @@ namespace GSTDALC
             catch (Exception ex)
             {
                 utility.logerror(BrasatiaError, "Get Record Deatil Got Exception-getEmployeeType");
-                wf.log(BrasatiaError, wf.getexceptionstring(ex));
+                FailureLog.log(BrasatiaError, FailureLog.getexceptionstring(ex));
             }
             // On an exception the empty DataSet created above is returned, never null, so callers
             // see no rows rather than a missing result.
@@ -64,7 +64,7 @@ namespace GSTDALC
             catch (Exception ex)
             {
                 utility.logerror(BrasatiaError, "Get Record Deatil Got Exception-getEmployeeType");
-                wf.log(BrasatiaError, wf.getexceptionstring(ex));
+                FailureLog.log(BrasatiaError, FailureLog.getexceptionstring(ex));
             }
             return ds;
         }
@@ -86,7 +86,7 @@ namespace GSTDALC
                 // value.
                 res = false;
                 utility.logerror(BrasatiaError, "Get Record Deatil Got Exception-getEmployeeType");
-                wf.log(BrasatiaError, wf.getexceptionstring(ex));
+                FailureLog.log(BrasatiaError, FailureLog.getexceptionstring(ex));
             }
 
             return res;

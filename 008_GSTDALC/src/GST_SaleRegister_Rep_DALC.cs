@@ -21,19 +21,19 @@ namespace GSTDALC
         public DataSet GetInvoicelist(long AsseseeId, long Premiseid, int Fyear, int Monthid, 
             ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet ws = di.ReturnDataset();
-            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet ws = EmptyDataSet.ReturnDataset();
+            SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
             try
             {
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[262], String.Format(String_Vals[1481], AsseseeId, Premiseid, Fyear, Monthid));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[262], String.Format(String_Vals[1481], AsseseeId, Premiseid, Fyear, Monthid));
 
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[282], String.Format(String_Vals[1133], AsseseeId, Premiseid, Fyear, Monthid));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[282], String.Format(String_Vals[1133], AsseseeId, Premiseid, Fyear, Monthid));
 
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[287], String.Format(String_Vals[1482], AsseseeId, Premiseid, Fyear, Monthid));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[287], String.Format(String_Vals[1482], AsseseeId, Premiseid, Fyear, Monthid));
 
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[681], String.Format(String_Vals[1134], AsseseeId, Premiseid, Fyear, Monthid));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[681], String.Format(String_Vals[1134], AsseseeId, Premiseid, Fyear, Monthid));
 
-                ws = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                ws = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
 
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }

@@ -21,12 +21,12 @@ namespace GSTDALC
 
         public DataSet GetSeriesMasterData(long AssesseeId, long PremiseId, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet getdata_Set = di.ReturnDataset();
-            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet getdata_Set = EmptyDataSet.ReturnDataset();
+            SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
             try
             {
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[281], String.Format(String_Vals[1021], AssesseeId, PremiseId, Fyear));
-                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[281], String.Format(String_Vals[1021], AssesseeId, PremiseId, Fyear));
+                getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }
             catch (Exception ex1)
@@ -46,7 +46,7 @@ namespace GSTDALC
             try
             {
                 int iii = Convert.ToInt32(l.Insert(AL, String.Format(String_Vals[534], AssesseeId, PremiseId, Update_Type, Fyear)));
-                retvalue = df.ExecuteQuery(this, AL, ref ex);
+                retvalue = QueryRunner.ExecuteQuery(this, AL, ref ex);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }
             catch (Exception ex1)
@@ -66,11 +66,11 @@ namespace GSTDALC
             {
                 if ((int)AppDatabasetype == (int)NAV_ENUMS.DATABASE_TYPE.DB_ORACLE)
                 {
-                    if (Ret_Type != null && rt.GetCount_ARRAYLIST(Ret_Type) > 0)
+                    if (Ret_Type != null && ListCount.GetCount_ARRAYLIST(Ret_Type) > 0)
                     {
                         foreach (string st in Ret_Type)
                         {
-                            Value_Parameter = s.ConcatString(Value_Parameter, Convert.ToString(x.CheckString(st)), STRINGS.COMMA);
+                            Value_Parameter = s.ConcatString(Value_Parameter, Convert.ToString(TextCheck.CheckString(st)), STRINGS.COMMA);
                         }
                         Value_Parameter = Value_Parameter.Substring(0, Value_Parameter.Length - 1);
                     }
@@ -81,7 +81,7 @@ namespace GSTDALC
                 }
 
                 int iii = Convert.ToInt32(l.Insert(AL, String.Format(String_Vals[769], AssesseeId, PremiseId, Fyear, Value_Parameter)));
-                retvalue = df.ExecuteQuery(this, AL, ref ex);
+                retvalue = QueryRunner.ExecuteQuery(this, AL, ref ex);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }
             catch (Exception ex1)
@@ -93,23 +93,23 @@ namespace GSTDALC
         }
         internal DataSet GetSeriesMasterByFilters(string[] SeriesMasterdata, ref BrasatiaException.BrasatiaException ex)
         {
-            DataSet getdata_Set = di.ReturnDataset();
-            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet getdata_Set = EmptyDataSet.ReturnDataset();
+            SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
             try
             {
                 if (Convert.ToString(SeriesMasterdata[10]) != "")
                 {
-                    df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[281], SeriesMasterdata[6]);
+                    QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[281], SeriesMasterdata[6]);
                 }
                 if (Convert.ToString(SeriesMasterdata[8]) != "")
                 {
-                    df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[1262], SeriesMasterdata[12]);
+                    QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[1262], SeriesMasterdata[12]);
                 }
                 if (Convert.ToString(SeriesMasterdata[9]) != "")
                 {
-                    df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[1615], SeriesMasterdata[13]);
+                    QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[1615], SeriesMasterdata[13]);
                 }
-                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref ex);
+                getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref ex);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }
             catch (Exception ex1)

@@ -22,8 +22,8 @@ namespace GSTDALC
 
         public DataSet GetDataGST_SettingMasterList(long pmb_AssessId, long pmb_PremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet getdata_Set = di.ReturnDataset();
-            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet getdata_Set = EmptyDataSet.ReturnDataset();
+            SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
 
             try
             {
@@ -36,11 +36,11 @@ namespace GSTDALC
                 {
                     sqlcond = sqlcond + String.Format(String_Vals[300], pmb_PremiseId);
                 }
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[326], sqlcond);
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[567], String_Vals[568]);
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[326], sqlcond);
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[567], String_Vals[568]);
 
-                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
-                if (s.StrLen(x.CheckString(BrasatiaError.WebMessage)) == 0)
+                getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                if (s.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
                 {
                     _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
                 }
@@ -61,18 +61,18 @@ namespace GSTDALC
         public DataSet GetDataGST_GetPurchseActionStatus(long pmb_AssessId, long pmb_PremiseId, int RetPrd, int IsForm2A2B, 
             ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet getdata_Set = di.ReturnDataset();
-            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet getdata_Set = EmptyDataSet.ReturnDataset();
+            SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
 
             try
             {
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4038], String.Format(String_Vals[1551], pmb_AssessId, pmb_PremiseId, IsForm2A2B, RetPrd));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4038], String.Format(String_Vals[1551], pmb_AssessId, pmb_PremiseId, IsForm2A2B, RetPrd));
 
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4039], String.Format(String_Vals[1552], pmb_AssessId, pmb_PremiseId, IsForm2A2B, RetPrd));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4039], String.Format(String_Vals[1552], pmb_AssessId, pmb_PremiseId, IsForm2A2B, RetPrd));
 
-                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
 
-                if (s.StrLen(x.CheckString(BrasatiaError.WebMessage)) == 0)
+                if (s.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
                 {
                     _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
                 }
@@ -91,20 +91,20 @@ namespace GSTDALC
 
         public DataSet GetDataGST_GetPurchseActionType(long pmb_AssessId, long pmb_PremiseId, int RetPrd, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet getdata_Set = di.ReturnDataset();
-            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet getdata_Set = EmptyDataSet.ReturnDataset();
+            SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
 
             try
             {
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4038], String.Format(String_Vals[1553], pmb_AssessId, pmb_PremiseId, RetPrd));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4038], String.Format(String_Vals[1553], pmb_AssessId, pmb_PremiseId, RetPrd));
 
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4039], String.Format(String_Vals[1554], pmb_AssessId, pmb_PremiseId, RetPrd));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4039], String.Format(String_Vals[1554], pmb_AssessId, pmb_PremiseId, RetPrd));
 
 
 
-                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
 
-                if (s.StrLen(x.CheckString(BrasatiaError.WebMessage)) == 0)
+                if (s.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
                 {
                     _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
                 }
@@ -123,7 +123,7 @@ namespace GSTDALC
             bool retvalue = false;
             try
             {
-                retvalue = df.ExecuteQuery(this, AL, ref webexception);
+                retvalue = QueryRunner.ExecuteQuery(this, AL, ref webexception);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(webexception.WebMessage);
             }
             catch (Exception ex1)
@@ -145,7 +145,7 @@ namespace GSTDALC
             bool retvalue = false;
             try
             {
-                retvalue = df.ExecuteDuplicateQuery(this, AL, ref webexception);
+                retvalue = QueryRunner.ExecuteDuplicateQuery(this, AL, ref webexception);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }
             catch (Exception ex1)
@@ -159,19 +159,19 @@ namespace GSTDALC
 
         public DataSet GetDataSet(ArrayList QueryList, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet getdata_Set = di.ReturnDataset();
-            Dictionary<string, string> SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet getdata_Set = EmptyDataSet.ReturnDataset();
+            Dictionary<string, string> SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
 
             int i = 0;
-            while (i < rt.GetCount_ARRAYLIST(QueryList))
+            while (i < ListCount.GetCount_ARRAYLIST(QueryList))
             {
-                df.AddValueQuery(SQL_VALUE_PARAM, SS.ConstructArg(ref i), Convert.ToString(QueryList[i]));
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, QueryKey.ConstructArg(ref i), Convert.ToString(QueryList[i]));
                 i = i + 1;
             }
 
             try
             {
-                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
                 if (webexception.WebMessage != String_Vals[30])
                 {
                     _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
@@ -188,21 +188,21 @@ namespace GSTDALC
         public DataSet LoadSettingsLogData(long FromDate, long ToDate, int Fyear, int MonthId, long AssesseeId, long PremiseId,
             ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet getdata_Set = di.ReturnDataset();
-            Dictionary<string, string> SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet getdata_Set = EmptyDataSet.ReturnDataset();
+            Dictionary<string, string> SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
 
             try
             {
                 if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)NAV_ENUMS.DATABASE_TYPE.DB_NPGSQL)
                 {
-                    df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4105], String.Format(String_Vals[4120], AssesseeId, PremiseId, FromDate, ToDate));
+                    QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4105], String.Format(String_Vals[4120], AssesseeId, PremiseId, FromDate, ToDate));
                 }
                 else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == (int)NAV_ENUMS.DATABASE_TYPE.DB_ORACLE)
                 {
-                    df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4105], String.Format(String_Vals[4120], AssesseeId, PremiseId, FromDate, ToDate));
+                    QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[4105], String.Format(String_Vals[4120], AssesseeId, PremiseId, FromDate, ToDate));
                 }
 
-                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
 
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }

@@ -35,12 +35,12 @@ namespace GSTDALC
         /// <returns>The smaster DataSet</returns>
         public DataSet GetData(String CDKey_val, String RegID_val, ref BrasatiaException.BrasatiaException webexception)
         {
-            DataSet getdata_Set = di.ReturnDataset();
-            SQL_VALUE_PARAM = d.ReturnSQLVALUE_PARAM_TABLE();
+            DataSet getdata_Set = EmptyDataSet.ReturnDataset();
+            SQL_VALUE_PARAM = QueryDictionary.ReturnSQLVALUE_PARAM_TABLE();
             try
             {
-                df.AddValueQuery(SQL_VALUE_PARAM, String_Vals[2023], String.Format(String_Vals[2024], (x.CheckString(CDKey_val) ?? string.Empty).Replace("'", "''"), (x.CheckString(RegID_val) ?? string.Empty).Replace("'", "''"), String_Vals[40]));
-                getdata_Set = df.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
+                QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[2023], String.Format(String_Vals[2024], (TextCheck.CheckString(CDKey_val) ?? string.Empty).Replace("'", "''"), (TextCheck.CheckString(RegID_val) ?? string.Empty).Replace("'", "''"), String_Vals[40]));
+                getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }
             catch (Exception ex1)

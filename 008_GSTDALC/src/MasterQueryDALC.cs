@@ -52,8 +52,8 @@ namespace GSTDALC
             public void LogError(string text, Exception ex) { System.Diagnostics.Trace.TraceError(text + DalcLog.Format(ex)); }
         }
 
-        /// <summary>The query collection builder and runner (df).</summary>
-        protected static class df
+        /// <summary>The query collection builder and runner.</summary>
+        protected static class QueryRunner
         {
             public static void AddValueQuery(Dictionary<string, string> queries, string name, string sql)
             {
@@ -83,11 +83,11 @@ namespace GSTDALC
             }
         }
 
-        protected static class di { public static DataSet ReturnDataset() { return new DataSet(); } }
-        protected static class d { public static Dictionary<string, string> ReturnSQLVALUE_PARAM_TABLE() { return new Dictionary<string, string>(); } }
-        protected static class rt { public static int GetCount_ARRAYLIST(ArrayList list) { return list == null ? 0 : list.Count; } }
-        protected static class SS { public static string ConstructArg(ref int index) { return "Query" + index; } }
-        protected static class x { public static string CheckString(string text) { return text ?? string.Empty; } }
+        protected static class EmptyDataSet { public static DataSet ReturnDataset() { return new DataSet(); } }
+        protected static class QueryDictionary { public static Dictionary<string, string> ReturnSQLVALUE_PARAM_TABLE() { return new Dictionary<string, string>(); } }
+        protected static class ListCount { public static int GetCount_ARRAYLIST(ArrayList list) { return list == null ? 0 : list.Count; } }
+        protected static class QueryKey { public static string ConstructArg(ref int index) { return "Query" + index; } }
+        protected static class TextCheck { public static string CheckString(string text) { return text ?? string.Empty; } }
 
         protected static class s
         {

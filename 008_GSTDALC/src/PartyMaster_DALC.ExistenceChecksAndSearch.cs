@@ -27,7 +27,7 @@ namespace GSTDALC
             {
                 string SQLSTMTPartySelect = "select * from registeredpartymaster  where registeredpartymaster.partycode= '" + SqlText(PartyCode) + "' and registeredpartymaster.gstin= '" + SqlText(GSTIN) + "' and registeredpartymaster.unitcode='" + SqlText(UnitCode) + "'";
                 this.requestParams.Add("operation", SQLSTMTPartySelect);
-                dswd = lw.Select(this, this.requestParams, ref webexception);
+                dswd = RequestSelect.Select(this, this.requestParams, ref webexception);
                 base.LogInfo("Selecting Party Master Success");
             }
             catch (Exception lxx)
@@ -49,7 +49,7 @@ namespace GSTDALC
             {
                 string SQLSTMTPartySelect = "select * from registeredpartymaster where registeredpartymaster.partycode = '" + SqlText(PartyCode) + "'";
                 this.requestParams.Add("operation", SQLSTMTPartySelect);
-                dswd = lw.Select(this, this.requestParams, ref webexception);
+                dswd = RequestSelect.Select(this, this.requestParams, ref webexception);
                 base.LogInfo("Selecting Party Master Success");
             }
             catch (Exception lxx)
@@ -84,7 +84,7 @@ namespace GSTDALC
                 {
                     this.requestParams.Add("operation", "SELECT VendorMaster.*, '' AS linkselected FROM VendorMaster WHERE AssesseeId = " + Assesseeid + " AND PremiseId = " + PremiseId + "");
                 }
-                dswd = lw.Select(this, this.requestParams, ref webexception);
+                dswd = RequestSelect.Select(this, this.requestParams, ref webexception);
                 base.LogInfo("Selecting Party Master Success");
             }
             catch (Exception zveex)
@@ -126,7 +126,7 @@ namespace GSTDALC
                     this.requestParams.Add("DataAndGSTIN", "SELECT ID_KEY, '' AS linkselected, GSTIN FROM VENDORMASTER_GSTINDETAILS WHERE AssesseeId = " + assesseeid + " AND PremiseId = " + premiseId + " AND VendorMasterId = " + vendorMasterId + " AND VendorLinkFlag = 1");
                     this.requestParams.Add("DataRegsisterParty", "select ID_KEY,'' as linkselected , GSTIN from registered_party_master_gstin_details grm where AssesseeId = " + assesseeid + " AND PremiseId = " + premiseId + " AND VendorMasterId = " + vendorMasterId + " AND VendorLinkFlag = 1");
                 }
-                dswd = lw.Select(this, this.requestParams, ref webexception);
+                dswd = RequestSelect.Select(this, this.requestParams, ref webexception);
                 base.LogInfo("Selecting Party Master by gstin Success");
             }
             catch (Exception lfex)
@@ -158,7 +158,7 @@ namespace GSTDALC
                 {
                     this.requestParams.Add("operation", "SELECT * FROM RegisteredPartyMaster WHERE AssesseeId = " + assesseeid + " AND PremiseId = " + premiseId + " AND PartyCode = '" + SqlText(args_PartyCode) + "' LIMIT 1");
                 }
-                dswd = lw.Select(this, this.requestParams, ref webexception);
+                dswd = RequestSelect.Select(this, this.requestParams, ref webexception);
                 base.LogInfo("Selecting Party Master Success");
             }
             catch (Exception dfex)
@@ -187,7 +187,7 @@ namespace GSTDALC
                 InputParameters.Add(new MySqlParameter("p_PartyType", (int)ApplicationRegistration_DALC.GlobalPartyMasterType));
                 InputParameters.Add(new MySqlParameter("p_PartyLevel", (int)ApplicationRegistration_DALC.GlobalPartyLevel));
                 InputParameters.Add(new MySqlParameter("frmvalue", FormName));
-                ds = zw.Select(this, ProcName, InputParameters, ref webexception);
+                ds = MySqlProcedureSelect.Select(this, ProcName, InputParameters, ref webexception);
             }
             else if (AppDatabasetype == Webteldatabasetype.MsSql)
             {
@@ -200,7 +200,7 @@ namespace GSTDALC
                     InputParameters.Add(new SqlParameter("p_PartyType", ApplicationRegistration_DALC.GlobalPartyMasterType));
                     InputParameters.Add(new SqlParameter("p_PartyLevel", ApplicationRegistration_DALC.GlobalPartyLevel));
                     InputParameters.Add(new SqlParameter("frmvalue", FormName));
-                    ds = XM.Select(this, ProcName, InputParameters, ref webexception);
+                    ds = SqlProcedureSelect.Select(this, ProcName, InputParameters, ref webexception);
                 }
                 catch { }
             }
@@ -260,7 +260,7 @@ namespace GSTDALC
                 InputParameters.Add(new MySqlParameter("p_month", args_month));
                 InputParameters.Add(new MySqlParameter("p_statecode", args_statecode));
                 InputParameters.Add(new MySqlParameter("IsInterState", (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.Local) ? 0 : 1));
-                ds = zw.Select(this, ProcName, InputParameters, ref webexception);
+                ds = MySqlProcedureSelect.Select(this, ProcName, InputParameters, ref webexception);
             }
             return ds;
         }
@@ -324,7 +324,7 @@ namespace GSTDALC
                                     + " WHERE " + SqlIdentifier(ColumnName) + " like '%" + SqlText(PartyName) + "%' ORDER BY PartyName ASC LIMIT 25");
                     }
                 }
-                dswd = lw.Select(this, this.requestParams, ref webexception);
+                dswd = RequestSelect.Select(this, this.requestParams, ref webexception);
                 base.LogInfo("Selecting Party Master Success");
             }
             catch (Exception dfex)
@@ -388,7 +388,7 @@ namespace GSTDALC
                                     + " WHERE " + SqlIdentifier(ColumnName) + " like '%" + SqlText(PartyName) + "%' AND PartyGSTIN <> '" + SqlText(PartyGSTIN) + "' ORDER BY PartyName ASC LIMIT 25");
                     }
                 }
-                dswd = lw.Select(this, this.requestParams, ref webexception);
+                dswd = RequestSelect.Select(this, this.requestParams, ref webexception);
                 base.LogInfo("Selecting Party Master Success");
             }
             catch (Exception dfex)

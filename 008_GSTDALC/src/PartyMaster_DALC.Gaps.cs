@@ -251,9 +251,9 @@ namespace GSTDALC
             }
         }
 
-        private static class lw { public static DataSet Select(BaseDALC d, IDictionary q, ref BrasatiaException.BrasatiaException e) { return DataAccess.Select(d, q, ref e); } }
-        private static class zw { public static DataSet Select(BaseDALC d, string p, List<MySqlParameter> a, ref BrasatiaException.BrasatiaException e) { return DataAccess.Select(d, p, a, ref e); } }
-        private static class XM { public static DataSet Select(BaseDALC d, string p, List<SqlParameter> a, ref BrasatiaException.BrasatiaException e) { return DataAccess.Select(d, p, a, ref e); } }
+        private static class RequestSelect { public static DataSet Select(BaseDALC d, IDictionary q, ref BrasatiaException.BrasatiaException e) { return DataAccess.Select(d, q, ref e); } }
+        private static class MySqlProcedureSelect { public static DataSet Select(BaseDALC d, string p, List<MySqlParameter> a, ref BrasatiaException.BrasatiaException e) { return DataAccess.Select(d, p, a, ref e); } }
+        private static class SqlProcedureSelect { public static DataSet Select(BaseDALC d, string p, List<SqlParameter> a, ref BrasatiaException.BrasatiaException e) { return DataAccess.Select(d, p, a, ref e); } }
         private static class DBAccess { public static DataSet SaveData(BaseDALC d, IDictionary q, out BrasatiaException.BrasatiaException e) { return DataAccess.SaveData(d, q, out e); } }
         private static class DataRepository { public static DataSet ExecuteDataSet(BaseDALC d, IDictionary q, ref WebtelException.WebtelException e) { return DataAccess.ExecuteDataSet(d, q, ref e); } }
         private static class dbTransaction { public static DataSet GetDataSetWithParam(BaseDALC d, IDictionary q, ref WebtelException.WebtelException e) { return DataAccess.GetDataSetWithParam(d, q, ref e); } }
