@@ -23,7 +23,7 @@ namespace GSTDALC
             public static string getexceptionstring(Exception ex) { return DalcLog.Format(ex); }
         }
 
-        private static class db
+        private static class StatementExecutor
         {
             public static bool Execute<T>(BaseDALC dalc, string statement, ref T error) where T : WebtelException.WebtelException, new()
             {
@@ -31,7 +31,7 @@ namespace GSTDALC
             }
         }
 
-        private static class da
+        private static class QuerySelect
         {
             public static DataSet FillDataset<T>(BaseDALC dalc, IDictionary queries, ref T error) where T : WebtelException.WebtelException, new() { return DalcQueryRunner.Select(dalc, queries, ref error); }
         }

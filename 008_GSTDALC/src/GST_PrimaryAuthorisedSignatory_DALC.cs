@@ -36,7 +36,7 @@ namespace GSTDALC
                 // The stored query is chosen by name through the @p_queryname parameter, not by
                 // SQL text.
                 utility.SetParameter(LstQuery, "@p_queryname", "forGetDataGST_PrimaryAuthorisedSignatoryList");
-                ds = da.FillDataset(this, LstQuery, ref webexception);
+                ds = QuerySelect.FillDataset(this, LstQuery, ref webexception);
                 utility.logerror(BrasatiaError, "Get Record Deatil Success-Forget Record");
             }
             catch (Exception ex)
@@ -58,7 +58,7 @@ namespace GSTDALC
                 // The key is passed as text; prmId is turned into a string using the current
                 // culture's number formatting.
                 utility.SetParameter(cnt, "@p_VKey", "" + prmId + "");
-                ds = da.FillDataset(this, cnt, ref webexception);
+                ds = QuerySelect.FillDataset(this, cnt, ref webexception);
                 utility.logerror(BrasatiaError, "Get Record Deatil Success-Forget Record");
             }
             catch (Exception ex)
@@ -77,7 +77,7 @@ namespace GSTDALC
                 // Every row whose AssesseeId and PremiseId both match is removed, not just one
                 // row.
                 SQLStr = utility.bindsql("delete gstprimaryauthorisedsignatory where AssesseeId=", Assesseeid, " and PremiseId= ", PremiseId);
-                res = db.Execute(this, SQLStr, ref webexception);
+                res = StatementExecutor.Execute(this, SQLStr, ref webexception);
                 utility.logerror(BrasatiaError, "Get Record Deatil Success-Forget Record");
             }
             catch (Exception ex)

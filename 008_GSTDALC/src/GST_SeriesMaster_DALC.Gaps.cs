@@ -18,10 +18,10 @@ namespace GSTDALC
 
         private const string REFERENCE = "GST_SettingMaster_DALC: ";
 
-        private static class ar { public static ArrayList ReturnArrayList() { return new ArrayList(); } }
+        private static class ArrayListFactory { public static ArrayList ReturnArrayList() { return new ArrayList(); } }
 
         /// <summary>Adds the statement to the list, answering its position.</summary>
-        private static class l { public static int Insert(ArrayList list, string statement) { return list.Add(statement); } }
+        private static class StatementList { public static int Insert(ArrayList list, string statement) { return list.Add(statement); } }
 
         private static class STRINGS
         {

@@ -41,11 +41,11 @@ namespace GSTDALC
         internal bool ExecuteParameterizedQuery(long AssesseeId, long PremiseId, int Fyear, int Update_Type, ref BrasatiaException.BrasatiaException ex)
         {
             bool retvalue = false;
-            ArrayList AL = ar.ReturnArrayList();
+            ArrayList AL = ArrayListFactory.ReturnArrayList();
 
             try
             {
-                int iii = Convert.ToInt32(l.Insert(AL, String.Format(String_Vals[534], AssesseeId, PremiseId, Update_Type, Fyear)));
+                int iii = Convert.ToInt32(StatementList.Insert(AL, String.Format(String_Vals[534], AssesseeId, PremiseId, Update_Type, Fyear)));
                 retvalue = QueryRunner.ExecuteQuery(this, AL, ref ex);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }
@@ -60,7 +60,7 @@ namespace GSTDALC
         {
             bool retvalue = false;
             String Value_Parameter = string.Empty;
-            ArrayList AL = ar.ReturnArrayList();
+            ArrayList AL = ArrayListFactory.ReturnArrayList();
 
             try
             {
@@ -70,7 +70,7 @@ namespace GSTDALC
                     {
                         foreach (string st in Ret_Type)
                         {
-                            Value_Parameter = s.ConcatString(Value_Parameter, Convert.ToString(TextCheck.CheckString(st)), STRINGS.COMMA);
+                            Value_Parameter = TextHelper.ConcatString(Value_Parameter, Convert.ToString(TextCheck.CheckString(st)), STRINGS.COMMA);
                         }
                         Value_Parameter = Value_Parameter.Substring(0, Value_Parameter.Length - 1);
                     }
@@ -80,7 +80,7 @@ namespace GSTDALC
                     }
                 }
 
-                int iii = Convert.ToInt32(l.Insert(AL, String.Format(String_Vals[769], AssesseeId, PremiseId, Fyear, Value_Parameter)));
+                int iii = Convert.ToInt32(StatementList.Insert(AL, String.Format(String_Vals[769], AssesseeId, PremiseId, Fyear, Value_Parameter)));
                 retvalue = QueryRunner.ExecuteQuery(this, AL, ref ex);
                 _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
             }

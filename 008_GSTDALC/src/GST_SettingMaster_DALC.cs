@@ -40,7 +40,7 @@ namespace GSTDALC
                 QueryRunner.AddValueQuery(SQL_VALUE_PARAM, String_Vals[567], String_Vals[568]);
 
                 getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
-                if (s.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
+                if (TextHelper.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
                 {
                     _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
                 }
@@ -72,7 +72,7 @@ namespace GSTDALC
 
                 getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
 
-                if (s.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
+                if (TextHelper.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
                 {
                     _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
                 }
@@ -104,7 +104,7 @@ namespace GSTDALC
 
                 getdata_Set = QueryRunner.GetDataSet(this, SQL_VALUE_PARAM, ref webexception);
 
-                if (s.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
+                if (TextHelper.StrLen(TextCheck.CheckString(BrasatiaError.WebMessage)) == 0)
                 {
                     _GSTApplicatationClass.GSTLOGGER.LogDebug(REFERENCE + String_Vals[231]);
                 }

@@ -89,7 +89,7 @@ namespace GSTDALC
         protected static class QueryKey { public static string ConstructArg(ref int index) { return "Query" + index; } }
         protected static class TextCheck { public static string CheckString(string text) { return text ?? string.Empty; } }
 
-        protected static class s
+        protected static class TextHelper
         {
             public static int StrLen(string text) { return text == null ? 0 : text.Length; }
 
