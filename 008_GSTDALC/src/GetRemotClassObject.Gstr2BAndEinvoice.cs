@@ -169,7 +169,7 @@ namespace GSTDALC
         public bool PurchaseIMPG_DALC_InsertPurchageIMPG_2BData(byte[] bData, ref WebtelException.WebtelException webexception)
         {
             List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
-            return EntityInserter.Submit(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), entityList, ref webexception);
+            return EntityInserter.Submit(PurchaseImpgConnectionFactory.Create(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         /// <summary>
@@ -179,12 +179,12 @@ namespace GSTDALC
         public bool PurchaseIMPG_DALC_UpdatePurchaseIMPG2B_Data(byte[] bData, ref WebtelException.WebtelException webexception)
         {
             List<EntityPChild> entityList = EntityListDeserializer.Deserialize(bData);
-            return EntityUpdater.Update(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), entityList, ref webexception);
+            return EntityUpdater.Update(PurchaseImpgConnectionFactory.Create(obj_GSTApplicatationClass), entityList, ref webexception);
         }
 
         public DataSet PurchaseIMPG2B_DALC_GetPurchaseIMPG2bList(long AssesseeId, long PremiseId, int Fyear, int MonthId, ref WebtelException.WebtelException webexception)
         {
-            return PurchaseImpg2bQuery.GetPurchageIMPG_2BList(PurchaseImpgConnectionFactory.gjz(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return PurchaseImpg2bQuery.GetPurchageIMPG_2BList(PurchaseImpgConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
 
         public bool GST_EwayOutwardSupply_DALC_InsertEwayOutwardSupply(byte[] bData, ref WebtelException.WebtelException webexception)

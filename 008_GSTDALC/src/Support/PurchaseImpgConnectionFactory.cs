@@ -5,6 +5,6 @@ namespace Support
     /// <summary>A new GST_PurchaseIMPG2B_DALC on the caller's application object (its company database).</summary>
     public static class PurchaseImpgConnectionFactory
     {
-        public static GST_PurchaseIMPG2B_DALC gjz(GSTApplicatationClass app) { return new GST_PurchaseIMPG2B_DALC(app); }
+        public static GST_PurchaseIMPG2B_DALC Create(GSTApplicatationClass app) { return new GST_PurchaseIMPG2B_DALC(app); }
     }
 }
