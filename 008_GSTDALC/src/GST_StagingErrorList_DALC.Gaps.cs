@@ -65,7 +65,7 @@ namespace GSTDALC
             public static string Clean(string text) { return text == null ? string.Empty : text.Trim(); }
         }
 
-        private static class IntParser2
+        private static class IntParser
         {
             public static int Parse(string text) { int result; return int.TryParse(text, out result) ? result : 0; }
         }

@@ -176,8 +176,8 @@ namespace GSTDALC
                         {
                             // Unlike the other fields, the port text is passed to the parser
                             // without NodeText.Clean. Surrounding whitespace reaches
-                            // IntParser2.Parse unchanged.
-                            port = IntParser2.Parse(NodeAccessor.GetValue(node));
+                            // IntParser.Parse unchanged.
+                            port = IntParser.Parse(NodeAccessor.GetValue(node));
                         }
                         node = XmlNavigator.SelectSingleNode(document, EncodedResourceLoaderSecondary.GetString(604558));
                         if (node != null)

@@ -30,17 +30,17 @@ namespace GSTDALC
         }
 		public DataSet Print_GSTReport_DALC_ANX1_GetJsonData(int Fyear, int StartMonth, int EndMonth, string ProcName, string StateCode, long GSTAsseessId, long GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Anx1JsonDataAccess.Print_GSTReport_DALC_ANX1_GetJsonData(Support.ConnectionProvider2.GetDALClass(obj_GSTApplicatationClass), Fyear, StartMonth, EndMonth, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
+            return Support.Anx1JsonDataAccess.Print_GSTReport_DALC_ANX1_GetJsonData(Support.PrintReportConnectionFactory.GetDALClass(obj_GSTApplicatationClass), Fyear, StartMonth, EndMonth, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
         }
 		
         public DataSet Print_GSTReport_DALC_ANX1_GetSummaryData(int Fyear, int StartMonth, int EndMonth, long GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Anx1SummaryAccess.Print_GSTReport_DALC_ANX1_GetSummaryData(Support.ConnectionProvider2.GetDALClass(obj_GSTApplicatationClass), Fyear, StartMonth, EndMonth, GSTPremiseId, ref webexception);
+            return Support.Anx1SummaryAccess.Print_GSTReport_DALC_ANX1_GetSummaryData(Support.PrintReportConnectionFactory.GetDALClass(obj_GSTApplicatationClass), Fyear, StartMonth, EndMonth, GSTPremiseId, ref webexception);
         }
 		
 		public DataSet Print_GSTReport_DALC_ANX2_GetJsonData(int Fyear, int StartMonth, int EndMonth, string ProcName, long GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Anx2JsonDataAccess.Print_GSTReport_DALC_ANX2_GetJsonData(Support.ConnectionProvider2.GetDALClass(obj_GSTApplicatationClass), Fyear,StartMonth, EndMonth, ProcName,GSTPremiseId, ref webexception);
+            return Support.Anx2JsonDataAccess.Print_GSTReport_DALC_ANX2_GetJsonData(Support.PrintReportConnectionFactory.GetDALClass(obj_GSTApplicatationClass), Fyear,StartMonth, EndMonth, ProcName,GSTPremiseId, ref webexception);
         }
 		
 		

@@ -42,7 +42,7 @@ namespace GSTDALC
         #region GST1Return_Qutertly
         public DataSet Print_GSTReport_DALC_GetDataPrint_GSTReport_GetDataSet_ByUSPNameQutertly(int Fyear, int Month, int args_month1, string ProcName, string StateCode, Int64 AssesseeId, Int64 PremiseID, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.GstrPrintQuery.GetDataPrint_GSTReport_GetDataSet_ByUSPName(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), Fyear, Month, args_month1, ProcName, StateCode, AssesseeId, PremiseID, ref webexception);
+            return Support.GstrPrintQuery.GetDataPrint_GSTReport_GetDataSet_ByUSPName(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, Month, args_month1, ProcName, StateCode, AssesseeId, PremiseID, ref webexception);
 
         }
         #endregion  GST1Return_Qutertly
@@ -50,70 +50,70 @@ namespace GSTDALC
         #region GST1Return
         public DataSet Print_GSTReport_DALC_GetDataPrint_GSTReport_GetDataSet_ByUSPName(int Fyear, int Month, string ProcName, string StateCode, Int64 AssesseeId, Int64 PremiseID, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.PrintByUspQuery.GetDataPrint_GSTReport_GetDataSet_ByUSPName(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, StateCode, AssesseeId, PremiseID, ref webexception);
+            return Support.PrintByUspQuery.GetDataPrint_GSTReport_GetDataSet_ByUSPName(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, StateCode, AssesseeId, PremiseID, ref webexception);
 
         }
 
         public DataSet Print_GSTReport_DALC_GSTR1JsonGenerate(int Fyear, int Month, string ProcName, string StateCode, double GSTAsseessId, double GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1JsonGenerator.GSTR1JsonGenerate(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
+            return Support.Gstr1JsonGenerator.GSTR1JsonGenerate(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
         }
 
         public DataSet Print_GSTReport_DALC_GSTR1JsonGenerateQtrly(int Fyear, int Start_Month, int End_Month, string ProcName, string StateCode, double GSTAsseessId, double GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1JsonQuarterlyGenerator.GSTR1JsonGenerateQtrly(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), Fyear, Start_Month, End_Month, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
+            return Support.Gstr1JsonQuarterlyGenerator.GSTR1JsonGenerateQtrly(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, Start_Month, End_Month, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
         }
         public DataSet Print_GSTReport_DALC_GSTR1FileJson(int Fyear, int Month, string ProcName, string StateCode,ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1FileJsonWriter.GSTR1FileJson(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), Fyear,Month, ProcName,StateCode, ref webexception);
+            return Support.Gstr1FileJsonWriter.GSTR1FileJson(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), Fyear,Month, ProcName,StateCode, ref webexception);
         }
 
         public bool Print_GSTReport_DALC_UpdateIsFiled(string TxnID, int IsFiled, int IsError, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1FiledStatusUpdater.UpdateIsFiled(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), TxnID, IsFiled, IsError, ref webexception);
+            return Support.Gstr1FiledStatusUpdater.UpdateIsFiled(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), TxnID, IsFiled, IsError, ref webexception);
         }
        
         public bool Print_GSTReport_DALC_UpdateGSTR2IsFiled(string TxnID, int IsFiled, int IsError, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr2FiledStatusUpdater.UpdateGSTR2IsFiled(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), TxnID, IsFiled, IsError, ref webexception);
+            return Support.Gstr2FiledStatusUpdater.UpdateGSTR2IsFiled(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), TxnID, IsFiled, IsError, ref webexception);
         }
 
         public bool Print_GSTReport_DALC_UpdateGSTR4IsFiled(string TxnID, int IsFiled, int IsError, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr4FiledStatusUpdater.UpdateGSTR4IsFiled(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), TxnID, IsFiled, IsError, ref webexception);
+            return Support.Gstr4FiledStatusUpdater.UpdateGSTR4IsFiled(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), TxnID, IsFiled, IsError, ref webexception);
         }
 
         public DataSet Print_GSTReport_DALC_GSTR1ReconcileData(int Fyear, int Month, string ProcName, string StateCode, double GSTAsseessId, double GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1ReconcileReader.GSTR1ReconcileData(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
+            return Support.Gstr1ReconcileReader.GSTR1ReconcileData(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, Month, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
 
         }
         public bool Print_GSTReport_DALC_UpdateGSTR1Data(Int64 AssesseeId, Int64 Premiseid, int Fyear, int StartMonthId, int EndMonth, string TxnID, string ProcName, string PremiseState, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1DataUpdater.UpdateGSTR1Data(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), AssesseeId, Premiseid, Fyear, StartMonthId, EndMonth, TxnID, ProcName, PremiseState, ref webexception);
+            return Support.Gstr1DataUpdater.UpdateGSTR1Data(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, Premiseid, Fyear, StartMonthId, EndMonth, TxnID, ProcName, PremiseState, ref webexception);
         }
         
         #endregion  GST1Return
         #region GST_GSTR1_NEW
         public DataSet Print_GSTReport_DALC_GSTR1JsonGenerateNew(int Fyear, int StartMonth, int EndMonth, string ProcName, string StateCode, double GSTAsseessId, double GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1JsonNewGenerator.GSTR1JsonGenerateNew(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), Fyear, StartMonth, EndMonth, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
+            return Support.Gstr1JsonNewGenerator.GSTR1JsonGenerateNew(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, StartMonth, EndMonth, ProcName, StateCode, GSTAsseessId, GSTPremiseId, ref webexception);
         }
         public bool Print_GSTReport_DALC_UpdateGSTR1Reconcile(Int64 AssesseeId, Int64 Premiseid, int Fyear, int StartMonthId, int EndMonth, string ProcName, string PremiseState, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1ReconcileUpdater.UpdateGSTR1Reconcile(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), AssesseeId, Premiseid, Fyear, StartMonthId, EndMonth, ProcName, PremiseState, ref webexception);
+            return Support.Gstr1ReconcileUpdater.UpdateGSTR1Reconcile(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), AssesseeId, Premiseid, Fyear, StartMonthId, EndMonth, ProcName, PremiseState, ref webexception);
         }
 
         public DataSet Print_GSTReport_DALC_GetDataGSTR1Reconcile(int Fyear, int StartMonth, int EndMonth, string ProcName, Int64 GSTAsseessId, Int64 GSTPremiseId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.Gstr1ReconcileDataReader.GetDataGSTR1Reconcile(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), Fyear, StartMonth, EndMonth, ProcName, GSTAsseessId, GSTPremiseId, ref webexception);
+            return Support.Gstr1ReconcileDataReader.GetDataGSTR1Reconcile(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), Fyear, StartMonth, EndMonth, ProcName, GSTAsseessId, GSTPremiseId, ref webexception);
 
         }
         #endregion GST_GSTR1_NEW
 
         public DataSet Get_RemoteUpdateToUnregister(int invoiceid, int Action, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.UnregisterUpdater.UpdateToUnregister(Support.ConnectionProvider2.Create(obj_GSTApplicatationClass), invoiceid, Action, ref webexception);
+            return Support.UnregisterUpdater.UpdateToUnregister(Support.PrintReportConnectionFactory.Create(obj_GSTApplicatationClass), invoiceid, Action, ref webexception);
 
         }
 
@@ -397,7 +397,7 @@ namespace GSTDALC
         }
         public DataSet GST2PurchageRegisterMaster_DALC_GetlistDRCR2A(double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return Support.DrCrListQuery2.GetlistDRCR2A(Support.CompositionProvider.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
+            return Support.DrCr2AListQuery.GetlistDRCR2A(Support.CompositionProvider.Create(obj_GSTApplicatationClass), AssesseeId, PremiseId, Fyear, MonthId, ref webexception);
         }
         public DataSet PartyMaster_DALC_GetDataPartylistByPartyNewSEZ(long Assesseeid, long PremiseId, String PartyName,String ColumnName,String PartyGSTIN, ref BrasatiaException.BrasatiaException webexception)
         {
