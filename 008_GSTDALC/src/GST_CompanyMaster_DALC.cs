@@ -112,7 +112,7 @@ namespace GSTDALC
                             // The stored Id is reduced by 500000 before it is returned. For
                             // example, an Id of 500123 gives 123. An Id below 500000 gives a
                             // negative result.
-                            asseesseeid = Convert.ToInt32(Convert.ToInt32(ds.Tables["GST_CompanyMaster"].Rows[0]["Id"].ToString()) - 500000);
+                            asseesseeid = Convert.ToInt32(ds.Tables["GST_CompanyMaster"].Rows[0]["Id"].ToString()) - 500000;
 
                         }
 

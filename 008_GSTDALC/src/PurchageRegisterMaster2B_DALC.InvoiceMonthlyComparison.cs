@@ -23,7 +23,7 @@ namespace GSTDALC
             int Current2BDate = Convert.ToInt32(Carry2BDate + "03");
             // Appends "01" to the yyyyMM value, so 202205 becomes 20220501. This still fits in an
             // int.
-            int VINFYearMonth = Convert.ToInt32(Convert.ToInt32(Finalfyear + "01"));
+            int VINFYearMonth = Convert.ToInt32(Finalfyear + "01");
             try
             {
                 if (IsISD == 1)
