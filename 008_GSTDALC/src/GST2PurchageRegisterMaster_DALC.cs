@@ -14,7 +14,7 @@ namespace GSTDALC
 {
     /// <summary>
     /// Data access for the purchase register. Every public method follows one pattern: it builds
-    /// SQL text in the cgm dictionary, runs it through Packet, closes the connection, and on an
+    /// SQL text in the LstQuery dictionary, runs it through Packet, closes the connection, and on an
     /// exception closes the connection in the catch and logs the error. Failures never reach the
     /// caller. A fetch method then returns the DataSet it had (empty if Packet never ran), and a
     /// delete method returns false.
@@ -24,9 +24,9 @@ namespace GSTDALC
         #region Class Properties
 
         /// <summary>
-        ///  cgm dictionary is used to place sql query.
+        ///  LstQuery dictionary is used to place sql query.
         /// </summary>
-        private Dictionary<string, string> cgm;
+        private Dictionary<string, string> LstQuery;
 
         #endregion
 
@@ -48,27 +48,27 @@ namespace GSTDALC
         public DataSet GetDataPartylist(ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            // cgm is a field that each call replaces with a new dictionary. Because of this, two
+            // LstQuery is a field that each call replaces with a new dictionary. Because of this, two
             // calls on the same instance running at once would share it, so one instance should
             // serve one call at a time.
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // The party master type decides which stored procedure lists the parties. Both
                 // procedures take the same two parameters.
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQL] = "GetPartyListForGSTR2Mapping @para1,@para2";
+                    LstQuery[GSTPacketService.packet_TAG_SQL] = "GetPartyListForGSTR2Mapping @para1,@para2";
                 }
                 else
                 {
-                    cgm[GSTPacketService.packet_TAG_SQL] = "GetPartyListForGSTR2CMapping @para1,@para2";
+                    LstQuery[GSTPacketService.packet_TAG_SQL] = "GetPartyListForGSTR2CMapping @para1,@para2";
                 }
 
 
                 // Close the connection only after Packet has filled the DataSet, so the data is
                 // read before the connection goes away.
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -125,7 +125,7 @@ namespace GSTDALC
         {
             bool blnExist = false;
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // Doubling each single quote keeps the number inside the quoted SQL literal, so
@@ -138,12 +138,12 @@ namespace GSTDALC
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM gstr2purchaseinvoice where InvoiceNo='" + strInvoiceNo + "' and PartyId=" + PartyID + "" +
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM gstr2purchaseinvoice where InvoiceNo='" + strInvoiceNo + "' and PartyId=" + PartyID + "" +
                             " and OrgAssesseeId =" + AssesseeId + " and FromYear =" + Fyear + " and PremiseId =" + PremiseId + " and id!=" + InvId + "";
                     }
                     else
                     {
-                        cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM gstr2cpurchaseinvoice where InvoiceNo='" + strInvoiceNo + "' and PartyId=" + PartyID + "" +
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM gstr2cpurchaseinvoice where InvoiceNo='" + strInvoiceNo + "' and PartyId=" + PartyID + "" +
                              " and OrgAssesseeId =" + AssesseeId + " and FromYear =" + Fyear + " and PremiseId =" + PremiseId + " and id!=" + InvId + "";
 
                     }
@@ -152,17 +152,17 @@ namespace GSTDALC
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM gstr2purchaseinvoice where InvoiceNo='" + strInvoiceNo + "' and PartyId=" + PartyID + "" +
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM gstr2purchaseinvoice where InvoiceNo='" + strInvoiceNo + "' and PartyId=" + PartyID + "" +
                             " and OrgAssesseeId =" + AssesseeId + " and FromYear =" + Fyear + " and PremiseId =" + PremiseId + "";
                     }
                     else
                     {
-                        cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM gstr2cpurchaseinvoice where InvoiceNo='" + strInvoiceNo + "' and PartyId=" + PartyID + "" +
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM gstr2cpurchaseinvoice where InvoiceNo='" + strInvoiceNo + "' and PartyId=" + PartyID + "" +
                              " and OrgAssesseeId =" + AssesseeId + " and FromYear =" + Fyear + " and PremiseId =" + PremiseId + "";
 
                     }
                 }
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 // With no table, or a table with no rows, blnExist stays false, meaning no
                 // duplicate.
                 if (obj_ds.Tables.Count > 0)
@@ -234,13 +234,13 @@ namespace GSTDALC
         public DataSet GetInvoiceList(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // Both keys carry identical text here.
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * from GSTR2A where OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + "";
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * from GSTR2A where OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + "";
-                obj_ds = Packet(cgm, ref webexception);
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * from GSTR2A where OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + "";
+                LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * from GSTR2A where OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + "";
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -265,27 +265,27 @@ namespace GSTDALC
         public DataSet GetInvoiceDataR2(long AssesseeId, long PremiseId, int Fyear, int Monthid, long InvoiceId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
 
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoiceDataR2PurchaseCustomer(" + InvoiceId + ")";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoiceDataR2PurchaseCustomer(" + InvoiceId + ")";
                 }
                 else
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoiceDataR2PurchaseCustomer(" + InvoiceId + ")";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoiceDataR2PurchaseCustomer(" + InvoiceId + ")";
 
                 }
                 // Rows of gstr2a whose ID equals InvoiceId.
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + InvoiceId;//get invoices where invoice id
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2aitem WHERE invoiceid=" + InvoiceId;
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + InvoiceId;//get invoices where invoice id
+                LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2aitem WHERE invoiceid=" + InvoiceId;
                 AppendSqlDescription("SELECT * FROM  gstr2aitems_hsn WHERE invoiceid=" + InvoiceId);
                 AppendSqlDescription("SELECT * FROM  dr_cr_note WHERE invoiceid=" + InvoiceId);
                 AppendSqlDescription("SELECT * FROM  gstr2a_haveeligitcredit WHERE invoiceid=" + InvoiceId);
                 AppendSqlDescription("CALL GetInvoice_Video_ImagesList(" + InvoiceId + ");");//get invoices documents
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -308,26 +308,26 @@ namespace GSTDALC
         public DataSet GetInvoiceListForComp(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL getinvoicelistforcomputation(" + AsseseeId + "," + Premiseid + ",'1','0','0');";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL getinvoicelistforcomputation(" + AsseseeId + "," + Premiseid + ",'1','0','0');";
                 }
                 else
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL getinvoicelistforcomputation(" + AsseseeId + "," + Premiseid + ",'1','0','0');";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL getinvoicelistforcomputation(" + AsseseeId + "," + Premiseid + ",'1','0','0');";
 
                 }
                 //To get list of all invoices from GSTR2A table with filters as Asessse Id,Premise ID,
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + " and loginresult =122 and GSTR2A_Type != 108";
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + " and gstr2a_type=166 AND InvoiceId=0";
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + " and loginresult =122 and GSTR2A_Type != 108";
+                LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + " and gstr2a_type=166 AND InvoiceId=0";
 
                 // Only Fyear 2018 with Monthid 7 or 8 takes this branch.
                 if (Fyear == 2018 && (Monthid > 6 && Monthid < 9))
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<=" + Monthid + " and  GSTR2A_Type=166 AND InvoiceId=0";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<=" + Monthid + " and  GSTR2A_Type=166 AND InvoiceId=0";
                     AppendSqlDescription("SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<=" + Monthid + " and  Gstr1BInputflag<=1 and GSTR2A_Type=108 AND InvoiceId=0");
                 }
                 else if (Fyear > 2019)
@@ -337,7 +337,7 @@ namespace GSTDALC
                     // 4.
                     if (Monthid >= 1)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<" + Monthid + " and loginresult =122 and GSTR2A_Type != 108";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<" + Monthid + " and loginresult =122 and GSTR2A_Type != 108";
                         AppendSqlDescription("SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId<" + Monthid + " and gstr2a_type=166 AND InvoiceId=0");
                         // Monthid 1 or 2 also pulls month 12 of the previous FromYear (Fyear - 1).
                         // For example, Fyear 2021 and Monthid 2 reads FromYear 2020, month 12.
@@ -359,14 +359,14 @@ namespace GSTDALC
                     }
                     else if (Monthid < 4)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId>=" + Monthid + " and loginresult =122 and GSTR2A_Type != 108";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId>=" + Monthid + " and loginresult =122 and GSTR2A_Type != 108";
                         AppendSqlDescription("SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId>=" + Monthid + " and gstr2a_type=166 AND InvoiceId=0");
                     }
                 }
                 // Debit and credit notes of exactly this month that are not linked to an invoice
                 // (isinvoicelinked=0).
                 AppendSqlDescription("SELECT * FROM  dr_cr_note WHERE assesseeid=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + " and isinvoicelinked=0");
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -389,21 +389,21 @@ namespace GSTDALC
         public DataSet GetInvoiceListForCompositionDealer(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoiceListForCompositionDealer(" + AsseseeId + "," + Premiseid + ",'3');";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoiceListForCompositionDealer(" + AsseseeId + "," + Premiseid + ",'3');";
                 }
                 else
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoiceListForCompositionDealer(" + AsseseeId + "," + Premiseid + ",'3');";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetInvoiceListForCompositionDealer(" + AsseseeId + "," + Premiseid + ",'3');";
                 }
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + " and Itctype <> 65";
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + " and TransactionType<> 26";
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + " and Itctype <> 65";
+                LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + " and TransactionType<> 26";
 
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -426,7 +426,7 @@ namespace GSTDALC
         public DataSet GetSettledInvoices(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 /*The data should not cross the current period*/
@@ -437,44 +437,44 @@ namespace GSTDALC
                         // Period rule: any earlier FromYear, or the same FromYear up to Monthid.
                         // Monthid 0 takes the whole FromYear. For example, Fyear 2019 and Monthid
                         // 5 covers everything before 2019 plus months 1 to 5 of 2019.
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + ")))";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + ")))";
                     }
                     else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.SUPPLIER_LEVEL)
                     {
                         // Supplier level keeps only invoices from parties registered under this
                         // assessee, across all premises.
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
                     }
                     else
                     {
                         // Premise level narrows the party set to parties of this assessee at this
                         // premise.
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge = 1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge = 1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
                     }
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.ASSESSEE_LEVEL)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + ")))";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + ")))";
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.SUPPLIER_LEVEL)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
                 }
                 else
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
                 }
                 // Columns are renamed to product_flag0, product_cgstp0, product_igstp0 and
                 // product_uqc0 so the result has those column names for its consumer. Only settled
                 // rows with at least one invoice are taken.
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT supissettled as product_flag0,assdecgstp as product_cgstp0,assdeigstp as product_igstp0,assamdif as product_uqc0 FROM  rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) AND supissettled = 1 AND invoicecount > 0";
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT supissettled as product_flag0,assdecgstp as product_cgstp0,assdeigstp as product_igstp0,assamdif as product_uqc0 FROM  rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) AND supissettled = 1 AND invoicecount > 0";
                 AppendSqlDescription("SELECT * FROM  dr_cr_note WHERE AssesseeId =" + AsseseeId + " AND PremiseId =" + Premiseid + " AND (FromYear < " + Fyear + " OR (FromYear = " + Fyear + " AND (MonthId <= " + Monthid + " OR 0 = " + Monthid + "))) AND Itctype <> 65 ");
                 // Unsettled RCM rows for exactly this month. This one uses equality, not the
                 // cumulative period rule.
                 AppendSqlDescription("SELECT * FROM rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + " AND supissettled = 0");
 
 
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -497,42 +497,42 @@ namespace GSTDALC
         public DataSet GetSettledInvoices_CompositionDealer(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.ASSESSEE_LEVEL)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + ")))";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + ")))";
                     }
                     else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.SUPPLIER_LEVEL)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
                     }
                     else
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId  =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2a WHERE isreverseCharge=1 and OrgAssesseeId  =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
                     }
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.ASSESSEE_LEVEL)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + ")))";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + ")))";
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.SUPPLIER_LEVEL)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
                 }
                 else
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM gstr2acustomer WHERE isreverseCharge=1 and OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
                 }
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT supissettled as product_flag0,assdecgstp as product_cgstp0,assdeigstp as product_igstp0,assamdif as product_uqc0 FROM rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) AND supissettled = 1 AND invoicecount > 0";
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT supissettled as product_flag0,assdecgstp as product_cgstp0,assdeigstp as product_igstp0,assamdif as product_uqc0 FROM rcmsettlementdata WHERE AssesseeId =" + AsseseeId + " and PremiseId=" + Premiseid + " and (FromYear < " + Fyear + " or (FromYear = " + Fyear + " and (MonthId <= " + Monthid + " or 0 = " + Monthid + "))) AND supissettled = 1 AND invoicecount > 0";
                 // Notes up to the chosen period, with Monthid 0 meaning the whole year, excluding
                 // one TransactionType value.
                 AppendSqlDescription("SELECT * FROM dr_cr_note WHERE AssesseeId =" + AsseseeId + " AND PremiseId =" + Premiseid + " AND (FromYear < " + Fyear + " OR (FromYear = " + Fyear + " AND (MonthId <= " + Monthid + " OR 0 = " + Monthid + "))) AND TransactionType<> 26");
 
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -585,13 +585,13 @@ namespace GSTDALC
         public DataSet GetCurrentMonthData(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // The cumulative form is MonthId <= Monthid, so Monthid 3 returns months 1 to 3.
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + "";
-                cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId =" + Monthid + "";
-                obj_ds = Packet(cgm, ref webexception);
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId <= " + Monthid + "";
+                LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "SELECT * FROM  gstr2a WHERE ID=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and MonthId =" + Monthid + "";
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -614,19 +614,19 @@ namespace GSTDALC
         public DataSet GetCurrentmonthDatatITCReport(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetITCReportGST('" + Monthid + "','" + Fyear + "'," + AsseseeId + "," + Premiseid + ");";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetITCReportGST('" + Monthid + "','" + Fyear + "'," + AsseseeId + "," + Premiseid + ");";
                 }
                 else
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetITCReportGST('" + Monthid + "','" + Fyear + "'," + AsseseeId + "," + Premiseid + ");";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "CALL GetITCReportGST('" + Monthid + "','" + Fyear + "'," + AsseseeId + "," + Premiseid + ");";
                 }
 
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -648,18 +648,18 @@ namespace GSTDALC
         public DataSet GetInvoiceListYearly(double AsseseeId, double Premiseid, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + "";
+                    LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + "";
                 }
                 else
                 {
-                    cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + "";
+                    LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * FROM  gstr2a WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + "";
                 }
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -684,14 +684,14 @@ namespace GSTDALC
         public DataSet GetInvoiceList_API(double AsseseeId, double Premiseid, int Fyear, int Monthid, string InvoiceNo, long PartyMasterId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 // Same quote doubling as in IfInvoiceExist, for example A'1 becomes A''1. A null
                 // number becomes empty, so only rows with an empty invoiceno can match.
                 string strInvoiceNo = (InvoiceNo ?? "").Replace("'", "''");
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * from GSTR2A where OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + " and invoiceno='" + strInvoiceNo + "' and partymasterid=" + PartyMasterId + "";
-                obj_ds = Packet(cgm, ref webexception);
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * from GSTR2A where OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid + " and invoiceno='" + strInvoiceNo + "' and partymasterid=" + PartyMasterId + "";
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -714,7 +714,7 @@ namespace GSTDALC
         public DataSet GetInvoicelistConsAmmendment(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 string strQry = "";
@@ -731,14 +731,14 @@ namespace GSTDALC
                         }
                         // Rows with an empty refno are left out of every query in this method.
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                         strQry = "SELECT * FROM gstr2a_view_for_d_cr_note WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and supplytype <> 'B2B'";
                         if (Monthid > 0)
                         {
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
                         // Amended rows are selected through gstr2_type B2BA and CDNA.
                         strQry = "SELECT * FROM gstr2a_view_for_d_cr_note WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and gstr2_type in('B2BA','CDNA')";
                         if (Monthid > 0)
@@ -757,7 +757,7 @@ namespace GSTDALC
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
 
 
                         strQry = "SELECT * FROM gstr2a_view_for_d_cr_note WHERE  OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and supplytype <> 'B2B' ";
@@ -766,7 +766,7 @@ namespace GSTDALC
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
 
                         strQry = "SELECT * FROM gstr2a_view_for_d_cr_note WHERE  OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " and gstr2_type in('B2BA','CDNA') ";
                         if (Monthid > 0)
@@ -788,7 +788,7 @@ namespace GSTDALC
                         }
                         strQry = strQry + " AND refno <> '' ";
 
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
 
                         strQry = "SELECT * FROM gstr2a  WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " AND  supplytype = 'B2B' ";
                         if (Monthid > 0)
@@ -796,7 +796,7 @@ namespace GSTDALC
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
 
                         strQry = "SELECT * FROM gstr2a  WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " AND supplytype <> 'B2B' ";
                         if (Monthid > 0)
@@ -815,7 +815,7 @@ namespace GSTDALC
                         }
                         strQry = strQry + " AND refno <> '' ";
 
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
 
                         strQry = "SELECT * FROM gstr2acustomer  WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " AND  supplytype = 'B2B' ";
                         if (Monthid > 0)
@@ -823,7 +823,7 @@ namespace GSTDALC
                             strQry = strQry + " and MonthId =" + Monthid;
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
 
                         strQry = "SELECT * FROM gstr2acustomer  WHERE OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and FromYear =" + Fyear + " AND supplytype <> 'B2B' ";
                         if (Monthid > 0)
@@ -834,7 +834,7 @@ namespace GSTDALC
                         AppendSqlDescription(strQry);
                     }
                 }
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -856,7 +856,7 @@ namespace GSTDALC
         public DataSet GetInvoicelistCons(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 string strQry = "";
@@ -873,14 +873,14 @@ namespace GSTDALC
                             strQry = strQry + " and (MonthId=" + Monthid + " or 0=" + Monthid + ")";
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                         // This query takes the opposite set: only rows whose refno is empty.
                         strQry = "SELECT * FROM gstr2a_view_for_d_cr_note WHERE  OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and (FromYear=" + Fyear + " or ToYear=" + Fyear + ") and refno=''";
                         if (Monthid > 0)
                         {
                             strQry = strQry + " and (MonthId=" + Monthid + " or 0=" + Monthid + ")";
                         }
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
 
                     }
                     else
@@ -891,13 +891,13 @@ namespace GSTDALC
                             strQry = strQry + " and (MonthId=" + Monthid + " or 0=" + Monthid + ")";
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                         strQry = "SELECT * FROM gstr2a_view_for_d_cr_note WHERE  OrgAssesseeId=" + AsseseeId + " and OrgPremiseId =" + Premiseid + " and (FromYear=" + Fyear + " or ToYear=" + Fyear + ") and refno='' and supplytype <> 'B2B'";
                         if (Monthid > 0)
                         {
                             strQry = strQry + " and (MonthId=" + Monthid + " or 0=" + Monthid + ")";
                         }
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQry;
                     }
                 }
                 else
@@ -910,7 +910,7 @@ namespace GSTDALC
                             strQry = strQry + " and (MonthId=" + Monthid + " or 0=" + Monthid + ")";
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                     }
                     else
                     {
@@ -920,10 +920,10 @@ namespace GSTDALC
                             strQry = strQry + " and (MonthId=" + Monthid + " or 0=" + Monthid + ")";
                         }
                         strQry = strQry + " AND refno <> '' ";
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                     }
                 }
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -943,7 +943,7 @@ namespace GSTDALC
         {
             DataSet obj_ds = new DataSet();
 
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 string strQry = "";
@@ -952,12 +952,12 @@ namespace GSTDALC
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                     {
                         strQry = "SELECT * FROM gstr2a_view_for_d_cr_note WHERE   refno <> '' and supplytype = 'B2B' AND ID=" + InvoiceId;
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                     }
                     else
                     {
                         strQry = "SELECT * FROM gstr2a_view_for_d_cr_note WHERE  refno <> '' and ID=" + InvoiceId + "";
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                     }
                 }
                 else
@@ -965,16 +965,16 @@ namespace GSTDALC
                     if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                     {
                         strQry = "SELECT * FROM  gstr2a WHERE   refno <> '' and supplytype = 'B2B' AND ID=" + InvoiceId;
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                     }
                     else
                     {
                         strQry = "SELECT * FROM  gstr2acustomer WHERE   refno <> '' and supplytype = 'B2B'  AND ID=" + InvoiceId;
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                     }
                 }
 
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -999,11 +999,11 @@ namespace GSTDALC
         public DataSet GetlistDRCR2Apurchasedata(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 string strQry = "";
-                // Only the Advance edition builds a query. For any other edition cgm stays empty
+                // Only the Advance edition builds a query. For any other edition LstQuery stays empty
                 // before Packet is called.
                 if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Advance)
                 {
@@ -1019,7 +1019,7 @@ namespace GSTDALC
                         {
                             strQry = strQry + " and (MonthId=" + Monthid + " or 0=" + Monthid + ")";
                         }
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                     }
                     else
                     {
@@ -1028,10 +1028,10 @@ namespace GSTDALC
                         {
                             strQry = strQry + " and (MonthId=" + Monthid + " or 0=" + Monthid + ")";
                         }
-                        cgm[GSTPacketService.packet_TAG_SQL] = strQry;
+                        LstQuery[GSTPacketService.packet_TAG_SQL] = strQry;
                     }
                 }
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -1058,53 +1058,53 @@ namespace GSTDALC
         public DataSet GetDataInvoicesHSNDetails(double AsseseeId, double Premiseid, int Fyear, int Monthid, ReturnType objReturnType, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.ASSESSEE_LEVEL)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + "";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + "";
                     }
                     else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.SUPPLIER_LEVEL)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
                     }
                     else
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
                     }
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.ASSESSEE_LEVEL)
                 {
                     if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Advance)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + "";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + "";
                     }
                     else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Basic)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " ";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " ";
                     }
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.SUPPLIER_LEVEL)
                 {
                     if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Advance)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
                     }
                     else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Basic)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ") ";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ") ";
                     }
                 }
                 else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Advance)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
                 }
                 else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Basic)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ") ";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ") ";
                 }
                 if (objReturnType == ReturnType.B2B)
                 {
@@ -1117,7 +1117,7 @@ namespace GSTDALC
                     // Sums per UQC. Taxable value is AssistableValue minus TuasValue, so 1000 -
                     // 100 gives 900. CGST and SGST are counted as 0 on any line that carries IGST,
                     // so an interstate line adds only to tgp.
-                    cgm[GSTPacketService.packet_TAG_SQL] = "SELECT gstr2aitems_hsn.ProductUQC as UQC,sum(gstr2aitems_hsn.Quantity)qty,sum(gstr2aitems_hsn.AssistableValue - gstr2aitems_hsn.TuasValue)TxVal,sum(gstr2aitems_hsn.IGSTAmt)tgp,sum((case when IGSTAmt>0 then 0 else  gstr2aitems_hsn.CGSTAmt end)) cgp,sum((case when IGSTAmt>0 then 0 else gstr2aitems_hsn.SGSTAmt end)) sgp,sum(gstr2aitems_hsn.CessAmt) csp from gstr2aitems_hsn ,gstr2a where gstr2aitems_hsn.invoiceid=gstr2a.Id and gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseid=" + Premiseid + " and (gstr2a.Fromyear=" + Fyear + " or gstr2a.Toyear=" + Fyear + ")" + strSingleCond + " and gstr2a.gstr2_type in('B2B','B2BA') group by gstr2aitems_hsn.ProductUQC;";
+                    LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT gstr2aitems_hsn.ProductUQC as UQC,sum(gstr2aitems_hsn.Quantity)qty,sum(gstr2aitems_hsn.AssistableValue - gstr2aitems_hsn.TuasValue)TxVal,sum(gstr2aitems_hsn.IGSTAmt)tgp,sum((case when IGSTAmt>0 then 0 else  gstr2aitems_hsn.CGSTAmt end)) cgp,sum((case when IGSTAmt>0 then 0 else gstr2aitems_hsn.SGSTAmt end)) sgp,sum(gstr2aitems_hsn.CessAmt) csp from gstr2aitems_hsn ,gstr2a where gstr2aitems_hsn.invoiceid=gstr2a.Id and gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseid=" + Premiseid + " and (gstr2a.Fromyear=" + Fyear + " or gstr2a.Toyear=" + Fyear + ")" + strSingleCond + " and gstr2a.gstr2_type in('B2B','B2BA') group by gstr2aitems_hsn.ProductUQC;";
                     // B2B only, excluding reverse charge and cess-applicable lines. CGST and SGST
                     // are summed as they are stored.
                     AppendSqlDescription("SELECT gstr2aitems_hsn.ProductUQC as UQC,sum(gstr2aitems_hsn.Quantity)qty,sum(gstr2aitems_hsn.AssistableValue - gstr2aitems_hsn.TuasValue)TxVal,sum(gstr2aitems_hsn.IGSTAmt)tgp,sum(gstr2aitems_hsn.CGSTAmt) cgp,sum(gstr2aitems_hsn.SGSTAmt) sgp,sum(gstr2aitems_hsn.CessAmt) csp from gstr2aitems_hsn ,gstr2a where gstr2aitems_hsn.invoiceid=gstr2a.Id and gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseid=" + Premiseid + " and (gstr2a.Fromyear=" + Fyear + " or gstr2a.Toyear=" + Fyear + ")" + strSingleCond + " and gstr2a.gstr2_type in('B2B') and gstr2a.`isreverseCharge`!=1 and gstr2aitems_hsn.iscessApplicable!=1 group by gstr2aitems_hsn.ProductUQC;");
@@ -1129,9 +1129,9 @@ namespace GSTDALC
                 {
                     // CDN rows use equality on Monthid, so Monthid 0 matches only rows stored with
                     // month 0.
-                    cgm[GSTPacketService.packet_TAG_SQL] = "select * from gstr2a where OrgAssesseeId=" + AsseseeId + " and OrgPremiseid=" + Premiseid + " and gstr2_type='CDN' and Fromyear=" + Fyear + " and Monthid=" + Monthid;
+                    LstQuery[GSTPacketService.packet_TAG_SQL] = "select * from gstr2a where OrgAssesseeId=" + AsseseeId + " and OrgPremiseid=" + Premiseid + " and gstr2_type='CDN' and Fromyear=" + Fyear + " and Monthid=" + Monthid;
                 }
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -1159,59 +1159,59 @@ namespace GSTDALC
         public DataSet GetInvoicelistForTransfer(double AsseseeId, double Premiseid, int Fyear, int Monthid, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
                 if (ApplicationRegistration_DALC.GlobalPartyMasterType == PartyMasterType.GST)
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.ASSESSEE_LEVEL)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + "";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + "";
                     }
                     else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.SUPPLIER_LEVEL)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
                     }
                     else
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = " " + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
                     }
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.ASSESSEE_LEVEL)
                 {
                     if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Advance)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + "";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + "";
                     }
                     else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Basic)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " ";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " ";
                     }
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyMasterLevel.SUPPLIER_LEVEL)
                 {
                     if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Advance)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ")";
                     }
                     else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Basic)
                     {
-                        cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ") ";
+                        LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + ") ";
                     }
                 }
                 else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Advance)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ")";
                 }
                 else if (ApplicationRegistration_DALC.ApplicationDatatype == ApplicationVer.Basic)
                 {
-                    cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ") ";
+                    LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = "" + HSNLevelMappingwithInvoice + " and PartyMasterId in(select id from partymaster where assesseeId=" + AsseseeId + " and premiseId=" + Premiseid + ") ";
                 }
                 // One row per invoice that has HSN lines. The inner join drops invoices with no
                 // HSN line, and GROUP BY invoiceid sums the amount columns across those lines.
                 // Several columns are fixed literals so the result has the layout its consumer
                 // reads. Rows with isdollarinv set and rows with gstr 'GSTR2c' are left out.
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT gstr2a.partyName,gstr2a.poscode,gstr2a.partystateType,gstr2a.invoiceNo,gstr2a.invoiceDate,sum(gstr2a.invproducttax) invproducttax,sum(gstr2a.invassesablevalue) invassesablevalue,0 igstp,sum(gstr2a.invcgstprate) invcgstprate,sum(gstr2a.invintrastateprate) invintrastateprate,0 cessp,'' refno,gstr2a.versionno,'0' isreverseCharge,'0' isexportsez,gst2atrn as id,gstr2a.gstr,gstr2a.gstr2_type as gstr2_Type,0 cessnonadvapp ,'B2B' supplytype, '' sezstatus,'0' isot,'' gstinno,'' gsecomsupplierphoneno ,'' GSTECommerceSupplierName,'' entponetimeunqnumber,gstr2a.ActionFlag from gstr2a inner join gstr2aitems_hsn on gstr2a.Id=gstr2aitems_hsn.InvoiceId where gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseId =" + Premiseid + " and gstr2a.FromYear =" + Fyear + " and gstr2a.MonthId =" + Monthid + " and gstr2a.ActionFlag<>0 and gstr2a.isdollarinv=0 and gstr2a.gstr<>'GSTR2c' GROUP BY gstr2aitems_hsn.invoiceid;";
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT gstr2a.partyName,gstr2a.poscode,gstr2a.partystateType,gstr2a.invoiceNo,gstr2a.invoiceDate,sum(gstr2a.invproducttax) invproducttax,sum(gstr2a.invassesablevalue) invassesablevalue,0 igstp,sum(gstr2a.invcgstprate) invcgstprate,sum(gstr2a.invintrastateprate) invintrastateprate,0 cessp,'' refno,gstr2a.versionno,'0' isreverseCharge,'0' isexportsez,gst2atrn as id,gstr2a.gstr,gstr2a.gstr2_type as gstr2_Type,0 cessnonadvapp ,'B2B' supplytype, '' sezstatus,'0' isot,'' gstinno,'' gsecomsupplierphoneno ,'' GSTECommerceSupplierName,'' entponetimeunqnumber,gstr2a.ActionFlag from gstr2a inner join gstr2aitems_hsn on gstr2a.Id=gstr2aitems_hsn.InvoiceId where gstr2a.OrgAssesseeId=" + AsseseeId + " and gstr2a.OrgPremiseId =" + Premiseid + " and gstr2a.FromYear =" + Fyear + " and gstr2a.MonthId =" + Monthid + " and gstr2a.ActionFlag<>0 and gstr2a.isdollarinv=0 and gstr2a.gstr<>'GSTR2c' GROUP BY gstr2aitems_hsn.invoiceid;";
                 // API item lines of the same month and assessee. invoiceid and productflag are
                 // returned as the literal '0', and id comes from invoice_items_hsn_id.
                 AppendSqlDescription("select invoice_items_hsn_id id,assesseeId,premiseid,partymasterid,gstr2_type_id,gstr2_type,gstr2_id,gstr2a_type,'0' invoiceid,ActionFlag,fromyear,Monthid,'0' productflag,ProductId"
@@ -1220,7 +1220,7 @@ namespace GSTDALC
                                                                  + "productBasicBillName,productBasicGSTCategory,productBasicHSNSACDesc,productBasicActivityType,productHSN,productBasicHSNCode,productHsLineRef,productactivity,"
                                                                  + "props,productgoodtype,productgstcatname,productgstcode,producthsname,producthsncode,producthslnref,productnbmcat,cessnonadvvalue,productcessnonadvamt,cessnonadvanceleviedate,actualtuasvalue,"
                                                                  + "IsCessApplicable,settleflag,'' as supplytype,cessqty,producttariffhsncode from  gstr2aitem_api  where assesseeId =" + AsseseeId + " and actionflag<>0 and premiseId=" + Premiseid + "  and FromYear=" + Fyear + " and MonthId=" + Monthid);
-                obj_ds = Packet(cgm, ref webexception);
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -1243,11 +1243,11 @@ namespace GSTDALC
         public DataSet GetCheckInvoiceList(double AsseseeId, double Premiseid, int Fyear, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet obj_ds = new DataSet();
-            cgm = new Dictionary<string, string>();
+            LstQuery = new Dictionary<string, string>();
             try
             {
-                cgm[GSTPacketService.packet_TAG_SQL] = "SELECT * from GSTR2A where OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear;
-                obj_ds = Packet(cgm, ref webexception);
+                LstQuery[GSTPacketService.packet_TAG_SQL] = "SELECT * from GSTR2A where OrgAssesseeId=" + AsseseeId + " and PremiseId=" + Premiseid + "  and FromYear=" + Fyear;
+                obj_ds = Packet(LstQuery, ref webexception);
                 ProcessExit();//close connection
             }
             catch (Exception ex)
@@ -1259,17 +1259,17 @@ namespace GSTDALC
         }
 
         /// <summary>
-        /// Adds a statement to the description batch in cgm, keeping any statements already there.
+        /// Adds a statement to the description batch in LstQuery, keeping any statements already there.
         /// </summary>
         /// <param name="strQuery">strQuery is the statement to add.</param>
         private void AppendSqlDescription(string strQuery)
         {
             string strExisting;
-            if (cgm.TryGetValue(GSTPacketService.packet_TAG_SQLDESCRIPTION, out strExisting) && !string.IsNullOrEmpty(strExisting))
+            if (LstQuery.TryGetValue(GSTPacketService.packet_TAG_SQLDESCRIPTION, out strExisting) && !string.IsNullOrEmpty(strExisting))
             {
                 strQuery = strExisting.TrimEnd().TrimEnd(';') + ";" + strQuery;
             }
-            cgm[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQuery;
+            LstQuery[GSTPacketService.packet_TAG_SQLDESCRIPTION] = strQuery;
         }
 
     }
