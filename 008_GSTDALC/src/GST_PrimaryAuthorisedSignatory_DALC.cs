@@ -17,7 +17,7 @@ namespace GSTDALC
     public partial class GST_PrimaryAuthorisedSignatory_DALC : BaseDALC
     {
         private Dictionary<string, string> LstQuery;
-        private Dictionary<string, string> cnt;
+        private Dictionary<string, string> LstQueryById;
 
         public GST_PrimaryAuthorisedSignatory_DALC(GSTApplicatationClass obj_GSTApplicatationClass)
             : base(obj_GSTApplicatationClass)
@@ -51,14 +51,14 @@ namespace GSTDALC
         public DataSet GetDataGST_PrimaryAuthorisedSignatoryById(double prmId, ref BrasatiaException.BrasatiaException webexception)
         {
             DataSet ds = new DataSet();
-            cnt = new Dictionary<string, string>();
+            LstQueryById = new Dictionary<string, string>();
             try
             {
-                utility.SetParameter(cnt, "@p_queryname", "forGetDataGST_PrimaryAuthorisedSignatoryById");
+                utility.SetParameter(LstQueryById, "@p_queryname", "forGetDataGST_PrimaryAuthorisedSignatoryById");
                 // The key is passed as text; prmId is turned into a string using the current
                 // culture's number formatting.
-                utility.SetParameter(cnt, "@p_VKey", "" + prmId + "");
-                ds = QuerySelect.FillDataset(this, cnt, ref webexception);
+                utility.SetParameter(LstQueryById, "@p_VKey", "" + prmId + "");
+                ds = QuerySelect.FillDataset(this, LstQueryById, ref webexception);
                 utility.logerror(BrasatiaError, "Get Record Deatil Success-Forget Record");
             }
             catch (Exception ex)
