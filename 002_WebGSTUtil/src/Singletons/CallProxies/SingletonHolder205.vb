@@ -1,7 +1,7 @@
 Namespace Global.Singletons
 
     ''' <summary>
-    ''' One of the call proxies of com.lansavia.Service1 (Service1.8.vb): it stands for a call to the
+    ''' One of the call proxies of com.lansavia.Service1 (Service1.LicenceCheckOperations.vb): it stands for a call to the
     ''' proxy's own members and does exactly that.
     ''' </summary>
     Friend NotInheritable Class SingletonHolder205

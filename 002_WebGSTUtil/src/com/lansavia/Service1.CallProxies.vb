@@ -3,7 +3,7 @@ Namespace com.lansavia
     Partial Public Class Service1
 
         ''' <summary>
-        ''' The protected SoapHttpClientProtocol.Invoke, for the call proxies of Service1.8.vb
+        ''' The protected SoapHttpClientProtocol.Invoke, for the call proxies of Service1.LicenceCheckOperations.vb
         ''' (Singletons.Holder254).
         ''' </summary>
         Friend Function InvokeOperation(ByVal methodName As String, ByVal parameters() As Object) As Object()
