@@ -2,7 +2,7 @@
 ''' The rest of frmCalculator: the buttons' and keys' digit entry and the arithmetic. The running
 ''' total is in res (and last, the left operand of the next step); an operator key applies the
 ''' operator pressed before it and becomes the pending one; Enter ("=") applies the pending one and
-''' ends the chain. resultCal always holds the total, which dispalyCal returns.
+''' ends the chain. resultCal always holds the total, which DisplayCalculator returns.
 ''' </summary>
 Partial Public Class frmCalculator
 
@@ -75,9 +75,4 @@ Partial Public Class frmCalculator
         resultCal = CStr(res)
         txtData.Text = CStr(res)
     End Sub
-
-    ''' <summary>dispalyCal under the name the text boxes call.</summary>
-    Public Shared Function DisplayCalculator(ByVal msg As Char, Optional ByVal value As Decimal = 0, Optional ByVal withoutField As Boolean = False) As String
-        Return dispalyCal(msg, value, withoutField)
-    End Function
 End Class

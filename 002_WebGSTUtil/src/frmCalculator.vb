@@ -33,7 +33,7 @@ Public Class frmCalculator
     ''' handler fills resultCal from res, so the caller gets the running total rather than the text
     ''' on screen.
     ''' </summary>
-    Public Shared Function dispalyCal(msg As Char, Optional ByVal value As Decimal = 0, Optional ByVal withoutField As Boolean = False) As String
+    Public Shared Function DisplayCalculator(msg As Char, Optional ByVal value As Decimal = 0, Optional ByVal withoutField As Boolean = False) As String
         tWoField = withoutField
         ' Read as (value <> 0) = True. txtField changes only for a non-zero value, so a zero call
         ' keeps the previous txtField.

@@ -35,7 +35,7 @@ Public Class FrmCalculatorTests
             End Sub
         AddHandler Application.Idle, drive
         Try
-            Dim result As String = frmCalculator.dispalyCal("+"c, 5D)
+            Dim result As String = frmCalculator.DisplayCalculator("+"c, 5D)
             Assert.True(driven)
             Return result
         Finally
@@ -44,7 +44,7 @@ Public Class FrmCalculatorTests
     End Function
 
     <Fact>
-    Public Sub DispalyCal_ChainsOperatorsLeftToRight_AndEachCallKeepsItsOwnTotal()
+    Public Sub DisplayCalculator_ChainsOperatorsLeftToRight_AndEachCallKeepsItsOwnTotal()
         ' 5 + 3 + then Escape: each operator applies the one before it; Escape answers the total.
         Assert.Equal("8", Run("cPlus", "Digit3Button", "cPlus", "Escape"))
         ' The next call on the reused form starts with no operator pending: 5 + 3 * 2 =.
@@ -53,7 +53,7 @@ Public Class FrmCalculatorTests
     End Sub
 
     <Fact>
-    Public Sub DispalyCal_ShiftAnd8OfTheMainRowMultiplies()
+    Public Sub DisplayCalculator_ShiftAnd8OfTheMainRowMultiplies()
         Assert.Equal("10", Run("D8, Shift", "Digit2Button", "Enter"))
     End Sub
 End Class
