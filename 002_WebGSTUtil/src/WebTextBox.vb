@@ -29,7 +29,7 @@ Public Class WebTextBox
     Dim m_ToolTipFont As New Font(EmbeddedPayload.apq(2927), ResourceHolder.epx(4924), CType(ResourceHolder.aom(4928), FontStyle))
 
     Private CaretPosition As Integer = ResourceHolder.aom(4932)
-    Private FoundedListItem As New frmCalculator
+    Private Calculator As New frmCalculator
     Private StringOptions As New WebString
     ''' <summary>
     ''' Shared by both setter loops and by the TextChanged caret save, so its value carries over
@@ -703,7 +703,7 @@ Public Class WebTextBox
     ''' </summary>
     Private Function SearchListView(ByVal Mytext As String _
     , ByVal Reference As Integer) As Boolean
-        Dim XYZ As Integer
+        Dim itemIndex As Integer
         Dim Found As Boolean = ResourceHolder.aom(4692) <> 0
         If ListView IsNot Nothing Then
             ' Reference is checked against the column count, and items without a subitem at that
@@ -711,21 +711,21 @@ Public Class WebTextBox
             If ListView.Columns.Count - ResourceHolder.aom(4696) >= Reference Then
                 DeselectAllItems()
                 SearchListView = ResourceHolder.aom(4700) <> 0
-                For XYZ = ResourceHolder.aom(4708) To ListView.Items.Count - ResourceHolder.aom(4704) Step ResourceHolder.aom(4740)
+                For itemIndex = ResourceHolder.aom(4708) To ListView.Items.Count - ResourceHolder.aom(4704) Step ResourceHolder.aom(4740)
                     If _SearchLeftOnly = True Then
                         ' Left of the item text to Len(Mytext) gives a prefix match. The Found
                         ' flag keeps only the first match selected while the loop continues
                         ' through all items.
-                        If ListView.Items(XYZ).SubItems.Count > Reference AndAlso UCase(Strings.Left(ListView.Items(XYZ).SubItems(Reference).Text, Len(Mytext))) = UCase(Mytext) AndAlso Not Found Then
+                        If ListView.Items(itemIndex).SubItems.Count > Reference AndAlso UCase(Strings.Left(ListView.Items(itemIndex).SubItems(Reference).Text, Len(Mytext))) = UCase(Mytext) AndAlso Not Found Then
                             SearchListView = ResourceHolder.aom(4716) <> 0
-                            ListView.Items(XYZ).Selected = ResourceHolder.aom(4720) <> 0
-                            ListView.Items(XYZ).EnsureVisible()
+                            ListView.Items(itemIndex).Selected = ResourceHolder.aom(4720) <> 0
+                            ListView.Items(itemIndex).EnsureVisible()
                             Found = ResourceHolder.aom(4724) <> 0
                         End If
-                    ElseIf ListView.Items(XYZ).SubItems.Count > Reference AndAlso UCase(ListView.Items(XYZ).SubItems(Reference).Text).Contains(UCase(Mytext)) AndAlso Not Found Then
+                    ElseIf ListView.Items(itemIndex).SubItems.Count > Reference AndAlso UCase(ListView.Items(itemIndex).SubItems(Reference).Text).Contains(UCase(Mytext)) AndAlso Not Found Then
                         SearchListView = ResourceHolder.aom(4728) <> 0
-                        ListView.Items(XYZ).Selected = ResourceHolder.aom(4732) <> 0
-                        ListView.Items(XYZ).EnsureVisible()
+                        ListView.Items(itemIndex).Selected = ResourceHolder.aom(4732) <> 0
+                        ListView.Items(itemIndex).EnsureVisible()
                         Found = ResourceHolder.aom(4736) <> 0
                     End If
                 Next
@@ -757,33 +757,33 @@ Public Class WebTextBox
     ''' Moves the list selection up one step and copies the chosen item's text into the box. It
     ''' always returns Nothing.
     ''' </summary>
-    Private Function ListViewText(ByRef ListBoxName As ListView) As Object
-        If ListBoxName.Items.Count > ResourceHolder.aom(4772) Then
-            If ListBoxName.SelectedItems.Count > ResourceHolder.aom(4776) Then
+    Private Function ListViewText(ByRef ListViewName As ListView) As Object
+        If ListViewName.Items.Count > ResourceHolder.aom(4772) Then
+            If ListViewName.SelectedItems.Count > ResourceHolder.aom(4776) Then
                 ' Only the first selected item is used.
-                Dim SelectedIndex As Integer = ListBoxName.SelectedItems(ResourceHolder.aom(4780)).Index
+                Dim SelectedIndex As Integer = ListViewName.SelectedItems(ResourceHolder.aom(4780)).Index
                 If SelectedIndex > ResourceHolder.aom(4784) Then
                     DeselectAllItems()
-                    ListBoxName.Items(SelectedIndex - ResourceHolder.aom(4788)).Selected = ResourceHolder.aom(4792) <> 0
-                    ListBoxName.Items(SelectedIndex - ResourceHolder.aom(4796)).EnsureVisible()
+                    ListViewName.Items(SelectedIndex - ResourceHolder.aom(4788)).Selected = ResourceHolder.aom(4792) <> 0
+                    ListViewName.Items(SelectedIndex - ResourceHolder.aom(4796)).EnsureVisible()
                 Else
                     ' At or below the threshold index, selection jumps to an item counted back
                     ' from the end of the list.
                     DeselectAllItems()
-                    ListBoxName.Items(ListBoxName.Items.Count - ResourceHolder.aom(4800)).Selected = ResourceHolder.aom(4804) <> 0
-                    ListBoxName.Items(ListBoxName.Items.Count - ResourceHolder.aom(4808)).EnsureVisible()
+                    ListViewName.Items(ListViewName.Items.Count - ResourceHolder.aom(4800)).Selected = ResourceHolder.aom(4804) <> 0
+                    ListViewName.Items(ListViewName.Items.Count - ResourceHolder.aom(4808)).EnsureVisible()
                 End If
             Else
                 ' No item is selected yet, so no deselect is needed before selecting.
-                ListBoxName.Items(ResourceHolder.aom(4812)).Selected = ResourceHolder.aom(4816) <> 0
-                ListBoxName.Items(ResourceHolder.aom(4820)).EnsureVisible()
+                ListViewName.Items(ResourceHolder.aom(4812)).Selected = ResourceHolder.aom(4816) <> 0
+                ListViewName.Items(ResourceHolder.aom(4820)).EnsureVisible()
             End If
             If _SearchColumnIndex = 0 Then
                 ' Assigning Text raises TextChanged, which may re-case it. The caret is then moved
                 ' to the end.
-                Me.Text = ListBoxName.SelectedItems(ResourceHolder.aom(4824)).Text
-            ElseIf ListBoxName.SelectedItems(ResourceHolder.aom(4828)).SubItems.Count > _SearchColumnIndex Then
-                Me.Text = ListBoxName.SelectedItems(ResourceHolder.aom(4828)).SubItems(_SearchColumnIndex).Text
+                Me.Text = ListViewName.SelectedItems(ResourceHolder.aom(4824)).Text
+            ElseIf ListViewName.SelectedItems(ResourceHolder.aom(4828)).SubItems.Count > _SearchColumnIndex Then
+                Me.Text = ListViewName.SelectedItems(ResourceHolder.aom(4828)).SubItems(_SearchColumnIndex).Text
             End If
             Me.SelectionStart = Me.Text.Length
         End If
@@ -792,36 +792,36 @@ Public Class WebTextBox
     ''' <summary>
     ''' Same as ListViewText but moves down, jumping to a fixed index past the end.
     ''' </summary>
-    Private Function ListViewTextDown(ByRef ListBoxName As ListView) As Object
+    Private Function ListViewTextDown(ByRef ListViewName As ListView) As Object
         Dim ItemCount As Integer
-        ItemCount = ListBoxName.Items.Count
+        ItemCount = ListViewName.Items.Count
         If ItemCount > ResourceHolder.aom(4832) Then
-            If ListBoxName.SelectedItems.Count > ResourceHolder.aom(4836) Then
-                Dim SelectedIndex As Integer = ListBoxName.SelectedItems(ResourceHolder.aom(4840)).Index
+            If ListViewName.SelectedItems.Count > ResourceHolder.aom(4836) Then
+                Dim SelectedIndex As Integer = ListViewName.SelectedItems(ResourceHolder.aom(4840)).Index
                 If SelectedIndex < ItemCount - ResourceHolder.aom(4844) Then
                     DeselectAllItems()
-                    ListBoxName.Items(SelectedIndex + ResourceHolder.aom(4848)).Selected = ResourceHolder.aom(4852) <> 0
-                    ListBoxName.Items(SelectedIndex + ResourceHolder.aom(4856)).EnsureVisible()
+                    ListViewName.Items(SelectedIndex + ResourceHolder.aom(4848)).Selected = ResourceHolder.aom(4852) <> 0
+                    ListViewName.Items(SelectedIndex + ResourceHolder.aom(4856)).EnsureVisible()
                 Else
                     DeselectAllItems()
-                    ListBoxName.Items(ResourceHolder.aom(4860)).Selected = ResourceHolder.aom(4864) <> 0
-                    ListBoxName.Items(ResourceHolder.aom(4868)).EnsureVisible()
+                    ListViewName.Items(ResourceHolder.aom(4860)).Selected = ResourceHolder.aom(4864) <> 0
+                    ListViewName.Items(ResourceHolder.aom(4868)).EnsureVisible()
                 End If
             Else
-                ListBoxName.Items(ResourceHolder.aom(4872)).Selected = ResourceHolder.aom(4876) <> 0
-                ListBoxName.Items(ResourceHolder.aom(4880)).EnsureVisible()
+                ListViewName.Items(ResourceHolder.aom(4872)).Selected = ResourceHolder.aom(4876) <> 0
+                ListViewName.Items(ResourceHolder.aom(4880)).EnsureVisible()
             End If
 
             If _SearchColumnIndex = 0 Then
                 ' If the selected item lacks the subitem, the text stays unchanged, but the caret
                 ' is still moved to the end.
                 Try
-                    Me.Text = ListBoxName.SelectedItems(ResourceHolder.aom(4884)).Text
+                    Me.Text = ListViewName.SelectedItems(ResourceHolder.aom(4884)).Text
                 Catch ex As Exception
                 End Try
             Else
                 Try
-                    Me.Text = ListBoxName.SelectedItems(ResourceHolder.aom(4888)).SubItems(_SearchColumnIndex).Text
+                    Me.Text = ListViewName.SelectedItems(ResourceHolder.aom(4888)).SubItems(_SearchColumnIndex).Text
                 Catch ex As Exception
                 End Try
             End If
