@@ -49,7 +49,7 @@ Public Module UtiFunction
                 Dim pwd As String = ""
                 Dim wc As WebClient = New WebClient()
                 If Not (System.IO.Directory.Exists(Application.StartupPath & Public_stringData.con_intialProxypath)) Then
-                    Dim Di As DirectoryInfo = Directory.CreateDirectory(Application.StartupPath & Public_stringData.con_intialProxypath)
+                    Directory.CreateDirectory(Application.StartupPath & Public_stringData.con_intialProxypath)
                 End If
                 If (Checkingfile(Application.StartupPath & Public_stringData.con_intialProxypath & Public_stringData.con_proxyFilename)) Then
                     Try
@@ -96,7 +96,7 @@ Public Module UtiFunction
                 Dim pwd As String = ""
                 Dim wc As WebClient = New WebClient()
                 If Not (System.IO.Directory.Exists(Application.StartupPath & Public_stringData.con_intialProxypath)) Then
-                    Dim Di As DirectoryInfo = Directory.CreateDirectory(Application.StartupPath & Public_stringData.con_intialProxypath)
+                    Directory.CreateDirectory(Application.StartupPath & Public_stringData.con_intialProxypath)
                 End If
                 If (Checkingfile(Application.StartupPath & Public_stringData.con_intialProxypath & Public_stringData.con_intialproxySettingFilename)) Then
                     Try
@@ -181,7 +181,7 @@ Public Module UtiFunction
                         pwd = ""
                     End Try
                     If (Not (System.IO.Directory.Exists(Application.StartupPath & Public_stringData.con_intialProxypath))) Then
-                        Dim Di As DirectoryInfo = Directory.CreateDirectory(Application.StartupPath & Public_stringData.con_intialProxypath)
+                        Directory.CreateDirectory(Application.StartupPath & Public_stringData.con_intialProxypath)
                     End If
                     If (Checkingfile(Application.StartupPath & Public_stringData.con_intialProxypath & Public_stringData.con_intialproxySettingFilename)) Then
                         Try

@@ -471,14 +471,14 @@ Public Class WebTextBox
                         ' The result is discarded; the call is made for its effect of selecting a
                         ' match. It searches with the last characters dropped, because the text
                         ' does not yet reflect the key being handled.
-                        Dim XMP As Boolean = SearchListView(Strings.Left(Me.Text, Len(Me.Text) - ResourceHolder.aom(4248)), _SearchColumnIndex)
+                        SearchListView(Strings.Left(Me.Text, Len(Me.Text) - ResourceHolder.aom(4248)), _SearchColumnIndex)
                     End If
                 ElseIf SearchListView(Me.Text & CStr(e.KeyChar), _SearchColumnIndex) Then
                     e.Handled = ResourceHolder.aom(4252) <> 0
                 ElseIf KeyAscii <> ResourceHolder.aom(4256) Then
                     ' Re-runs the search on the unchanged text to restore the selection; the
                     ' result is unused.
-                    Dim KeyFound As Boolean = SearchListView(Me.Text, _SearchColumnIndex)
+                    SearchListView(Me.Text, _SearchColumnIndex)
                     e.Handled = ResourceHolder.aom(4260) <> 0
                 End If
             End If
@@ -612,7 +612,7 @@ Public Class WebTextBox
                     Exit Sub
                 End If
                 e.SuppressKeyPress = ResourceHolder.aom(4544) <> 0
-                Dim UpResult As Object = ListViewText(ListView)
+                ListViewText(ListView)
                 Exit Sub
             End If
             If e.KeyValue = ResourceHolder.aom(4548) Then
@@ -620,7 +620,7 @@ Public Class WebTextBox
                     Exit Sub
                 End If
                 e.SuppressKeyPress = ResourceHolder.aom(4556) <> 0
-                Dim DownResult As Object = ListViewTextDown(ListView)
+                ListViewTextDown(ListView)
                 Exit Sub
             End If
         End If
@@ -687,7 +687,6 @@ Public Class WebTextBox
 
     Private Sub DeselectAllItems()
         If ListView IsNot Nothing Then
-            Dim Count As Integer = ListView.Items.Count
             Dim StartIndex As Integer = ResourceHolder.aom(4672)
             ' Clears the selection item by item.
             For Index As Integer = ResourceHolder.aom(4680) To ListView.Items.Count - ResourceHolder.aom(4676) Step ResourceHolder.aom(4688)
@@ -975,7 +974,7 @@ Public Class WebTextBox
     ''' </summary>
     Public Function ShowTip(ByRef ToolTipName As WebBaloonTTip) As Object
         With ToolTipName
-            Dim Created As Boolean = .IsBalloon(Me.Handle.ToInt32())
+            .IsBalloon(Me.Handle.ToInt32())
             .Show(ResourceHolder.aom(4892), Me.Left + Me.Top, Me.Handle.ToInt32())
         End With
     End Function

@@ -53,7 +53,7 @@ Public Class frmCalculator
             .FormBorderStyle = FormBorderStyle.FixedToolWindow
             .StartPosition = FormStartPosition.CenterScreen
             .txtData.Text = value.ToString(System.Globalization.CultureInfo.InvariantCulture)
-            Dim rs As DialogResult = .ShowDialog
+            .ShowDialog()
         End With
         Return resultCal
     End Function

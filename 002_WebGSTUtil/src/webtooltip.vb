@@ -235,7 +235,7 @@ Public Class WebBaloonTTip
             ' Before CreateToolTip the handle is zero, so setters only store the value and
             ' CreateToolTip applies it later.
             If Me.m_Tip_Wndhandle Then
-                Dim rtn As Integer = SendMessage(Me.m_Tip_Wndhandle, TTM_SETDELAYTIME, WebBaloonTTip.TTDT_AUTOPOP, Me.myVisibleTime)
+                SendMessage(Me.m_Tip_Wndhandle, TTM_SETDELAYTIME, WebBaloonTTip.TTDT_AUTOPOP, Me.myVisibleTime)
             End If
         End Set
         Get
@@ -251,7 +251,7 @@ Public Class WebBaloonTTip
         Set(ByVal value As Integer)
             Me.myDelayTime = value
             If Me.m_Tip_Wndhandle Then
-                Dim rtn As Integer = SendMessage(Me.m_Tip_Wndhandle, TTM_SETDELAYTIME, WebBaloonTTip.TTDT_INITIAL, Me.myDelayTime)
+                SendMessage(Me.m_Tip_Wndhandle, TTM_SETDELAYTIME, WebBaloonTTip.TTDT_INITIAL, Me.myDelayTime)
             End If
         End Set
         Get
@@ -268,7 +268,7 @@ Public Class WebBaloonTTip
             NewFont = value
             If Me.m_Tip_Wndhandle Then
                 ' &H30 is WM_SETFONT; the zero lParam asks for no immediate redraw.
-                Dim rtn As Integer = SendMessage(Me.m_Tip_Wndhandle, &H30, NewFont.ToHfont().ToInt32(), 0)
+                SendMessage(Me.m_Tip_Wndhandle, &H30, NewFont.ToHfont().ToInt32(), 0)
             End If
         End Set
         Get
@@ -286,7 +286,7 @@ Public Class WebBaloonTTip
                 ' WM_USER + 32 sets the title, with the icon enum value as wParam. Nothing is sent
                 ' while the icon is Icon_No.
                 If Not myTitle Is Nothing And myToolIcon > IconTypeEnum.Icon_No Then
-                    Dim rtn As Integer = SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 32), CInt(myToolIcon), myTitle)
+                    SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 32), CInt(myToolIcon), myTitle)
                 End If
             End If
         End Set
@@ -304,7 +304,7 @@ Public Class WebBaloonTTip
             ' sent as a COLORREF, 0x00BBGGRR.
             m_TTForeColor = CInt(value)
             If Me.m_Tip_Wndhandle Then
-                Dim rtn As Integer = SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 20), m_TTForeColor, CInt(0))
+                SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 20), m_TTForeColor, CInt(0))
             End If
         End Set
         Get
@@ -321,7 +321,7 @@ Public Class WebBaloonTTip
             ' VB string comparison treats Nothing as "", so a missing title is skipped like an
             ' empty one.
             If Me.m_Tip_Wndhandle <> 0 And myTitle <> "" And myToolIcon > IconTypeEnum.Icon_No Then
-                Dim rtn As Integer = SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 32), CInt(Me.myToolIcon), myTitle)
+                SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 32), CInt(Me.myToolIcon), myTitle)
             End If
         End Set
         Get
@@ -339,7 +339,7 @@ Public Class WebBaloonTTip
             ' TTM_UPDATETIPTEXT finds the tool through them.
             TOOLINF._text = value
             If Me.m_Tip_Wndhandle Then
-                Dim rtn As Integer = SendMessage(Me.m_Tip_Wndhandle, TTM_UPDATETIPTEXT, CInt(0), TOOLINF)
+                SendMessage(Me.m_Tip_Wndhandle, TTM_UPDATETIPTEXT, CInt(0), TOOLINF)
             End If
         End Set
         Get
@@ -367,7 +367,7 @@ Public Class WebBaloonTTip
         Set(ByVal value As Long)
             m_TTBackColor = CInt(value)
             If Me.m_Tip_Wndhandle Then
-                Dim rtn As Integer = SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 19), m_TTBackColor, CInt(0))
+                SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 19), m_TTBackColor, CInt(0))
             End If
         End Set
         Get
@@ -408,23 +408,20 @@ Public Class WebBaloonTTip
     ''' </remarks>
     Public Sub Show(Optional ByRef _x As Integer = Nothing, Optional ByRef _y As Integer = Nothing, Optional ByRef WndClnt As Integer = Nothing)
         Dim lpPoint As Point
-        Dim rtn As Integer
         Dim dblparam As Integer
-        Dim rtn1 As Integer
-        Dim rtn2 As Integer
 
         lpPoint._x = _x
         lpPoint._y = _y
         ' Converts the client coordinates in place to screen coordinates relative to WndClnt.
-        rtn = ClientToScreen(WndClnt, lpPoint)
+        ClientToScreen(WndClnt, lpPoint)
         ' Packs y into the high word and x into the low word, e.g. x=100, y=50 gives 50*65536+100
         ' = 3276900. A y of 32768 or more overflows Integer.
         dblparam = lpPoint._y * 65536
         dblparam += lpPoint._x
         'Write mouse co-ordinates as a dword
-        rtn1 = SendMessage(m_Tip_Wndhandle, &H31, CInt(0), dblparam)
+        SendMessage(m_Tip_Wndhandle, &H31, CInt(0), dblparam)
         'Position tooltip at mouse coordinates
-        rtn2 = SendMessage(m_Tip_Wndhandle, (WM_USER + 34), CInt(0), TOOLINF)
+        SendMessage(m_Tip_Wndhandle, (WM_USER + 34), CInt(0), TOOLINF)
 
     End Sub
 
@@ -434,7 +431,7 @@ Public Class WebBaloonTTip
     Public Function CreateToolTip(ByVal wnd_parent As Integer) As Boolean
         ' Any earlier window is destroyed first, so an instance owns at most one tooltip window.
         If Me.m_Tip_Wndhandle Then
-            Dim Rtn As Integer = DestroyWindow(Me.m_Tip_Wndhandle)
+            DestroyWindow(Me.m_Tip_Wndhandle)
         End If
 
         m_TIP_Parent = wnd_parent
@@ -473,7 +470,7 @@ Public Class WebBaloonTTip
             ' set before TTM_ADDTOOL.
             ._size = Marshal.SizeOf(TOOLINF)
         End With
-        Dim rtnAdd As Integer = SendMessage(Me.m_Tip_Wndhandle, TTM_ADDTOOL, CInt(0), TOOLINF)
+        SendMessage(Me.m_Tip_Wndhandle, TTM_ADDTOOL, CInt(0), TOOLINF)
         ' Set the tooltip to be a Baloon style and setup invariant settings.
         Me.TipText() = Me.myTitle
         ' Settings are replayed only when nonzero, so a black colour (0) or a zero time leaves the
@@ -500,7 +497,7 @@ Public Class WebBaloonTTip
     ''' </summary>
     Public Sub Destroy()
         If Me.m_Tip_Wndhandle Then
-            Dim Rtn As Integer = DestroyWindow(Me.m_Tip_Wndhandle)
+            DestroyWindow(Me.m_Tip_Wndhandle)
         End If
     End Sub
 
