@@ -217,8 +217,8 @@ Public Class WebBaloonTTip
         Try
             WebBaloonTTip.InitCommonControls()
             ' These defaults are nonzero, so CreateToolTip replays them onto every new window.
-            Me.myDelayTime = CInt(3000)
-            Me.myVisibleTime = CInt(20000)
+            Me.myDelayTime = 3000
+            Me.myVisibleTime = 20000
             Me.m_PopupOnDemand = False
         Catch ex As Exception
 
@@ -304,7 +304,7 @@ Public Class WebBaloonTTip
             ' sent as a COLORREF, 0x00BBGGRR.
             m_TTForeColor = CInt(value)
             If Me.m_Tip_Wndhandle Then
-                SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 20), m_TTForeColor, CInt(0))
+                SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 20), m_TTForeColor, 0)
             End If
         End Set
         Get
@@ -339,7 +339,7 @@ Public Class WebBaloonTTip
             ' TTM_UPDATETIPTEXT finds the tool through them.
             TOOLINF._text = value
             If Me.m_Tip_Wndhandle Then
-                SendMessage(Me.m_Tip_Wndhandle, TTM_UPDATETIPTEXT, CInt(0), TOOLINF)
+                SendMessage(Me.m_Tip_Wndhandle, TTM_UPDATETIPTEXT, 0, TOOLINF)
             End If
         End Set
         Get
@@ -367,7 +367,7 @@ Public Class WebBaloonTTip
         Set(ByVal value As Long)
             m_TTBackColor = CInt(value)
             If Me.m_Tip_Wndhandle Then
-                SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 19), m_TTBackColor, CInt(0))
+                SendMessage(Me.m_Tip_Wndhandle, (WM_USER + 19), m_TTBackColor, 0)
             End If
         End Set
         Get
@@ -419,9 +419,9 @@ Public Class WebBaloonTTip
         dblparam = lpPoint._y * 65536
         dblparam += lpPoint._x
         'Write mouse co-ordinates as a dword
-        SendMessage(m_Tip_Wndhandle, &H31, CInt(0), dblparam)
+        SendMessage(m_Tip_Wndhandle, &H31, 0, dblparam)
         'Position tooltip at mouse coordinates
-        SendMessage(m_Tip_Wndhandle, (WM_USER + 34), CInt(0), TOOLINF)
+        SendMessage(m_Tip_Wndhandle, (WM_USER + 34), 0, TOOLINF)
 
     End Sub
 
@@ -443,7 +443,7 @@ Public Class WebBaloonTTip
         End If
         ' tooltips_class32 is the common-controls tooltip class. The size is zero because the
         ' tooltip sizes itself to its text.
-        Me.m_Tip_Wndhandle = CreateWindowEx(0, "tooltips_class32", Chr(0), flags, CInt(0), CInt(0), CInt(0), CInt(0), m_TIP_Parent, CInt(0), CInt(0), CInt(0))
+        Me.m_Tip_Wndhandle = CreateWindowEx(0, "tooltips_class32", Chr(0), flags, 0, 0, 0, 0, m_TIP_Parent, 0, 0, 0)
         ' Initialize TOOLINFO structure for the tooltip.
         With TOOLINF
             ' TTF_TRACK makes the tip appear only when positioned and activated explicitly.
@@ -470,7 +470,7 @@ Public Class WebBaloonTTip
             ' set before TTM_ADDTOOL.
             ._size = Marshal.SizeOf(TOOLINF)
         End With
-        SendMessage(Me.m_Tip_Wndhandle, TTM_ADDTOOL, CInt(0), TOOLINF)
+        SendMessage(Me.m_Tip_Wndhandle, TTM_ADDTOOL, 0, TOOLINF)
         ' Set the tooltip to be a Baloon style and setup invariant settings.
         Me.TipText() = Me.myTitle
         ' Settings are replayed only when nonzero, so a black colour (0) or a zero time leaves the
