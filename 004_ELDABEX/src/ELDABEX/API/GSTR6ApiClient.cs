@@ -73,28 +73,28 @@ namespace ELDABEX.API
                     PutInfo data = Decrypt<PutInfo>(PayloadGetter.GetPayload(output));
                     result = BuildResult<PutInfo>(output, data);
 
-                    PutLastJsonSetter.SetLastJson(result, LastJson);
-                    PutStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    PutHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    LastJsonSetter.SetLastJson(result, LastJson);
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
                 else
                 {
                     // On an error payload nothing is decrypted. The error and the status travel
                     // back on the factory-created result.
-                    PutErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    PutStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    PutHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
             else
             {
-                PutHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 // Marks the result with a fixed status value so callers can tell a transport
                 // failure from a server-reported one.
-                PutStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                PutErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                PutMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
 
             }
             return result;
@@ -146,10 +146,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -158,9 +158,9 @@ namespace ELDABEX.API
                         GSTR6Total data1 = Decrypt<GSTR6Total>(PayloadGetter.GetPayload(output));
 
                         result = BuildResult<GSTR6Total>(output, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                     }
 
@@ -169,9 +169,9 @@ namespace ELDABEX.API
                 {
                     // Server-reported error. Nothing is decrypted, and the error and status are
                     // copied onto the factory-created result.
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -179,10 +179,10 @@ namespace ELDABEX.API
             {
                 // No payload at all. The status code, a fixed status, the error data and the raw
                 // response text are kept so the failure can be diagnosed.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
             return result;
         }
@@ -226,10 +226,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -238,9 +238,9 @@ namespace ELDABEX.API
 
                         result = BuildResult<GSTR6Total>(output, data1);
 
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -248,9 +248,9 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -258,10 +258,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -299,10 +299,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -311,9 +311,9 @@ namespace ELDABEX.API
                         // Replaces the factory result, so status fields follow this line.
                         result = BuildResult<GSTR6Total>(output, data1);
 
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -321,9 +321,9 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -331,10 +331,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -347,8 +347,7 @@ namespace ELDABEX.API
         public ELDABEXResult<List<GSTR6_SectionSummary>> GetSummary(string TxnID, out long ReqDataLength, out long ResDataLength)
         {
             ELDABEXResult<List<GSTR6_SectionSummary>> result;
-            // The result type here is a list, so it uses its own factory and its own set of field
-            // setters.
+            // The result type here is a list, so it uses its own factory.
             result = SummaryResultFactory.Create();
             ReqDataLength = ConstantLookup.Get(1184);
             ResDataLength = ConstantLookup.Get(1188);
@@ -375,10 +374,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        SummaryStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        SummaryTokenSetter.SetToken(result, data1);
-                        SummaryLastJsonSetter.SetLastJson(result, LastJson);
-                        SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -386,9 +385,9 @@ namespace ELDABEX.API
                         // The summary is converted before BuildResult, so the caller never sees
                         // the raw GSTR6_SUMMARY object.
                         result = BuildResult<List<GSTR6_SectionSummary>>(output, SummaryConverter.ToSectionList(data1));
-                        SummaryLastJsonSetter.SetLastJson(result, LastJson);
-                        SummaryStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                     }
 
@@ -397,21 +396,20 @@ namespace ELDABEX.API
                 {
                     // Server-reported error. Nothing is converted, and the error and status go
                     // onto the factory-created list result.
-                    SummaryErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    SummaryStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
             else
             {
 
-                // Transport failure, with the same handling as in GetB2B but using the list-result
-                // setters.
-                SummaryHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                SummaryStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                SummaryErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                SummaryMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                // Transport failure, with the same handling as in GetB2B.
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -447,10 +445,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -459,9 +457,9 @@ namespace ELDABEX.API
                         // Replaces the factory result, so status fields follow this line.
                         result = BuildResult<GSTR6Total>(output, data1);
 
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -469,9 +467,9 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -479,10 +477,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
 
             }
 
@@ -520,10 +518,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -532,9 +530,9 @@ namespace ELDABEX.API
                         // Replaces the factory result, so status fields follow this line.
                         result = BuildResult<GSTR6Total>(output, data1);
 
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -542,9 +540,9 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -552,10 +550,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -593,10 +591,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -605,9 +603,9 @@ namespace ELDABEX.API
                         // Replaces the factory result, so status fields follow this line.
                         result = BuildResult<GSTR6Total>(output, data1);
 
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -615,9 +613,9 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -625,10 +623,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -667,10 +665,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -678,9 +676,9 @@ namespace ELDABEX.API
 
                         // Replaces the factory result, so status fields follow this line.
                         result = BuildResult<GSTR6Total>(output, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -688,9 +686,9 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -698,10 +696,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;
@@ -746,29 +744,28 @@ namespace ELDABEX.API
                     // Fields are set after BuildResult because it replaces the result object.
                     PostInfo data1 = Decrypt<PostInfo>(PayloadGetter.GetPayload(output));
                     result = BuildResult<PostInfo>(output, data1);
-                    RefundStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    RefundLastJsonSetter.SetLastJson(result, LastJson);
-                    RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    LastJsonSetter.SetLastJson(result, LastJson);
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
                 else
                 {
                     // Server-reported error. The status and error go onto the factory result, and
                     // nothing is decrypted.
-                    RefundStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    RefundErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
                 }
 
             }
             else
             {
-                // Transport failure, with the same fields as the GET methods but using the
-                // refund-result setters.
-                RefundHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                RefundStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                RefundErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                RefundMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                // Transport failure, with the same fields as the GET methods.
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
 
@@ -815,10 +812,10 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -827,9 +824,9 @@ namespace ELDABEX.API
                         // Replaces the factory result, so status fields follow this line.
                         result = BuildResult<GSTR6Total>(output, data1);
 
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -837,9 +834,9 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -847,10 +844,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
             return result;
         }
@@ -889,11 +886,11 @@ namespace ELDABEX.API
                     {
 
                         TokenResponse data1 = Decrypt<TokenResponse>(PayloadGetter.GetPayload(output));
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultTokenSetter.SetToken(result, data1);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        TokenSetter.SetToken(result, data1);
 
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                     }
                     else
                     {
@@ -901,9 +898,9 @@ namespace ELDABEX.API
                         // Replaces the factory result, so status fields follow this line.
                         result = BuildResult<GSTR6Total>(output, data1);
 
-                        ResultLastJsonSetter.SetLastJson(result, LastJson);
-                        ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        LastJsonSetter.SetLastJson(result, LastJson);
+                        StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
 
 
                     }
@@ -911,9 +908,9 @@ namespace ELDABEX.API
                 }
                 else
                 {
-                    ResultErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    ResultStatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
+                    StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
+                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
                 }
 
             }
@@ -921,10 +918,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                ResultHttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
-                ResultStatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ResultErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                ResultMessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
+                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
+                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
             }
 
             return result;

@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Puts the HTTP status of the call on a GSTR6ApiClient result.</summary>
-    internal static class PutHttpStatusSetter
+    internal static class HttpStatusSetter
     {
         public static void SetStatusCode<T>(ELDABEXResult<T> result, int status)
         {

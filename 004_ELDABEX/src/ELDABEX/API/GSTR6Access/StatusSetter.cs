@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Puts the portal status code on a GSTR6ApiClient result.</summary>
-    internal static class SummaryStatusSetter
+    internal static class StatusSetter
     {
         public static void SetStatus<T>(ELDABEXResult<T> result, string status)
         {

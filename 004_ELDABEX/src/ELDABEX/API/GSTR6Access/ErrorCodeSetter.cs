@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Puts the error code of a failed call on a GSTR6ApiClient result.</summary>
-    internal static class SummaryErrorCodeSetter
+    internal static class ErrorCodeSetter
     {
         public static void SetErrorData<T>(ELDABEXResult<T> result, string errorCode)
         {

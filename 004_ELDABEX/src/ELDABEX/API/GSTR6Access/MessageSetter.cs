@@ -5,7 +5,7 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>Puts the message of a failed call on a GSTR6ApiClient result.</summary>
-    internal static class PutMessageSetter
+    internal static class MessageSetter
     {
         public static void SetResponseData<T>(ELDABEXResult<T> result, string message)
         {
