@@ -75,7 +75,7 @@ namespace ELDABEX.API
 
                     LastJsonSetter.SetLastJson(result, LastJson);
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
                 else
                 {
@@ -83,18 +83,18 @@ namespace ELDABEX.API
                     // back on the factory-created result.
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
             else
             {
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 // Marks the result with a fixed status value so callers can tell a transport
                 // failure from a server-reported one.
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
 
             }
             return result;
@@ -149,7 +149,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -160,7 +160,7 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
                     }
 
@@ -171,7 +171,7 @@ namespace ELDABEX.API
                     // copied onto the factory-created result.
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -179,10 +179,10 @@ namespace ELDABEX.API
             {
                 // No payload at all. The status code, a fixed status, the error data and the raw
                 // response text are kept so the failure can be diagnosed.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
             return result;
         }
@@ -229,7 +229,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -240,7 +240,7 @@ namespace ELDABEX.API
 
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
 
                     }
@@ -250,7 +250,7 @@ namespace ELDABEX.API
                 {
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -258,10 +258,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
 
             return result;
@@ -302,7 +302,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -313,7 +313,7 @@ namespace ELDABEX.API
 
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
 
                     }
@@ -323,7 +323,7 @@ namespace ELDABEX.API
                 {
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -331,10 +331,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
 
             return result;
@@ -377,7 +377,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -387,7 +387,7 @@ namespace ELDABEX.API
                         result = BuildResult<List<GSTR6_SectionSummary>>(output, SummaryConverter.ToSectionList(data1));
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
                     }
 
@@ -398,7 +398,7 @@ namespace ELDABEX.API
                     // onto the factory-created list result.
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -406,10 +406,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
 
             return result;
@@ -448,7 +448,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -459,7 +459,7 @@ namespace ELDABEX.API
 
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
 
                     }
@@ -469,7 +469,7 @@ namespace ELDABEX.API
                 {
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -477,10 +477,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
 
             }
 
@@ -521,7 +521,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -532,7 +532,7 @@ namespace ELDABEX.API
 
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
 
                     }
@@ -542,7 +542,7 @@ namespace ELDABEX.API
                 {
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -550,10 +550,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
 
             return result;
@@ -594,7 +594,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -605,7 +605,7 @@ namespace ELDABEX.API
 
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
 
                     }
@@ -615,7 +615,7 @@ namespace ELDABEX.API
                 {
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -623,10 +623,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
 
             return result;
@@ -668,7 +668,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -678,7 +678,7 @@ namespace ELDABEX.API
                         result = BuildResult<GSTR6Total>(output, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
 
                     }
@@ -688,7 +688,7 @@ namespace ELDABEX.API
                 {
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -696,10 +696,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
 
             return result;
@@ -746,7 +746,7 @@ namespace ELDABEX.API
                     result = BuildResult<PostInfo>(output, data1);
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     LastJsonSetter.SetLastJson(result, LastJson);
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
                 else
                 {
@@ -754,7 +754,7 @@ namespace ELDABEX.API
                     // nothing is decrypted.
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
                 }
 
@@ -762,10 +762,10 @@ namespace ELDABEX.API
             else
             {
                 // Transport failure, with the same fields as the GET methods.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
 
 
@@ -815,7 +815,7 @@ namespace ELDABEX.API
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
                         TokenSetter.SetToken(result, data1);
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -826,7 +826,7 @@ namespace ELDABEX.API
 
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
 
                     }
@@ -836,7 +836,7 @@ namespace ELDABEX.API
                 {
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -844,10 +844,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
             return result;
         }
@@ -890,7 +890,7 @@ namespace ELDABEX.API
                         TokenSetter.SetToken(result, data1);
 
                         LastJsonSetter.SetLastJson(result, LastJson);
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                     }
                     else
                     {
@@ -900,7 +900,7 @@ namespace ELDABEX.API
 
                         LastJsonSetter.SetLastJson(result, LastJson);
                         StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                        HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                        HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
 
 
                     }
@@ -910,7 +910,7 @@ namespace ELDABEX.API
                 {
                     ErrorSetter.SetError(result, ErrorReader.GetError(PayloadGetter.GetPayload(output)));
                     StatusSetter.SetStatus(result, StatusReader.GetStatus(PayloadGetter.GetPayload(output)));
-                    HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                    HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 }
 
             }
@@ -918,10 +918,10 @@ namespace ELDABEX.API
             {
 
                 // Transport failure, with the same handling as in GetB2B.
-                HttpStatusSetter.SetStatusCode(result, HttpStatusReader.GetStatusCode(output));
+                HttpStatusSetter.SetHttpStatus(result, HttpStatusReader.GetHttpStatus(output));
                 StatusSetter.SetStatus(result, ApiEndpoints.Get(751));
-                ErrorCodeSetter.SetErrorData(result, ErrorDataReader.GetErrorData(output));
-                MessageSetter.SetResponseData(result, MessageReader.GetResponseData(output));
+                ErrorCodeSetter.SetErrorCode(result, ErrorCodeReader.GetErrorCode(output));
+                MessageSetter.SetMessage(result, MessageReader.GetMessage(output));
             }
 
             return result;

@@ -7,7 +7,7 @@ namespace ELDABEX.API
     /// <summary>Puts the error code of a failed call on a GSTR6ApiClient result.</summary>
     internal static class ErrorCodeSetter
     {
-        public static void SetErrorData<T>(ELDABEXResult<T> result, string errorCode)
+        public static void SetErrorCode<T>(ELDABEXResult<T> result, string errorCode)
         {
             result.AddErrorCode(errorCode);
         }

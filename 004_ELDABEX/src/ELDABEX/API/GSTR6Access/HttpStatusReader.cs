@@ -7,7 +7,7 @@ namespace ELDABEX.API
     /// <summary>The HTTP status of a GSTR6ApiClient call.</summary>
     internal static class HttpStatusReader
     {
-        public static int GetStatusCode(ELDABEXResult<ResponseDataInfo> output)
+        public static int GetHttpStatus(ELDABEXResult<ResponseDataInfo> output)
         {
             return output.HttpStatus;
         }

@@ -7,7 +7,7 @@ namespace ELDABEX.API
     /// <summary>Puts the HTTP status of the call on a GSTR6ApiClient result.</summary>
     internal static class HttpStatusSetter
     {
-        public static void SetStatusCode<T>(ELDABEXResult<T> result, int status)
+        public static void SetHttpStatus<T>(ELDABEXResult<T> result, int status)
         {
             result.AddHttpStatus(status);
         }

@@ -7,7 +7,7 @@ namespace ELDABEX.API
     /// <summary>The message of a GSTR6ApiClient call.</summary>
     internal static class MessageReader
     {
-        public static string GetResponseData(ELDABEXResult<ResponseDataInfo> output)
+        public static string GetMessage(ELDABEXResult<ResponseDataInfo> output)
         {
             return output.Message;
         }

@@ -7,7 +7,7 @@ namespace ELDABEX.API
     /// <summary>Puts the message of a failed call on a GSTR6ApiClient result.</summary>
     internal static class MessageSetter
     {
-        public static void SetResponseData<T>(ELDABEXResult<T> result, string message)
+        public static void SetMessage<T>(ELDABEXResult<T> result, string message)
         {
             result.AddMessage(message);
         }

@@ -5,9 +5,9 @@ using ELDABEX.API.GSTR6;
 namespace ELDABEX.API
 {
     /// <summary>The error code of a GSTR6ApiClient call.</summary>
-    internal static class ErrorDataReader
+    internal static class ErrorCodeReader
     {
-        public static string GetErrorData(ELDABEXResult<ResponseDataInfo> output)
+        public static string GetErrorCode(ELDABEXResult<ResponseDataInfo> output)
         {
             return output.ErrorCode;
         }
