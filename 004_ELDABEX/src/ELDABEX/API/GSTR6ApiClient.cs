@@ -52,9 +52,9 @@ namespace ELDABEX.API
             // client field, and the encrypted envelope carries its own copy.
             action = ApiEndpoints.Get(2681);
             UnsignedDataInfo info = Encrypt<string>(jsn);
-            FieldSetter.SetAction(info, ApiEndpoints.Get(2681));
-            RequestIdentitySetter.SetGstin(info, GstinProvider.GetGstin(this));
-            PeriodSetter.SetRetPeriod(info, ret_period);
+            info.UpdateAction(ApiEndpoints.Get(2681));
+            info.UpdateGstin(GstinProvider.GetGstin(this));
+            info.UpdateRetPeriod(ret_period);
 
             ELDABEXResult<ResponseDataInfo> output = Put<UnsignedDataInfo, ResponseDataInfo>(info, TxnID);
 

@@ -36,13 +36,13 @@ namespace ELDABEX.API
             action = value;
         }
 
-        /// <summary>Sets the GSTIN (GSTR1A_ApiClient.Save).</summary>
+        /// <summary>Sets the GSTIN (GSTR1A_ApiClient.Save, GSTR6ApiClient.Save).</summary>
         public void UpdateGstin(string value)
         {
             gstin = value;
         }
 
-        /// <summary>Sets the return period (GSTR1A_ApiClient.Save).</summary>
+        /// <summary>Sets the return period (GSTR1A_ApiClient.Save, GSTR6ApiClient.Save).</summary>
         public void UpdateRetPeriod(string value)
         {
             ret_period = value;
