@@ -129,7 +129,7 @@ namespace ELDABEX.API
             if (!StringChecker.IsEmpty(from_time))
             { DictionaryWriter.Add(getdata, ApiEndpoints.Get(2734), from_time); }
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             // Read after Get, because the base class records the sizes during the exchange.
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
@@ -212,7 +212,7 @@ namespace ELDABEX.API
             if (!StringChecker.IsEmpty(from_time))
             { DictionaryWriter.Add(getdata, ApiEndpoints.Get(2734), from_time); }
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
@@ -286,7 +286,7 @@ namespace ELDABEX.API
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(1847), ApiEndpoints.Get(3272));
 
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
@@ -360,7 +360,7 @@ namespace ELDABEX.API
             // The action value selects the summary.
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(1847), ApiEndpoints.Get(2906));
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
@@ -432,7 +432,7 @@ namespace ELDABEX.API
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(1847), ApiEndpoints.Get(3538));
 
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
@@ -505,7 +505,7 @@ namespace ELDABEX.API
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(1847), ApiEndpoints.Get(3553));
 
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
@@ -577,7 +577,7 @@ namespace ELDABEX.API
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(1847), ApiEndpoints.Get(3560));
 
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
@@ -651,7 +651,7 @@ namespace ELDABEX.API
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(1847), ApiEndpoints.Get(3577));
 
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
@@ -724,7 +724,7 @@ namespace ELDABEX.API
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(1847), ApiEndpoints.Get(3590));
             DictionaryWriter.Add(getdata, ApiEndpoints.Get(2440), ret_period);
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             GenerateRequestInfo info = RefundRequestFactory.Create();
             // This must be the same value as the action above, so the body and the query agree.
             RefundActionSetter.SetAction(info, ApiEndpoints.Get(3590));
@@ -799,7 +799,7 @@ namespace ELDABEX.API
 
 
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
@@ -873,7 +873,7 @@ namespace ELDABEX.API
             if (!StringChecker.IsEmpty(PartyTIN))
             { DictionaryWriter.Add(getdata, ApiEndpoints.Get(2577), PartyTIN); }
 
-            string data = QueryStringBuilder.Build(this, getdata);
+            QueryStringBuilder.Build(this, getdata);
             ELDABEXResult<ResponseDataInfo> output = Get<ResponseDataInfo>(TxnID);
             ReqDataLength = RequestSizeReader.GetReqDataLength(this);
             ResDataLength = ResponseSizeReader.GetResDataLength(this);
