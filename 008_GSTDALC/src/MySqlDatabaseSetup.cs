@@ -134,7 +134,7 @@ namespace GSTDALC
                         // The field whose normalised name equals this resource string supplies
                         // lngId and is never written as a SET column. Every other field falls
                         // through to the name check below.
-                        if (string.Equals(PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
+                        if (string.Equals(Converter.Normalize(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
                         {
                             lngId = Convert.ToInt64(EntityValueReader.GetValue(objEntityBase));
                         }
@@ -144,7 +144,7 @@ namespace GSTDALC
                             // single column is appended and the walk stops at once. This branch
                             // therefore updates at most one column, and fields after the match are
                             // not visited.
-                            if (string.Equals(PropertyNameReader.Read(EntityNameReader.GetName(objEntityBase)), PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase)))))
+                            if (string.Equals(Converter.Normalize(EntityNameReader.GetName(objEntityBase)), Converter.Normalize(PropertyNameGetter.GetPropertyName(objEntityBase))))
                             {
                                 sbInsert.Append(string.Concat(PropertyNameGetter.GetPropertyName(objEntityBase), EncodedResourceLoaderSecondary.GetString(1547645)));
                                 // The break leaves the do/while without calling MoveNext, so the
@@ -185,7 +185,7 @@ namespace GSTDALC
                 {
                     do
                     {
-                        if (string.Equals(PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
+                        if (string.Equals(Converter.Normalize(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
                         {
                             lngId = Convert.ToInt64(EntityValueReader.GetValue(objEntityBase));
                         }
@@ -298,7 +298,7 @@ namespace GSTDALC
                                 // A non-master id property is skipped in the insert. The continue
                                 // jumps to the while condition, so MoveNext still runs and the
                                 // loop cannot stall on that property.
-                                if (string.Equals(PropertyNameReader.Read(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
+                                if (string.Equals(Converter.Normalize(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
                                 {
                                     continue;
                                 }
@@ -411,7 +411,7 @@ namespace GSTDALC
                         lngId = Convert.ToInt64(EntityIdReader.GetId(objEntityBase, EncodedResourceLoaderSecondary.GetString(494500)));
                         do
                         {
-                            if (!string.Equals(PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
+                            if (!string.Equals(Converter.Normalize(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
                             {
                                 if (intFieldCount == 0)
                                 {
@@ -485,7 +485,7 @@ namespace GSTDALC
                     {
                         do
                         {
-                            if (!string.Equals(PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
+                            if (!string.Equals(Converter.Normalize(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
                             {
                                 if (intFieldCount == 0)
                                 {
@@ -649,7 +649,7 @@ namespace GSTDALC
                             else
                             {
                                 // The id property is never part of the insert column list.
-                                if (string.Equals(PropertyNameReader.Read(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
+                                if (string.Equals(Converter.Normalize(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
                                 {
                                     continue;
                                 }
@@ -710,7 +710,7 @@ namespace GSTDALC
                     lngId = Convert.ToInt64(EntityIdReader.GetId(objEntityBase, EncodedResourceLoaderSecondary.GetString(494500)));
                     do
                     {
-                        if (!string.Equals(PropertyNameReader.Read(Convert.ToString(PropertyNameGetter.GetPropertyName(objEntityBase))), EncodedResourceLoaderSecondary.GetString(494500)))
+                        if (!string.Equals(Converter.Normalize(PropertyNameGetter.GetPropertyName(objEntityBase)), EncodedResourceLoaderSecondary.GetString(494500)))
                         {
                             if (intFieldCount == 0)
                             {
