@@ -295,7 +295,7 @@ namespace GSTDALC
                         parts[EncodedResourceLoader.cbe(keyBase + 16)] = EncodedResourceLoaderSecondary.cbv(separatorKey);
                         parts[EncodedResourceLoader.cbe(keyBase + 20)] = EscapeSqlLiteral(identifier);
                         parts[EncodedResourceLoader.cbe(keyBase + 24)] = EncodedResourceLoaderSecondary.cbv(1232805);
-                        suffix = Joiner.Join(parts);
+                        suffix = StringConcatenator.Concat(parts);
                     }
                     return StringConcatenator.Concat(message, suffix);
                 }

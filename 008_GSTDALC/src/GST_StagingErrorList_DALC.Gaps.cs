@@ -25,11 +25,6 @@ namespace GSTDALC
             public static bool AreEqual(string first, string second) { return string.Equals(first, second, StringComparison.OrdinalIgnoreCase); }
         }
 
-        private static class Joiner
-        {
-            public static string Join(string[] parts) { return string.Concat(parts); }
-        }
-
         private static class StringConcatenator
         {
             public static string Concat(params object[] parts) { return string.Concat(parts); }

@@ -39,7 +39,7 @@ namespace GSTDALC
                     }
                     else
                     {
-                        codeFilter = Joiner.Join(new string[]
+                        codeFilter = StringConcatenator.Concat(new string[]
                         {
                             Text(1232784),
                             ClientNameNormalizer.Normalize(ErrorCode),
@@ -307,7 +307,7 @@ namespace GSTDALC
                         keyField = Text(1252318);
                     }
                 }
-                errorScript = Joiner.Join(new string[]
+                errorScript = StringConcatenator.Concat(new string[]
                 {
                     Text(1267188),
                     errorScript,

@@ -51,7 +51,7 @@ namespace GSTDALC
                 // Each resource string is a key fragment that comes before the value after it in
                 // the array. The fragments must stay paired with their values in this order, or a
                 // value ends up under the wrong key.
-                connectionString = Joiner.Join(new string[]
+                connectionString = StringConcatenator.Concat(new string[]
                 {
                     EncodedResourceLoaderSecondary.GetString(1328), user,
                     EncodedResourceLoaderSecondary.GetString(1343), servicename,
@@ -67,7 +67,7 @@ namespace GSTDALC
             {
                 // This array ends with a trailing resource fragment and has no database value.
                 // Adding one here would change the shape of the string for this provider.
-                connectionString = Joiner.Join(new string[]
+                connectionString = StringConcatenator.Concat(new string[]
                 {
                     EncodedResourceLoaderSecondary.GetString(1626), user,
                     EncodedResourceLoaderSecondary.GetString(1651), servicename,
@@ -82,7 +82,7 @@ namespace GSTDALC
             {
                 // Here the key order differs from the other two branches, and the array ends with
                 // a fixed fragment after servicename.
-                connectionString = Joiner.Join(new string[]
+                connectionString = StringConcatenator.Concat(new string[]
                 {
                     EncodedResourceLoaderSecondary.GetString(617994), password,
                     EncodedResourceLoaderSecondary.GetString(618015), host,
