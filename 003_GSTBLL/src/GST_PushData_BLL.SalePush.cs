@@ -23,11 +23,11 @@ namespace GSTBLL
 
             query.Append(string.Concat(new object[]
             {
-                MessageCatalog.cur(23075), SqlText(partyData.PARTYNAME),
-                MessageCatalog.cur(23156), SqlText(partyData.PARTYNAME.Trim()),
-                MessageCatalog.cur(22172), SqlText(partyData.ADDRESS),
+                MessageCatalog.cur(23075), EscapeFilterValue(partyData.PARTYNAME),
+                MessageCatalog.cur(23156), EscapeFilterValue(partyData.PARTYNAME.Trim()),
+                MessageCatalog.cur(22172), EscapeFilterValue(partyData.ADDRESS),
                 MessageCatalog.cur(23191), partyData.STATECODE,
-                MessageCatalog.cur(23212), SqlText(partyData.CITY),
+                MessageCatalog.cur(23212), EscapeFilterValue(partyData.CITY),
                 MessageCatalog.cur(22665)
             }));
             query.Append(string.Format(MessageCatalog.cur(23227), partyId));
@@ -47,10 +47,10 @@ namespace GSTBLL
 
             query.Append(string.Concat(new object[]
             {
-                MessageCatalog.cur(23248), SqlText(partyData.CONTACTPERSON),
+                MessageCatalog.cur(23248), EscapeFilterValue(partyData.CONTACTPERSON),
                 MessageCatalog.cur(23337), partyData.PARTYTYPE,
                 MessageCatalog.cur(23356), partyData.CREDITDAYS,
-                MessageCatalog.cur(23371), SqlText(partyData.PANNO),
+                MessageCatalog.cur(23371), EscapeFilterValue(partyData.PANNO),
                 MessageCatalog.cur(22665)
             }));
             query.Append(string.Concat(new object[]
@@ -77,16 +77,16 @@ namespace GSTBLL
             query.Append(string.Concat(new string[]
             {
                 MessageCatalog.cur(23450), gstin,
-                MessageCatalog.cur(23535), SqlText(partyData.UNITNAME),
+                MessageCatalog.cur(23535), EscapeFilterValue(partyData.UNITNAME),
                 MessageCatalog.cur(23564), partyData.PHONENO.Replace(MessageCatalog.cur(23587), "").Replace(MessageCatalog.cur(22665), ""),
                 MessageCatalog.cur(22665)
             }));
             query.Append(string.Concat(new string[]
             {
-                MessageCatalog.cur(23590), SqlText(partyData.EMAIL),
-                MessageCatalog.cur(23609), SqlText(partyData.UNITADDRESS),
+                MessageCatalog.cur(23590), EscapeFilterValue(partyData.EMAIL),
+                MessageCatalog.cur(23609), EscapeFilterValue(partyData.UNITADDRESS),
                 MessageCatalog.cur(23638), partyData.PINCODE,
-                MessageCatalog.cur(23655), SqlText(partyData.REGISTRATIONTYPE),
+                MessageCatalog.cur(23655), EscapeFilterValue(partyData.REGISTRATIONTYPE),
                 MessageCatalog.cur(22665)
             }));
             query.Append(string.Concat(new object[]
@@ -101,11 +101,6 @@ namespace GSTBLL
                 isValid = true;
             }
             return isValid;
-        }
-
-        private static string SqlText(object value)
-        {
-            return Convert.ToString(value).Replace("'", "''");
         }
 
         #region AddMasterData
