@@ -131,29 +131,8 @@ namespace GSTBLL
                 if (new CommonFunctionsBLL().MultiIndividualEntryBLL(new GeneralSettingsBLL().GetPropertyValue("Multi_Individual_Entry")))
                 {
                     bool flag = remoteClient.CheckDbExistence(ClientDBName);
-                    int length = 0;
-                    int len = 0;
-                    int lenRecordInserted = Math.Max(plist.Count, 1);
-                    for (int k = 0; k < ((plist.Count / lenRecordInserted) + 1); k++)
-                    {
-                        if ((plist.Count - (k * lenRecordInserted)) > lenRecordInserted)
-                        {
-                            len = lenRecordInserted;
-                        }
-                        else if ((plist.Count - (k * lenRecordInserted)) <= 0)
-                        {
-                            break;
-                        }
-                        else if (((plist.Count - (k * lenRecordInserted)) <= lenRecordInserted) && ((plist.Count - (k * lenRecordInserted)) > 0))
-                        {
-                            len = plist.Count - (k * lenRecordInserted);
-                        }
-
-                        byte[] Pchild = new DBAccess().GetBinaryArray(plist);
-
-                        isInserted = remoteClient.fnGST_four_InsertPurchageIMPGData(Pchild, ref webexception);
-                        length += len;
-                    }
+                    if (plist.Count > 0)
+                        isInserted = remoteClient.fnGST_four_InsertPurchageIMPGData(new DBAccess().GetBinaryArray(plist), ref webexception);
                     remoteClient.CloseConnection();
                 }
                 else
