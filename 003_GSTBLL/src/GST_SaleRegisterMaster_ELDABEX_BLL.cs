@@ -110,9 +110,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					ds = SaleRegisterEldabexCalls.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -147,19 +147,19 @@ namespace GSTBLL
 					if (SharedUtil.IsTestFY(ConfigurationSettings.AppSettings[ConstVariable.setForDevMode]))
 					{
 
-						ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+						ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 						isExecuted = SaleRegisterEldabexCalls.InsertSaleRegister(remoteClient, oEntityPChild_list, out webexception);
 
 					}
 					else
 					{
 						byte[] b = oEntityPChild_list.Serialize(); ;
-						ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+						ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 						isExecuted = SaleRegisterEldabexCalls.InsertSaleRegister(remoteClient, b, out webexception);
 
 					}
 
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -187,7 +187,7 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					MemoryStream stream = new MemoryStream(SaleRegisterEldabexCalls.GetDataForUpdate(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception));
 					try
 					{
@@ -198,7 +198,7 @@ namespace GSTBLL
 					{
 						if (stream != null) stream.Close();
 					}
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -227,9 +227,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					ds = SaleRegisterEldabexCalls.GetDataForRollBack(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -259,9 +259,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					flag = SaleRegisterEldabexCalls.GetGSTR1ARecord(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -292,9 +292,9 @@ namespace GSTBLL
 				try
 				{
 
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					ds = SaleRegisterEldabexCalls.GetDataById(remoteClient, Id, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 
 
@@ -327,9 +327,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					flag = SaleRegisterEldabexCalls.GetPendingActionsFlag(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -360,9 +360,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					flag = SaleRegisterEldabexCalls.GetPendingActionsFlagQty(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -393,9 +393,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					flag = SaleRegisterEldabexCalls.IfActionsTakenin1A(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{

@@ -86,10 +86,10 @@ namespace GSTBLL
 				try
 				{
 					byte[] b = oEntityPChild_list.Serialize(); ;
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					isExecuted = SaleRegisterRepCalls.InsertPurchaseRegister(remoteClient, b, out webexception);
 
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
@@ -118,9 +118,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
 					ds = SaleRegisterRepCalls.GetList(remoteClient, AssesseeId, PremiseId, Fyear, MonthId, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{

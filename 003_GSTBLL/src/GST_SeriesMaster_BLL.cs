@@ -56,13 +56,13 @@ namespace GSTBLL
 					try
 					{
 							byte[] b = oEntityPChild_list.Serialize();
-						ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+						ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                         isExecuted = SeriesMasterCalls.InsertSeriesMaster(remoteClient, b, out webexception);
 						if (isExecuted)
 						{
 							oEntityPChild_list.Clear();
 						}
-						ClientDatabaseConnection.UnregisterConnection(remoteClient);
+						ObjCommonDb.CloseConnection(remoteClient);
 					}
 
 					catch (SocketException)
@@ -91,9 +91,9 @@ namespace GSTBLL
             {
 					try
 					{
-						ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+						ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                         ds = SeriesMasterCalls.GetDataSeriesMaster(remoteClient, assesseeId, premiseId, Fyear, out webexception);
-						ClientDatabaseConnection.UnregisterConnection(remoteClient);
+						ObjCommonDb.CloseConnection(remoteClient);
 					}
 					catch (SocketException)
 					{
@@ -121,9 +121,9 @@ namespace GSTBLL
             {
 					try
 					{
-						ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+						ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                         isExecuted = SeriesMasterCalls.DeleteSeriesMaster(remoteClient, assesseeId, premiseId, id,fYear, out webexception);
-						ClientDatabaseConnection.UnregisterConnection(remoteClient);
+						ObjCommonDb.CloseConnection(remoteClient);
 
 						
 					}
@@ -156,9 +156,9 @@ namespace GSTBLL
             {
                 try
                 {
-                    ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+                    ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     isExecuted = SeriesMasterCalls.DeleteAllSeriesMaster(remoteClient, assesseeId, premiseId, fYear, itemIdForDelete, out webexception);
-                    ClientDatabaseConnection.UnregisterConnection(remoteClient);
+                    ObjCommonDb.CloseConnection(remoteClient);
                 }
 
                 catch (SocketException)
@@ -188,9 +188,9 @@ namespace GSTBLL
 			{
 				try
 				{
-					ClientDatabaseConnection.RegisterConnection(remoteClient, ClientDBName);
+					ObjCommonDb.ConnectingClientDatabase(remoteClient, ClientDBName);
                     ds = SeriesMasterCalls.GetSeriesMasterByFileQuery(remoteClient, queries, out webexception);
-					ClientDatabaseConnection.UnregisterConnection(remoteClient);
+					ObjCommonDb.CloseConnection(remoteClient);
 				}
 				catch (SocketException)
 				{
