@@ -136,7 +136,7 @@ namespace GSTBLL
 
                         }
 
-                        objDAL.DisposeConnection(remoteClient);
+                        DataBaseConnectionManager.CloseConnection(remoteClient);
 
                         break;
                     }
@@ -151,7 +151,7 @@ namespace GSTBLL
 
                         // The connection is released only on the success path. An exception skips
                         // this line and goes to the handlers below.
-                        objDAL.DisposeConnection(remoteClient);
+                        DataBaseConnectionManager.CloseConnection(remoteClient);
 
 
 
@@ -203,7 +203,7 @@ namespace GSTBLL
                     bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                     blnSuccess = objBLmobj.ExecuteMethod(remoteClient, param, ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }
@@ -246,7 +246,7 @@ namespace GSTBLL
 
                     ds = GBLobj.ExecuteMethod(remoteClient, _AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }
@@ -290,7 +290,7 @@ namespace GSTBLL
 
                     ds = GBLMonthlyobj.ExecuteMethod(remoteClient, _AsseesseID, _PremiseID, _MonthId, _Fyear, ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }

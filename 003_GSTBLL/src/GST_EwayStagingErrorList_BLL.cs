@@ -95,7 +95,7 @@ namespace GSTBLL
                 {
                     bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                     ds = obj_GST_TransactionDAL.Getgstin(remoteClient, ref webexception);
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException socketerror)
@@ -136,7 +136,7 @@ namespace GSTBLL
                 {
                     bool result = DataBaseConnectionManager.ConnectDataBase(remoteClient, ClientDBName);
                     ds = objGBLL_ewaystagingerrorobj.GetErrorData(remoteClient, Fyear, MonthId, gstin, unitCode, ref webexception);
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException socketerror)
@@ -203,7 +203,7 @@ namespace GSTBLL
 
                     // The connection is released after deserialization, so a bad payload skips
                     // this release.
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }
@@ -246,7 +246,7 @@ namespace GSTBLL
 
                     ds = objGBLLsuccessobj.GetSuccessData(remoteClient, Fyear, MonthId, gstin, unitCode, ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException socketerror)
@@ -302,7 +302,7 @@ namespace GSTBLL
                         }
                     }
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }
@@ -345,7 +345,7 @@ namespace GSTBLL
 
                     ds = objgblLewaystpend.GetPendingData(remoteClient, Fyear, MonthId, gstin, unitCode, ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }
@@ -402,7 +402,7 @@ namespace GSTBLL
                         }
                     }
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }
@@ -453,7 +453,7 @@ namespace GSTBLL
                                                                  IsSuccess,
                                                                  ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }
@@ -501,7 +501,7 @@ namespace GSTBLL
                         ptlist.Clear();
                     }
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }
@@ -545,7 +545,7 @@ namespace GSTBLL
 
                     blnSuccess = GSTERROrdBLL_DelBILLobj.DelBIllData(remoteClient, id, Fyear, Month, objtransaction, ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
               }

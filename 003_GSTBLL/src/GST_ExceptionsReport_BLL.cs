@@ -96,7 +96,7 @@ namespace GSTBLL
                     ptlist.Clear();
                 }
 
-                objDAL.DisposeConnection(remoteClient);
+                DataBaseConnectionManager.CloseConnection(remoteClient);
 
                 break;
                 }
@@ -140,7 +140,7 @@ namespace GSTBLL
 
                     ds = exceptionReportBLLObj.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
 
                     break;
                 }

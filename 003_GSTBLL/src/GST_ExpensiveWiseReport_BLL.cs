@@ -97,7 +97,7 @@ namespace GSTBLL
                         ptlist.Clear();
                     }
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException socketerror)
@@ -140,7 +140,7 @@ namespace GSTBLL
 
                     ds = expensereportdallc.GetCurrentMonthData(remoteClient, AssesseeId, PremiseId, Fyear, ref webexception);
 
-                    objDAL.DisposeConnection(remoteClient);
+                    DataBaseConnectionManager.CloseConnection(remoteClient);
                     break;
                 }
                 catch (System.Net.Sockets.SocketException socketerror)
