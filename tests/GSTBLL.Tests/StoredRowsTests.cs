@@ -37,18 +37,7 @@ namespace GSTBLL.Tests
             // DeleteSaleRegister deletes the child records, then stops at fnDeleteAllELDABEXInvoices (not part of
             // this source) and shows the error, which is closed as it opens; its own delete of the invoice is not reached.
             BrasatiaException.BrasatiaException error = null;
-            Assert.False(Within(() =>
-            {
-                Application.Idle += CloseMessages;
-                try
-                {
-                    return new GST_SaleRegisterMaster_BLL().DeleteSaleRegister(invoice, out error);
-                }
-                finally
-                {
-                    Application.Idle -= CloseMessages;
-                }
-            }));
+            Assert.False(Within(() => ClosingMessages(() => new GST_SaleRegisterMaster_BLL().DeleteSaleRegister(invoice, out error))));
 
             foreach (string table in new[] { "GST_ChallanInvoice", "GST_CreditNotes", "GST_DebitNotes", "GST_ReferenceChallan" })
             {
@@ -57,6 +46,20 @@ namespace GSTBLL.Tests
             }
             Assert.Equal(1, Count("GST_SaleRegisterMaster", "Id = @p0", invoice));
             Assert.Equal(1, Count("GST_SaleRegisterMaster", "Id = @p0", other));
+        }
+
+        /// <summary>Makes the call with the message boxes it opens closed as they open.</summary>
+        static T ClosingMessages<T>(Func<T> call)
+        {
+            Application.Idle += CloseMessages;
+            try
+            {
+                return call();
+            }
+            finally
+            {
+                Application.Idle -= CloseMessages;
+            }
         }
 
         /// <summary>Closes the message boxes that are open (the error a stopped business call shows).</summary>
@@ -113,18 +116,7 @@ namespace GSTBLL.Tests
 
             // The server's entity save stops at BaseDALC's write path (hidden strings); the client shows the
             // error, which is closed as it opens.
-            Assert.False(Within(() =>
-            {
-                Application.Idle += CloseMessages;
-                try
-                {
-                    return companies.Insert(out failure);
-                }
-                finally
-                {
-                    Application.Idle -= CloseMessages;
-                }
-            }));
+            Assert.False(Within(() => ClosingMessages(() => companies.Insert(out failure))));
         }
 
         [Fact]
