@@ -300,14 +300,7 @@ namespace GSTBLL
 						SetUnitAuditEntry();
 						Initialise_Class();
 
-						if (clsStatic.SaveData(this, out dbException))
-						{
-							result = true;
-						}
-						else
-						{
-							result = false;
-						}
+						result = clsStatic.SaveData(this, out dbException);
 					}
 					else
 					{
@@ -456,14 +449,7 @@ namespace GSTBLL
 				SetUnitAuditEntry();
 				Initialise_Class();
 
-				if (clsStatic.SaveData(this, out dbException))
-				{
-					result = true;
-				}
-				else
-				{
-					result = false;
-				}
+				result = clsStatic.SaveData(this, out dbException);
 			}
 			return result;
 		}
