@@ -522,7 +522,6 @@ namespace TBUtility.Tally
             // Hashtable enumeration order is not defined, so the order of output lines is not
             // fixed.
             Hashtable htGSTRates = new Hashtable();
-            bool IsGSTTransaction = Numeral.ConvertToInt("0") == 1;
             bool IsRCMTransaction = Numeral.ConvertToInt("0") == 1;
             for (int i = Numeral.ConvertToInt("0"); i <= xnlGroupList.Count - Numeral.ConvertToInt("15"); i = i + Numeral.ConvertToInt("14"))
             {
@@ -557,16 +556,12 @@ namespace TBUtility.Tally
                     }
                 }
             }
-            // The flag is set before either branch runs, so the bare-name fallback below checks
-            // the list instead.
-            IsGSTTransaction = Numeral.ConvertToInt("1") == 1;
             if (IsRCMTransaction)
             {
                 IEnumerator ienum = htGSTRates.Keys.GetEnumerator();
                 while (ienum.MoveNext())
                 {
                     string StrSaleGSTName = (string)ienum.Current;
-                    IsGSTTransaction = Numeral.ConvertToInt("1") == 1;
                     // The entry loop runs for the first collected name only. In the reverse-charge
                     // branch the entry is not compared with StrSaleGSTName, so each matching
                     // entry is added once, labelled with that name.
@@ -625,7 +620,6 @@ namespace TBUtility.Tally
                                                                 }
 
                                                                 lstSaleVATClassifiactionDetaillist.Add(objSaleVATClassifiactionDetail);
-                                                                IsGSTTransaction = Numeral.ConvertToInt("1") == 1;
                                                             }
                                                         }
                                                     }
@@ -647,7 +641,6 @@ namespace TBUtility.Tally
                 while (ienum.MoveNext())
                 {
                     string StrSaleGSTName = (string)ienum.Current;
-                    IsGSTTransaction = Numeral.ConvertToInt("1") == 1;
                     for (int i = Numeral.ConvertToInt("0"); i <= xnlGroupList.Count - Numeral.ConvertToInt("15"); i = i + Numeral.ConvertToInt("14"))
                     {
                         XmlNode objChildNode = xnlGroupList[i];
@@ -688,7 +681,6 @@ namespace TBUtility.Tally
                                                     objSaleVATClassifiactionDetail.Classification = ParseDecimalAmount(objSaleVATClassifiactionDetail.Id);
                                                 }
                                                 lstSaleVATClassifiactionDetaillist.Add(objSaleVATClassifiactionDetail);
-                                                IsGSTTransaction = Numeral.ConvertToInt("1") == 1;
                                             }
                                         }
                                     }
@@ -727,7 +719,6 @@ namespace TBUtility.Tally
                                                         objSaleVATClassifiactionDetail.Classification = ParseDecimalAmount(objSaleVATClassifiactionDetail.Id);
                                                     }
                                                     lstSaleVATClassifiactionDetaillist.Add(objSaleVATClassifiactionDetail);
-                                                    IsGSTTransaction = Numeral.ConvertToInt("1") == 1;
                                                 }
                                             }
                                         }
