@@ -559,7 +559,7 @@ namespace TBUtility.Tally
             if (IsRCMTransaction)
             {
                 IEnumerator ienum = htGSTRates.Keys.GetEnumerator();
-                while (ienum.MoveNext())
+                if (ienum.MoveNext())
                 {
                     string StrSaleGSTName = (string)ienum.Current;
                     // The entry loop runs for the first collected name only. In the reverse-charge
@@ -631,7 +631,6 @@ namespace TBUtility.Tally
                             }
                         }
                     }
-                    break;
                 }
             }
             else
