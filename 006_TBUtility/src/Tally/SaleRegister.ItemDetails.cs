@@ -38,11 +38,12 @@ namespace TBUtility.Tally
                     // Ledger rows are preferred. When no ledger row matches this voucher and item,
                     // the sale table rows are used instead, and the fallback is recorded in
                     // UnitId.
-                    DataRow[] dtItem = LedgerDataSet.Tables["Ledger"].Select("VchKey=" + ofNumberForKay + " and stockitemname='" + item["stockitemname"].Str().Replace("'", "''") + "'");
+                    string itemFilter = "VchKey=" + ofNumberForKay + " and stockitemname='" + EscapeFilterValue(item["stockitemname"].Str()) + "'";
+                    DataRow[] dtItem = LedgerDataSet.Tables["Ledger"].Select(itemFilter);
                     if (dtItem.Length == 0)
                     {
                         iA = 1;
-                        dtItem = saleTable.Select("VchKey=" + ofNumberForKay + " and stockitemname='" + item["stockitemname"].Str().Replace("'", "''") + "'");
+                        dtItem = saleTable.Select(itemFilter);
                     }
                     foreach (DataRow drItm in dtItem)
                     {
