@@ -441,37 +441,7 @@ namespace TBUtility.Tally
                 SaleItemCountSetter.SetValue(objSaleItemDetail, ResourceHolder.GetInt(10116));
                 HsnSetter.SetValue(objSaleItemDetail, ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(15534))));
 
-                // A row with a zero rate is classed by how many rows of the bill share that rate.
-                // If they all do, it gets the given value; if any row differs, it gets an empty
-                // string. The two checks below may then replace it with the marker value.
-                if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero))
-                {
-                    // CopyToDataTable throws on an empty sequence. rowSRDetail cannot be empty
-                    // here because the loop body only runs while it has rows.
-                    DataRow[] rowSameRate = RowSelector.SelectRows(rowSRDetail.CopyToDataTable(), TextJoiner.Combine(EmbeddedResources.GetString(39930), ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460)))));
-                    // Count() on the array is the same as its Length, so this compares the number
-                    // of rows in the bill with the number that share the rate.
-                    if (rowSRDetail.Count() != rowSameRate.Length)
-                    {
-                        SaleRemarkSetter.SetValue(objSaleItemDetail, "");
-                    }
-                    else
-                    {
-                        SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32451));
-                    }
-                }
-                if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
-                         StringEqualityCheck.AreEqual(TextHelper.Normalize(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))), EmbeddedResources.GetString(14915)) &&
-                         TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
-                {
-                    SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
-                }
-                if (AmountCalculator.AreEqual(ValueConverter.ToDecimal(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(18460))), decimal.Zero) &&
-                         TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(13572)))) == 0 &&
-                         TextHelper.GetLength(ValueConverter.ToText(RowReader.GetValue(rowSRDetailInx, EmbeddedResources.GetString(17986)))) == 0)
-                {
-                    SaleRemarkSetter.SetValue(objSaleItemDetail, EmbeddedResources.GetString(32470));
-                }
+                SetRateLabels(objSaleItemDetail, rowSRDetailInx, rowSRDetail);
 
                 SaleItemListAccess.Add(lstItemDetail, objSaleItemDetail);
             }

@@ -172,8 +172,8 @@ namespace TBUtility.Tally
         }
 
         /// <summary>
-        /// Sets the item's rate label for a row of the voucher-type row set: the taxable and the
-        /// exempt items share this step.
+        /// Sets the item's rate label for a row of its row set, the rows of a voucher type or of a
+        /// bill: the taxable and the exempt items and the ledger items of a bill share this step.
         /// </summary>
         private static void SetRateLabels(SaleItemDetail item, DataRow row, DataRow[] rows)
         {
