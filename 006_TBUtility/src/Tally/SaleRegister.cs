@@ -222,7 +222,7 @@ namespace TBUtility.Tally
                                         // Only vouchers whose DSPCLDATE falls inside the requested
                                         // period are kept. Nodes without that attribute are
                                         // skipped before any date conversion.
-                                        if (VoucherRegisterReader.IsDate(periodFrom, periodTo, VoucherRegisterReader.ConvertDate(ParseValue(node, "DSPCLDATE", null))))
+                                        if (DateHelper.IsBetween(periodFrom, periodTo, VoucherRegisterReader.ConvertDate(ParseValue(node, "DSPCLDATE", null))))
                                         {
                                             GSTEntity.Tally.SaleRegister rows = new GSTEntity.Tally.SaleRegister();
                                             string GUID = ParseValue(node, "DSPADDRGUID", null);
@@ -244,9 +244,9 @@ namespace TBUtility.Tally
                                                     // voucher, so no register entry is built for it.
                                                     if (!node.Attributes["DSPCLVCHNO"].Value.ToLower().Contains("*"))
                                                     {
-                                                        item.Date = VoucherRegisterReader.ConvertString(ParseValue(node, "DSPCLDATE", null));
+                                                        item.Date = TextHelper.Normalize(ParseValue(node, "DSPCLDATE", null));
                                                         item.AmendGUID = ParseValue(node, "DSPVCHGUID", null);
-                                                        item.VchDate = VoucherRegisterReader.ConvertString(ParseValue(node, "DSPCLDATE", null));
+                                                        item.VchDate = TextHelper.Normalize(ParseValue(node, "DSPCLDATE", null));
                                                         item.GSTIN = ParseValue(node, "PARTYGSTIN", null);
                                                         item.State = ParseValue(node, "CONSIGNEESTATENAME", null);
                                                         item.PartyName = ParseValue(node, "BASICBASEPARTYNAME", null);
@@ -272,7 +272,7 @@ namespace TBUtility.Tally
                                                             item.LedgerName = item.PartyName;
                                                         }
                                                         item.VchNo = ParseValue(node, "DSPREFNUM", null);
-                                                        item.Amount = VoucherRegisterReader.ConvertString(ParseValue(node, "VATBASICVALUE", null));
+                                                        item.Amount = TextHelper.Normalize(ParseValue(node, "VATBASICVALUE", null));
                                                         XmlNode temp = node.SelectSingleNode("UDF:VOUCHERTYPE.LIST", NamespaceManager);
                                                         if (temp == null)
                                                         {

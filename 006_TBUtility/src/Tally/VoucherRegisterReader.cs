@@ -3,7 +3,7 @@ using System.Globalization;
 
 namespace TBUtility.Tally
 {
-    /// <summary>Reads the dates and values of Tally's voucher register reply.</summary>
+    /// <summary>Reads the dates of Tally's voucher register reply.</summary>
     internal static class VoucherRegisterReader
     {
         private static readonly string[] DateFormats = { "d-MMM-yy", "d-MMM-yyyy", "yyyyMMdd", "dd-MM-yyyy", "dd/MM/yyyy" };
@@ -13,18 +13,6 @@ namespace TBUtility.Tally
         {
             DateTime result;
             return DateTime.TryParseExact((value ?? "").Trim(), DateFormats, CultureInfo.InvariantCulture, DateTimeStyles.None, out result) ? result : DateTime.MinValue;
-        }
-
-        /// <summary>A Tally value as trimmed text.</summary>
-        public static string ConvertString(string value)
-        {
-            return (value ?? "").Trim();
-        }
-
-        /// <summary>True when the date lies within the period (whole days).</summary>
-        public static bool IsDate(DateTime from, DateTime to, DateTime date)
-        {
-            return date.Date >= from.Date && date.Date <= to.Date;
         }
     }
 }
