@@ -187,11 +187,7 @@ namespace TBUtility.Database
                         CLog.AppendToFile("DBInterface : _ExecuteQuery : Add Parameter 1st.");
                         sqlCommand.Connection.Open();
                         CLog.AppendToFile("DBInterface : _ExecuteQuery : Add Parameter 2nd.");
-                        for (int i = 0; i < arraySqlCommands.Count; i++)
-                        {
-                            int parameterNumber = i + 1;
-                            SqlParameter sqlParameter = sqlCommand.Parameters.AddWithValue("@p" + parameterNumber.ToString(), arraySqlCommands[i]);
-                        }
+                        AddPositionalParameters(sqlCommand, arraySqlCommands, "@p");
                         CLog.AppendToFile("DBInterface : _ExecuteQuery : Add Parameter 3rd.");
                         result = sqlCommand.ExecuteScalar();
                         sqlCommand.Connection.Close();
@@ -204,11 +200,7 @@ namespace TBUtility.Database
                         mySqlCommand.CommandText = text;
                         mySqlCommand.Connection = mySqlConnection;
                         mySqlCommand.Connection.Open();
-                        for (int i = 0; i < arraySqlCommands.Count; i++)
-                        {
-                            int parameterNumber = i + 1;
-                            MySqlParameter mySqlParameter = mySqlCommand.Parameters.AddWithValue("@p" + parameterNumber.ToString(), arraySqlCommands[i]);
-                        }
+                        AddPositionalParameters(mySqlCommand, arraySqlCommands, "@p");
                         result = mySqlCommand.ExecuteScalar();
                         mySqlCommand.Connection.Close();
                     }
@@ -220,14 +212,7 @@ namespace TBUtility.Database
                         oracleCommand.CommandText = text;
                         oracleCommand.Connection = oracleConnection;
                         oracleCommand.Connection.Open();
-                        for (int i = 0; i < arraySqlCommands.Count; i++)
-                        {
-                            int parameterNumber = i + 1;
-                            DbParameter oracleParameter = oracleCommand.CreateParameter();
-                            oracleParameter.ParameterName = "p" + parameterNumber.ToString();
-                            oracleParameter.Value = arraySqlCommands[i];
-                            int parameterIndex = oracleCommand.Parameters.Add(oracleParameter);
-                        }
+                        AddPositionalParameters(oracleCommand, arraySqlCommands, "p");
                         result = oracleCommand.ExecuteScalar();
                         oracleCommand.Connection.Close();
                     }
@@ -239,11 +224,7 @@ namespace TBUtility.Database
                         oleDbCommand.CommandText = text;
                         oleDbCommand.Connection = oleDbConnection;
                         oleDbCommand.Connection.Open();
-                        for (int i = 0; i < arraySqlCommands.Count; i++)
-                        {
-                            int parameterNumber = i + 1;
-                            OleDbParameter oleDbParameter = oleDbCommand.Parameters.AddWithValue("@p" + parameterNumber.ToString(), arraySqlCommands[i]);
-                        }
+                        AddPositionalParameters(oleDbCommand, arraySqlCommands, "@p");
                         result = oleDbCommand.ExecuteScalar();
                         oleDbCommand.Connection.Close();
                     }
@@ -254,6 +235,22 @@ namespace TBUtility.Database
                 CLog.AppendToFile("DBInterface : _ExecuteQuery : " + ReadCommon.GetExceptionError(ex));
             }
             return result;
+        }
+
+        /// <summary>
+        /// Adds the values to the command in order as parameters named prefix + 1, prefix + 2
+        /// and so on: "@p" for SQL Server, MySQL and OLE DB, "p" for Oracle.
+        /// </summary>
+        private static void AddPositionalParameters(DbCommand command, ArrayList values, string prefix)
+        {
+            for (int i = 0; i < values.Count; i++)
+            {
+                int parameterNumber = i + 1;
+                DbParameter parameter = command.CreateParameter();
+                parameter.ParameterName = prefix + parameterNumber.ToString();
+                parameter.Value = values[i];
+                command.Parameters.Add(parameter);
+            }
         }
 
         private string GetConnectionString()
