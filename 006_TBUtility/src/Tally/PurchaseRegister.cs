@@ -490,11 +490,11 @@ namespace TBUtility.Tally
                                 // When the normalised value equals the marker resource, a fixed
                                 // value is stored in place of the raw column. The state name just
                                 // below follows the same rule.
-                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(15647)])).ToString() == EmbeddedResources.asa(18070))
+                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(15647)])) == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = EmbeddedResources.asa(18101);
                                 else
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = Masters[EmbeddedResources.asa(15647)].ToString();
-                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(13572)])).ToString() == EmbeddedResources.asa(18070))
+                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(13572)])) == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.StateName = EmbeddedResources.asa(18101);
                                 else
                                     purchase.PurchaseVoucherMaster.StateName = Masters[EmbeddedResources.asa(13572)].ToString();
@@ -532,11 +532,11 @@ namespace TBUtility.Tally
                                 purchase.PurchaseVoucherMaster.ReferenceDate = Convert.ToDecimal(voucherDate.ToString(EmbeddedResources.asa(15476)));
                                 purchase.PurchaseVoucherMaster.PartyName = Masters[EmbeddedResources.asa(15607)].ToString();
                                 purchase.PurchaseVoucherMaster.PartyGstin = Masters[EmbeddedResources.asa(17986)].ToString();
-                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(15647)])).ToString() == EmbeddedResources.asa(18070))
+                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(15647)])) == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = EmbeddedResources.asa(18101);
                                 else
                                     purchase.PurchaseVoucherMaster.PlaceOfSupply = Masters[EmbeddedResources.asa(15647)].ToString();
-                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(13572)])).ToString() == EmbeddedResources.asa(18070))
+                                if (TextHelper.Normalize(Convert.ToString(Masters[EmbeddedResources.asa(13572)])) == EmbeddedResources.asa(18070))
                                     purchase.PurchaseVoucherMaster.StateName = EmbeddedResources.asa(18101);
                                 else
                                     purchase.PurchaseVoucherMaster.StateName = Masters[EmbeddedResources.asa(13572)].ToString();

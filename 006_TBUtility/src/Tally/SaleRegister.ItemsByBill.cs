@@ -279,7 +279,7 @@ namespace TBUtility.Tally
                         VoucherNarrationSetter.SetNarration(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15647))));
                         // The last field joins two column values with a fixed separator, in that
                         // order.
-                        SaleAddressSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), ValueConverter.ToText(TextJoiner.Combine(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15668)), EmbeddedResources.GetString(15685), RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19396)))));
+                        SaleAddressSetter.SetValue(VoucherMasterGetter.GetVoucher(ObjSaleRegister), TextJoiner.Combine(RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(15668)), EmbeddedResources.GetString(15685), RowReader.GetValue(rowSRDetailSaleInx, EmbeddedResources.GetString(19396))));
                     }
                     SaleItemListAccess.Add(lstItemDetail, objSaleItemDetail);
                 }
