@@ -289,11 +289,10 @@ namespace GSTBLL
             {
                 bol_ApplicationLog.WriteAppLog(ExceptionHandlerBLL.GetException(objWebtelException));
             }
-            // If either pending check succeeds, result is set back to false. In the code shown,
-            // result is never set to true.
+            // If either register was saved, the push reports success.
             if (FirstPushDone || IsSaveRequired)
             {
-                result = false;
+                result = true;
             }
             LstErr = objerr;
             // runningTotal is reset so the next push starts its total from zero.
