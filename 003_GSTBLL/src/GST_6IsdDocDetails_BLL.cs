@@ -65,8 +65,8 @@ namespace GSTBLL
 
                     byte[] data = GSTEntity.bll_GSTclsOLEHandler.ConvertObjectToBytes(lstEntity);
                     open_Connection(remoteClient, bll_UtilFunction.ClientDBName);
-                    // The batch goes through the same adjustment insert call used by
-                    // GST_6ISDAdjustment_BLL.
+                    // Despite its adjustment name, this receiver sends the batch to the
+                    // doc-details insert, not to GST_6ISDAdjustment_BLL's call.
                     flag = GSTdalc_6IsdAdjustment.Insert6ISdADJ(remoteClient, data, out webexception);
                     if (flag)
                     {
