@@ -49,5 +49,26 @@ namespace ELDABEX.Tests
             Assert.Equal(2500.5, gstr9c.table12.unrec_itc);
             Assert.Equal(3000000000.5, gstr9c.table14.unrec_itc.itc_avail);
         }
+
+        [Fact]
+        public void GSTR6_ISD_reply_keeps_the_paise_of_its_distributed_state_central_and_cess_tax()
+        {
+            GSTR6Total reply = JsonConvert.DeserializeObject<GSTR6Total>(@"{""gstin"":""27AABCA1234K1ZY"",""fp"":""042024"",""isd"":{""elglst"":[{""typ"":""R"",
+                ""cpty"":""27AADCB5678M1ZZ"",""statecd"":""27"",""doclst"":[{""isd_docty"":""ISD"",""docnum"":""ISD/1"",""docdt"":""01-04-2024"",
+                ""iamti"":100.25,""iamtc"":50.5,""iamts"":50.5,""camti"":20.75,""camtc"":100.25,""samti"":20.75,""samts"":100.25,""csamt"":12.5,
+                ""camt"":120.5,""samt"":120.5}]}]}}");
+
+            GSTR6_Doclst doc = reply.isd.elglst[0].doclst[0];
+            Assert.Equal(100.25, doc.iamti);
+            Assert.Equal(50.5, doc.iamtc);
+            Assert.Equal(50.5, doc.iamts);
+            Assert.Equal(20.75, doc.camti);
+            Assert.Equal(100.25, doc.camtc);
+            Assert.Equal(20.75, doc.samti);
+            Assert.Equal(100.25, doc.samts);
+            Assert.Equal(12.5, doc.csamt);
+            Assert.Equal(120.5, doc.camt);
+            Assert.Equal(120.5, doc.samt);
+        }
     }
 }

@@ -396,29 +396,29 @@ namespace ELDABEX.API.GSTR1
         /// Fields back the properties explicitly instead of using auto-properties. Behaviour is the
         /// same: plain reads and writes with no checks.
         /// </summary>
-        private int samtValue;
+        private double samtValue;
         private string isdDocTypeValue;
         private string docNumValue;
         /// <summary>
-        /// The amount fields mix int and double. The int fields (samt, camt, csamt and the …i/…s/…c
-        /// forms) hold whole numbers only. The double fields (iamt, iamti) keep fractions.
+        /// The amount fields (iamt, samt, camt, csamt and the …i/…s/…c forms) are doubles and keep
+        /// fractions.
         /// </summary>
-        private int iamtsValue;
+        private double iamtsValue;
         private string errorMsgValue;
-        private int camtiValue;
-        private int camtValue;
+        private double camtiValue;
+        private double camtValue;
         private string crdDateValue;
         private double iamtValue;
         private string errorCdValue;
-        private int csamtValue;
+        private double csamtValue;
         private string eligibilityTypeValue;
-        private int iamtcValue;
+        private double iamtcValue;
         private string crdNumValue;
-        private int samtiValue;
-        private int samtsValue;
+        private double samtiValue;
+        private double samtsValue;
         private string cptyValue;
         private string docDateValue;
-        private int camtcValue;
+        private double camtcValue;
         private double iamtiValue;
         /// <summary>
         /// The parameterless constructor is used by the deserializer. Numbers start at 0 and
@@ -431,7 +431,7 @@ namespace ELDABEX.API.GSTR1
         /// Because the JSON names are taken from the property names, the backing field names can
         /// change freely. The property names cannot.
         /// </summary>
-        public int samt
+        public double samt
         {
             get { return samtValue; }
             set { samtValue = value; }
@@ -446,7 +446,7 @@ namespace ELDABEX.API.GSTR1
             get { return docNumValue; }
             set { docNumValue = value; }
         }
-        public int iamts
+        public double iamts
         {
             get { return iamtsValue; }
             set { iamtsValue = value; }
@@ -456,12 +456,12 @@ namespace ELDABEX.API.GSTR1
             get { return errorMsgValue; }
             set { errorMsgValue = value; }
         }
-        public int camti
+        public double camti
         {
             get { return camtiValue; }
             set { camtiValue = value; }
         }
-        public int camt
+        public double camt
         {
             get { return camtValue; }
             set { camtValue = value; }
@@ -481,7 +481,7 @@ namespace ELDABEX.API.GSTR1
             get { return errorCdValue; }
             set { errorCdValue = value; }
         }
-        public int csamt
+        public double csamt
         {
             get { return csamtValue; }
             set { csamtValue = value; }
@@ -491,7 +491,7 @@ namespace ELDABEX.API.GSTR1
             get { return eligibilityTypeValue; }
             set { eligibilityTypeValue = value; }
         }
-        public int iamtc
+        public double iamtc
         {
             get { return iamtcValue; }
             set { iamtcValue = value; }
@@ -501,12 +501,12 @@ namespace ELDABEX.API.GSTR1
             get { return crdNumValue; }
             set { crdNumValue = value; }
         }
-        public int samti
+        public double samti
         {
             get { return samtiValue; }
             set { samtiValue = value; }
         }
-        public int samts
+        public double samts
         {
             get { return samtsValue; }
             set { samtsValue = value; }
@@ -521,7 +521,7 @@ namespace ELDABEX.API.GSTR1
             get { return docDateValue; }
             set { docDateValue = value; }
         }
-        public int camtc
+        public double camtc
         {
             get { return camtcValue; }
             set { camtcValue = value; }
