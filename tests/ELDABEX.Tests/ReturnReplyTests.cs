@@ -1,3 +1,4 @@
+using ELDABEX.API.GSTR2;
 using ELDABEX.API.GSTR6;
 using ELDABEX.API.GSTR8;
 using ELDABEX.API.GSTR9C;
@@ -69,6 +70,16 @@ namespace ELDABEX.Tests
             Assert.Equal(12.5, doc.csamt);
             Assert.Equal(120.5, doc.camt);
             Assert.Equal(120.5, doc.samt);
+        }
+
+        [Fact]
+        public void GSTR2_unregistered_note_reads_and_writes_its_item_list()
+        {
+            cdnur_data note = JsonConvert.DeserializeObject<cdnur_data>(@"{""ntty"":""C"",""nt_num"":""CN/1"",""val"":1180,
+                ""itms"":[{""num"":1,""itm_det"":{""rt"":18,""camt"":45,""samt"":45}},{""num"":2,""itm_det"":{""rt"":5,""camt"":2.5,""samt"":2.5}}]}");
+            Assert.Equal(2, note.Items.Count);
+            Assert.Equal(2, note.Items[1].Count);
+            Assert.Contains(@"""itms"":[{""num"":1,", JsonConvert.SerializeObject(note));
         }
     }
 }

@@ -234,12 +234,12 @@ namespace ELDABEX.API.GSTR2
         }
 
         /// <summary>
-        /// "itms" binds to one object here, not a list. The JSON must carry a single object for
-        /// this property to deserialize.
+        /// "itms" binds to the list of numbered items, as in the other notes' models. It stays null
+        /// when the key is absent.
         /// </summary>
-        private cdnur_items _itms;
+        private List<cdnur_items> _itms;
         [JsonProperty("itms")]
-        public cdnur_items Items
+        public List<cdnur_items> Items
         {
             get { return _itms; }
             set { _itms = value; }
