@@ -73,13 +73,20 @@ namespace ELDABEX.Tests
         }
 
         [Fact]
-        public void GSTR2_unregistered_note_reads_and_writes_its_item_list()
+        public void GSTR2_unregistered_note_reads_its_item_list_and_nil_rated_inward_reads_and_writes_its_intra_state_block()
         {
             cdnur_data note = JsonConvert.DeserializeObject<cdnur_data>(@"{""ntty"":""C"",""nt_num"":""CN/1"",""val"":1180,
                 ""itms"":[{""num"":1,""itm_det"":{""rt"":18,""camt"":45,""samt"":45}},{""num"":2,""itm_det"":{""rt"":5,""camt"":2.5,""samt"":2.5}}]}");
             Assert.Equal(2, note.Items.Count);
             Assert.Equal(2, note.Items[1].Count);
             Assert.Contains(@"""itms"":[{""num"":1,", JsonConvert.SerializeObject(note));
+
+            NilRatedInward nil = JsonConvert.DeserializeObject<NilRatedInward>(@"{""inter"":{""nilsply"":300},""intra"":{""cpddr"":100,""exptdsply"":250.5}}");
+            Assert.Equal(300, nil.inter.nilsply);
+            Assert.Equal(250.5, nil.intra.exptdsply);
+            string sent = JsonConvert.SerializeObject(nil);
+            Assert.Contains(@"""inter"":{", sent);
+            Assert.Contains(@"""intra"":{""cpddr"":100.0,""exptdsply"":250.5,", sent);
         }
     }
 }

@@ -17,7 +17,7 @@ namespace ELDABEX.API.GSTR2
         {
         }
 
-        public itemsdata Inter
+        public itemsdata inter
         {
             get
             {
@@ -30,10 +30,10 @@ namespace ELDABEX.API.GSTR2
         }
 
         /// <summary>
-        /// The key is "lntra" exactly as written, and renaming the property changes the key. Like
-        /// Inter, it stays null when its key is absent.
+        /// The key is "intra" exactly as written, and renaming the property changes the key. Like
+        /// inter, it stays null when its key is absent.
         /// </summary>
-        public itemsdata lntra
+        public itemsdata intra
         {
             get
             {
