@@ -147,22 +147,21 @@ namespace ELDABEX.API.GSTR6
         private int _rc;
         private double _val;
         /// <summary>
-        /// Totals here mix int and double. A fractional amount arriving for an int field makes
-        /// deserialisation fail or lose the fraction, so changing a type alters which payloads
-        /// load.
+        /// The amounts (val, ttl_val, the tax heads and ttl_cess) are doubles and keep paise; rc is
+        /// a count.
         /// </summary>
-        private int _ttlVal;
+        private double _ttlVal;
         private double _ttlIgst;
         private double _ttlSgst;
         private double _ttlCgst;
-        private int _ttlCess;
+        private double _ttlCess;
         private string _checksum;
         /// <summary>
-        /// Nullable so that a missing ttl_inv or ttl_tax stays null and is not written as 0, unlike
-        /// the other counts, which default to zero.
+        /// Nullable so that a missing ttl_inv (a count) or ttl_tax (an amount) stays null and is not
+        /// written as 0, unlike the other fields, which default to zero.
         /// </summary>
         private int? _ttlInv;
-        private int? _ttlTax;
+        private double? _ttlTax;
 
         public GSTR6_CptySum() { }
         public string ctin {
@@ -204,7 +203,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_val {
+        public double ttl_val {
             get {
                 return _ttlVal;
             }
@@ -240,7 +239,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cess {
+        public double ttl_cess {
             get {
                 return _ttlCess;
             }
@@ -267,7 +266,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int? ttl_tax {
+        public double? ttl_tax {
             get {
                 return _ttlTax;
             }
@@ -287,11 +286,11 @@ namespace ELDABEX.API.GSTR6
         private string _checksum;
         private int _rc;
         private double _val;
-        private int _ttlVal;
+        private double _ttlVal;
         private double _ttlIgst;
         private double _ttlSgst;
         private double _ttlCgst;
-        private int _ttlCess;
+        private double _ttlCess;
 
         public GSTR6_CptySum2() { }
         public string ctin {
@@ -330,7 +329,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_val {
+        public double ttl_val {
             get {
                 return _ttlVal;
             }
@@ -366,7 +365,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cess {
+        public double ttl_cess {
             get {
                 return _ttlCess;
             }
@@ -386,10 +385,10 @@ namespace ELDABEX.API.GSTR6
         private double _ttlIgst;
         private double _ttlSgst;
         private double _ttlCgst;
-        private int _ttlCess;
+        private double _ttlCess;
         private int _rc;
         private double _val;
-        private int _ttlVal;
+        private double _ttlVal;
         private System.Collections.Generic.List<GSTR6_CptySum2> _cptySum;
 
         public GSTR6_Elglstsum() { }
@@ -420,7 +419,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cess {
+        public double ttl_cess {
             get {
                 return _ttlCess;
             }
@@ -447,7 +446,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_val {
+        public double ttl_val {
             get {
                 return _ttlVal;
             }
@@ -480,11 +479,11 @@ namespace ELDABEX.API.GSTR6
         private string _checksum;
         private int _rc;
         private double _val;
-        private int _ttlVal;
+        private double _ttlVal;
         private double _ttlIgst;
         private double _ttlSgst;
         private double _ttlCgst;
-        private int _ttlCess;
+        private double _ttlCess;
 
         public GSTR6_CptySum3() { }
         public string ctin {
@@ -523,7 +522,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_val {
+        public double ttl_val {
             get {
                 return _ttlVal;
             }
@@ -559,7 +558,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cess {
+        public double ttl_cess {
             get {
                 return _ttlCess;
             }
@@ -570,18 +569,17 @@ namespace ELDABEX.API.GSTR6
     }
 
     /// <summary>
-    /// Counterpart of GSTR6_Elglstsum for ineligible credit, with the same int/double mix in its
-    /// totals.
+    /// Counterpart of GSTR6_Elglstsum for ineligible credit, with the same totals.
     /// </summary>
     public class GSTR6_Inelglstsum
     {
         private double _ttlIgst;
         private double _ttlSgst;
         private double _ttlCgst;
-        private int _ttlCess;
+        private double _ttlCess;
         private int _rc;
         private double _val;
-        private int _ttlVal;
+        private double _ttlVal;
         private System.Collections.Generic.List<GSTR6_CptySum3> _cptySum;
 
         public GSTR6_Inelglstsum() { }
@@ -612,7 +610,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cess {
+        public double ttl_cess {
             get {
                 return _ttlCess;
             }
@@ -639,7 +637,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_val {
+        public double ttl_val {
             get {
                 return _ttlVal;
             }
@@ -671,11 +669,11 @@ namespace ELDABEX.API.GSTR6
         private string _chksum;
         private int _rc;
         private double _val;
-        private int _ttlVal;
+        private double _ttlVal;
         private double _ttlIgst;
         private double _ttlSgst;
         private double _ttlCgst;
-        private int _ttlCess;
+        private double _ttlCess;
         /// <summary>
         /// The per-counterparty breakdown uses the full GSTR6_CptySum row, unlike the eligible and
         /// ineligible lists, which use their own reduced row types.
@@ -684,7 +682,7 @@ namespace ELDABEX.API.GSTR6
         private string _ctin;
         private string _checksum;
         private int? _ttlInv;
-        private int? _ttlTax;
+        private double? _ttlTax;
         private GSTR6_Elglstsum _elglst;
         private GSTR6_Inelglstsum _inelglst;
         private GSTR6_RefClaim _refClaim;
@@ -747,7 +745,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_val {
+        public double ttl_val {
             get {
                 return _ttlVal;
             }
@@ -783,7 +781,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int ttl_cess {
+        public double ttl_cess {
             get {
                 return _ttlCess;
             }
@@ -832,7 +830,7 @@ namespace ELDABEX.API.GSTR6
             }
         }
 
-        public int? ttl_tax {
+        public double? ttl_tax {
             get {
                 return _ttlTax;
             }
