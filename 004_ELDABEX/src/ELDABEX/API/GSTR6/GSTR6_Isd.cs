@@ -115,23 +115,22 @@ namespace ELDABEX.API.GSTR6
         }
     }
     /// <summary>
-    /// Holds whole-number amounts, while StateGstAmounts takes doubles. Only fee is renamed through
-    /// JsonProperty; others binds as written.
+    /// Only fee is renamed through JsonProperty; others binds as written.
     /// </summary>
     public class CentralGstAmounts
     {
-        int _fee;
-        int _others;
+        double _fee;
+        double _others;
         public CentralGstAmounts()
         {
         }
         [JsonProperty("fee")]
-        public int Fee
+        public double Fee
         {
             get { return _fee; }
             set { this._fee = value; }
         }
-        public int others
+        public double others
         {
             get { return _others; }
             set { this._others = value; }
@@ -157,7 +156,7 @@ namespace ELDABEX.API.GSTR6
         }
     }
     /// <summary>
-    /// cgst and sgst are nested objects of different numeric types. bankaccno and debiteno are kept
+    /// cgst and sgst are nested objects holding fee and others. bankaccno and debiteno are kept
     /// as text and passed through unchecked.
     /// </summary>
     public class GSTR6_RefClaim
