@@ -23,31 +23,31 @@ namespace GSTDALC
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyLevel.Assesse)
                     {
-                            requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  " + ColumnName + "= " + PartyName + " ");
+                            requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  " + ColumnName + "= '" + SqlText(PartyName) + "' ");
                     }
                     else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyLevel.Premise)
                     {
-                        requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  Assesse_Code= " + Assesseeid + " and  " + ColumnName + "= " + PartyName + "");
+                        requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  Assesse_Code= " + Assesseeid + " and  " + ColumnName + "= '" + SqlText(PartyName) + "'");
                     }
                     else 
                     {
-                        requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  Assesse_Code= " + Assesseeid + " and Premise_Code =" + PremiseId + " and  " + ColumnName + "= " + PartyName + "");
+                        requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  Assesse_Code= " + Assesseeid + " and Premise_Code =" + PremiseId + " and  " + ColumnName + "= '" + SqlText(PartyName) + "'");
                     }
 
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyLevel.Assesse)
                 {
 
-                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  " + ColumnName + "= " + PartyName + "");
+                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  " + ColumnName + "= '" + SqlText(PartyName) + "'");
                 }
 
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyLevel.Premise)
                 {
-                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  Assessee_Code= " + Assesseeid + " and  " + ColumnName + "= " + PartyName + "");
+                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  Assessee_Code= " + Assesseeid + " and  " + ColumnName + "= '" + SqlText(PartyName) + "'");
                 }
                 else
                 {
-                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  Assessee_Code= " + Assesseeid + " and Premise_Code =" + PremiseId + " and  " + ColumnName + "= " + PartyName + "");
+                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  Assessee_Code= " + Assesseeid + " and Premise_Code =" + PremiseId + " and  " + ColumnName + "= '" + SqlText(PartyName) + "'");
                 }
             
                     dataSetFY = DataRepository.ExecuteDataSet(this, requestParams, ref webexception);

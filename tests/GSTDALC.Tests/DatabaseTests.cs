@@ -367,6 +367,19 @@ namespace GSTDALC.Tests
         }
 
         [Fact]
+        public void PartyListByPartyFindsANameWithAQuote()
+        {
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_party");
+            Run("CREATE TABLE gstdalc_t_party.tms_gst_party (Assessee_Code BIGINT, Premise_Code BIGINT, Party_Name VARCHAR(100))");
+            Run("INSERT INTO gstdalc_t_party.tms_gst_party VALUES (1, 2, 'O''Brien Traders'), (1, 2, 'Brien Traders')");
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+
+            DataSet ds = new PartyMaster_DALC(app).GetDataPartylistByParty(1, 2, "O'Brien Traders", "Party_Name", ref error);
+
+            Assert.Equal(1, ds.Tables["QUERY"].Rows.Count);
+        }
+
+        [Fact]
         public void Anx2ApprovalListCountsHashMatchedInvoicesOf2017()
         {
             GSTApplicatationClass app = NewDatabase("gstdalc_t_anx2");
