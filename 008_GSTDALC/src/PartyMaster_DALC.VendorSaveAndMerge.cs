@@ -72,13 +72,14 @@ namespace GSTDALC
         /// <summary>
         /// Reports whether another party already uses the given name. The value passed in GSTIN is
         /// compared against the PartyName column. A null value is treated as an empty name, and
-        /// single quotes are doubled before the value goes into the SQL text.
+        /// it goes into the SQL text escaped by SqlText (single quotes doubled, and backslashes
+        /// too on MySQL).
         /// </summary>
         public bool IfPartyExist(long Assesseeid, long PremiseId, long PartyId, string GSTIN, ref WebtelException.WebtelException webex)
         {
             bool IsExit = false;
             requestParams = new Dictionary<string, string>();
-            string partyName = (GSTIN ?? "").Replace("'", "''");
+            string partyName = SqlText(GSTIN ?? "");
             // GlobalPartyLevel sets the scope of the duplicate check. Level 2 checks names across
             // all rows. Level 0 narrows the check by comparing the GSTIN column with Assesseeid.
             // Any other level narrows it further by PremiseId.
