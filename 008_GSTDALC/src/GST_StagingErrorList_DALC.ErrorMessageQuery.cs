@@ -264,7 +264,7 @@ namespace GSTDALC
                 query = StringConcatenator.Concat(EncodedResourceLoaderSecondary.cbv(1251113), columnName);
             }
 
-            source = StringConcatenator.Concat(EncodedResourceLoaderSecondary.cbv(1251553), StringLength.Of(Converter.ToTrimmedText(alias)) == 0 ? EncodedResourceLoaderSecondary.cbv(1251566) : StringFormatter.Format(EncodedResourceLoaderSecondary.cbv(609582), Converter.ToTrimmedText(alias), EncodedResourceLoaderSecondary.cbv(457402)));
+            source = StringConcatenator.Concat(EncodedResourceLoaderSecondary.cbv(1251553), StringLength.Of(Converter.ToTrimmedText(alias)) == 0 ? EncodedResourceLoaderSecondary.cbv(1251566) : StringFormatter.Format(EncodedResourceLoaderSecondary.cbv(609582), EscapeSqlLiteral(Converter.ToTrimmedText(alias)), EncodedResourceLoaderSecondary.cbv(457402)));
 
             message = StringConcatenator.Concat(message, EncodedResourceLoaderSecondary.cbv(1233338));
 
@@ -275,7 +275,7 @@ namespace GSTDALC
 
         private string AppendIdentifier(string message, bool appendIdentifier, string documentNumber, string identifier, int keyBase, bool appendBareIdentifier, int separatorKey, int bareIdentifierKey)
         {
-            string normalizedDocument = ClientNameNormalizer.Normalize(documentNumber);
+            string normalizedDocument = EscapeSqlLiteral(ClientNameNormalizer.Normalize(documentNumber));
             bool hasDocument = Matcher.Contains(normalizedDocument, EncodedResourceLoaderSecondary.cbv(605451));
 
             if (appendIdentifier)

@@ -35,14 +35,14 @@ namespace GSTDALC
                     string codeFilter;
                     if (StringLength.Of(Converter.ToTrimmedText(ErrorMsg)) <= Number(messageLimitKey))
                     {
-                        codeFilter = StringFormatter.Format(Text(1232784), ClientNameNormalizer.Normalize(ErrorCode), Text(1232805));
+                        codeFilter = StringFormatter.Format(Text(1232784), EscapeSqlLiteral(ClientNameNormalizer.Normalize(ErrorCode)), Text(1232805));
                     }
                     else
                     {
                         codeFilter = StringConcatenator.Concat(new string[]
                         {
                             Text(1232784),
-                            ClientNameNormalizer.Normalize(ErrorCode),
+                            EscapeSqlLiteral(ClientNameNormalizer.Normalize(ErrorCode)),
                             Text(separatorKey),
                             EscapeSqlLiteral(ErrorMsg),
                             Text(1232805)
@@ -60,7 +60,7 @@ namespace GSTDALC
             }
             else if (codeMatches)
             {
-                filterClause = Replacer.ReplaceAndAppend(filterClause, Text(1232784), ClientNameNormalizer.Normalize(ErrorCode), Text(1232805));
+                filterClause = Replacer.ReplaceAndAppend(filterClause, Text(1232784), EscapeSqlLiteral(ClientNameNormalizer.Normalize(ErrorCode)), Text(1232805));
             }
             return filterClause;
         }
