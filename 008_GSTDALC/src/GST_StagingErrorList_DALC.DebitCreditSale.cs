@@ -83,7 +83,7 @@ namespace GSTDALC
                         "') TBL Where IN_OUT_WARD ='",entity.IN_OUT_WARD, "'"
                     };
                     for (int i = 3; i < values.Length; i += 2)
-                        values[i] = Convert.ToString(values[i]).Replace("'", "''");
+                        values[i] = EscapeSqlLiteral(Convert.ToString(values[i]));
                     query = String.Concat(values);
                     if (TryInsertErrorRecord(query, ref webex))
                     {
@@ -148,7 +148,7 @@ namespace GSTDALC
                             if (dsoutput.Tables[0].Rows.Count > 0)
                             {
                                 List<string> lst = dsoutput.Tables[0].Rows.Cast<DataRow>().Select(s => Convert.ToString(s[UIConstants.VOUCHER_RECEIPT_NO])).ToList();
-                                string cond = string.Join("','", lst.ToArray());
+                                string cond = string.Join("','", lst.Select(EscapeSqlLiteral).ToArray());
                                 query = string.Format(Queries.UpdateErrorExeptionquery(Queries.UpdatetblPChildquery), tblName, cond);
                                 if (TryInsertErrorRecord(query, ref webex))
                                 {
