@@ -23,31 +23,31 @@ namespace GSTDALC
                 {
                     if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyLevel.Assesse)
                     {
-                            requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  " + ColumnName + "= '" + SqlText(PartyName) + "' ");
+                            requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  " + SqlIdentifier(ColumnName) + "= '" + SqlText(PartyName) + "' ");
                     }
                     else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyLevel.Premise)
                     {
-                        requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  Assesse_Code= " + Assesseeid + " and  " + ColumnName + "= '" + SqlText(PartyName) + "'");
+                        requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  Assesse_Code= " + Assesseeid + " and  " + SqlIdentifier(ColumnName) + "= '" + SqlText(PartyName) + "'");
                     }
                     else 
                     {
-                        requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  Assesse_Code= " + Assesseeid + " and Premise_Code =" + PremiseId + " and  " + ColumnName + "= '" + SqlText(PartyName) + "'");
+                        requestParams.Add(SQLTags.QUERY, "Select *  from  tb_Party where  Assesse_Code= " + Assesseeid + " and Premise_Code =" + PremiseId + " and  " + SqlIdentifier(ColumnName) + "= '" + SqlText(PartyName) + "'");
                     }
 
                 }
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyLevel.Assesse)
                 {
 
-                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  " + ColumnName + "= '" + SqlText(PartyName) + "'");
+                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  " + SqlIdentifier(ColumnName) + "= '" + SqlText(PartyName) + "'");
                 }
 
                 else if (ApplicationRegistration_DALC.GlobalPartyLevel == PartyLevel.Premise)
                 {
-                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  Assessee_Code= " + Assesseeid + " and  " + ColumnName + "= '" + SqlText(PartyName) + "'");
+                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  Assessee_Code= " + Assesseeid + " and  " + SqlIdentifier(ColumnName) + "= '" + SqlText(PartyName) + "'");
                 }
                 else
                 {
-                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  Assessee_Code= " + Assesseeid + " and Premise_Code =" + PremiseId + " and  " + ColumnName + "= '" + SqlText(PartyName) + "'");
+                    requestParams.Add(SQLTags.QUERY, "Select *  from  tms_gst_party where  Assessee_Code= " + Assesseeid + " and Premise_Code =" + PremiseId + " and  " + SqlIdentifier(ColumnName) + "= '" + SqlText(PartyName) + "'");
                 }
             
                     dataSetFY = DataRepository.ExecuteDataSet(this, requestParams, ref webexception);
