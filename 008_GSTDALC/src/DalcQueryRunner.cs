@@ -140,15 +140,17 @@ namespace GSTDALC
         }
 
         private static readonly Regex Statement = new Regex(@"^\s*\(?\s*(select|with|call|show|insert|update|delete|exec)\b", RegexOptions.IgnoreCase);
+        private static readonly Regex AndCondition = new Regex(@"^and\b", RegexOptions.IgnoreCase);
         private static readonly Regex Alias = new Regex(@"^(?:where\s+)?\(?\s*([A-Za-z_]\w*)\.", RegexOptions.IgnoreCase);
 
-        /// <summary>" from table [alias] [where condition]" for a condition on the DALC's table.</summary>
+        /// <summary>" from table [alias] [where condition]" for a condition on the DALC's table; a condition
+        /// that starts with "AND" follows "where 1=1".</summary>
         private static string From(BaseDALC dalc, string condition)
         {
             condition = condition == null || condition.Trim() == "SelectAll" ? string.Empty : condition.Trim();
             Match alias = Alias.Match(condition);
             return " from " + dalc.TableName + (alias.Success && alias.Groups[1].Value != dalc.TableName ? " " + alias.Groups[1].Value : string.Empty)
-                + (condition.Length == 0 || condition.StartsWith("where", StringComparison.OrdinalIgnoreCase) ? " " : " where ") + condition;
+                + (condition.Length == 0 || condition.StartsWith("where", StringComparison.OrdinalIgnoreCase) ? " " : AndCondition.IsMatch(condition) ? " where 1=1 " : " where ") + condition;
         }
 
         /// <summary>Runs a stored procedure with its MySQL parameters.</summary>

@@ -367,7 +367,7 @@ namespace GSTDALC.Tests
         }
 
         [Fact]
-        public void PartyListByPartyFindsANameWithAQuote()
+        public void PartyListByPartyFindsANameWithAQuote_AndTheDuplicateCheckANameWithABackslash()
         {
             GSTApplicatationClass app = NewDatabase("gstdalc_t_party");
             Run("CREATE TABLE gstdalc_t_party.tms_gst_party (Assessee_Code BIGINT, Premise_Code BIGINT, Party_Name VARCHAR(100))");
@@ -377,6 +377,10 @@ namespace GSTDALC.Tests
             DataSet ds = new PartyMaster_DALC(app).GetDataPartylistByParty(1, 2, "O'Brien Traders", "Party_Name", ref error);
 
             Assert.Equal(1, ds.Tables["QUERY"].Rows.Count);
+
+            Run("CREATE TABLE gstdalc_t_party.party_master_child (PartyId BIGINT, GSTIN VARCHAR(20), PremiseId BIGINT, PartyName VARCHAR(100))");
+            Run(@"INSERT INTO gstdalc_t_party.party_master_child VALUES (5, '1', 2, 'Sharma\\Sons')");
+            Assert.True(new PartyMaster_DALC(app).IfPartyExist(1, 2, 9, @"Sharma\Sons", ref error));
         }
 
         [Fact]
