@@ -11,25 +11,14 @@ namespace GSTDALC
     /// </summary>
     public partial class SaleRegisterMaster_DALC
     {
-        /// <summary>Runs a method that reports through a WebtelException for a caller holding a BrasatiaException.</summary>
-        private delegate T WebtelCall<T>(ref WebtelException.WebtelException error);
-
-        private static T AsBrasatia<T>(WebtelCall<T> call, ref BrasatiaException.BrasatiaException webexception)
-        {
-            WebtelException.WebtelException error = webexception ?? new BrasatiaException.BrasatiaException();
-            T result = call(ref error);
-            webexception = error as BrasatiaException.BrasatiaException ?? webexception;
-            return result;
-        }
-
         public static DataSet GetInvoiceB2BZeroRated(SaleRegisterMaster_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return AsBrasatia((ref WebtelException.WebtelException e) => dalc.GetDALC_GetInvoiceB2BZeroRated(AssesseeId, PremiseId, Fyear, MonthId, ref e), ref webexception);
+            return Support.FacadeErrorBridge.Run((ref WebtelException.WebtelException e) => dalc.GetDALC_GetInvoiceB2BZeroRated(AssesseeId, PremiseId, Fyear, MonthId, ref e), ref webexception);
         }
 
         public static DataSet GSTR1GetInvoiceList(SaleRegisterMaster_DALC dalc, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
         {
-            return AsBrasatia((ref WebtelException.WebtelException e) => dalc.GetInvoicelist(AssesseeId, PremiseId, Fyear, MonthId, ref e), ref webexception);
+            return Support.FacadeErrorBridge.Run((ref WebtelException.WebtelException e) => dalc.GetInvoicelist(AssesseeId, PremiseId, Fyear, MonthId, ref e), ref webexception);
         }
 
         public static DataSet GSTR1GetInvoiceListCons(SaleRegisterMaster_DALC dalc, double AssesseeId, double PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception, int _IsParty = 0)
@@ -69,7 +58,7 @@ namespace GSTDALC
 
         public static DataSet GSTR1GetInvoiceListByInvoiceNo(SaleRegisterMaster_DALC dalc, double AssesseeId, double PremiseId, int Fyear, int MonthId, string InvoiceNo, ref BrasatiaException.BrasatiaException webexception)
         {
-            return AsBrasatia((ref WebtelException.WebtelException e) => dalc.GetInvoicelistByInvoiceNo(AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, ref e), ref webexception);
+            return Support.FacadeErrorBridge.Run((ref WebtelException.WebtelException e) => dalc.GetInvoicelistByInvoiceNo(AssesseeId, PremiseId, Fyear, MonthId, InvoiceNo, ref e), ref webexception);
         }
 
         public static DataSet GetGSTR1DataELDABEX(SaleRegisterMaster_DALC dalc, long AssesseeId, long PremiseId, int Fyear, int MonthId, ref BrasatiaException.BrasatiaException webexception)
