@@ -36,14 +36,15 @@ namespace ELDABEX.Tests
         }
 
         [Fact]
-        public void GSTR6_and_GSTR9C_summaries_load_tax_value_and_cess_with_paise_and_credit_beyond_the_int_range()
+        public void GSTR6_and_GSTR9C_summaries_load_tax_value_cess_and_turnover_with_paise_and_beyond_the_int_range_and_the_late_fee_debit_entry_number()
         {
             GSTR6_SUMMARY gstr6 = JsonConvert.DeserializeObject<GSTR6_SUMMARY>(@"{""section_summary"":[{""sec_nm"":""B2B"",""ttl_cgst"":1250.75,
                 ""ttl_val"":1050.75,""ttl_cess"":20.5,""ttl_tax"":890.25,""ttl_inv"":2,
                 ""cpty_sum"":[{""ctin"":""29AADCB5678M1ZZ"",""ttl_cgst"":1250.75,""ttl_val"":1050.75,""ttl_cess"":20.5,""ttl_tax"":890.25}],""elglst"":{""ttl_cgst"":900.5}},
                 {""sec_nm"":""ISD"",""elglst"":{""ttl_val"":700.25,""ttl_cess"":10.75,""cpty_sum"":[{""ctin"":""29AADCB5678M1ZZ"",""ttl_val"":700.25,""ttl_cess"":10.75}]},
                 ""inelglst"":{""ttl_val"":350.5,""ttl_cess"":5.25,""cpty_sum"":[{""ctin"":""29AADCB5678M1ZZ"",""ttl_val"":350.5,""ttl_cess"":5.25}]},
-                ""ref_claim"":{""cgst"":{""fee"":10.5,""others"":200.75},""sgst"":{""fee"":10.5,""others"":200.75}}}]}");
+                ""ref_claim"":{""cgst"":{""fee"":10.5,""others"":200.75},""sgst"":{""fee"":10.5,""others"":200.75}},
+                ""latefee"":{""cgst"":50,""sgst"":50,""debiteno"":""DC2704240012345""}}]}");
             GSTR6_SectionSummary b2b = gstr6.section_summary[0], isd = gstr6.section_summary[1];
             Assert.Equal(1250.75, b2b.ttl_cgst);
             Assert.Equal(1250.75, b2b.cpty_sum[0].ttl_cgst);
@@ -65,6 +66,7 @@ namespace ELDABEX.Tests
             Assert.Equal(5.25, isd.inelglst.cpty_sum[0].ttl_cess);
             Assert.Equal(10.5, isd.ref_claim.CentralGst.Fee);
             Assert.Equal(200.75, isd.ref_claim.CentralGst.others);
+            Assert.Contains(@"""debiteno"":""DC2704240012345""", JsonConvert.SerializeObject(isd.latefee));
 
             GSTR9C_GetSumm_AuditedData gstr9c = JsonConvert.DeserializeObject<GSTR9C_GetSumm_AuditedData>(
                 @"{""table12"":{""itc_claim"":3000000000,""unrec_itc"":2500.5},""table14"":{""unrec_itc"":{""itc_avail"":3000000000.5}}}");

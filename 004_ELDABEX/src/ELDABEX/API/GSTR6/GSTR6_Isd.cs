@@ -212,7 +212,7 @@ namespace ELDABEX.API.GSTR6
         string _error_cd;
         double _cgst;
         double _sgst;
-        double _debiteno;
+        string _debiteno;
         public GSTR6_Latefee()
         {
         }
@@ -242,7 +242,7 @@ namespace ELDABEX.API.GSTR6
             get { return _sgst; }
             set { this._sgst = value; }
         }
-        public double debiteno
+        public string debiteno
         {
             get { return _debiteno; }
             set { this._debiteno = value; }
