@@ -69,10 +69,14 @@ namespace ELDABEX.Tests
             Assert.Contains(@"""debiteno"":""DC2704240012345""", JsonConvert.SerializeObject(isd.latefee));
 
             GSTR9C_GetSumm_AuditedData gstr9c = JsonConvert.DeserializeObject<GSTR9C_GetSumm_AuditedData>(
-                @"{""table12"":{""itc_claim"":3000000000,""unrec_itc"":2500.5},""table14"":{""unrec_itc"":{""itc_avail"":3000000000.5}}}");
+                @"{""table5"":{""annul_turn_adj"":3000000000.5,""annul_turn_decl"":2999999000.25,""unrec_turnovr"":1000.25},
+                ""table12"":{""itc_claim"":3000000000,""unrec_itc"":2500.5},""table14"":{""unrec_itc"":{""itc_avail"":3000000000.5}}}");
             Assert.Equal(3000000000L, gstr9c.table12.itc_claim);
             Assert.Equal(2500.5, gstr9c.table12.unrec_itc);
             Assert.Equal(3000000000.5, gstr9c.table14.unrec_itc.itc_avail);
+            Assert.Equal(3000000000.5, gstr9c.table5.annul_turn_adj);
+            Assert.Equal(2999999000.25, gstr9c.table5.annul_turn_decl);
+            Assert.Equal(1000.25, gstr9c.table5.unrec_turnovr);
         }
 
         [Fact]

@@ -38,16 +38,11 @@ namespace ELDABEX.API.GSTR9C
 
         private double _adjTurnOthrsn;
 
-        /// <summary>
-        /// These last three are int, not double. Fractional amounts cannot be held here, and values
-        /// above 2,147,483,647 do not fit, although amounts elsewhere in this set reach
-        /// 9,999,999,999,999. Widening the type changes how these keys are read and written.
-        /// </summary>
-        private int _annulTurnAdj;
+        private double _annulTurnAdj;
 
-        private int _annulTurnDecl;
+        private double _annulTurnDecl;
 
-        private int _unrecTurnovr;
+        private double _unrecTurnovr;
 
         public GSTR9C_GetSumm_Table5()
         {
@@ -233,10 +228,7 @@ namespace ELDABEX.API.GSTR9C
             }
         }
 
-        /// <summary>
-        /// Int, unlike the double fields above.
-        /// </summary>
-        public int annul_turn_adj
+        public double annul_turn_adj
         {
             get
             {
@@ -248,11 +240,7 @@ namespace ELDABEX.API.GSTR9C
             }
         }
 
-        /// <summary>
-        /// Int here, but double in the table 5 mapping class, so the same key has different types
-        /// in the two models.
-        /// </summary>
-        public int annul_turn_decl
+        public double annul_turn_decl
         {
             get
             {
@@ -265,9 +253,9 @@ namespace ELDABEX.API.GSTR9C
         }
 
         /// <summary>
-        /// Int; unset reads as 0.
+        /// Unset reads as 0.
         /// </summary>
-        public int unrec_turnovr
+        public double unrec_turnovr
         {
             get
             {
