@@ -70,6 +70,7 @@ namespace ELDABEX.Tests
 
             GSTR9C_GetSumm_AuditedData gstr9c = JsonConvert.DeserializeObject<GSTR9C_GetSumm_AuditedData>(
                 @"{""table5"":{""annul_turn_adj"":3000000000.5,""annul_turn_decl"":2999999000.25,""unrec_turnovr"":1000.25},
+                ""table7"":{""annul_turn_adj"":3000000000.5,""tax_turn_annul"":2800000000.75,""tax_turn_adj"":2800000000.75,""unrec_tax_turn"":500.5},
                 ""table12"":{""itc_claim"":3000000000,""unrec_itc"":2500.5},""table14"":{""unrec_itc"":{""itc_avail"":3000000000.5}}}");
             Assert.Equal(3000000000L, gstr9c.table12.itc_claim);
             Assert.Equal(2500.5, gstr9c.table12.unrec_itc);
@@ -77,6 +78,10 @@ namespace ELDABEX.Tests
             Assert.Equal(3000000000.5, gstr9c.table5.annul_turn_adj);
             Assert.Equal(2999999000.25, gstr9c.table5.annul_turn_decl);
             Assert.Equal(1000.25, gstr9c.table5.unrec_turnovr);
+            Assert.Equal(3000000000.5, gstr9c.table7.annul_turn_adj);
+            Assert.Equal(2800000000.75, gstr9c.table7.tax_turn_annul);
+            Assert.Equal(2800000000.75, gstr9c.table7.tax_turn_adj);
+            Assert.Equal(500.5, gstr9c.table7.unrec_tax_turn);
         }
 
         [Fact]

@@ -1,13 +1,13 @@
 namespace ELDABEX.API.GSTR9C
 {
     /// <summary>
-    /// Summary of the taxable turnover reconciliation table. Amounts are a mix of double and int.
+    /// Summary of the taxable turnover reconciliation table.
     /// </summary>
     public class GSTR9C_GetSumm_Table7
     {
         //"table7": { "annul_turn_adj": 0, "othr_turnovr": 0, "zero_sup": 0, "rev_sup": 0, "tax_turn_annul": 0, "tax_turn_adj": 0, "unrec_tax_turn": 0 },
 
-        private int _annulTurnAdj;
+        private double _annulTurnAdj;
 
         private double _othrTurnovr;
 
@@ -15,21 +15,17 @@ namespace ELDABEX.API.GSTR9C
 
         private double _revSup;
 
-        /// <summary>
-        /// These three are int, so they are limited to 2,147,483,647 and whole numbers.
-        /// tax_turn_annul is double in the table 7 mapping class.
-        /// </summary>
-        private int _taxTurnAnnul;
+        private double _taxTurnAnnul;
 
-        private int _taxTurnAdj;
+        private double _taxTurnAdj;
 
-        private int _unrecTaxTurn;
+        private double _unrecTaxTurn;
 
         public GSTR9C_GetSumm_Table7()
         {
         }
 
-        public int annul_turn_adj
+        public double annul_turn_adj
         {
             get
             {
@@ -77,10 +73,7 @@ namespace ELDABEX.API.GSTR9C
             }
         }
 
-        /// <summary>
-        /// Int here, double in the table 7 mapping class.
-        /// </summary>
-        public int tax_turn_annul
+        public double tax_turn_annul
         {
             get
             {
@@ -92,7 +85,7 @@ namespace ELDABEX.API.GSTR9C
             }
         }
 
-        public int tax_turn_adj
+        public double tax_turn_adj
         {
             get
             {
@@ -105,9 +98,9 @@ namespace ELDABEX.API.GSTR9C
         }
 
         /// <summary>
-        /// Int; holds the unreconciled taxable turnover.
+        /// Holds the unreconciled taxable turnover.
         /// </summary>
-        public int unrec_tax_turn
+        public double unrec_tax_turn
         {
             get
             {
