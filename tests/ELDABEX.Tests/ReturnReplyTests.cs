@@ -85,6 +85,16 @@ namespace ELDABEX.Tests
         }
 
         [Fact]
+        public void GSTR8_summary_keeps_the_counterparty_GSTIN()
+        {
+            GSTR8_SUMMARY summary = JsonConvert.DeserializeObject<GSTR8_SUMMARY>(@"{""sec_sum"":[{""sec_nm"":""TCS"",
+                ""cpty_sum"":[{""ctin"":""29AADCB5678M1ZZ"",""ttl_rec"":1,""ttl_val"":25050}]}]}");
+            GSTR8_CptySum party = summary.sec_sum[0].cpty_sum[0];
+            Assert.Equal("29AADCB5678M1ZZ", party.CounterpartyGstin);
+            Assert.Contains(@"""ctin"":""29AADCB5678M1ZZ""", JsonConvert.SerializeObject(party));
+        }
+
+        [Fact]
         public void GSTR6_ISD_reply_keeps_the_paise_of_its_distributed_state_central_and_cess_tax()
         {
             GSTR6Total reply = JsonConvert.DeserializeObject<GSTR6Total>(@"{""gstin"":""27AABCA1234K1ZY"",""fp"":""042024"",""isd"":{""elglst"":[{""typ"":""R"",

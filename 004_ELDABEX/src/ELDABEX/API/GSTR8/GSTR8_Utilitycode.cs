@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using Newtonsoft.Json;
 
 namespace ELDABEX.API.GSTR8
 {
@@ -34,6 +35,7 @@ namespace ELDABEX.API.GSTR8
 
         private double ttl_sgstField;
 
+        [JsonProperty("ctin")]
         public string CounterpartyGstin
         {
             get
