@@ -2,6 +2,7 @@ using ELDABEX.API.GSTR2;
 using ELDABEX.API.GSTR6;
 using ELDABEX.API.GSTR8;
 using ELDABEX.API.GSTR9C;
+using ELDABEX.API.Ledger;
 using Newtonsoft.Json;
 using Xunit;
 
@@ -85,13 +86,20 @@ namespace ELDABEX.Tests
         }
 
         [Fact]
-        public void GSTR8_summary_keeps_the_counterparty_GSTIN()
+        public void GSTR8_summary_keeps_the_counterparty_GSTIN_and_the_ITC_ledger_its_opening_balance_date()
         {
             GSTR8_SUMMARY summary = JsonConvert.DeserializeObject<GSTR8_SUMMARY>(@"{""sec_sum"":[{""sec_nm"":""TCS"",
                 ""cpty_sum"":[{""ctin"":""29AADCB5678M1ZZ"",""ttl_rec"":1,""ttl_val"":25050}]}]}");
             GSTR8_CptySum party = summary.sec_sum[0].cpty_sum[0];
             Assert.Equal("29AADCB5678M1ZZ", party.CounterpartyGstin);
             Assert.Contains(@"""ctin"":""29AADCB5678M1ZZ""", JsonConvert.SerializeObject(party));
+
+            ITCLedger_ItcLdgDtls ledger = JsonConvert.DeserializeObject<ITCLedger_ItcLdgDtls>(@"{""gstin"":""27AABCA1234K1ZY"",""fr_dt"":""01-04-2024"",
+                ""to_dt"":""30-04-2024"",""op_bal"":{""dt"":""01-04-2024"",""desc"":""Opening Balance"",""igstTaxBal"":1500.5},
+                ""cl_bal"":{""dt"":""30-04-2024"",""desc"":""Closing Balance"",""igstTaxBal"":1200.25}}");
+            Assert.Equal("01-04-2024", ledger.op_bal.Date);
+            Assert.Equal(1500.5, ledger.op_bal.igstTaxBal);
+            Assert.Equal("30-04-2024", ledger.cl_bal.dt);
         }
 
         [Fact]

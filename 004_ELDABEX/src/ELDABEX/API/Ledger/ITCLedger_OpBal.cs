@@ -1,3 +1,5 @@
+using Newtonsoft.Json;
+
 namespace ELDABEX.API.Ledger
 {
     /// <summary>
@@ -26,6 +28,7 @@ namespace ELDABEX.API.Ledger
         /// <summary>
         /// Date Aaribule
         /// </summary>
+        [JsonProperty("dt")]
         public string Date
         {
             // Date is the property name, while the field it reads is a_dt.
