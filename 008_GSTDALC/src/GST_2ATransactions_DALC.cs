@@ -24,8 +24,7 @@ namespace GSTDALC
 
             try
             {                    
-            	// Months above 7 send the "@pro" month segment; for MonthId 7 or below the month
-            	// is left out of the request entirely, so the procedure receives only the year.
+            	// Every month sends the "@pro" month segment, as the 2B request does.
             	if(MonthId > 7)
             	{
 	                if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 1)
@@ -41,15 +40,15 @@ namespace GSTDALC
 	            }
 	            else
 	            {
-	            	 // In this branch, as in the month-bearing branch, demo data mode calls the
+	            	 // In this branch, as in the one above, demo data mode calls the
 	            	 // demo variant of the procedure.
 	            	 if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 1)
 	                {
-	                    dctparemeter.Add("@na", "#USPGET2ATransaction@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
+	                    dctparemeter.Add("@na", "#USPGET2ATransaction@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@pro" + MonthId + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
 	                }
 	                else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 2)
 	                {
-	                    dctparemeter.Add("@na", "#USPGET2ATransactionDemoNew@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
+	                    dctparemeter.Add("@na", "#USPGET2ATransactionDemoNew@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@pro" + MonthId + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
 	                }
 	            }
                     // Called even when no request entry was added, so getparameters receives an

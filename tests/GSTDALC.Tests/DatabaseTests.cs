@@ -397,5 +397,19 @@ namespace GSTDALC.Tests
 
             Assert.Equal(1L, Convert.ToInt64(ds.Tables["Query4"].Rows[0]["SuppornottoGST"]));
         }
+
+        [Fact]
+        public void SupplierTransactionsAreAskedForTheMonthGiven_JanuaryToJulyToo()
+        {
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_2a");
+            Run("CREATE PROCEDURE gstdalc_t_2a.USPGET2ATransactionDemoNew(IN total BIGINT, IN ej BIGINT, IN ent INT, IN pro INT, IN name INT, IN fg INT, IN sau VARCHAR(10)) SELECT pro AS MonthId");
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+
+            DataSet may = new GST_2ATransactions_DALC(app).Get2ATransData(1, 2, 2024, 5, ReturnType.GSTR2A, ReturnModule.ADVANCE, ref error);
+            DataSet october = new GST_2ATransactions_DALC(app).Get2ATransData(1, 2, 2024, 10, ReturnType.GSTR2A, ReturnModule.ADVANCE, ref error);
+
+            Assert.Equal(5, Convert.ToInt32(may.Tables["@na"].Rows[0]["MonthId"]));
+            Assert.Equal(10, Convert.ToInt32(october.Tables["@na"].Rows[0]["MonthId"]));
+        }
     }
 }
