@@ -411,5 +411,23 @@ namespace GSTDALC.Tests
             Assert.Equal(5, Convert.ToInt32(may.Tables["@na"].Rows[0]["MonthId"]));
             Assert.Equal(10, Convert.ToInt32(october.Tables["@na"].Rows[0]["MonthId"]));
         }
+
+        [Fact]
+        public void InvalidDataCheckFindsAFlaggedLineOfGstr3BAndGstr4()
+        {
+            GSTApplicatationClass app = NewDatabase("gstdalc_t_ret");
+            XmlDocument schema = new XmlDocument();
+            schema.Load(Path.Combine(Path.Combine(ProgramFolder, "Setup"), "TableCreateMysql.xml"));
+            foreach (XmlNode node in schema.SelectNodes("document/node[starts-with(normalize-space(.), 'CREATE TABLE IF NOT EXISTS t_')]"))
+                Run("USE gstdalc_t_ret; " + node.InnerText);
+            Run("INSERT INTO gstdalc_t_ret.t_sales_tax_header (RegID, PremId, FY, MonthId) VALUES (1, 2, 2024, 5)");
+            Run("INSERT INTO gstdalc_t_ret.t_sales_tax_ceess (RegID, PremId, FY, MonthId, GSTItemDescr, Itemdetails, TTC_AdvAmt, TTC_CessAmt) VALUES (1, 2, 2024, 5, 'Advance', '7', 100, 10)");
+            Run("INSERT INTO gstdalc_t_ret.t_purchase_cdnur_header (RegID, PremId, FY, MonthId) VALUES (1, 2, 2024, 5)");
+            Run("INSERT INTO gstdalc_t_ret.t_purchase_cdnana2_itemdetails (RegID, PremId, FY, MonthId, GSTItemDescr, Itemdetails, BasicTaxableValue) VALUES (1, 2, 2024, 5, 'Note', '8', 0)");
+            BrasatiaException.BrasatiaException error = new BrasatiaException.BrasatiaException();
+
+            Assert.True(new GST_Returns_DALC(app).CheckInvalidData(1, 2, 2024, 5, ReturnType.GSTR3B, ref error));
+            Assert.True(new GST_Returns_DALC(app).CheckInvalidData(1, 2, 2024, 5, ReturnType.GSTR4, ref error));
+        }
     }
 }
