@@ -597,19 +597,21 @@ namespace GSTDALC
                     XmlNode mynode = myXml.SelectSingleNode("Details/DBInfo/@DBType");
                     if (mynode != null)
                     {
-                        if (mynode.Value.Trim() == "OracleManagedProvider")
+                        // The provider's own connection node holds the details, as GetConfigDBName reads them.
+                        string sConnNode = mynode.Value.Trim() == "MySqlManagedProvider" ? "MySQLDBConn" : "OracleDBConn";
+                        if (mynode.Value.Trim() == "OracleManagedProvider" || mynode.Value.Trim() == "MySqlManagedProvider")
                         {
-                            mynode = myXml.SelectSingleNode("Details/OracleDBConn/@DBName");
+                            mynode = myXml.SelectSingleNode("Details/" + sConnNode + "/@DBName");
                             if (mynode != null)
                             {
                                 sConfigDBName = mynode.Value.Trim();
                             }
-                            mynode = myXml.SelectSingleNode("Details/OracleDBConn/@DBServer");
+                            mynode = myXml.SelectSingleNode("Details/" + sConnNode + "/@DBServer");
                             if (mynode != null)
                             {
                                 sConfigDBHost = mynode.Value.Trim();
                             }
-                            mynode = myXml.SelectSingleNode("Details/OracleDBConn/@DBPassword");
+                            mynode = myXml.SelectSingleNode("Details/" + sConnNode + "/@DBPassword");
                             if (mynode != null)
                             {
                                 sDBPwd = GSTGlobalFunctions.decrypt(mynode.Value.Trim());
