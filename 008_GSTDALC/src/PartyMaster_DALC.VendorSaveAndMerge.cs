@@ -294,7 +294,8 @@ namespace GSTDALC
                                 this._webtelException.SetException(WebtelError, WebtelMessages.ErrorMessage);
                             }
                         }
-                        this._webtelException.SetException(WebtelError, WebtelMessages.SuccessMessage);
+                        if (WebtelError.ErrorNo != WebtelMessages.ErrorMessage)
+                            this._webtelException.SetException(WebtelError, WebtelMessages.SuccessMessage);
                     }
                     else
                     {
