@@ -28,8 +28,9 @@ namespace GSTDALC
             {
                 try
                 {
-                    // A provider name other than MYSQL, MSSQL or ORACLE (case-insensitive) also
-                    // runs nothing and returns true without setting ErrorCode.
+                    // A provider name other than MYSQL, one holding SQLSERVER (as the caller's
+                    // commit tests it) or ORACLE (case-insensitive) also runs nothing and returns
+                    // true without setting ErrorCode.
                     if (Convert.ToString(providerName).ToUpper() == "MYSQL")
                     {
                         if (logger == null)
@@ -53,7 +54,7 @@ namespace GSTDALC
                         blnSaved = true;
                         webex.ErrorCode = "Success";
                     }
-                    else if (Convert.ToString(providerName).ToUpper() == "MSSQL")
+                    else if (Convert.ToString(providerName).ToUpper().Contains(AppStringConstants.SQLSERVER_DATABASE))
                     {
                         if (logger == null)
                         {
@@ -103,7 +104,7 @@ namespace GSTDALC
                     webex.ErrorMessage = ex.Message;
                     // The log line is the query, the provider, a line break, then the error text.
                     // The database name is appended before the final newline, e.g. "DELETE ... |
-                    // Provider: MSSQL | " then "Error: timeout" followed by the database name.
+                    // Provider: SQLSERVER | " then "Error: timeout" followed by the database name.
                     string strErrorLog = string.Concat(strSegQuery, " | Provider: ", providerName, " | ", Environment.NewLine, "Error: ", ex.Message);
                     File.AppendAllText(Application.StartupPath + "\\StagingErrorLog.txt", strErrorLog + logger?.Database + Environment.NewLine);
                 }
