@@ -24,8 +24,8 @@ namespace GSTBLL
               
         public EntityPChild ObjEPC;
         /// <summary>
-        /// Pending records sent by the save methods. It is only appended to in this class, so
-        /// records stay in it after a save.
+        /// Pending records sent by the save methods. A successful insert or register update
+        /// clears it, so the next save sends only the records added after it.
         /// </summary>
         List<EntityPChild> lstEPC;
 
@@ -207,6 +207,10 @@ namespace GSTBLL
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
                     // The error detail is returned through the out parameter.
                     response = GST_AdvanceAdjustment_DALC.InsertAdvanceTaxAdjustment(remoteClient, EntityByteObjectOCPChild, out webexception);
+                    if (response)
+                    {
+                        lstEPC.Clear();
+                    }
                     this.CloseConnection(remoteClient);
                     break;
                 }
@@ -367,6 +371,10 @@ namespace GSTBLL
                     byte[] EntityByteObjectOCPChild = CollectionOfEntityPChild.GetAllEntityPChildByte(lstEPC);
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
                     response = GST_AdvanceAdjustment_DALC.UpdateAdvanceAdjustmentRegister(remoteClient, EntityByteObjectOCPChild, out webexception);
+                    if (response)
+                    {
+                        lstEPC.Clear();
+                    }
                     this.CloseConnection(remoteClient);
                     break;
                 }
