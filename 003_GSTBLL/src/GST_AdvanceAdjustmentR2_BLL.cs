@@ -31,8 +31,8 @@ namespace GSTBLL
         public EntityPChild ObjEPC;
         /// <summary>
         /// Pending records sent by InsertAdvanceTaxAdjustment and UpdateAdvanceTaxAdjustment.
-        /// Nothing in this class clears it, so a second save on the same instance sends the earlier
-        /// records as well.
+        /// A successful save clears it, so a second save on the same instance sends only the
+        /// records added after the first.
         /// </summary>
         List<EntityPChild> lstEPC;
 
@@ -185,6 +185,10 @@ namespace GSTBLL
                     // The error detail goes into the out parameter.
                     // Callers therefore receive the exception reported by the data layer.
                     response = GST_AdvanceAdjustmentR2_DALC.InsertAdvanceTaxAdjustmentR2(remoteClient, EntityByteObjectOCPChild, out webexception);
+                    if (response)
+                    {
+                        lstEPC.Clear();
+                    }
                     this.CloseConnection(remoteClient);
                     break;
                 }
@@ -310,6 +314,10 @@ namespace GSTBLL
                     byte[] EntityByteObjectOCPChild = CollectionOfEntityPChild.GetAllEntityPChildByte(lstEPC);
                     bool result = this.OpenConnection(remoteClient, ClientDBName);
                     response = GST_AdvanceAdjustmentR2_DALC.UpdateAdvanceTaxAdjustmentR2(remoteClient, EntityByteObjectOCPChild, out webexception);
+                    if (response)
+                    {
+                        lstEPC.Clear();
+                    }
                     this.CloseConnection(remoteClient);
                     break;
                 }
