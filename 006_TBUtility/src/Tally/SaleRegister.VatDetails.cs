@@ -225,7 +225,7 @@ namespace TBUtility.Tally
                     childRegisters.Add(objSaleRegister);
                 }
             }
-            catch { }
+            catch (Exception) { throw; }
         }
 
         /// <summary>
