@@ -69,8 +69,8 @@ namespace GSTBLL
         }
         /// <summary>
         /// Sends every queued record in one call. It returns the service's result, or false if no
-        /// call completed. Queued records stay in the list afterwards, so calling it again sends
-        /// them again.
+        /// call completed. A successful call empties the queue, so the next call sends only the
+        /// records queued after it.
         /// </summary>
         public bool Insert(out BrasatiaException.BrasatiaException webexception)
         {
@@ -88,6 +88,10 @@ namespace GSTBLL
                     byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
                     bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
                     retValue = GST_FileToken_DALC.Insert(remoteClient, arrBytes, out webexception);
+                    if (retValue)
+                    {
+                        Lst_EP_Child.Clear();
+                    }
                     // Releases the web reference after each call, so every attempt prepares the
                     // connection again.
                     WebRefManager.DisposeWebRef(remoteClient);
@@ -132,6 +136,10 @@ namespace GSTBLL
                     byte[] arrBytes = bll_UtilFunction.SerializeObjectToBytes(Lst_EP_Child);
                     bll_UtilFunction.SetClientConnectionState(remoteClient, ClientDBName);
                     retValue = GST_FileToken_DALC.Update(remoteClient, arrBytes, out webexception);
+                    if (retValue)
+                    {
+                        Lst_EP_Child.Clear();
+                    }
                     WebRefManager.DisposeWebRef(remoteClient);
                 }
                 catch (System.Net.Sockets.SocketException)
