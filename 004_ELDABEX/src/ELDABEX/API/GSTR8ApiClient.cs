@@ -137,7 +137,7 @@ namespace ELDABEX.API
                 AddRequestParameter(dict, ELDABEXConstants.FROM_TIME_PARAM, from_time);
             }
             string requestParams = GenerateQueryString(dict);
-            // The Get call receives only the transaction id.
+            // GenerateQueryString sets the address that Get sends; Get receives only the transaction id.
             ELDABEXResult<ResponseDataInfo> responseResult = base.Get<ResponseDataInfo>(TxnID);
             ReqDataLength = this.ReqDataLength;
             ResDataLength = this.ResDataLength;

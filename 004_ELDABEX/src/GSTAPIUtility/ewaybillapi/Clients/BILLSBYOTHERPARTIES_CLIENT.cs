@@ -26,8 +26,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
             Dictionary<string, string> dict = new Dictionary<string, string>();
             dict.Add("gen_date", Gen_date);
-            // The query string is built but never passed to Get, so Gen_date only reaches the
-            // request if the base class adds it some other way.
+            // GetQueryString puts Gen_date into the address that Get sends.
             string queryString = this.GetQueryString(dict);
             ApiResult<EWAY_GetBillsForTransporterCollection> apiresult = new ApiResult<EWAY_GetBillsForTransporterCollection>();
             EWAY_GetBillsForTransporterCollection responseData = new EWAY_GetBillsForTransporterCollection();
