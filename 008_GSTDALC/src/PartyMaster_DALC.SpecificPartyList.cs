@@ -110,7 +110,7 @@ namespace GSTDALC
                                 // PremisesConditionView is used here, not PremisesCondition, to
                                 // match the "_pr" interstate segment before it.
                                 requestParams.Add(qryObject.SQLQuery, string.Concat(
-                                    qryObject.ProcedureOUTUSR_PARTY_GSTR1_Districtview_pr, Assesseeid, qryObject.Premisesid, PremiseId, qryObject.FinancialYear, FYear, qryObject.FinancialMonth, MonthId,
+                                    qryObject.ProcedureOUTUSR_PARTY_GSTR1_Districtview_pr, Assesseeid, qryObject.Premisesid, PremiseId, qryObject.FinancialYearView, FYear, qryObject.FinancialMonth, MonthId,
                                     qryObject.ProcedureOUTUSR_PARTY_GSTR1_DistrictView, Assesseeid, qryObject.PremisesidView, PremiseId, qryObject.FinancialYear, FYear, qryObject.FinancialMonth, MonthId,
                                     qryObject.ProcedureOUTUSR_PARTY_GSTR1_GSTINView, Assesseeid, qryObject.Premisesid, PremiseId, qryObject.FinancialYear, FYear, qryObject.FinancialMonth, MonthId,
                                     qryObject.ProcedureOUTUSR_PARTY_GSTR1_Interstate_view_pr, Assesseeid, qryObject.PremisesConditionView, PremiseId, qryObject.InterstateViewQueryEnd));
