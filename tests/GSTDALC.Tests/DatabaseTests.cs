@@ -52,6 +52,15 @@ namespace GSTDALC.Tests
                 new MySqlCommand(sql, con).ExecuteNonQuery();
         }
 
+        /// <summary>Creates in the database the shipped schema's tables whose nodes the XPath selects.</summary>
+        static void CreateShippedTables(string database, string nodes)
+        {
+            XmlDocument schema = new XmlDocument();
+            schema.Load(Path.Combine(Path.Combine(ProgramFolder, "Setup"), "TableCreateMysql.xml"));
+            foreach (XmlNode node in schema.SelectNodes(nodes))
+                Run("USE " + database + "; " + node.InnerText);
+        }
+
         static bool DatabaseExists(string name)
         {
             using (MySqlConnection con = Server())
@@ -244,10 +253,7 @@ namespace GSTDALC.Tests
         public void QuarterlyHsnSummaryJoinsTheSummaryTableRows()
         {
             GSTApplicatationClass app = NewDatabase("gstdalc_t_hsn");
-            XmlDocument schema = new XmlDocument();
-            schema.Load(Path.Combine(Path.Combine(ProgramFolder, "Setup"), "TableCreateMysql.xml"));
-            foreach (XmlNode node in schema.SelectNodes("document/node[contains(., ' network_r1summary (') or contains(., ' network_hsn_summery (')]"))
-                Run("USE gstdalc_t_hsn; " + node.InnerText);
+            CreateShippedTables("gstdalc_t_hsn", "document/node[contains(., ' network_r1summary (') or contains(., ' network_hsn_summery (')]");
             Run("INSERT INTO gstdalc_t_hsn.network_r1summary (AssesseeId, PremiseId, FYear, MonthId, ReturnType, IsActive, HSNCode, BillTaxableValue) VALUES (1, 2, 2024, 6, 1, 1, '1001', 500)");
             Run("INSERT INTO gstdalc_t_hsn.network_hsn_summery (AssesseeId, PremiseId, FYear, MonthId, ReturnType, IsActive, HSNCode, TotalTaxableValue) VALUES (1, 2, 2024, 6, 2, 1, '2002', 700)");
             WebtelException.WebtelException error = new WebtelException.WebtelException();
@@ -416,10 +422,7 @@ namespace GSTDALC.Tests
         public void InvalidDataCheckFindsAFlaggedLineOfGstr3BAndGstr4()
         {
             GSTApplicatationClass app = NewDatabase("gstdalc_t_ret");
-            XmlDocument schema = new XmlDocument();
-            schema.Load(Path.Combine(Path.Combine(ProgramFolder, "Setup"), "TableCreateMysql.xml"));
-            foreach (XmlNode node in schema.SelectNodes("document/node[starts-with(normalize-space(.), 'CREATE TABLE IF NOT EXISTS t_')]"))
-                Run("USE gstdalc_t_ret; " + node.InnerText);
+            CreateShippedTables("gstdalc_t_ret", "document/node[starts-with(normalize-space(.), 'CREATE TABLE IF NOT EXISTS t_')]");
             Run("INSERT INTO gstdalc_t_ret.t_sales_tax_header (RegID, PremId, FY, MonthId) VALUES (1, 2, 2024, 5)");
             Run("INSERT INTO gstdalc_t_ret.t_sales_tax_ceess (RegID, PremId, FY, MonthId, GSTItemDescr, Itemdetails, TTC_AdvAmt, TTC_CessAmt) VALUES (1, 2, 2024, 5, 'Advance', '7', 100, 10)");
             Run("INSERT INTO gstdalc_t_ret.t_purchase_cdnur_header (RegID, PremId, FY, MonthId) VALUES (1, 2, 2024, 5)");
