@@ -102,6 +102,16 @@ namespace ELDABEX.Tests
         }
 
         [Fact]
+        public void A_sign_in_the_server_answers_with_404_reports_failure()
+        {
+            var auth = new AuthClient("user" + Supplier.Substring(2, 10), "secret-1", Supplier) { path = "ewayapi/v1.0/nosuch" };
+            long sent, received;
+            var result = auth.ACCESSTOKEN("login", out sent, out received);
+            Assert.Equal(404, result.HttpStatusCode);
+            Assert.Equal("0", result.Status);
+        }
+
+        [Fact]
         public void The_days_bills_are_listed_to_the_transporter_and_the_recipient_who_rejects_one()
         {
             AuthClient supplier = SignIn(Supplier), transporter = SignIn(Transporter), recipient = SignIn(Recipient);

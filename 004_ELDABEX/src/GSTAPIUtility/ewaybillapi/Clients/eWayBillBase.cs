@@ -191,8 +191,8 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
 
         /// <summary>
-        /// Status is always set to Success, whatever the HTTP code is. Data is filled only when the
-        /// code is 200; any other reply leaves Data at its default.
+        /// Status is Success only when the HTTP code is 200, and the failure value otherwise. Data is
+        /// filled only when the code is 200; any other reply leaves Data at its default.
         /// </summary>
         protected virtual ApiResult<TOutput> BuildResponse<TOutput>(HttpResponseMessage response, System.Net.Http.Headers.HttpRequestHeaders ReqHeader)
         {
@@ -200,7 +200,7 @@ namespace GSTAPIUtility.ewaybillapi.Clients
 
             apiresult.HttpStatusCode = Convert.ToInt32(response.StatusCode);
             
-            apiresult.Status = ewaybillConstants.Success;
+            apiresult.Status = apiresult.HttpStatusCode == (int)HttpStatusCode.OK ? ewaybillConstants.Success : ewaybillConstants.json_label_status_failure;
 
             // The sent headers are copied into a dictionary so the result stays readable after the
             // client is disposed.
