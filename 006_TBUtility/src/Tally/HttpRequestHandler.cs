@@ -989,8 +989,8 @@ namespace TBUtility.Tally
         }
 
         /// <summary>
-        /// The name is sent as the request ID; the collection limits to ledgers under each listed
-        /// primary group and fetches all fields.
+        /// Asks for the MyAccCollection that the request defines: ledgers under each listed primary
+        /// group whose name is the given one, with all their fields.
         /// </summary>
         private string __RequestRawData(string sLedgerReportName)
         {
@@ -998,14 +998,15 @@ namespace TBUtility.Tally
             string strNameAll = "Current Assets,Current Liabilities,Expenses,Fixed Assets,Income,Loans(Liability),Misc. Expenses(ASSET),Suspense,Branch/Divisions,Capital Account,Investments";
             string strXMLData;
             strXMLData = "<ENVELOPE>";
-            strXMLData = strXMLData + "<HEADER>" + "<VERSION>" + "1" + "</VERSION>" + "<TALLYREQUEST>" + "EXPORT" + "</TALLYREQUEST>" + "<TYPE>" + "COLLECTION" + "</TYPE>" + "<ID>" + sLedgerReportName + "</ID>" + "</HEADER>";
+            strXMLData = strXMLData + "<HEADER>" + "<VERSION>" + "1" + "</VERSION>" + "<TALLYREQUEST>" + "EXPORT" + "</TALLYREQUEST>" + "<TYPE>" + "COLLECTION" + "</TYPE>" + "<ID>" + "MyAccCollection" + "</ID>" + "</HEADER>";
             strXMLData = strXMLData + "<BODY>" + "<DESC>" + "<STATICVARIABLES>" + "</STATICVARIABLES>" + "<TDL>" + "<TDLMESSAGE>" + "<COLLECTION NAME = \"MyAccCollection\">" + "<TYPE> LEDGER </TYPE>" + "<FETCH> *  " + "</FETCH>";
             string[] groupNames = strNameAll.Split(new char[] { ',' });
             foreach (string groupName in groupNames)
             {
                 strXMLData = strXMLData + "<CHILDOF>" + groupName + "</CHILDOF>";
             }
-            strXMLData = strXMLData + "</COLLECTION> ";
+            strXMLData = strXMLData + "<FILTER>LedgerNameFilter</FILTER>" + "</COLLECTION> ";
+            strXMLData = strXMLData + "<SYSTEM TYPE=\"Formulae\" NAME=\"LedgerNameFilter\">$Name = \"" + System.Security.SecurityElement.Escape(sLedgerReportName) + "\"</SYSTEM>";
             strXMLData = strXMLData + "</TDLMESSAGE> </TDL> </DESC> </BODY> </ENVELOPE> ";
             return strXMLData;
         }
