@@ -219,8 +219,8 @@ namespace TBUtility.Tally
                                             // The date is stored as a yyyyMMdd number, for example
                                             // 20240315.
                                             master.DocDate = voucherDate.ToString("yyyyMMdd").GetDecimal();
-                                            obt.Ledger.DocType = getNodeValue(item2, "VOUCHER/VOUCHERNUMBER");
-                                            obt.Ledger.DocNo = obt.Ledger.VoucherId;
+                                            obt.Ledger.DocType = getNodeValue(item2, "VOUCHER/VOUCHERTYPENAME");
+                                            obt.Ledger.DocNo = getNodeValue(item2, "VOUCHER/VOUCHERNUMBER");
                                             obt.Ledger.PartyName = getNodeValue(item2, "VOUCHER/PARTYLEDGERNAME");
                                             obt.Ledger.GSTIN = getNodeValue(item2, "VOUCHER/CORE.LIST/PARTYGSTIN");
                                             obt.Ledger.PlaceOfSupply = getNodeValue(item2, "VOUCHER/PLACEOFSUPPLY");
