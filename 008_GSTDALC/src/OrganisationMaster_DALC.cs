@@ -116,11 +116,11 @@ namespace GSTDALC
             }
             finally
             {
-                // Only RecordProcessed commits. Any other Ret, including the state left by an
-                // empty list, rolls back.
+                // Only RecordProcessed commits, and the method reports whether the commit went
+                // through. Any other Ret, including the state left by an empty list, rolls back.
                 if (webexception.Ret == ReturnType.RecordProcessed)
                 {
-                    MySqlDatabaseSetup.CommitTran(mysqlcon);
+                    blnaffropolinkadd_stat = MySqlDatabaseSetup.CommitTran(mysqlcon);
                 }
                 else
                 {
