@@ -216,9 +216,9 @@ namespace GSTDALC
                         parameters.Add(new SqlParameter("PUserId", SqlDbType.Int));
                     }
 
-                    // On SQL Server the procedure runs as a non-query and its result is dropped.
-                    // The returned DataSet therefore stays empty on this engine.
-                    bool resut = DB_Service.ExecuteNonQuery(this, ProcName, parameters, ref webexception);
+                    // On SQL Server, as on MySQL, the procedure result is read back as the
+                    // returned DataSet.
+                    ds = DBServices.GetDataSet(this, ProcName, parameters, ref webexception);
                 }
             }
             catch (Exception ex)
