@@ -334,12 +334,13 @@ namespace GSTDALC
                     MySqlCmd = null;
                 }
             }
-            // This is the Oracle path. Commands are built through OraSetup and the transaction
-            // runs on SqlDbUtil.
+            // This is the Oracle path. Commands are built through OraSetup and run, with the
+            // transaction, on SqlDbUtil.
             if ((int)this.AppDatabasetype == (int)GSTDatabaseType.ORACLE)
             {
                 try
                 {
+                    WebtelError = webexception;
                     if (SqlDbUtil.IsConnected())
                     {
                         if (SqlDbUtil.TransactionBegin())
@@ -352,20 +353,21 @@ namespace GSTDALC
                                     cmd = DALCollector.getDatabaseCommand();
                                     if (OraSetup.ins_update_delete_GSTDataManager(as_entity, ref cmd))
                                     {
-                                        Object o = this.mysqlcon.ExecuteScalar(MySqlCmd);
+                                        Object o = this.SqlDbUtil.ExecuteScalar(cmd);
                                         if (Int64.TryParse(Convert.ToString(o), out vendorId))
                                         {
                                             if (vendorId > 0)
                                             {
                                                 foreach (GSTEntity.gst_vendorGSTINMaster vengstin in ven.Listgst_vendorGSTINMaster)
                                                 {
+                                                    vengstin.VendorId = vendorId;
                                                     as_entity = vengstin as GSTEntity.EntityBaseNew;
                                                     if (as_entity != null)
                                                     {
                                                         cmd = DALCollector.getDatabaseCommand();
                                                         if (OraSetup.ins_update_delete_GSTDataManager(as_entity, ref cmd))
                                                         {
-                                                            Object o1 = this.mysqlcon.ExecuteScalar(MySqlCmd);
+                                                            Object o1 = this.SqlDbUtil.ExecuteScalar(cmd);
                                                             // The parse result is not checked here. A failed
                                                             // parse leaves vendorgstinId at 0, and the guard
                                                             // below then skips the units.
@@ -374,13 +376,15 @@ namespace GSTDALC
                                                             {
                                                                 foreach (GSTEntity.gst_VendorUnitMaster venumaster in vengstin.listgst_VendorUnitMaster)
                                                                 {
+                                                                    venumaster.VendorId = vendorId;
+                                                                    venumaster.VendorGSTINId = vendorgstinId;
                                                                     as_entity = venumaster as GSTEntity.EntityBaseNew;
                                                                     if (as_entity != null)
                                                                     {
                                                                         cmd = DALCollector.getDatabaseCommand();
                                                                         if (OraSetup.ins_update_delete_GSTDataManager(as_entity, ref cmd))
                                                                         {
-                                                                            Object o2 = this.mysqlcon.ExecuteScalar(MySqlCmd);
+                                                                            Object o2 = this.SqlDbUtil.ExecuteScalar(cmd);
                                                                             Int64.TryParse(Convert.ToString(o2), out OutputParam);
                                                                             if (OutputParam == 0)
                                                                             {
@@ -413,6 +417,8 @@ namespace GSTDALC
                                     break;
                                 }
                             }
+                            if (WebtelError.ErrorNo != WebtelMessages.ErrorMessage)
+                                this._webtelException.SetException(WebtelError, WebtelMessages.SuccessMessage);
                         }
                         else
                         {
@@ -437,6 +443,7 @@ namespace GSTDALC
                    if (WebtelError.ErrorNo == WebtelMessages.SuccessMessage)
                     {
                         bool oracommit = this.SqlDbUtil.TransactionCommit();
+                        result = true;
                     }
                     else
                     {
