@@ -1822,7 +1822,7 @@ namespace GSTDALC
                         MySqlCmd = new MySqlCommand();
                         MySqlCmd.CommandType = CommandType.StoredProcedure;
                         MySqlCmd.CommandText = ProcName;
-                        tempds = MySqlDatabaseSetup.GetDataSet(mysqlcon, MySqlCmd);
+                        tempds = MySqlDatabaseSetup.GetDataSet(mysqlcon, MySqlCmd, webexception);
                         WebtelError.LogInfo(MessageManager.getMessage(1100));
                     }
                 }

@@ -508,7 +508,7 @@ namespace GSTDALC
                 MySqlCommand delete = PeriodCommand("delete from " + table + where, AssesseeId, PremiseId, Fyear, MonthId);
                 if (db.ExecuteNonQuery(delete) < 0)
                     webexception.LogInfo("DeleteP: delete from " + TableName + " failed");
-                ds = db.GetDataSet(PeriodCommand("select * from " + table + where, AssesseeId, PremiseId, Fyear, MonthId));
+                ds = db.GetDataSet(PeriodCommand("select * from " + table + where, AssesseeId, PremiseId, Fyear, MonthId), webexception);
                 db.CloseConnection();
             }
             return ds;

@@ -350,11 +350,13 @@ namespace GSTDALC
         /// </summary>
         /// <param name="Command"></param>
         /// <returns>Dataset with data</returns>
-        public DataSet GetDataSet(MySqlCommand Command)
+        public DataSet GetDataSet(MySqlCommand Command, WebtelException.WebtelException Webex = null)
         {
             // An empty DataSet is returned both when the connection is closed and when the fill
-            // fails, so callers cannot tell "no rows" from an error.
+            // fails; a caller that passes its own exception object learns of a failed fill from it.
             DataSet DS = new DataSet();
+            if (Webex == null)
+                Webex = new WebtelException.WebtelException();
             if (ConOpened)
             {
                 try
@@ -371,7 +373,8 @@ namespace GSTDALC
                 catch (Exception se)
                 {
                     WebtelException.WebtelException WE = ThrowWebtelException(Webtel_Session.HandleException(se));
-
+                    Webex.AddDetailException(Webtel_Session.HandleException(se));
+                    Webex.Message = "Exception when executing dalc";
                 }
             }
 

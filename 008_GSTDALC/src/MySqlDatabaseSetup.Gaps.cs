@@ -10,9 +10,9 @@ namespace GSTDALC
     /// </summary>
     internal sealed partial class MySqlDatabaseSetup
     {
-        public static DataSet GetDataSet(clsMySQLDatabaseUtil db, MySqlCommand cmd)
+        public static DataSet GetDataSet(clsMySQLDatabaseUtil db, MySqlCommand cmd, WebtelException.WebtelException webexception = null)
         {
-            return db.GetDataSet(cmd);
+            return db.GetDataSet(cmd, webexception);
         }
 
         public static DataSet GetDataSet(clsMySQLDatabaseUtil db, MySqlCommand cmd, List<string> Querylist, List<string> QueryTableName)

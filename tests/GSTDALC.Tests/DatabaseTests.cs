@@ -432,5 +432,20 @@ namespace GSTDALC.Tests
             Assert.True(new GST_Returns_DALC(app).CheckInvalidData(1, 2, 2024, 5, ReturnType.GSTR3B, ref error));
             Assert.True(new GST_Returns_DALC(app).CheckInvalidData(1, 2, 2024, 5, ReturnType.GSTR4, ref error));
         }
+
+        [Fact]
+        public void AFailedSelectIsReportedOnTheCallersErrorObject()
+        {
+            NewDatabase("gstdalc_t_sel");
+            Assert.True(clsMySQLDatabaseUtil.CreateMySQLConnection("gstdalc_t_sel"));
+            clsMySQLDatabaseUtil db = new clsMySQLDatabaseUtil("gstdalc_t_sel");
+            Assert.True(db.OpenConnection());
+            WebtelException.WebtelException error = new WebtelException.WebtelException();
+
+            db.GetDataSet(new MySqlCommand("select * from no_such_table"), error);
+            db.CloseConnection();
+
+            Assert.Equal("Exception when executing dalc", error.Message);
+        }
     }
 }
