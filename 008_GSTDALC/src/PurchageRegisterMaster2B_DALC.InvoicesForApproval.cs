@@ -375,14 +375,13 @@ namespace GSTDALC
                            
 
                                 #endregion
+                        }
 
 
                             #region " ISD and PR Transaction"
 
-                            // Inside the branch for months from SEVEN upward, this test asks for a
-                            // month between THREE and FIVE. The two ranges depend only on the
-                            // constants, so whether the previous-year queries below are ever added
-                            // follows from those values.
+                            // Months strictly between THREE and FIVE also look back to the
+                            // previous year, as the ISD branch above does.
                             if (Monthid > Convert.ToInt32(NumericConstants.THREE) && Monthid < Convert.ToInt32(NumericConstants.FIVE))
                             {
 
@@ -416,10 +415,10 @@ namespace GSTDALC
 
 
                                         #region " ISD Transaction"
-                                        // The key "QUERYISDTRN" is also added in the block that
-                                        // starts on line 379. That block is limited to Fyear equal
-                                        // to TWENTY_THOUASND_THIRTEEN, so the two collide only if
-                                        // both year tests pass in one call.
+                                        // The key "QUERYISDTRN" is also added in the block further
+                                        // down for Fyear TWENTY_THOUASND_THIRTEEN, but only for
+                                        // months up to THREE or from FIVE to SEVEN, so the two
+                                        // never add it in one call.
                                         lstQuery.Add("QUERYISDTRN", string.Format(FormateSelectQueryS("ISDTRN"), OracleField.ASSESSEE_CODE, OracleField.PREMISES_CODE, OracleTable.ISDTRN,
                                             string.Concat(OracleField.ASSESSEE_CODE, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, AsseseeId, CommaCharacters.AND, OracleField.PREMISES_CODE,
                                             CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, Premiseid, CommaCharacters.AND, OracleField.TAX_TYPE_VALUE, CommaCharacters.EQUALS,
@@ -466,13 +465,12 @@ namespace GSTDALC
                             #endregion
 
 
-                        }
-                        else if (Monthid < Convert.ToInt32(NumericConstants.FIVE))
+                        if (Monthid < Convert.ToInt32(NumericConstants.FIVE))
                         {
                             #region " PR Transaction"
 
-                            // Months below FIVE in later years: current-period PR transactions
-                            // only, with no look-back.
+                            // Months below FIVE in later years: current-period PR transactions,
+                            // besides the look-back above for months between THREE and FIVE.
                             lstQuery.Add("QUERPRTRN2B", string.Format(FormateSelectQueryS("PRTRN2B"), OracleField.ASSESSEE_CODE, OracleField.PREMISES_CODE, OracleTable.PRTRN2B,
                                   string.Concat(OracleField.ASSESSEE_CODE, CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, AsseseeId, CommaCharacters.AND, OracleField.PREMISES_CODE,
                                   CommaCharacters.EQUALS, NumericConstants.ISD_QUERY_NO_61, Premiseid, CommaCharacters.AND, OracleField.TAX_TYPE_VALUE, CommaCharacters.EQUALS,
