@@ -24,9 +24,8 @@ namespace GSTDALC
 
             try
             {                    
-            	// Every month sends the "@pro" month segment, as the 2B request does.
-            	if(MonthId > 7)
-            	{
+            	// Every month sends the "@pro" month segment, as the 2B request does; demo data
+            	// mode calls the demo variant of the procedure.
 	                if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 1)
 	                {
 	                    // The enum arguments are sent as their integer values, e.g. a ReturnType
@@ -37,20 +36,6 @@ namespace GSTDALC
 	                {
 	                    dctparemeter.Add("@na", "#USPGET2ATransactionDemoNew@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@pro" + MonthId + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
 	                }
-	            }
-	            else
-	            {
-	            	 // In this branch, as in the one above, demo data mode calls the
-	            	 // demo variant of the procedure.
-	            	 if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 1)
-	                {
-	                    dctparemeter.Add("@na", "#USPGET2ATransaction@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@pro" + MonthId + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
-	                }
-	                else if ((int)ApplicationRegistration_DALC.ApplicationDatatype == 2)
-	                {
-	                    dctparemeter.Add("@na", "#USPGET2ATransactionDemoNew@@total" + AssesseeId + "@ej" + PremiseId + "@ent" + Fyear + "@pro" + MonthId + "@name" + (int)obj_ReturnType + "@fg" + (int)obj_ReturnModule + "@sau");
-	                }
-	            }
                     // Called even when no request entry was added, so getparameters receives an
                     // empty dictionary for an unrecognised data mode.
                     dsResult = getparameters (dctparemeter, ref webexception);                   
