@@ -419,7 +419,7 @@ namespace GSTDALC.Tests
         }
 
         [Fact]
-        public void InvalidDataCheckFindsAFlaggedLineOfGstr3BAndGstr4()
+        public void InvalidDataCheckFindsAFlaggedLineOfGstr3BGstr4AndGstr2()
         {
             GSTApplicatationClass app = NewDatabase("gstdalc_t_ret");
             CreateShippedTables("gstdalc_t_ret", "document/node[starts-with(normalize-space(.), 'CREATE TABLE IF NOT EXISTS t_')]");
@@ -431,6 +431,11 @@ namespace GSTDALC.Tests
 
             Assert.True(new GST_Returns_DALC(app).CheckInvalidData(1, 2, 2024, 5, ReturnType.GSTR3B, ref error));
             Assert.True(new GST_Returns_DALC(app).CheckInvalidData(1, 2, 2024, 5, ReturnType.GSTR4, ref error));
+
+            Run("INSERT INTO gstdalc_t_ret.t_purchase_b2b_invoice_header (RegID, PremiseId, FY, MonthId) VALUES (1, 2, 2024, 5)");
+            Run("INSERT INTO gstdalc_t_ret.t_purchase_b2b_itemvalue (RegID, PremiseId, FY, MonthId, GSTItemDescr, Itemdetails, BasicTaxableValue, CGSTRate, CGSTAmt, SGSTRate, SGSTAmt) VALUES (1, 2, 2024, 5, 'Goods', '9', 100, 0, 0, 0, 0)");
+            DataSet flagged = null;
+            Assert.True(new GST_Returns_DALC(app).CheckInvalidDataNew(1, 2, 2024, "5", ReturnType.GSTR2, ref error, ref flagged));
         }
 
         [Fact]
