@@ -1,4 +1,5 @@
 using ELDABEX.API.GSTR2;
+using ELDABEX.API.GSTR3;
 using ELDABEX.API.GSTR6;
 using ELDABEX.API.GSTR8;
 using ELDABEX.API.GSTR9C;
@@ -100,6 +101,16 @@ namespace ELDABEX.Tests
             Assert.Equal("01-04-2024", ledger.op_bal.Date);
             Assert.Equal(1500.5, ledger.op_bal.igstTaxBal);
             Assert.Equal("30-04-2024", ledger.cl_bal.dt);
+        }
+
+        [Fact]
+        public void GSTR3_ledger_debit_entry_keeps_the_paise_of_its_credit_offsets()
+        {
+            GSTR3_LdgDebitEntries entry = JsonConvert.DeserializeObject<GSTR3_LdgDebitEntries>(
+                @"{""pditc"":{""i_pdi"":1250.75,""c_pdc"":300.5,""cs_pdcs"":12.25}}");
+            Assert.Equal(1250.75, entry.pditc.IntegratedDutyPaid);
+            Assert.Equal(300.5, entry.pditc.CentralCashPaid);
+            Assert.Equal(12.25, entry.pditc.CessCashSet);
         }
 
         [Fact]
