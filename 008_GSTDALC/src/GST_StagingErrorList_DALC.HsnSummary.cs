@@ -155,7 +155,7 @@ namespace GSTDALC
                         {
                             IEnumerable<DataRow> rows = ds.Tables[0].AsEnumerable();
                             List<String> ErrorCodes = (from dataRow in rows
-                                                       select (String)dataRow["ERROR_CODE"]).ToList();
+                                                       select dataRow["ERROR_CODE"] as String).ToList();
                             String strErrorCodes = String.Join(",", ErrorCodes.ToArray());
 
                             Query = String.Format("UPDATE {0} SET ERROR_STATUS = '{1}' WHERE GSTIN='{2}' AND FILE_DATAID={3} AND RETURNTYPE={4} AND RETURNPERIOD='{5}' AND VERSION = '{6}'", _TableName, EscapeLiteral(strErrorCodes), EscapeLiteral(m.Key.GSTIN), m.Key.FILE_DATAID, m.Key.RETURNTYPE, EscapeLiteral(m.Key.Returnperiod), EscapeLiteral(m.Key.VERSION));
@@ -364,7 +364,7 @@ namespace GSTDALC
                         {
                             IEnumerable<DataRow> rows = ds.Tables[0].AsEnumerable();
                             List<String> ErrorCodes = (from dataRow in rows
-                                                       select (String)dataRow["ERROR_CODE"]).ToList();
+                                                       select dataRow["ERROR_CODE"] as String).ToList();
                             String strErrorCodes = String.Join(",", ErrorCodes.ToArray());
 
                             Query = String.Format("UPDATE {0} SET ERROR_STATUS = '{1}' WHERE GSTIN='{2}' AND FILE_DATAID={3} AND RETURNTYPE={4} AND RETURNPERIOD='{5}' AND VERSION = '{6}'", _TableName, EscapeLiteral(strErrorCodes), EscapeLiteral(m.Key.GSTIN), m.Key.FILE_DATAID, m.Key.RETURNTYPE, EscapeLiteral(m.Key.Returnperiod), EscapeLiteral(m.Key.VERSION));
