@@ -92,14 +92,18 @@ namespace GSTDALC
                     if (webexception.Ret == ReturnType.RecordProcessed)
                     {
                         // Database creation runs before the commit in the finally block. If the
-                        // database already exists, Ret becomes ProcessFailed and the saved records
-                        // roll back.
+                        // database already exists or can't be made, Ret becomes ProcessFailed and
+                        // the saved records roll back.
                         if(CreateDataBaseOrganiztion(Convert.ToInt32(webexception.ExceptionMessage), ref webexception))
                         {
                           if (!BaseDatabaseSetUp.CreateAssesseeTable(new GSTApplicatationClass(Convert.ToInt32(webexception.ExceptionMessage), obj_GSTApplicatationClass), objAssesseeMasterList, ref webexception))
                             {
                                 webexception.Ret = ReturnType.ProcessFailed;
                             }
+                        }
+                        else
+                        {
+                            webexception.Ret = ReturnType.ProcessFailed;
                         }
                     }
                 }
